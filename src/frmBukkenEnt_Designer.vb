@@ -1,0 +1,4 @@
+Partial Class frmBukkenEnt
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,57 @@
+Partial Class frmJishashiharaiEnt
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnExc As System.Windows.Forms.Button
+    Friend WithEvents btnEnd As System.Windows.Forms.Button
+    Friend WithEvents txtSOKIN_END_FLG As System.Windows.Forms.TextBox
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents txtPAY_ID As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents txtPAY_YOTEI_DATE As NullableDateTimePicker2
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents txtKEIYAKU_ID As System.Windows.Forms.TextBox
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents btnKeiyaku As System.Windows.Forms.Button
+    Friend WithEvents txtBUKKEN_NO As System.Windows.Forms.TextBox
+    Friend WithEvents btnBukken As System.Windows.Forms.Button
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents lblBUKKEN_MEI As System.Windows.Forms.Label
+    Friend WithEvents txtROOM_NO As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents grpPAY_KBN As System.Windows.Forms.GroupBox
+    Friend WithEvents optGyosha As System.Windows.Forms.RadioButton
+    Friend WithEvents optYanushi As System.Windows.Forms.RadioButton
+    Friend WithEvents optKys As System.Windows.Forms.RadioButton
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents txtPAYEE_ID As System.Windows.Forms.TextBox
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents btnPayee As System.Windows.Forms.Button
+    Friend WithEvents lbl As System.Windows.Forms.Label
+    Friend WithEvents cmbPAY_ITEM As System.Windows.Forms.ComboBox
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents txtPAY_GAKU As System.Windows.Forms.TextBox
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents cmbTAX_KBN As System.Windows.Forms.ComboBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents cmbTAX_RATE As System.Windows.Forms.ComboBox
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents txtTAX_GAKU As System.Windows.Forms.TextBox
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents chkSOUSAI_FLG As System.Windows.Forms.CheckBox
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents lblPAYEE_MEI As System.Windows.Forms.Label
+    Friend WithEvents lstROOM_NO As System.Windows.Forms.ListBox
+    Friend WithEvents btnLst As System.Windows.Forms.Button
+    Friend WithEvents lblBUKKEN_ID As System.Windows.Forms.Label
+    Friend WithEvents lblROOM_ID As System.Windows.Forms.Label
+    Friend WithEvents cmbSOKINSAKI_KOUZA_SEQ As System.Windows.Forms.ComboBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents lblSOKINSAKI_KOUZA_MEI As System.Windows.Forms.Label
+    Friend WithEvents txtSOKIN_END_MEI As System.Windows.Forms.TextBox
+    Friend WithEvents txtKY_SEQ As System.Windows.Forms.TextBox
+    Friend WithEvents Label10 As System.Windows.Forms.Label
+    Friend WithEvents lblSURPLUS_ID As System.Windows.Forms.Label
+    Friend WithEvents txtBiko As Windows.Forms.TextBox
+    Friend WithEvents lblSURPLUS_GAKU As System.Windows.Forms.Label
+    Friend WithEvents txtPAY_MONTH As NullableDateTimePicker2
+End Class

@@ -1,0 +1,55 @@
+Partial Class frmKaiyakuEnt
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnExc As Button
+    Friend WithEvents btnEnd As Button
+    Friend WithEvents Label1 As Label
+    Friend WithEvents txtBukkenbangou As TextBox
+    Friend WithEvents txtHeyabangou As TextBox
+    Friend WithEvents txtKeiyakusha As TextBox
+    Friend WithEvents Label2 As Label
+    Friend WithEvents Label3 As Label
+    Friend WithEvents lblBukkenmei As Label
+    Friend WithEvents lblKeiyakushamei As Label
+    Friend WithEvents tabInfo As TabControl
+    Friend WithEvents tabBase As TabPage
+    Friend WithEvents tabSeisan As TabPage
+    Friend WithEvents tabSokin As TabPage
+    Friend WithEvents Label6 As Label
+    Friend WithEvents Label21 As Label
+    Friend WithEvents txtCancel_rcpt_tanto_id As TextBox
+    Friend WithEvents Label7 As Label
+    Friend WithEvents txtkaiyaku As NullableDateTimePicker2
+    Friend WithEvents Label9 As Label
+    Friend WithEvents lblTantou As Label
+    Friend WithEvents btnTantou As Button
+    Friend WithEvents Label13 As Label
+    Friend WithEvents cmbSeisan_status As ComboBox
+    Friend WithEvents Label12 As Label
+    Friend WithEvents txtSeisangak_fix_date As NullableDateTimePicker2
+    Friend WithEvents Label11 As Label
+    Friend WithEvents txtCancel_reason As TextBox
+    Friend WithEvents Label10 As Label
+    Friend WithEvents txtCancel_date As NullableDateTimePicker2
+    Friend WithEvents tabSeisan_detail As TabControl
+    Friend WithEvents tabSeisankeiyakusha As TabPage
+    Friend WithEvents tabSeisanyanushi As TabPage
+    Friend WithEvents tabKaiyaku As TabPage
+    Friend WithEvents tabSeisangoukei As TabPage
+    Friend WithEvents Label22 As Label
+    Friend WithEvents dgvAzukarihosho As DataGridView
+    Friend WithEvents Label27 As Label
+    Friend WithEvents Label26 As Label
+    Friend WithEvents gbSeisan As GroupBox
+    Friend WithEvents rbSeikyu As RadioButton
+    Friend WithEvents rbKozyo As RadioButton
+    Friend WithEvents Label25 As Label
+    Friend WithEvents dgvSeikyu As DataGridView
+    Friend WithEvents Label24 As Label
+    Friend WithEvents Label23 As Label
+    Friend WithEvents txtSeikyuhi As NullableDateTimePicker2
+    Friend WithEvents txtKozyohi As NullableDateTimePicker2
+    Friend WithEvents btnExec As Button
+    Friend WithEvents dgvKaiyakuhi_sokin As DataGridView
+    Friend WithEvents dgvKaiyakutsuki_koujo As DataGridView
+End Class

@@ -1,0 +1,56 @@
+Partial Class frmKeiyakuEnt
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents Label56 As Label
+    Friend WithEvents txtBiko1 As TextBox
+    Friend WithEvents Label55 As Label
+    Friend WithEvents Label50 As Label
+    Friend WithEvents cmbKeiyaku_status As ComboBox
+    Friend WithEvents Label54 As Label
+    Friend WithEvents Label52 As Label
+    Friend WithEvents Label77 As Label
+    Friend WithEvents Label61 As Label
+    Friend WithEvents cmbMonthly_nyukin_kbn As ComboBox
+    Friend WithEvents Label59 As Label
+    Friend WithEvents lblKozameigi2 As Label
+    Friend WithEvents Label60 As Label
+    Friend WithEvents lblKozabangou2 As Label
+    Friend WithEvents Label62 As Label
+    Friend WithEvents lblKozashubetsu2 As Label
+    Friend WithEvents Label64 As Label
+    Friend WithEvents lblShien2 As Label
+    Friend WithEvents Label66 As Label
+    Friend WithEvents lblKinyu2 As Label
+    Friend WithEvents Label68 As Label
+    Friend WithEvents cmbNyukin_kouza2 As ComboBox
+    Friend WithEvents Label69 As Label
+    Friend WithEvents Label70 As Label
+    Friend WithEvents Label71 As Label
+    Friend WithEvents chkKanri_Kaiyaku As CheckBox
+    Friend WithEvents chkKanri_Keiyaku As CheckBox
+    Friend WithEvents chkUchizei As CheckBox
+    Friend WithEvents chkKanri As CheckBox
+    Friend WithEvents grpSanshutsu As GroupBox
+    Friend WithEvents txtTeigaku As TextBox
+    Friend WithEvents chkZeikomi As CheckBox
+    Friend WithEvents optTeigaku As RadioButton
+    Friend WithEvents optTeiritsu As RadioButton
+    Friend WithEvents Label73 As Label
+    Friend WithEvents Label72 As Label
+    Friend WithEvents cmbSokinhi As ComboBox
+    Friend WithEvents cmbSokintsuki As ComboBox
+    Friend WithEvents Label67 As Label
+    Friend WithEvents cmbNyukinhi As ComboBox
+    Friend WithEvents cmbNyukintsuki As ComboBox
+    Friend WithEvents Label65 As Label
+    Friend WithEvents Label63 As Label
+    Friend WithEvents txtSokinsaki As TextBox
+    Friend WithEvents Label74 As Label
+    Friend WithEvents lblKoza As Label
+    Friend WithEvents btnYanushi As Button
+    Friend WithEvents lblYanushi As Label
+    Friend WithEvents dgvKeiyaku_koujo As CustomDataGridView
+    Friend WithEvents dgvKeiyaku As CustomDataGridView
+    Friend WithEvents Label75 As Label
+    Friend WithEvents dgvKoshin_koujo As CustomDataGridView
+End Class

@@ -1,0 +1,56 @@
+Partial Class frmKeiyakuEnt
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents tabJikai As System.Windows.Forms.TabPage
+    Friend WithEvents tabShokai As System.Windows.Forms.TabPage
+    Friend WithEvents tabSokin As System.Windows.Forms.TabPage
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents grpRent_nyukin_kbn As System.Windows.Forms.GroupBox
+    Friend WithEvents optKobetsu As System.Windows.Forms.RadioButton
+    Friend WithEvents optKyoyu As System.Windows.Forms.RadioButton
+    Friend WithEvents lblKozameigi1 As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents lblKozabangou1 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents lblKozashubetsu1 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents lblShien1 As System.Windows.Forms.Label
+    Friend WithEvents Label16 As System.Windows.Forms.Label
+    Friend WithEvents lblKinyu1 As System.Windows.Forms.Label
+    Friend WithEvents Label14 As System.Windows.Forms.Label
+    Friend WithEvents cmbNyukin_kouza1 As System.Windows.Forms.ComboBox
+    Friend WithEvents Label13 As System.Windows.Forms.Label
+    Friend WithEvents Label12 As System.Windows.Forms.Label
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents dgvYokutsuki As CustomDataGridView
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents dgvTougetsu As CustomDataGridView
+    Friend WithEvents Label21 As System.Windows.Forms.Label
+    Friend WithEvents cmbNyukin_Maitsuki_Nyukin As System.Windows.Forms.DataGridViewComboBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn13 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewComboBoxColumn12 As System.Windows.Forms.DataGridViewComboBoxColumn
+    Friend WithEvents DataGridViewComboBoxColumn13 As System.Windows.Forms.DataGridViewComboBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn14 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewComboBoxColumn14 As System.Windows.Forms.DataGridViewComboBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn15 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn16 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewButtonColumn3 As System.Windows.Forms.DataGridViewButtonColumn
+    Friend WithEvents DataGridViewTextBoxColumn17 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents DataGridViewCheckBoxColumn3 As System.Windows.Forms.DataGridViewCheckBoxColumn
+    Friend WithEvents DataGridViewComboBoxColumn15 As System.Windows.Forms.DataGridViewComboBoxColumn
+    Friend WithEvents DataGridViewTextBoxColumn18 As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents dgvJikai As CustomDataGridView
+    Friend WithEvents lblJikai_Goukei As System.Windows.Forms.Label
+    Friend WithEvents Label23 As System.Windows.Forms.Label
+    Friend WithEvents Label24 As System.Windows.Forms.Label
+    Friend WithEvents dgvShokaiGoukei As CustomDataGridView
+    Friend WithEvents lstGyomu As System.Windows.Forms.ListBox
+    Friend WithEvents grpKanri As System.Windows.Forms.GroupBox
+    Friend WithEvents optKanri5 As System.Windows.Forms.RadioButton
+    Friend WithEvents optKanri4 As System.Windows.Forms.RadioButton
+    Friend WithEvents optKanri3 As System.Windows.Forms.RadioButton
+    Friend WithEvents optKanri2 As System.Windows.Forms.RadioButton
+    Friend WithEvents optKanri1 As System.Windows.Forms.RadioButton
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents Label26 As System.Windows.Forms.Label
+End Class

@@ -1,0 +1,49 @@
+Partial Class frmOshiraseList
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents btnEnd As Button
+    Friend WithEvents cmbTAISHO_KBN As System.Windows.Forms.ComboBox
+    Friend WithEvents lblTAISHO_MEI As System.Windows.Forms.Label
+    Friend WithEvents btnTaisho_Mei As System.Windows.Forms.Button
+    Friend WithEvents txtTAISHO_NO As TextBox
+    Friend WithEvents cmbDATE_KBN As System.Windows.Forms.ComboBox
+    Friend WithEvents txtTAISHO_DATE As NullableDateTimePicker2
+    Friend WithEvents scGraph As System.Windows.Forms.SplitContainer
+    Friend WithEvents pnlResult As System.Windows.Forms.Panel
+    Friend WithEvents btnBefore As System.Windows.Forms.Button
+    Friend WithEvents btnAfter As System.Windows.Forms.Button
+    Friend WithEvents Label1 As Label
+    Friend WithEvents Label4 As Label
+    Friend WithEvents lblNyukyo_Kikan As Label
+    Friend WithEvents lblEmptyRoom_Kikan As Label
+    Friend WithEvents lblEmptyRoom_Rate As Label
+    Friend WithEvents lblCancel_Rate As Label
+    Friend WithEvents lblYachin_Mikaishu As Label
+    Friend WithEvents lblEmptyRoom_Count As Label
+    Friend WithEvents lblYachin_Tanka As Label
+    Friend WithEvents Label11 As Label
+    Friend WithEvents Label10 As Label
+    Friend WithEvents Label9 As Label
+    Friend WithEvents Label8 As Label
+    Friend WithEvents Label7 As Label
+    Friend WithEvents Label6 As Label
+    Friend WithEvents Label5 As Label
+    Friend WithEvents Label2 As Label
+    Friend WithEvents lblTAISHO_ID As Label
+    Private WithEvents colorDialog1 As ColorDialog
+    Private WithEvents PictureBox2 As PictureBox
+    Friend WithEvents lblYear_Nyukyo As Label
+    Friend WithEvents Label16 As Label
+    Friend WithEvents lblMonth_Nyukyo As Label
+    Friend WithEvents Label14 As Label
+    Friend WithEvents lblNyukyo_Count As Label
+    Friend WithEvents Label12 As Label
+    Friend WithEvents pnlNyukyo_Count As Panel
+    Friend WithEvents pnlChintai_Shunyu As Panel
+    Private WithEvents pictureBox1 As PictureBox
+    Friend WithEvents Label3 As Label
+    Friend WithEvents Label23 As Label
+    Friend WithEvents lblYear_Shunyu As Label
+    Friend WithEvents lblShunyu_Gaku As Label
+    Friend WithEvents Label19 As Label
+End Class

@@ -1,0 +1,50 @@
+Partial Class frmSokinShuturyoku
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents scSokin As System.Windows.Forms.SplitContainer
+    Friend WithEvents btnSearch As System.Windows.Forms.Button
+    Friend WithEvents btnEnd As System.Windows.Forms.Button
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents dgvOwnerSokin As System.Windows.Forms.DataGridView
+    Friend WithEvents SplitContainer2 As System.Windows.Forms.SplitContainer
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents SplitContainer3 As System.Windows.Forms.SplitContainer
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents txtSHORI_NENGETSU_TO As REMS.NullableDateTimePicker2
+    Friend WithEvents txtSHORI_NENGETSU_FROM As REMS.NullableDateTimePicker2
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents txtOWNER_ID_FROM As System.Windows.Forms.TextBox
+    Friend WithEvents cmbSOKIN_KAKUTEI As System.Windows.Forms.ComboBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents btnBrSokinKaijo As System.Windows.Forms.Button
+    Friend WithEvents btnBrSokinKakutei As System.Windows.Forms.Button
+    Friend WithEvents dgvKeiyakuSokin As System.Windows.Forms.DataGridView
+    Friend WithEvents btnKaijo As System.Windows.Forms.Button
+    Friend WithEvents btnSentaku As System.Windows.Forms.Button
+    Friend WithEvents Label9 As System.Windows.Forms.Label
+    Friend WithEvents btnSokinMake As System.Windows.Forms.Button
+    Friend WithEvents btnJishaPay As System.Windows.Forms.Button
+    Friend WithEvents btnOwnerKoujo As System.Windows.Forms.Button
+    Friend WithEvents btnSokinTeisei As System.Windows.Forms.Button
+    Friend WithEvents dgvSokinDetail As System.Windows.Forms.DataGridView
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+    Friend WithEvents btnSokinKakutei As System.Windows.Forms.Button
+    Friend WithEvents btnFeeUpd As System.Windows.Forms.Button
+    Friend WithEvents dgvKouzaSokin As System.Windows.Forms.DataGridView
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents btnOwnerFrom As System.Windows.Forms.Button
+    Friend WithEvents lblOWNER_MEI_FROM As System.Windows.Forms.Label
+    Friend WithEvents Label11 As System.Windows.Forms.Label
+    Friend WithEvents lblOWNER_MEI_TO As System.Windows.Forms.Label
+    Friend WithEvents btnOwnerTo As System.Windows.Forms.Button
+    Friend WithEvents txtOWNER_ID_TO As System.Windows.Forms.TextBox
+    Friend WithEvents colSOKIN_DATE As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colOWNER_MEI_OWNER As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colSOKIN_GAKU_OWNER As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colFURIKOMI_FEE_OWNER As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colFURIKOMI_GAKU_OWNER As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colKEIYAKU_CNT As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colSOKIN_KAKUTEI_STATUS As System.Windows.Forms.DataGridViewTextBoxColumn
+    Friend WithEvents colBUKKEN_INFO As System.Windows.Forms.DataGridViewTextBoxColumn
+End Class
