@@ -76,7 +76,8 @@ Public Class CalendarCell
         MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
         ' This cast holds because EditType names CalendarEditingControl as the control type the
         ' grid creates.
-        Dim ctl As CalendarEditingControl = CType(DataGridView.EditingControl, CalendarEditingControl)
+        Dim ctl As CalendarEditingControl = TryCast(DataGridView.EditingControl, CalendarEditingControl)
+        If ctl Is Nothing Then Return ' Mono: the base call replaces the editing control with its own text box
         Try
             ' Null, DBNull and an empty string all mean no date: the picker holds today as its
             ' value but shows blank text. New rows take this branch because DefaultNewRowValue is
@@ -116,7 +117,7 @@ Public Class CalendarCell
 End Class
 
 Friend Class CalendarEditingControl
-    Inherits ProjectMentor.Windows.Controls.NullableDateTimePicker
+    Inherits NullableDateTimePicker2
     Implements IDataGridViewEditingControl
 
     Private dataGridViewControl As DataGridView
@@ -130,7 +131,7 @@ Friend Class CalendarEditingControl
 
     Public Property EditingControlFormattedValue() As Object Implements IDataGridViewEditingControl.EditingControlFormattedValue
         Get
-            Return Value.ToShortDateString()
+            Return Value.Value.ToShortDateString()
         End Get
         Set(value As Object)
             ' Values that are not strings are ignored. Unparsable text throws from DateTime.Parse,
@@ -147,7 +148,7 @@ Friend Class CalendarEditingControl
             ' An empty picker formats as an empty string, so the cell can be committed without a
             ' date.
             If Not IsNothing(Value) Then
-                Return Value.ToShortDateString
+                Return Value.Value.ToShortDateString
             Else
                 Return ""
             End If

@@ -566,4 +566,30 @@ Partial Public Class Common
 
 #End Region
 
+#Region "端末ID取得"
+    ''' <summary>
+    ''' 端末ID（コンピュータのUUID）を取得する
+    ''' </summary>
+    ''' <returns>WMI Win32_ComputerSystemProduct の UUID。取得できない場合は空文字</returns>
+    ''' <remarks>呼び出し元は空文字を「端末IDの取得」失敗として扱う</remarks>
+    Public Function GetUUID() As String
+
+        Dim log As ILog = LogManager.GetLogger(System.Reflection.MethodBase.GetCurrentMethod.Name)
+
+        Try
+            Using searcher As New ManagementObjectSearcher("SELECT UUID FROM Win32_ComputerSystemProduct")
+                For Each mo As ManagementObject In searcher.Get()
+                    Return mo("UUID").ToString()
+                Next
+            End Using
+            Return String.Empty
+
+        Catch ex As Exception
+            log.Error(ex.Message & " " & ex.StackTrace)
+            Return String.Empty
+        End Try
+
+    End Function
+#End Region
+
 End Class

@@ -87,7 +87,7 @@ Public Class CommonDBIniFile
             ' 復号化
             '*****************************************************************************
             ' オブジェクトを作成
-            Dim aesProv As New AesCng()
+            Dim aesProv As Aes = Aes.Create()
 
             ' 任意の文字列を鍵情報にセット
             Dim strKey As Byte() = System.Text.Encoding.UTF8.GetBytes(EncryptKey)

@@ -465,7 +465,7 @@ Partial Public Class Common
 
         Try
 
-            Dim aesAlg As New System.Security.Cryptography.AesCng()
+            Dim aesAlg As System.Security.Cryptography.Aes = System.Security.Cryptography.Aes.Create()
             Dim dbKey As Byte() = System.Text.Encoding.UTF8.GetBytes(pKey)  'DBから取得したキー
             ' Both methods must fit the same pKey with the same helper, or decryption fails.
             aesAlg.Key = MainModule.comDBIni.ResizeBytesArray(dbKey, aesAlg.Key.Length)
@@ -505,12 +505,12 @@ Partial Public Class Common
 
         ' These steps sit outside the Try, so an invalid first part throws to the caller instead
         ' of being logged.
-        Dim values As String() = encryptedDate.Split("_", StringSplitOptions.None)
+        Dim values As String() = encryptedDate.Split({"_"}, StringSplitOptions.None)
         Dim cipher As Byte() = Convert.FromBase64String(values(0))
 
         Try
 
-            Dim aesAlg As New AesCng()
+            Dim aesAlg As Aes = Aes.Create()
             Dim dbKey As Byte() = Text.Encoding.UTF8.GetBytes(pKey)  'DBから取得したキー
             Dim iv As Byte() = Convert.FromBase64String(values(1))
             aesAlg.Key = MainModule.comDBIni.ResizeBytesArray(dbKey, aesAlg.Key.Length)

@@ -148,6 +148,11 @@ Public Class CommonMsg
 
     End Function
 
+    ''' <summary>画面名を省いた呼出し：表示中の画面のタイトルを見出しにする</summary>
+    Public Function DispMsg(msgcd As String) As Integer
+        Return DispMsg(msgcd, If(Form.ActiveForm Is Nothing, "", Form.ActiveForm.Text))
+    End Function
+
     '========================================================================
     ' 文字列の中に存在する置き換え文字の置換処理を行う
     '========================================================================

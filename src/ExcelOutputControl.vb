@@ -17,7 +17,7 @@ Public Class ExcelOutputControl
         Dim cm As New CommonMsg
         Dim cmd As New SqlCommand()
         Try
-            cmd.Connection = Con()
+            cmd.Connection = Con
             cmd.CommandType = CommandType.StoredProcedure
             ' Any mode other than these three leaves CommandText empty, so ExecuteReader throws
             ' and the method shows the message and returns Nothing.
@@ -80,7 +80,7 @@ Public Class ExcelOutputControl
         Dim cm As New CommonMsg
         Dim cmd As New SqlCommand()
         Try
-            cmd.Connection = Con()
+            cmd.Connection = Con
             cmd.CommandType = CommandType.StoredProcedure
             cmd.CommandText = "ShipInspectList"
             cmd.Parameters.Clear()
@@ -119,7 +119,7 @@ Public Class ExcelOutputControl
         Dim cm As New CommonMsg
         Dim cmd As New SqlCommand()
         Try
-            cmd.Connection = Con()
+            cmd.Connection = Con
             cmd.CommandType = CommandType.StoredProcedure
             cmd.CommandText = "StockReport"
             cmd.Parameters.Clear()
@@ -157,7 +157,7 @@ Public Class ExcelOutputControl
         Dim cm As New CommonMsg
         Dim cmd As New SqlCommand()
         Try
-            cmd.Connection = Con()
+            cmd.Connection = Con
             cmd.CommandType = CommandType.StoredProcedure
             cmd.CommandText = "ShipRecReport"
             cmd.Parameters.Clear()
@@ -195,7 +195,7 @@ Public Class ExcelOutputControl
         Dim cm As New CommonMsg
         Dim cmd As New SqlCommand()
         Try
-            cmd.Connection = Con()
+            cmd.Connection = Con
             cmd.CommandType = CommandType.StoredProcedure
             cmd.CommandText = "AlertList"
             cmd.Parameters.Clear()

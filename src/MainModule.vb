@@ -210,7 +210,7 @@ Module MainModule
                 '試用期間フラグ
                 Dim isTrial As String
                 ' Any non-zero TRIAL_FLG is treated as a trial licence.
-                If FncConvZeno(dr("TRIAL_FLG")).Equals(0) Then
+                If com.FncConvZeno(dr("TRIAL_FLG")).Equals(0D) Then
                     isTrial = 0.ToString
                 Else
                     isTrial = 1.ToString
@@ -219,7 +219,7 @@ Module MainModule
 
                 ' Item1 of zero means the server refused. Only a trial reported as "expired" goes
                 ' on to the activation screen; every other refusal ends with 9.
-                If FncConvZeno(result.Item1).Equals(0) Then
+                If com.FncConvZeno(result.Item1).Equals(0D) Then
                     If isTrial.Equals(1.ToString) AndAlso result.Item2.Equals("expired") Then
                         ' Set before returning 1, so Main passes it to frmLicenseAuth when that
                         ' screen is built.
@@ -236,7 +236,7 @@ Module MainModule
                 Else
                     If (isTrial.Equals(0.ToString)) Then
                         ' For a full licence, a non-zero Item1 is the number of months to extend.
-                        Dim expireDuration As Integer = FncConvZeno(result.Item1)
+                        Dim expireDuration As Integer = com.FncConvZeno(result.Item1)
                         ' For example, 12 gives today plus 12 months. AddMonths clamps to the
                         ' month's end, so 31 January plus 1 month gives the last day of February.
                         Dim nextExpireDate As Date = DateTime.Parse(Format(Date.Today, "yyyy/MM/dd")).AddMonths(expireDuration)
@@ -356,27 +356,5 @@ CONTINUE_HANDLER:
         End Try
     End Function
 
-    ''' <summary>
-    ''' DBNull, Nothing and blank text become 0. Any other non-numeric text makes Integer.Parse
-    ''' throw.
-    ''' </summary>
-    Private Function FncConvZeno(ByVal pVal As Object) As Integer
-        If pVal Is DBNull.Value Then
-            pVal = 0
-        End If
-        If IsNothing(pVal) Then
-            pVal = 0
-        End If
-        If String.IsNullOrWhiteSpace(pVal) Then
-            pVal = 0
-        End If
-
-        Dim retVal As Integer
-
-        retVal = Integer.Parse(pVal)
-
-        FncConvZeno = retVal
-
-    End Function
 
 End Module

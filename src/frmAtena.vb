@@ -657,7 +657,7 @@ Public Class frmAtena
             '契約者マスタ検索画面処理
             If ShowKYSKensaku = False Then
                 '契約者マスタ検索画面オープン
-                Dim keiyakuKensaku As New frmKYSList(Me) With {
+                Dim keiyakuKensaku As New frmKYSList(Me, 0) With {
                     .Owner = Me
                 }
                 ' While ShowKYSKensaku or ShowOwnerKensaku is True, no second search window of
@@ -672,7 +672,7 @@ Public Class frmAtena
             '家主マスタ検索画面処理
             If ShowOwnerKensaku = False Then
                 '家主マスタ検索画面オープン
-                Dim KyoutyouKensaku As New frmYanushiList(Me) With {
+                Dim KyoutyouKensaku As New frmYanushiList(Me, 0) With {
                     .Owner = Me
                 }
                 KyoutyouKensaku.Show()
@@ -776,9 +776,9 @@ Public Class frmAtena
         Dim blnResult As Boolean
 
         If optKYS.Checked Then
-            strSearchName = CommonCon.GetKYSMei(txtSEARCH_ID.Text)
+            strSearchName = CommonCon.GetKYSMei(txtSEARCH_ID.Text, 0)
         Else
-            strSearchName = CommonCon.GetOwnerMei(txtSEARCH_ID.Text)
+            strSearchName = CommonCon.GetOwnerMei(txtSEARCH_ID.Text, 0)
         End If
 
         ' An empty or blank name counts as not found. The name box is filled or cleared as a side

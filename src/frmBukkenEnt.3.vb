@@ -6,10 +6,6 @@ Imports log4net
 Partial Public Class frmBukkenEnt
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Supplies the ID, number and name shown in the header for update and delete.
-    ''' </summary>
-    Property sBukkenList As CommonStruct.BukkenList
 
     ''' <summary>
     ''' This fills the combos that Init later resets to index 0, so it must run first.

@@ -1,7 +1,6 @@
 Imports log4net
 Imports REMS.CommonFormat
 Imports REMS.CommonMdl
-Imports REMS.NullableDateTimePicker2
 Imports System.ComponentModel
 Imports System.IO
 Imports System.Text

@@ -24,7 +24,6 @@ Partial Public Class frmKYSHoshoEnt
     ''/// <summary>一時保存用データテーブル</summary>
 
     ''/// <summary>郵便検索実施フラグ</summary>
-    Public Property ShowPostal As Boolean
 
 #End Region
 

@@ -58,9 +58,9 @@ Partial Public Class frmKaiyakuEnt
     'コンストラクタ
     Public Sub New(ByVal frmOya As frmKeiyakuList, _
                    ByVal Mode As Integer, _
-                   Optional ByVal Key = Nothing, _
-                   Optional ByVal Key2 = Nothing, _
-                   Optional ByVal targetUserInfo = Nothing)
+                   Optional ByVal Key As Object = Nothing, _
+                   Optional ByVal Key2 As Object = Nothing, _
+                   Optional ByVal targetUserInfo As Object = Nothing)
 
         ' この呼び出しは、Windowsフォーム デザイナで必要です。
         InitializeComponent()

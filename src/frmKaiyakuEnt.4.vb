@@ -255,7 +255,7 @@ Partial Public Class frmKaiyakuEnt
                 If i = 0 Then
                     ' Reading Handle forces the picker's window handle to be created before Value
                     ' is set.
-                    Me.txtSeikyuhi_Keiyaku.Handle()
+                    Dim hWnd As IntPtr = Me.txtSeikyuhi_Keiyaku.Handle
                     Me.txtSeikyuhi_Keiyaku.Value = mDT.Rows(i)("SEIKYU_DATE")
                 End If
 
@@ -364,7 +364,7 @@ Partial Public Class frmKaiyakuEnt
             For i As Integer = 0 To mDT.Rows.Count - 1
 
                 If i = 0 Then
-                    Me.txtSeikyuhi.Handle()
+                    Dim hWnd As IntPtr = Me.txtSeikyuhi.Handle
                     ' A NULL date cannot convert to String, so the error message is shown and
                     ' False is returned.
                     Me.txtSeikyuhi.Value = Date.Parse(mDT.Rows(i)("HIDUKE"))
@@ -474,7 +474,7 @@ Partial Public Class frmKaiyakuEnt
             For i As Integer = 0 To mDT.Rows.Count - 1
 
                 If i = 0 Then
-                    Me.txtKozyohi.Handle()
+                    Dim hWnd As IntPtr = Me.txtKozyohi.Handle
                     ' A NULL KOUJO_DATE fails to convert, and the deduction load then returns
                     ' False.
                     Me.txtKozyohi.Value = Date.Parse(mDT.Rows(i)("HIDUKE"))

@@ -131,8 +131,8 @@ Partial Public Class frmKaiyakuEnt
 
                     ' When the billing amount and the tax amount are both zero, the size check
                     ' below is skipped.
-                    If com.FncConvZeno(_tarGrid.Rows(i).Cells(1).Value).Equals(0) _
-                        AndAlso com.FncConvZeno(_tarGrid.Rows(i).Cells(4).Value).Equals(0) Then
+                    If com.FncConvZeno(_tarGrid.Rows(i).Cells(1).Value).Equals(0D) _
+                        AndAlso com.FncConvZeno(_tarGrid.Rows(i).Cells(4).Value).Equals(0D) Then
                         'スルー
                     Else
                         ' The absolute tax amount must be strictly less than the absolute billing
@@ -379,8 +379,8 @@ Partial Public Class frmKaiyakuEnt
                 If FncConvZeno(_tarGrid.Rows(i).Cells(2).Value).Equals(2) _
                     OrElse FncConvZeno(_tarGrid.Rows(i).Cells(2).Value).Equals(3) Then
 
-                    If com.FncConvZeno(_tarGrid.Rows(i).Cells(1).Value).Equals(0) _
-                        AndAlso com.FncConvZeno(_tarGrid.Rows(i).Cells(4).Value).Equals(0) Then
+                    If com.FncConvZeno(_tarGrid.Rows(i).Cells(1).Value).Equals(0D) _
+                        AndAlso com.FncConvZeno(_tarGrid.Rows(i).Cells(4).Value).Equals(0D) Then
                         'スルー
                     Else
                         ' Unlike chkItem, this compares signed values without Math.Abs. Billing

@@ -104,7 +104,7 @@ Partial Public Class frmKaiyakuEnt
                     AndAlso Not FncConvZeno(_tarGrid.Rows(i).Cells(2).Value).Equals(3) Then Continue For
 
                 ' 値未入力は無視
-                If com.FncConvZeno(_tarGrid.Rows(i).Cells(1).Value).Equals(0) AndAlso com.FncConvZeno(_tarGrid.Rows(i).Cells(4).Value).Equals(0) Then Continue For
+                If com.FncConvZeno(_tarGrid.Rows(i).Cells(1).Value).Equals(0D) AndAlso com.FncConvZeno(_tarGrid.Rows(i).Cells(4).Value).Equals(0D) Then Continue For
 
                 ' The tax amount must be strictly less than the deduction amount. For example, a
                 ' deduction of 1000 with tax 1000 or more fails with E0130. Decimal.Parse can rely

@@ -410,7 +410,7 @@ Partial Public Class frmKaiyakuEnt
 
         CreateCustomLog(_log4netLogName)
         ' Answering Cancel leaves before any check, write or log entry.
-        If DispMsg("Q0006", _strDefaultFormText, "解約修繕(原状回復)費の登録", "実行") = MsgBoxResult.Cancel Then
+        If comMsg.DispMsg("Q0006", _strDefaultFormText, "解約修繕(原状回復)費の登録", "実行") = MsgBoxResult.Cancel Then
             Exit Sub
         End If
 
@@ -423,7 +423,7 @@ Partial Public Class frmKaiyakuEnt
         ' Only 0 and 9 get a message. Any other result goes straight to the end-of-run log entry.
         Select Case intResult
             Case 0 '解約修繕(原状回復)費登録処理
-                DispMsg("I0002", _strDefaultFormText, "解約修繕(原状回復)費の登録")
+                comMsg.DispMsg("I0002", _strDefaultFormText, "解約修繕(原状回復)費の登録")
                 ' intMode picks whether setIns or setUpd runs after a successful save. Other
                 ' values skip both.
                 Select Case intMode
@@ -433,17 +433,17 @@ Partial Public Class frmKaiyakuEnt
                         setUpd()
                 End Select
             Case 9 '異常終了時
-                DispMsg("E0028", _strDefaultFormText, "解約修繕(原状回復)費の登録")
+                comMsg.DispMsg("E0028", _strDefaultFormText, "解約修繕(原状回復)費の登録")
                 ' A failed run writes this error entry (type 2) and then the end-of-run entry
                 ' (type 0) below, so it leaves two log entries.
                 If FuncOperationLog(CreateOperationLog(2, _strDefaultFormText, "異常終了：解約修繕(原状回復)費の登録処理")) = False Then
-                    DispMsg("E0001", Me.Text, "操作ログ")
+                    comMsg.DispMsg("E0001", Me.Text, "操作ログ")
                 End If
         End Select
 
         '操作ログ:解約修繕(原状回復)費の登録処理終了
         If FuncOperationLog(CreateOperationLog(0, _strDefaultFormText, "解約修繕(原状回復)費の登録処理終了")) = False Then
-            DispMsg("E0001", Me.Text, "操作ログ")
+            comMsg.DispMsg("E0001", Me.Text, "操作ログ")
         End If
     End Sub
 
@@ -458,7 +458,7 @@ Partial Public Class frmKaiyakuEnt
 
         Dim log As log4net.ILog = log4net.LogManager.GetLogger(MethodBase.GetCurrentMethod.Name)
         Dim strCmdTimeOut As String '//タイムアウト
-        Dim dtmSysDate As DateTime = GetDateTime()
+        Dim dtmSysDate As DateTime = com.GetDateTime()
         Dim blnRet As Boolean = True
         Dim bytChangeFlg_Seikyu As Decimal = Decimal.Parse(-1) '請求データ作成対象:1
         Dim bytChangeFlg_Yanushi As Decimal = Decimal.Parse(0) '請求データ作成対象:1

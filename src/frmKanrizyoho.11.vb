@@ -45,7 +45,7 @@ Partial Public Class frmKanrizyoho
                     ' 2, or a rate converting to 0, leaves the tax cell as it was.
                     If colNo = 1 Then
                         '課税区分が「1：外税」の場合に「税額」を計算
-                        If cmd.FncConvZeno(Me.dgvKojoNyukinList_Maitsuki.Rows(rowNo).Cells("colTAX_KBN_Maitsuki").Value).Equals(2) Then
+                        If cmd.FncConvZeno(Me.dgvKojoNyukinList_Maitsuki.Rows(rowNo).Cells("colTAX_KBN_Maitsuki").Value).Equals(2D) Then
                             '税率
                             If cmd.FncConvZeno(Me.dgvKojoNyukinList_Maitsuki.Rows(rowNo).Cells("colTAX_RATE_Maitsuki").Value) <> 0 Then
                                 If Not String.IsNullOrWhiteSpace(Me.dgvKojoNyukinList_Maitsuki.Rows(rowNo).Cells("colTAX_RATE_Maitsuki").Value) Then
@@ -181,7 +181,7 @@ Partial Public Class frmKanrizyoho
                     ' not blank, as in the monthly grid.
                     If colNo = 1 Then
                         '課税区分が「1：外税」の場合に「税額」を計算
-                        If cmd.FncConvZeno(Me.dgvKojoNyukinList_Keiyaku.Rows(rowNo).Cells("colTAX_KBN_Keiyaku").Value).Equals(2) Then
+                        If cmd.FncConvZeno(Me.dgvKojoNyukinList_Keiyaku.Rows(rowNo).Cells("colTAX_KBN_Keiyaku").Value).Equals(2D) Then
                             '税率
                             If cmd.FncConvZeno(Me.dgvKojoNyukinList_Keiyaku.Rows(rowNo).Cells("colTAX_RATE_Keiyaku").Value) <> 0 Then
                                 If Not String.IsNullOrWhiteSpace(Me.dgvKojoNyukinList_Keiyaku.Rows(rowNo).Cells("colTAX_RATE_Keiyaku").Value) Then
@@ -298,7 +298,7 @@ Partial Public Class frmKanrizyoho
                     ' not blank.
                     If colNo = 1 Then
                         '課税区分が「1：外税」の場合に「税額」を計算
-                        If cmd.FncConvZeno(Me.dgvKojoNyukinList_Koshin.Rows(rowNo).Cells("colTAX_KBN_Koshin").Value).Equals(2) Then
+                        If cmd.FncConvZeno(Me.dgvKojoNyukinList_Koshin.Rows(rowNo).Cells("colTAX_KBN_Koshin").Value).Equals(2D) Then
                             '税率
                             If cmd.FncConvZeno(Me.dgvKojoNyukinList_Koshin.Rows(rowNo).Cells("colTAX_RATE_Koshin").Value) <> 0 Then
                                 If Not String.IsNullOrWhiteSpace(Me.dgvKojoNyukinList_Koshin.Rows(rowNo).Cells("colTAX_RATE_Koshin").Value) Then

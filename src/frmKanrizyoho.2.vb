@@ -7,10 +7,9 @@ Partial Public Class frmKanrizyoho
     Private _log4netLogName As String = "管理情報設定"
 
     ''' <summary>
-    ''' ReadOnly means this can only be set here or inside a constructor, and the constructor shown
-    ''' leaves it at -1.
+    ''' Starts at -1. ChkSelectedDgvList sets it from column 5 of the selected row.
     ''' </summary>
-    Private ReadOnly _furikomisakiKBN As Integer = -1
+    Private _furikomisakiKBN As Integer = -1
     ''' <summary>
     ''' The change flags all start False, so a newly opened form counts as having no unsaved
     ''' changes. Each flag is separate, so one section being marked does not affect the others.

@@ -509,11 +509,11 @@ Partial Public Class frmKanrizyoho
                     End If
 
                     '非課税・不課税以外で、税額>控除額ならエラー
-                    If objCmn.FncConvZeno(dgvKojoNyukinList_Maitsuki.Rows(i).Cells(2).Value).Equals(2) _
-                        OrElse objCmn.FncConvZeno(dgvKojoNyukinList_Maitsuki.Rows(i).Cells(2).Value).Equals(3) Then
+                    If objCmn.FncConvZeno(dgvKojoNyukinList_Maitsuki.Rows(i).Cells(2).Value).Equals(2D) _
+                        OrElse objCmn.FncConvZeno(dgvKojoNyukinList_Maitsuki.Rows(i).Cells(2).Value).Equals(3D) Then
 
                         '控除額、税額ともに未入力(0)の場合は判定しない
-                        If objCmn.FncConvZeno(dgvKojoNyukinList_Maitsuki.Rows(i).Cells(1).Value).Equals(0) AndAlso objCmn.FncConvZeno(dgvKojoNyukinList_Maitsuki.Rows(i).Cells(4).Value).Equals(0) Then
+                        If objCmn.FncConvZeno(dgvKojoNyukinList_Maitsuki.Rows(i).Cells(1).Value).Equals(0D) AndAlso objCmn.FncConvZeno(dgvKojoNyukinList_Maitsuki.Rows(i).Cells(4).Value).Equals(0D) Then
                             ' Without this skip, the strict comparison below would stop a row
                             ' whose amounts are both zero, because 0 is not below 0.
                             Continue For
@@ -616,11 +616,11 @@ Partial Public Class frmKanrizyoho
                     End If
 
                     '非課税・不課税以外で、税額>控除額ならエラー
-                    If objCmn.FncConvZeno(dgvKojoNyukinList_Keiyaku.Rows(i).Cells(2).Value).Equals(2) _
-                        OrElse objCmn.FncConvZeno(dgvKojoNyukinList_Keiyaku.Rows(i).Cells(2).Value).Equals(3) Then
+                    If objCmn.FncConvZeno(dgvKojoNyukinList_Keiyaku.Rows(i).Cells(2).Value).Equals(2D) _
+                        OrElse objCmn.FncConvZeno(dgvKojoNyukinList_Keiyaku.Rows(i).Cells(2).Value).Equals(3D) Then
 
                         '控除額、税額ともに未入力(0)の場合は判定しない
-                        If objCmn.FncConvZeno(dgvKojoNyukinList_Keiyaku.Rows(i).Cells(1).Value).Equals(0) AndAlso objCmn.FncConvZeno(dgvKojoNyukinList_Keiyaku.Rows(i).Cells(4).Value).Equals(0) Then
+                        If objCmn.FncConvZeno(dgvKojoNyukinList_Keiyaku.Rows(i).Cells(1).Value).Equals(0D) AndAlso objCmn.FncConvZeno(dgvKojoNyukinList_Keiyaku.Rows(i).Cells(4).Value).Equals(0D) Then
                             ' Without this skip, a row with both amounts zero would fail the
                             ' strict comparison below.
                             Continue For
@@ -720,10 +720,10 @@ Partial Public Class frmKanrizyoho
                     End If
 
                     '非課税・不課税以外で、税額>控除額ならエラー
-                    If objCmn.FncConvZeno(dgvKojoNyukinList_Koshin.Rows(i).Cells(2).Value).Equals(2) _
-                        OrElse objCmn.FncConvZeno(dgvKojoNyukinList_Koshin.Rows(i).Cells(2).Value).Equals(3) Then
+                    If objCmn.FncConvZeno(dgvKojoNyukinList_Koshin.Rows(i).Cells(2).Value).Equals(2D) _
+                        OrElse objCmn.FncConvZeno(dgvKojoNyukinList_Koshin.Rows(i).Cells(2).Value).Equals(3D) Then
                         '控除額、税額ともに未入力(0)の場合は判定しない
-                        If objCmn.FncConvZeno(dgvKojoNyukinList_Koshin.Rows(i).Cells(1).Value).Equals(0) AndAlso objCmn.FncConvZeno(dgvKojoNyukinList_Koshin.Rows(i).Cells(4).Value).Equals(0) Then
+                        If objCmn.FncConvZeno(dgvKojoNyukinList_Koshin.Rows(i).Cells(1).Value).Equals(0D) AndAlso objCmn.FncConvZeno(dgvKojoNyukinList_Koshin.Rows(i).Cells(4).Value).Equals(0D) Then
                             ' Without this skip, a row with both amounts zero would fail the
                             ' strict comparison below.
                             Continue For

@@ -297,10 +297,10 @@ Partial Public Class frmKeiyakuEnt
                     Exit Sub
                 End If
                 dgvRow.Cells("btnBase_kys_New").Value = "照"
-                dgvRow.Cells("txtBase_kys_mei").Value = table(0)("KYS_MEI")
-                dgvRow.Cells("txtBase_kys_kana").Value = table(0)("KYS_MEI_KANA")
-                dgvRow.Cells("txtBase_kubun").Value = table(0)("KBN_MEI")
-                dgvRow.Cells("txtBase_renraku").Value = table(0)("RENRAKU")
+                dgvRow.Cells("txtBase_kys_mei").Value = table.Rows(0)("KYS_MEI")
+                dgvRow.Cells("txtBase_kys_kana").Value = table.Rows(0)("KYS_MEI_KANA")
+                dgvRow.Cells("txtBase_kubun").Value = table.Rows(0)("KBN_MEI")
+                dgvRow.Cells("txtBase_renraku").Value = table.Rows(0)("RENRAKU")
 
                 _isValidationFailed = False
             Else

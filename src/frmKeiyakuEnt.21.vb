@@ -6,7 +6,6 @@ Imports [Class]
 Partial Public Class frmKeiyakuEnt
     Inherits System.Windows.Forms.Form
 
-    Public Property sBukkenList As CommonStruct.BukkenList
 
     Public Sub txtBUKKEN_NO_Edit(ByVal sBukkenList As Object)
         ' _blnFirst stays False while controls are filled from the property so that the load is

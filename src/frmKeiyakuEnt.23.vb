@@ -208,7 +208,7 @@ Partial Public Class frmKeiyakuEnt
     ''' <param name="_intSettei">設定区分(1:賃料 2:契約時 3:その他)</param>
     ''' <returns>True:正常処理 False:異常処理</returns>
     ''' <remarks></remarks>
-    Private Function setSokinRule_Seikyu(_tarDgv As Base.CustomDataGridView, _motoDgv As Base.CustomDataGridView, _intSettei As Integer) As Object
+    Private Function setSokinRule_Seikyu(_tarDgv As CustomDataGridView, _motoDgv As CustomDataGridView, _intSettei As Integer) As Object
 
         ' Log
         Dim log As ILog = log4net.LogManager.GetLogger(System.Reflection.MethodBase.GetCurrentMethod().Name)
@@ -288,7 +288,7 @@ Partial Public Class frmKeiyakuEnt
     ''' <param name="_intSettei">設定区分(1:賃料 2:契約時 3:その他)</param>
     ''' <returns>True:正常処理 False:異常処理</returns>
     ''' <remarks></remarks>
-    Private Function setSokinRule_Koujo(_tarDgv As Base.CustomDataGridView, _intSettei As Integer) As Boolean
+    Private Function setSokinRule_Koujo(_tarDgv As CustomDataGridView, _intSettei As Integer) As Boolean
 
         ' Log
         Dim log As ILog = log4net.LogManager.GetLogger(System.Reflection.MethodBase.GetCurrentMethod().Name)
@@ -396,7 +396,7 @@ Partial Public Class frmKeiyakuEnt
                     Exit Sub
                 End If
                 ' Only the first matching contractor's name is used.
-                BaseRow.Cells("txtYokutsuki_Seikyusaki").Value = dt(0)("KYS_MEI")
+                BaseRow.Cells("txtYokutsuki_Seikyusaki").Value = dt.Rows(0)("KYS_MEI")
                 ' 検証失敗フラグをリセット
                 _isValidationFailed = False
             Else
@@ -451,7 +451,7 @@ Partial Public Class frmKeiyakuEnt
                     _isValidationFailed = True
                     Exit Sub
                 End If
-                BaseRow.Cells("txtTougetsu_Seikyusaki").Value = dt(0)("KYS_MEI")
+                BaseRow.Cells("txtTougetsu_Seikyusaki").Value = dt.Rows(0)("KYS_MEI")
                 ' 検証失敗フラグをリセット
                 _isValidationFailed = False
             Else

@@ -12,8 +12,6 @@ Partial Public Class frmKeiyakuEnt
 
 #Region "画面内変数定義"
 
-    ''' <summary>家主マスタ</summary>
-    Public Property sYanushiMst As YanushiMst
 
 #End Region
 
@@ -53,7 +51,7 @@ Partial Public Class frmKeiyakuEnt
                     Exit Sub
                 Else
                     'データグリッドに値セット
-                    dgvRow.Cells("txtKeiyakusha_Seikyusakimei").Value = dtbKYS(0)("KYS_MEI")
+                    dgvRow.Cells("txtKeiyakusha_Seikyusakimei").Value = dtbKYS.Rows(0)("KYS_MEI")
                     _isValidationFailed = False
                 End If
             Else
@@ -94,7 +92,7 @@ Partial Public Class frmKeiyakuEnt
                     Exit Sub
                 Else
                     'データグリッドに値セット
-                    dgvRow.Cells("txtGyosha_Shiharaisaki").Value = dtbKYS(0)("KANREN_GYS_MEI")
+                    dgvRow.Cells("txtGyosha_Shiharaisaki").Value = dtbKYS.Rows(0)("KANREN_GYS_MEI")
                     _isValidationFailed = False
                 End If
             Else
@@ -134,7 +132,7 @@ Partial Public Class frmKeiyakuEnt
                     Exit Sub
                 Else
                     'データグリッドに値セット
-                    dgvRow.Cells("txtJikai_Seikyusaki").Value = dtbKYS(0)("KYS_MEI")
+                    dgvRow.Cells("txtJikai_Seikyusaki").Value = dtbKYS.Rows(0)("KYS_MEI")
                     _isValidationFailed = False
                 End If
             Else
@@ -173,7 +171,7 @@ Partial Public Class frmKeiyakuEnt
                     Exit Sub
                 Else
                     'データグリッドに値セット
-                    dgvRow.Cells("txtJikaiMaitsuki_Seikyusaki").Value = dtbKYS(0)("KYS_MEI")
+                    dgvRow.Cells("txtJikaiMaitsuki_Seikyusaki").Value = dtbKYS.Rows(0)("KYS_MEI")
                     _isValidationFailed = False
                 End If
             Else

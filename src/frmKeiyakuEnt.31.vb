@@ -296,7 +296,7 @@ Partial Public Class frmKeiyakuEnt
 
         ' 契約開始日
         If String.IsNullOrWhiteSpace(txtKeiyaku_kikan_from.Text) Then
-            DispMsg("E0002", _strDefaultFormText, "契約開始日")
+            comMsg.DispMsg("E0002", _strDefaultFormText, "契約開始日")
             txtKeiyaku_kikan_from.Focus()
             Exit Sub
         End If

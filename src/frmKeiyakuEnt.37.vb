@@ -391,10 +391,10 @@ Partial Public Class frmKeiyakuEnt
                 End If
                 dgvKys.Rows(0).Cells("txtBase_kys_id").Value = txtKys_id.Text
                 dgvKys.Rows(0).Cells("btnBase_kys_New").Value = "照"
-                dgvKys.Rows(0).Cells("txtBase_kys_mei").Value = dt(0).Item("KYS_MEI")
-                dgvKys.Rows(0).Cells("txtBase_kys_kana").Value = dt(0).Item("KYS_MEI_KANA")
-                dgvKys.Rows(0).Cells("txtBase_kubun").Value = dt(0).Item("KBN_MEI")
-                dgvKys.Rows(0).Cells("txtBase_renraku").Value = dt(0).Item("RENRAKU")
+                dgvKys.Rows(0).Cells("txtBase_kys_mei").Value = dt.Rows(0).Item("KYS_MEI")
+                dgvKys.Rows(0).Cells("txtBase_kys_kana").Value = dt.Rows(0).Item("KYS_MEI_KANA")
+                dgvKys.Rows(0).Cells("txtBase_kubun").Value = dt.Rows(0).Item("KBN_MEI")
+                dgvKys.Rows(0).Cells("txtBase_renraku").Value = dt.Rows(0).Item("RENRAKU")
             End If
 
         Else

@@ -62,7 +62,7 @@ Partial Public Class frmKeiyakuEnt
             If Dt.Rows.Count = 0 Then
                 'データベースエラーをメッセージ出力
 
-                DispMsg("E0022", _strDefaultFormText, "契約情報", str_empty, str_empty, str_empty, str_empty)
+                comMsg.DispMsg("E0022", _strDefaultFormText, "契約情報", str_empty, str_empty, str_empty, str_empty)
                 Return False
             End If
 
@@ -204,7 +204,7 @@ Partial Public Class frmKeiyakuEnt
         Catch ex As Exception
             'データベースエラーをメッセージ出力
 
-            DispMsg("E0022", _strDefaultFormText, "契約情報表示", str_empty, str_empty, str_empty, str_empty)
+            comMsg.DispMsg("E0022", _strDefaultFormText, "契約情報表示", str_empty, str_empty, str_empty, str_empty)
             ' Only the stack trace is logged; the user sees the generic E0022 message.
             log.Error(ex.StackTrace)
             Return False
@@ -265,7 +265,7 @@ Partial Public Class frmKeiyakuEnt
             If Dt.Rows.Count = 0 Then
                 'データベースエラーをメッセージ出力
 
-                DispMsg("E0022", _strDefaultFormText, "契約情報", str_empty, str_empty, str_empty, str_empty)
+                comMsg.DispMsg("E0022", _strDefaultFormText, "契約情報", str_empty, str_empty, str_empty, str_empty)
                 Return False
             End If
 

@@ -12,7 +12,7 @@ Partial Public Class frmKeiyakuEnt
         Dim bolTougetsu As Boolean = False
         Dim DataTable As DataTable
 
-        Dim BaseCom As New Entity.base.Common
+        Dim BaseCom As New Common
         Dim objStr As New System.Text.StringBuilder '動的ＳＱＬｃｒｅａｔｅ
 
         Dim cmbNyukintsuki_index As Integer

@@ -272,7 +272,7 @@ Public Class frmKoteiKoujoEnt
             If Not String.IsNullOrWhiteSpace(_bukkenNO) Then
                 Me.txtBUKKEN_NO.Text = _bukkenNO
                 bukkenNoData = csControl.GetBukkenNo(CInt(txtBUKKEN_NO.Text))
-                Dim bukkenNo() As String = bukkenNoData.Split(","c, StringSplitOptions.None)
+                Dim bukkenNo() As String = bukkenNoData.Split({","c}, StringSplitOptions.None)
 
                 ' GetBukkenNo is read as "id,name". Fewer than two comma-separated parts makes
                 ' bukkenNo(1) throw, which the catch shows as a message.
@@ -671,7 +671,7 @@ Public Class frmKoteiKoujoEnt
     Public Sub txtBUKKEN_NO_Validated(sender As Object, e As EventArgs) Handles txtBUKKEN_NO.Validated
         Dim csComControl As New CommonControl()
         If Not String.IsNullOrWhiteSpace(txtBUKKEN_NO.Text) Then
-            Dim bukkenNo() As String = csComControl.GetBukkenNo(CInt(Me.txtBUKKEN_NO.Text)).Split(","c, StringSplitOptions.None)
+            Dim bukkenNo() As String = csComControl.GetBukkenNo(CInt(Me.txtBUKKEN_NO.Text)).Split({","c}, StringSplitOptions.None)
 
             Me.lblBUKKEN_ID.Text = CStr(IIf(String.IsNullOrWhiteSpace(bukkenNo(0)), "", bukkenNo(0)))
             Me.lblBUKKEN_MEI.Text = CStr(IIf(String.IsNullOrWhiteSpace(bukkenNo(1)), "", bukkenNo(1)))

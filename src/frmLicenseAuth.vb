@@ -564,7 +564,7 @@ Public Class frmLicenseAuth
         For i As Integer = 0 To 15
             ' ランダムな文字を追加
             randomStr = _
-                randomStr & chars.Chars(RandomNumberGenerator.GetInt32(chars.Length))
+                randomStr & chars.Chars(CInt(BitConverter.ToUInt32(com.GenerateSalt(4), 0) Mod CUInt(chars.Length)))
         Next
 
         GenerateLicenseKey = randomStr

@@ -14,8 +14,6 @@ Partial Public Class frmNyukinItemList
 
 #Region "メンバークラス"
 
-    Private Property _frmNyukinItemEnt As frmNyukinItemEnt
-    Private Property _frmNyukinItemAssociate As frmNyukinItemAssociate
 
 #End Region
 
@@ -627,7 +625,7 @@ Partial Public Class frmNyukinItemList
             ' Split keeps empty entries and spaces, and the checks compare exact strings against
             ' the item code's ToString. "101, 102" yields "101" and " 102", so item 102 would not
             ' count as a system item.
-            _lstSysNyukinItem = sSysNyukinItem.Split(","c, StringSplitOptions.None)
+            _lstSysNyukinItem = sSysNyukinItem.Split({","c}, StringSplitOptions.None)
 
             Return True
         Catch ex As Exception

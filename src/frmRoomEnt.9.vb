@@ -698,11 +698,6 @@ Partial Public Class frmRoomEnt
         Me.Enabled = False
     End Sub
 
-    Private Property _frmSokinrule As frmSokinrule
 
-    ''' <summary>
-    ''' 賃貸経営オーナー検索画面に表示している場合はTrue
-    ''' </summary>
-    Public Property ShowOwnerKensaku As Boolean
 
 End Class

@@ -573,7 +573,7 @@ Public Class frmSeikyuSokin
             If Int32.Parse(cmbTAX_KBN.SelectedValue.ToString).Equals(2) Then
 
                 '税率
-                If String.IsNullOrWhiteSpace(_Common.FncConvEmpty(cmbTAX_RATE.SelectedValue)) OrElse _Common.FncConvZeno(cmbTAX_RATE.SelectedValue).Equals(1) Then
+                If String.IsNullOrWhiteSpace(_Common.FncConvEmpty(cmbTAX_RATE.SelectedValue)) OrElse _Common.FncConvZeno(cmbTAX_RATE.SelectedValue).Equals(1D) Then
                     ' Tax type 2 needs a rate that is neither empty nor 1.
                     _Msghd.DispMsg("E0002", _strDefaultFormText, "税率")
                     cmbTAX_RATE.Focus()
@@ -881,15 +881,15 @@ Public Class frmSeikyuSokin
                 End If
 
                 '入金処理用のパラメータ設定
-                Dim nyukinPara As DataTable = setNyukinPara(dt(0), _createDate, _strTimeout)
+                Dim nyukinPara As DataTable = setNyukinPara(dt.Rows(0), _createDate, _strTimeout)
                 '過剰金処理用のパラメータ設定
-                Dim surplusPara As DataTable = setSurplusPara(dt(0), SURPLUS_GAKU, _createDate, _strTimeout)
+                Dim surplusPara As DataTable = setSurplusPara(dt.Rows(0), SURPLUS_GAKU, _createDate, _strTimeout)
 
 
                 ' The surplus parameters above were built before this adjustment, so each surplus
                 ' record holds the remaining overpayment as it stood at the start of this pass. In
                 ' the example above that is 3,000 on the first pass and 1,000 on the second.
-                If Math.Abs(SURPLUS_GAKU) >= Decimal.Parse(dt(0)("NYUKIN_GAKU")) Then
+                If Math.Abs(SURPLUS_GAKU) >= Decimal.Parse(dt.Rows(0)("NYUKIN_GAKU")) Then
                     ' The whole payment line is used up, so its amount is added back and the loop
                     ' looks for the next one. NYUKIN_GAKU is positive while the surplus is
                     ' negative, so this moves the surplus toward zero.
@@ -937,7 +937,7 @@ Public Class frmSeikyuSokin
                 '過剰金テーブル　登録処理
                 If rtn Then
                     '過剰金処理用のパラメータ設定
-                    nyukinPara = _Common.setSurpluPara(surplusPara(0), _createDate, _strTimeout)
+                    nyukinPara = _Common.setSurpluPara(surplusPara.Rows(0), _createDate, _strTimeout)
                     ' A surplus record is inserted on every pass that succeeded, including passes
                     ' that deleted a payment line.
                     rtn = _Common.insSurplus(command, nyukinPara)

@@ -45,7 +45,7 @@ Partial Public Class frmSokinrule
     ''' <summary>
     ''' 送金ルールフォームコンストラクタ
     ''' </summary>
-    Public Sub New(frmOya As Form, Mode As Integer, Optional bukkenId As String = Nothing, Optional roomId As String = Nothing, Optional Key As String = Nothing, Optional targetUserInfo As String = vbNullString)
+    Public Sub New(frmOya As Form, Mode As Integer, Optional bukkenId As String = Nothing, Optional roomId As String = Nothing, Optional Key As String = Nothing, Optional targetUserInfo As Object = Nothing)
         ' この呼び出しは、Windows フォーム デザイナで必要です。
         InitializeComponent()
 
@@ -53,8 +53,7 @@ Partial Public Class frmSokinrule
         ' first.
         Me._frm = frmOya
         Me.intMode = Mode
-        ' When the argument is omitted it defaults to vbNullString, so Nothing is stored rather
-        ' than a string.
+        ' When the argument is omitted it defaults to Nothing, and an empty UserMst is stored.
         Me.sTargetUserInfo = targetUserInfo
 
         ' The parent is told apart by its Name string, not by its type. A parent with any other

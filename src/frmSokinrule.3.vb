@@ -191,10 +191,10 @@ Partial Public Class frmSokinrule
             If TypeOf ctl Is DateTimePicker Then
                 AddHandler CType(ctl, DateTimePicker).ValueChanged, AddressOf ControlsChanged
             End If
-            If TypeOf ctl Is CustomControls.NullableDateTimePicker2 Then
-                AddHandler CType(ctl, CustomControls.NullableDateTimePicker2).ValueChanged, AddressOf ControlsChanged
-                AddHandler CType(ctl, CustomControls.NullableDateTimePicker2).TextChanged, AddressOf ControlsChanged
-                AddHandler CType(ctl, CustomControls.NullableDateTimePicker2).KeyDown, AddressOf ControlsChanged
+            If TypeOf ctl Is NullableDateTimePicker2 Then
+                AddHandler CType(ctl, NullableDateTimePicker2).ValueChanged, AddressOf ControlsChanged
+                AddHandler CType(ctl, NullableDateTimePicker2).TextChanged, AddressOf ControlsChanged
+                AddHandler CType(ctl, NullableDateTimePicker2).KeyDown, AddressOf ControlsChanged
 
             End If
             If TypeOf ctl Is RadioButton Then

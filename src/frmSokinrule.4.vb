@@ -213,10 +213,10 @@ Partial Public Class frmSokinrule
 				_tarDgv.Rows(intKoujoRowCnt).Cells(3).Value = dtKoujoIinit.Rows(intKoujoRowCnt)("TAX_RATE")
 				_tarDgv.Rows(intKoujoRowCnt).Cells(4).Value = dtKoujoIinit.Rows(intKoujoRowCnt)("TAX_GAKU")
 				'消費税区分対応　2019/07/30	START
-				If com.FncConvZeno(_tarDgv.Rows(intKoujoRowCnt).Cells(2).Value).Equals(2) Then
+				If com.FncConvZeno(_tarDgv.Rows(intKoujoRowCnt).Cells(2).Value).Equals(2D) Then
 					_tarDgv.Rows(intKoujoRowCnt).Cells(3).ReadOnly = False
 					_tarDgv.Rows(intKoujoRowCnt).Cells(4).ReadOnly = False
-				ElseIf com.FncConvZeno(_tarDgv.Rows(intKoujoRowCnt).Cells(2).Value).Equals(3) Then
+				ElseIf com.FncConvZeno(_tarDgv.Rows(intKoujoRowCnt).Cells(2).Value).Equals(3D) Then
 					_tarDgv.Rows(intKoujoRowCnt).Cells(3).ReadOnly = True
 					_tarDgv.Rows(intKoujoRowCnt).Cells(4).ReadOnly = False
 				Else

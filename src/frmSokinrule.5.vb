@@ -233,12 +233,12 @@ Partial Public Class frmSokinrule
                 _tarDgv.Rows(i).Cells(3).Value = dt.Rows(i)("TAX_RATE")
                 _tarDgv.Rows(i).Cells(4).Value = dt.Rows(i)("TAX_GAKU")
 
-                If com.FncConvZeno(_tarDgv.Rows(i).Cells(2).Value).Equals(0) Or com.FncConvZeno(_tarDgv.Rows(i).Cells(2).Value).Equals(1) Then
+                If com.FncConvZeno(_tarDgv.Rows(i).Cells(2).Value).Equals(0D) Or com.FncConvZeno(_tarDgv.Rows(i).Cells(2).Value).Equals(1D) Then
                     '非課税及び内税欄は入力項目から除外とする
                     _tarDgv.Rows(i).Cells(3).ReadOnly = True
                     _tarDgv.Rows(i).Cells(4).ReadOnly = True
 
-                ElseIf com.FncConvZeno(_tarDgv.Rows(i).Cells(2).Value).Equals(3) Then
+                ElseIf com.FncConvZeno(_tarDgv.Rows(i).Cells(2).Value).Equals(3D) Then
                     '消費税額のみ
 
                     _tarDgv.Rows(i).Cells(4).ReadOnly = False

@@ -214,60 +214,60 @@ Partial Public Class frmSokinrule
                         ' rolls back everything.
                         For i As Integer = 0 To _keiyakuSKrule.Rows.Count - 1
                             If bln = True Then
-                                bln = delSokin(command, tm, _keiyakuSKrule(i))
+                                bln = delSokin(command, tm, _keiyakuSKrule.Rows(i))
                             End If
                             If bln = True Then
-                                bln = insSokin(command, _CreateDate, tm, _keiyakuSKrule(i))
+                                bln = insSokin(command, _CreateDate, tm, _keiyakuSKrule.Rows(i))
                             End If
                             If bln = True Then
                                 If bln = True Then
                                     ' The per-contract rules are rebuilt from all six grids on
                                     ' every such save, whatever their _blnUpdgv flags say.
-                                    bln = delKeiyakuSokinRule(command, tm, 1, _keiyakuSKrule(i))
+                                    bln = delKeiyakuSokinRule(command, tm, 1, _keiyakuSKrule.Rows(i))
                                 End If
                                 If bln = True Then
-                                    bln = insSokin_Maitsuki(command, _CreateDate, tm, dgvMaitsuki, _keiyakuSKrule(i))
-                                End If
-                            End If
-                            If bln = True Then
-                                If bln = True Then
-                                    bln = delKeiyakuSokinRule(command, tm, 2, _keiyakuSKrule(i))
-                                End If
-                                If bln = True Then
-                                    bln = insSokin_Maitsuki(command, _CreateDate, tm, dgvKeiyaku, _keiyakuSKrule(i))
+                                    bln = insSokin_Maitsuki(command, _CreateDate, tm, dgvMaitsuki, _keiyakuSKrule.Rows(i))
                                 End If
                             End If
                             If bln = True Then
                                 If bln = True Then
-                                    bln = delKeiyakuSokinRule(command, tm, 3, _keiyakuSKrule(i))
+                                    bln = delKeiyakuSokinRule(command, tm, 2, _keiyakuSKrule.Rows(i))
                                 End If
                                 If bln = True Then
-                                    bln = insSokin_Maitsuki(command, _CreateDate, tm, dgvKoshin, _keiyakuSKrule(i))
+                                    bln = insSokin_Maitsuki(command, _CreateDate, tm, dgvKeiyaku, _keiyakuSKrule.Rows(i))
+                                End If
+                            End If
+                            If bln = True Then
+                                If bln = True Then
+                                    bln = delKeiyakuSokinRule(command, tm, 3, _keiyakuSKrule.Rows(i))
+                                End If
+                                If bln = True Then
+                                    bln = insSokin_Maitsuki(command, _CreateDate, tm, dgvKoshin, _keiyakuSKrule.Rows(i))
                                 End If
                             End If
 
                             If bln = True Then
                                 If bln = True Then
-                                    bln = delKeiyakuSokinRuleKoujo(command, tm, 1, _keiyakuSKrule(i))
+                                    bln = delKeiyakuSokinRuleKoujo(command, tm, 1, _keiyakuSKrule.Rows(i))
                                 End If
                                 If bln = True Then
-                                    bln = insSokin_Maitsuki_Koujo(command, _CreateDate, tm, dgvMaitsuki_koujo, 1, _keiyakuSKrule(i))
-                                End If
-                            End If
-                            If bln = True Then
-                                If bln = True Then
-                                    bln = delKeiyakuSokinRuleKoujo(command, tm, 2, _keiyakuSKrule(i))
-                                End If
-                                If bln = True Then
-                                    bln = insSokin_Maitsuki_Koujo(command, _CreateDate, tm, dgvKeiyaku_koujo, 2, _keiyakuSKrule(i))
+                                    bln = insSokin_Maitsuki_Koujo(command, _CreateDate, tm, dgvMaitsuki_koujo, 1, _keiyakuSKrule.Rows(i))
                                 End If
                             End If
                             If bln = True Then
                                 If bln = True Then
-                                    bln = delKeiyakuSokinRuleKoujo(command, tm, 3, _keiyakuSKrule(i))
+                                    bln = delKeiyakuSokinRuleKoujo(command, tm, 2, _keiyakuSKrule.Rows(i))
                                 End If
                                 If bln = True Then
-                                    bln = insSokin_Maitsuki_Koujo(command, _CreateDate, tm, dgvKoshin_koujo, 3, _keiyakuSKrule(i))
+                                    bln = insSokin_Maitsuki_Koujo(command, _CreateDate, tm, dgvKeiyaku_koujo, 2, _keiyakuSKrule.Rows(i))
+                                End If
+                            End If
+                            If bln = True Then
+                                If bln = True Then
+                                    bln = delKeiyakuSokinRuleKoujo(command, tm, 3, _keiyakuSKrule.Rows(i))
+                                End If
+                                If bln = True Then
+                                    bln = insSokin_Maitsuki_Koujo(command, _CreateDate, tm, dgvKoshin_koujo, 3, _keiyakuSKrule.Rows(i))
                                 End If
                             End If
                         Next
