@@ -40,15 +40,13 @@ wait_port() {
 services() {
   mkdir -p "$RUN"
   chown postgres "$RUN" 2>/dev/null || true
-  if [ ! -f "$PGDATA/PG_VERSION" ]; then
-    as_postgres "$PGBIN/initdb" -D "$PGDATA" -U postgres --auth=trust -E UTF8 --locale=C.UTF-8 >/dev/null
-  fi
-  if ! as_postgres "$PGBIN/pg_ctl" -D "$PGDATA" status >/dev/null 2>&1; then
+  if ! "$PGBIN/pg_isready" -q -h 127.0.0.1 -p $PGPORT; then
+    [ -f "$PGDATA/PG_VERSION" ] || as_postgres "$PGBIN/initdb" -D "$PGDATA" -U postgres --auth=trust -E UTF8 --locale=C.UTF-8 >/dev/null
     as_postgres "$PGBIN/pg_ctl" -D "$PGDATA" -o "-p $PGPORT -k $RUN -c listen_addresses=127.0.0.1" -l "$RUN/pg.log" -w start >/dev/null
   fi
   if ! (exec 3<>/dev/tcp/127.0.0.1/1433) 2>/dev/null; then
     nohup dotnet "$ROOT/stubs/SqlServer/bin/Release/net10.0/SqlServer.dll" --port 1433 \
-      --pg "Host=127.0.0.1;Port=$PGPORT;Username=postgres" --db-dir "$ROOT/db" --login rems:rems \
+      --pg "Host=127.0.0.1;Port=$PGPORT;Username=postgres;Pooling=false" --db-dir "$ROOT/db" --login rems:rems \
       >"$RUN/sqlserver.log" 2>&1 &
     echo $! >"$RUN/sqlserver.pid"
   fi

@@ -61,8 +61,9 @@ Partial Public Class TdsSession
         Catch ex As ObjectDisposedException
             reason = "closed"
         Catch ex As Exception
-            reason = ex.ToString()
-            Log($"#{id} error: {ex}")
+            reason = $"{ex.GetType().Name}: {ex.Message}"
+            Dim where = If(ex.StackTrace, "").Split(ChrW(10)).FirstOrDefault()
+            Log($"#{id} error: {reason} {If(where, "").Trim()}")
         Finally
             Cleanup()
             If dbName IsNot Nothing Then Log($"#{id} disconnect ({reason})")

@@ -55,6 +55,14 @@ Public Class SqlTranslator
             sb.AppendLine("CREATE OR REPLACE FUNCTION rems_fold_like(t text) RETURNS text LANGUAGE sql IMMUTABLE STRICT PARALLEL SAFE AS $f$ SELECT " & fold & " $f$;")
             ' datetime -> varchar as SQL Server's style 0 ("May  1 2024 12:00AM").
             sb.AppendLine("CREATE OR REPLACE FUNCTION rems_dtstr(t timestamp) RETURNS text LANGUAGE sql IMMUTABLE STRICT PARALLEL SAFE AS $f$ SELECT to_char(t, 'Mon ') || lpad(to_char(t, 'FMDD'), 2, ' ') || to_char(t, ' YYYY ') || lpad(to_char(t, 'FMHH12'), 2, ' ') || to_char(t, ':MIAM') $f$;")
+            ' REPLACE under Japanese_CI_AS finds the pattern case-, width- and kana-insensitively.
+            sb.AppendLine("CREATE OR REPLACE FUNCTION rems_replace(s text, f text, r text) RETURNS text LANGUAGE plpgsql IMMUTABLE STRICT PARALLEL SAFE AS $f$ " &
+                          "DECLARE res text := ''; i integer := 1; n integer := length(f); fl text := rems_fold_like(f); " &
+                          "BEGIN IF n = 0 OR strpos(rems_fold_like(s), fl) = 0 THEN RETURN s; END IF; " &
+                          "WHILE i <= length(s) LOOP IF rems_fold_like(substr(s, i, n)) = fl THEN res := res || r; i := i + n; " &
+                          "ELSE res := res || substr(s, i, 1); i := i + 1; END IF; END LOOP; RETURN res; END $f$;")
+            ' FORMAT(n, 'Dw'): at least w digits, never cut.
+            sb.AppendLine("CREATE OR REPLACE FUNCTION rems_fmt_d(v numeric, w integer) RETURNS text LANGUAGE sql IMMUTABLE STRICT PARALLEL SAFE AS $f$ SELECT CASE WHEN v < 0 THEN '-' ELSE '' END || lpad(abs(v)::text, greatest(w, length(abs(v)::text)), '0') $f$;")
             Return sb.ToString()
         End Get
     End Property

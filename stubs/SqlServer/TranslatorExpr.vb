@@ -160,7 +160,7 @@ Partial Friend NotInheritable Class TGen
         If t Is Nothing OrElse t.Fam = TFam.Unknown Then Return Typed(x)
         Select Case x.Kind
             Case ExKind.NullLit
-                Return "NULL"
+                Return "CAST(NULL AS " & t.Pg & ")"
             Case ExKind.Param
                 If x.Ty.Fam = TFam.Unknown OrElse x.Ty.Fam = TFam.Text OrElse SameFamily(x.Ty, t) Then
                     If x.Ty.IsNumber AndAlso t.Fam = TFam.Int AndAlso x.Ty.Rank > t.Rank Then Return ConvertSql(x, t)
@@ -204,6 +204,10 @@ Partial Friend NotInheritable Class TGen
                 Dim n = DirectCast(e, VariableReference).Name
                 Dim ty As SqlTy = Nothing
                 If Not _params.TryGetValue(n, ty) Then ty = SqlTy.Unknown
+                If _forced.Contains(n) Then
+                    If ty.Fam = TFam.Unknown Then ty = SqlTy.Text
+                    Return New Ex("CAST(" & n & " AS " & ty.Pg & ")", ty)
+                End If
                 Return New Ex(n, ty, ExKind.Param)
             Case TypeOf e Is IntegerLiteral
                 Dim v = DirectCast(e, IntegerLiteral).Value
@@ -600,7 +604,7 @@ Partial Friend NotInheritable Class TGen
                 Next
                 Return New Ex("concat(" & String.Join(", ", parts) & ")", SqlTy.Text)
             Case "REPLACE"
-                Return New Ex("replace(" & TextSql(arg(0)) & ", " & TextSql(arg(1)) & ", " & TextSql(arg(2)) & ")", SqlTy.Text)
+                Return New Ex("rems_replace(" & TextSql(arg(0)) & ", " & TextSql(arg(1)) & ", " & TextSql(arg(2)) & ")", SqlTy.Text)
             Case "TRIM"
                 If f.TrimOptions IsNot Nothing OrElse ps.Count <> 1 Then Throw New TranslationException("Unsupported TRIM form.")
                 Return New Ex("btrim(" & TextSql(arg(0)) & ", ' ')", SqlTy.Text)
@@ -692,8 +696,7 @@ Partial Friend NotInheritable Class TGen
         ' Standard numeric formats: Dn, Nn, #,##0 ...
         If fmt.Length >= 1 AndAlso (fmt(0) = "D"c OrElse fmt(0) = "d"c) AndAlso fmt.Length <= 3 AndAlso fmt.Skip(1).All(AddressOf Char.IsDigit) AndAlso (t.IsNumber OrElse v.Kind = ExKind.NumLit) Then
             Dim n = If(fmt.Length > 1, CInt(fmt.Substring(1)), 1)
-            Dim x = NumSql(v)
-            Return New Ex("(CASE WHEN " & x & " < 0 THEN '-' || lpad(CAST(-(" & x & ") AS text), " & n & ", '0') ELSE lpad(CAST(" & x & " AS text), " & n & ", '0') END)", SqlTy.Text)
+            Return New Ex("rems_fmt_d(" & NumSql(v) & ", " & n & ")", SqlTy.Text)
         End If
         If fmt.Contains("#") OrElse fmt.Contains("0") AndAlso Not fmt.Any(Function(ch) "yMdHhmsf".Contains(ch)) OrElse fmt.StartsWith("N") Then
             Dim decimals = 0
@@ -796,7 +799,8 @@ Partial Friend NotInheritable Class TGen
                 Dim a = GenScalar(l.FirstExpression, sc)
                 Dim p = GenScalar(l.SecondExpression, sc)
                 Dim s = "rems_fold_like(" & TextSql(a) & ")" & If(l.NotDefined, " NOT LIKE ", " LIKE ") & "rems_fold_like(" & TextSql(p) & ")"
-                If l.EscapeExpression IsNot Nothing Then s &= " ESCAPE " & TextSql(GenScalar(l.EscapeExpression, sc))
+                ' SQL Server has no default escape character; PG's is the backslash.
+                s &= " ESCAPE " & If(l.EscapeExpression Is Nothing, "''", TextSql(GenScalar(l.EscapeExpression, sc)))
                 Return s
             Case TypeOf b Is ExistsPredicate
                 Return "EXISTS (" & GenQuery(DirectCast(b, ExistsPredicate).Subquery.QueryExpression, sc, False, Nothing).Sql & ")"

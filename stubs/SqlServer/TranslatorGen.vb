@@ -14,6 +14,8 @@ Friend NotInheritable Class QResult
     Public Cols As New List(Of ColInfo)
     ''' <summary>How each output column is named in the PG text (for ORDER BY of a set operation).</summary>
     Public Emitted As New List(Of String)
+    ''' <summary>Column name of each output when it is a column reference (also when aliased), else Nothing.</summary>
+    Public SrcNames As New List(Of String)
     ''' <summary>The block has its own ORDER BY / LIMIT / FOR UPDATE (needs parentheses inside UNION).</summary>
     Public NeedsParens As Boolean
     ''' <summary>A * over a table of unknown columns: the column names cannot be given.</summary>
@@ -64,14 +66,52 @@ Partial Friend NotInheritable Class TGen
         If script Is Nothing Then Throw New TranslationException("Not a T-SQL script.")
         For Each batch In script.Batches
             For Each st In batch.Statements
-                _pre.Clear()
-                _qualifyAll = False
-                Dim r = GenStatement(st)
+                _forced.Clear()
+                Dim r As TranslatedStatement = Nothing
+                For attempt = 1 To 3
+                    _pre.Clear()
+                    _qualifyAll = False
+                    r = GenStatement(st)
+                    ' A parameter used both untyped and with a CAST would get inconsistent types in PG:
+                    ' translate again with that parameter typed everywhere.
+                    Dim sqls As New List(Of String)(_pre.Select(Function(x) x.PgSql))
+                    If r IsNot Nothing Then sqls.Add(r.PgSql)
+                    Dim conflicts = MixedParams(sqls)
+                    conflicts.ExceptWith(_forced)
+                    If conflicts.Count = 0 Then Exit For
+                    _forced.UnionWith(conflicts)
+                Next
                 _out.AddRange(_pre)
                 If r IsNot Nothing Then _out.Add(r)
             Next
         Next
         Return _out
+    End Function
+
+    Private ReadOnly _forced As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
+
+    ''' <summary>Parameters that appear both as CAST(@p AS t) and untyped (or with two types) in one statement.</summary>
+    Private Shared Function MixedParams(sqls As IEnumerable(Of String)) As HashSet(Of String)
+        Dim res As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
+        For Each sql In sqls
+            Dim total As New Dictionary(Of String, Integer)(StringComparer.OrdinalIgnoreCase)
+            Dim typed As New Dictionary(Of String, HashSet(Of String))(StringComparer.OrdinalIgnoreCase)
+            Dim typedCount As New Dictionary(Of String, Integer)(StringComparer.OrdinalIgnoreCase)
+            Dim pat = "(CAST\()?(@[A-Za-z_][A-Za-z0-9_]*)( AS ([a-z ]+(\([0-9,]+\))?)\))?"
+            For Each m As Text.RegularExpressions.Match In Text.RegularExpressions.Regex.Matches(sql, pat)
+                Dim n = m.Groups(2).Value
+                total(n) = If(total.ContainsKey(n), total(n), 0) + 1
+                If m.Groups(1).Success AndAlso m.Groups(3).Success Then
+                    If Not typed.ContainsKey(n) Then typed(n) = New HashSet(Of String)()
+                    typed(n).Add(m.Groups(4).Value)
+                    typedCount(n) = If(typedCount.ContainsKey(n), typedCount(n), 0) + 1
+                End If
+            Next
+            For Each kv In typed
+                If kv.Value.Count > 1 OrElse typedCount(kv.Key) < total(kv.Key) Then res.Add(kv.Key)
+            Next
+        Next
+        Return res
     End Function
 
     Private Shared Function Stmt(sql As String, kind As String, Optional names As List(Of String) = Nothing) As TranslatedStatement
@@ -131,6 +171,7 @@ Partial Friend NotInheritable Class TGen
                 Dim d = DirectCast(st, DropObjectsStatement)
                 DdlSeen = True
                 Dim what = If(TypeOf st Is DropTableStatement, "TABLE", "SEQUENCE")
+                Cat = Cat.Clone()
                 For Each o In d.Objects
                     If what = "TABLE" Then Cat.Tables.Remove(o.BaseIdentifier.Value)
                 Next
@@ -182,7 +223,7 @@ Partial Friend NotInheritable Class TGen
             Case TypeOf qe Is QueryParenthesisExpression
                 Dim p = DirectCast(qe, QueryParenthesisExpression)
                 Dim inner = GenQuery(p.QueryExpression, outer, isTop, targetTypes)
-                Dim r As New QResult With {.Sql = "(" & inner.Sql & ")", .Cols = inner.Cols, .Emitted = inner.Emitted, .NamesUnknown = inner.NamesUnknown}
+                Dim r As New QResult With {.Sql = "(" & inner.Sql & ")", .Cols = inner.Cols, .Emitted = inner.Emitted, .SrcNames = inner.SrcNames, .NamesUnknown = inner.NamesUnknown}
                 If p.OrderByClause IsNot Nothing Then
                     r.Sql &= " ORDER BY " & GenSetOrderBy(p.OrderByClause, r)
                     r.NeedsParens = True
@@ -195,30 +236,7 @@ Partial Friend NotInheritable Class TGen
         End Select
     End Function
 
-    Private Function GenBinaryQuery(b As BinaryQueryExpression, outer As Scope, isTop As Boolean, targetTypes As List(Of SqlTy)) As QResult
-        Dim a = GenQuery(b.FirstQueryExpression, outer, isTop, targetTypes)
-        Dim c = GenQuery(b.SecondQueryExpression, outer, isTop, targetTypes)
-        If targetTypes Is Nothing AndAlso a.Cols.Count = c.Cols.Count AndAlso Not a.NamesUnknown AndAlso Not c.NamesUnknown Then
-            ' Column types differ in family (text vs number...): SQL Server converts to the higher precedence type.
-            Dim unified As New List(Of SqlTy)
-            Dim conflict = False
-            For i = 0 To a.Cols.Count - 1
-                Dim ta = a.Cols(i).Ty, tc = c.Cols(i).Ty
-                If ta.Fam = TFam.Unknown Then
-                    unified.Add(tc)
-                ElseIf tc.Fam = TFam.Unknown Then
-                    unified.Add(ta)
-                Else
-                    Dim same = ta.Fam = tc.Fam OrElse (ta.IsNumber AndAlso tc.IsNumber) OrElse (ta.IsTemporal AndAlso tc.IsTemporal)
-                    If Not same Then conflict = True
-                    unified.Add(If(tc.Rank > ta.Rank, tc, ta))
-                End If
-            Next
-            If conflict Then
-                a = GenQuery(b.FirstQueryExpression, outer, isTop, unified)
-                c = GenQuery(b.SecondQueryExpression, outer, isTop, unified)
-            End If
-        End If
+    Private Shared Function SetOpText(b As BinaryQueryExpression) As String
         Dim op As String
         Select Case b.BinaryQueryExpressionType
             Case BinaryQueryExpressionType.Union : op = "UNION"
@@ -226,13 +244,67 @@ Partial Friend NotInheritable Class TGen
             Case Else : op = "INTERSECT"
         End Select
         If b.All Then op &= " ALL"
-        Dim r As New QResult With {.Cols = a.Cols, .Emitted = a.Emitted, .NamesUnknown = a.NamesUnknown}
-        For i = 0 To Math.Min(a.Cols.Count, c.Cols.Count) - 1
-            If a.Cols(i).Ty.Fam = TFam.Unknown AndAlso c.Cols(i).Ty.Fam <> TFam.Unknown Then
-                r.Cols(i) = New ColInfo(a.Cols(i).Name, a.Cols(i).RefName, c.Cols(i).Ty)
+        Return op
+    End Function
+
+    Private Shared Sub FlattenSetOp(qe As QueryExpression, leaves As List(Of QueryExpression), ops As List(Of String))
+        Dim b = TryCast(qe, BinaryQueryExpression)
+        If b IsNot Nothing AndAlso b.OrderByClause Is Nothing AndAlso b.OffsetClause Is Nothing Then
+            FlattenSetOp(b.FirstQueryExpression, leaves, ops)
+            ops.Add(SetOpText(b))
+            FlattenSetOp(b.SecondQueryExpression, leaves, ops)
+        Else
+            leaves.Add(qe)
+        End If
+    End Sub
+
+    Private Function GenBinaryQuery(b As BinaryQueryExpression, outer As Scope, isTop As Boolean, targetTypes As List(Of SqlTy)) As QResult
+        Dim leaves As New List(Of QueryExpression)
+        Dim ops As New List(Of String)
+        FlattenSetOp(b.FirstQueryExpression, leaves, ops)
+        ops.Add(SetOpText(b))
+        FlattenSetOp(b.SecondQueryExpression, leaves, ops)
+        Dim rs = leaves.Select(Function(l) GenQuery(l, outer, isTop, targetTypes)).ToList()
+        If targetTypes Is Nothing AndAlso rs.All(Function(x) Not x.NamesUnknown AndAlso x.Cols.Count = rs(0).Cols.Count) Then
+            ' SQL Server gives each column the highest precedence type of all branches (NULL is typed too).
+            Dim unified As New List(Of SqlTy)
+            Dim regen = False
+            For i = 0 To rs(0).Cols.Count - 1
+                Dim best As SqlTy = Nothing
+                For Each x In rs
+                    Dim t = x.Cols(i).Ty
+                    If t.Fam = TFam.Unknown Then Continue For
+                    If best Is Nothing OrElse t.Rank > best.Rank Then best = t
+                Next
+                If best Is Nothing Then best = SqlTy.Unknown
+                unified.Add(best)
+                If best.Fam <> TFam.Unknown Then
+                    For Each x In rs
+                        Dim t = x.Cols(i).Ty
+                        If t.Fam = TFam.Unknown OrElse Not SameFamily(t, best) Then regen = True
+                    Next
+                End If
+            Next
+            If regen Then rs = leaves.Select(Function(l) GenQuery(l, outer, isTop, unified)).ToList()
+        End If
+        Dim a = rs(0)
+        Dim r As New QResult With {.Cols = New List(Of ColInfo)(a.Cols), .Emitted = a.Emitted, .SrcNames = a.SrcNames, .NamesUnknown = a.NamesUnknown}
+        For i = 0 To r.Cols.Count - 1
+            If r.Cols(i).Ty.Fam = TFam.Unknown Then
+                For Each x In rs
+                    If i < x.Cols.Count AndAlso x.Cols(i).Ty.Fam <> TFam.Unknown Then
+                        r.Cols(i) = New ColInfo(a.Cols(i).Name, a.Cols(i).RefName, x.Cols(i).Ty)
+                        Exit For
+                    End If
+                Next
             End If
         Next
-        r.Sql = If(a.NeedsParens, "(" & a.Sql & ")", a.Sql) & " " & op & " " & If(c.NeedsParens, "(" & c.Sql & ")", c.Sql)
+        Dim sb As New StringBuilder()
+        For i = 0 To rs.Count - 1
+            If i > 0 Then sb.Append(" ").Append(ops(i - 1)).Append(" ")
+            sb.Append(If(rs(i).NeedsParens, "(" & rs(i).Sql & ")", rs(i).Sql))
+        Next
+        r.Sql = sb.ToString()
         If b.OrderByClause IsNot Nothing Then
             r.Sql &= " ORDER BY " & GenSetOrderBy(b.OrderByClause, r)
             r.NeedsParens = True
@@ -254,6 +326,15 @@ Partial Friend NotInheritable Class TGen
                         Exit For
                     End If
                 Next
+                If txt Is Nothing Then
+                    ' SQL Server also matches the column an output was made from (SELECT a.X AS Y ... ORDER BY X).
+                    For i = 0 To r.SrcNames.Count - 1
+                        If r.SrcNames(i) IsNot Nothing AndAlso String.Equals(r.SrcNames(i), nm, StringComparison.OrdinalIgnoreCase) AndAlso r.Emitted(i) IsNot Nothing Then
+                            txt = r.Emitted(i)
+                            Exit For
+                        End If
+                    Next
+                End If
                 If txt Is Nothing Then txt = PgIdent(nm)
             Else
                 txt = Typed(GenScalar(el.Expression, New Scope(Nothing)))
@@ -333,6 +414,7 @@ Partial Friend NotInheritable Class TGen
                         For Each c In s.Cols
                             r.Cols.Add(New ColInfo(c.Name, c.RefName, c.Ty))
                             r.Emitted.Add(If(c.RefName Is Nothing, Nothing, PgIdent(c.RefName)))
+                            r.SrcNames.Add(c.RefName)
                             idx += 1
                         Next
                     End If
@@ -349,6 +431,7 @@ Partial Friend NotInheritable Class TGen
                 End If
                 Dim ty = EffTy(ex)
                 If targetTypes IsNot Nothing AndAlso idx < targetTypes.Count AndAlso targetTypes(idx).Fam <> TFam.Unknown Then ty = targetTypes(idx)
+                r.SrcNames.Add(ex.Name)
                 If xmlPath Then
                     items.Add(sqlItem)
                     r.Cols.Add(New ColInfo("", Nothing, SqlTy.Text))
