@@ -506,7 +506,7 @@ Public Class frmCsvMake
         Directory.CreateDirectory(bUfDirectory)
       End If
       ' バックアップファイルパスと名前をフォーマットする
-      Dim bkFileName As String = bUfDirectory & "\backup\" & fileName & "_" & ora
+      Dim bkFileName As String = bUfDirectory & IO.Path.DirectorySeparatorChar & "backup" & IO.Path.DirectorySeparatorChar & fileName & "_" & ora
 
       ' If the request file is missing, nothing is copied and success is still returned.
       If System.IO.File.Exists(exa) Then

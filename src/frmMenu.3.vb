@@ -577,7 +577,7 @@ Partial Public Class frmMenu
         ' The manual folder is looked up next to the parent of the working directory, not the
         ' executable's folder. For example, a working directory of C:\App\bin gives
         ' C:\App\REMSManual_pdf.
-        ManualFolder = System.IO.Directory.GetParent(Environment.CurrentDirectory).ToString() & "\" & "REMSManual_pdf"
+        ManualFolder = System.IO.Directory.GetParent(Environment.CurrentDirectory).ToString() & IO.Path.DirectorySeparatorChar & "REMSManual_pdf"
         ' A missing folder shows error E0123 with the path and opens nothing.
         If Not IO.Directory.Exists(ManualFolder) Then
             w_strItemNm = "マニュアル保存先"

@@ -400,7 +400,7 @@ Public Class repAtena
             ' The first record creates the workbook and saves a copy. Slot 1 copies the last sheet
             ' as a new page. Any other slot fills the current sheet of the saved file.
             If blnFirst Then
-                oeBook = oeApp.Workbooks.Add(strTMPPath & "\" & _repName & ".xltx")
+                oeBook = oeApp.Workbooks.Add(strTMPPath & IO.Path.DirectorySeparatorChar & _repName & ".xltx")
                 oeSheet = oeBook.ActiveSheet
                 oeSheet.Cells.WrapText = False
                 oeSheet.Cells.ClearContents()
@@ -412,13 +412,13 @@ Public Class repAtena
                     Return Tuple.Create(blnReturn, strExceptionMsg)
                 End If
                 Dim row As DataRow = dtAtena.Rows(0)
-                Dim saveFilePath As String = strSavePath & "\" & _repName & "_" & _kbn_mei & "_" & dt.ToString("yyyyMMddHHmmss") & ".xlsx"
+                Dim saveFilePath As String = strSavePath & IO.Path.DirectorySeparatorChar & _repName & "_" & _kbn_mei & "_" & dt.ToString("yyyyMMddHHmmss") & ".xlsx"
                 ' Only the copy is kept. The book created from the template is closed without
                 ' saving in Finally.
                 oeBook.SaveCopyAs(saveFilePath)
             ElseIf intCnt = 1 Then
                 intSheet += 1
-                oeBook = oeApp.Workbooks.Open(strSavePath & "\" & _repName & "_" & _kbn_mei & "_" & dt.ToString("yyyyMMddHHmmss") & ".xlsx")
+                oeBook = oeApp.Workbooks.Open(strSavePath & IO.Path.DirectorySeparatorChar & _repName & "_" & _kbn_mei & "_" & dt.ToString("yyyyMMddHHmmss") & ".xlsx")
                 oeSheet = oeBook.ActiveSheet
                 ' The copy keeps the template layout and becomes the active sheet, so it is
                 ' renamed and its contents are cleared before filling.
@@ -436,7 +436,7 @@ Public Class repAtena
                 End If
                 oeBook.Save()
             Else
-                oeBook = oeApp.Workbooks.Open(strSavePath & "\" & _repName & "_" & _kbn_mei & "_" & dt.ToString("yyyyMMddHHmmss") & ".xlsx")
+                oeBook = oeApp.Workbooks.Open(strSavePath & IO.Path.DirectorySeparatorChar & _repName & "_" & _kbn_mei & "_" & dt.ToString("yyyyMMddHHmmss") & ".xlsx")
                 ' Fills the newest sheet, whose name is kept in _sheetName.
                 oeSheet = oeBook.Sheets(_sheetName)
                 oeSheet.Cells.WrapText = False
@@ -531,7 +531,7 @@ Public Class repAtena
             ' This timestamp is taken when the CSV is written, so it can differ from the
             ' workbook's timestamp.
             Dim filename As String = "未作成対象ID_" & OutputDate.ToString("yyyyMMddHHmmss") & ".csv"
-            Dim strFullPath As String = strSavePath & "\" & filename
+            Dim strFullPath As String = strSavePath & IO.Path.DirectorySeparatorChar & filename
 
             '未作成対象ID出力データ生成
             For Each id As Integer In _arrErrTaishoIDList

@@ -123,7 +123,7 @@ Public Class repBukkenNenkanSokinList
             If Not ClsExcel.GetExcelRepNameSokin(_repName) Then
                 Return 9
             End If
-            Dim exstr As String = strTMPPath & "\" & _repName & ".xltx"
+            Dim exstr As String = strTMPPath & IO.Path.DirectorySeparatorChar & _repName & ".xltx"
             'テンプレート存在チェック
             If Not IO.File.Exists(exstr) Then
                 strErrItem = _repName & "テンプレート"
@@ -672,7 +672,7 @@ Public Class repBukkenNenkanSokinList
             oeApp.Visible = False 'アプリケーションを表示しない
             If blnFirst = False Then
                 'テンプレートファイルを開く
-                oeBook = oeApp.Workbooks.Add(strTMPPath & "\" & _repName & ".xltx")
+                oeBook = oeApp.Workbooks.Add(strTMPPath & IO.Path.DirectorySeparatorChar & _repName & ".xltx")
                 oeSheet = CType(oeBook.ActiveSheet, Microsoft.Office.Interop.Excel.Worksheet)
 
                 ' The template block is rows 1 to 24. Copying it and inserting at row 25 Count-1
@@ -686,7 +686,7 @@ Public Class repBukkenNenkanSokinList
                 Next
             Else
                 '保存済みファイルを開く
-                oeBook = oeApp.Workbooks.Open(strSavePath & "\" & _repName & "_(" & _strOwner & ")" & dr.Item("OWNER_MEI").ToString & "_" & f.CNGLongYM(Date.Parse(_strSdate)).ToString & "～" & f.CNGLongYM(Date.Parse(_strTdate)).ToString & ".xlsx")
+                oeBook = oeApp.Workbooks.Open(strSavePath & IO.Path.DirectorySeparatorChar & _repName & "_(" & _strOwner & ")" & dr.Item("OWNER_MEI").ToString & "_" & f.CNGLongYM(Date.Parse(_strSdate)).ToString & "～" & f.CNGLongYM(Date.Parse(_strTdate)).ToString & ".xlsx")
                 oeSheet = CType(oeBook.ActiveSheet, Microsoft.Office.Interop.Excel.Worksheet)
             End If
             oeSheet.Name = _repName
@@ -718,7 +718,7 @@ Public Class repBukkenNenkanSokinList
             If Not blnFirst Then
                 '保存名
                 Dim Name As String = "_(" & _strOwner & ")" & dr.Item("OWNER_MEI").ToString & "_" & f.CNGLongYM(Date.Parse(_strSdate)).ToString & "～" & f.CNGLongYM(Date.Parse(_strTdate)).ToString
-                Dim sdate As String = strSavePath & "\" & _repName & Name & ".xlsx"
+                Dim sdate As String = strSavePath & IO.Path.DirectorySeparatorChar & _repName & Name & ".xlsx"
                 ' A book created from a .xltx has no file path yet, so the first save is
                 ' SaveCopyAs to the computed name. Later calls opened that file and can Save in
                 ' place.
@@ -1241,7 +1241,7 @@ Public Class repBukkenNenkanSokinList
             ' two runs fall in the same second.
             Dim strFileName As String = "未作成送金一覧_" & dt.ToString("yyyyMMddHHmmss") & ".csv"
 
-            Dim strPath As String = strSavePath & "\" & strFileName
+            Dim strPath As String = strSavePath & IO.Path.DirectorySeparatorChar & strFileName
 
             'ヘッダ作成
             strCsv.Append("物件ID, 部屋ID" & vbCrLf)

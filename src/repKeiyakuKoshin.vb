@@ -108,7 +108,7 @@ Public Class repKeiyakuKoshin
             End If
 
             'テンプレートエクセルの存在チェック
-            Dim strFullPath As String = strTMPPath & "\" & _repName & ".xltx"
+            Dim strFullPath As String = strTMPPath & IO.Path.DirectorySeparatorChar & _repName & ".xltx"
             If System.IO.File.Exists(strFullPath) = False Then
                 strErrorInfo = Me._repName & "テンプレート"
                 Msg.DispMsg("E0138", "契約更新案内出力", strErrorInfo, strFullPath)
@@ -389,7 +389,7 @@ Public Class repKeiyakuKoshin
             appExcel.Visible = False
 
             '新しいブックを追加する。
-            objBook = appExcel.Workbooks.Add(strTMPPath & "\" & _repName & ".xltx")
+            objBook = appExcel.Workbooks.Add(strTMPPath & IO.Path.DirectorySeparatorChar & _repName & ".xltx")
             oeSheet = CType(objBook.ActiveSheet, Microsoft.Office.Interop.Excel.Worksheet)
             oeSheet.Name = _repName
 
@@ -428,7 +428,7 @@ Public Class repKeiyakuKoshin
             ' "_(123)NAME_20240331_45.xlsx". An exception here, for example from an unparsable end
             ' date, fills message and stops the whole run.
             Dim saveName As String = "_" & "(" & drw("KYS_ID").ToString & ")" & drw("KYS_MEI").ToString & "_" & Format(Date.Parse(drw("KEIYAKU_KIKAN_TO")), "yyyyMMdd").ToString & "_" & drw("KEIYAKU_ID").ToString
-            Dim msgFileName As String = strSavePath & "\" & _repName & saveName & ".xlsx"
+            Dim msgFileName As String = strSavePath & IO.Path.DirectorySeparatorChar & _repName & saveName & ".xlsx"
 
             'ファイルを保存する。
             objBook.SaveCopyAs(msgFileName)
@@ -777,7 +777,7 @@ Public Class repKeiyakuKoshin
             Dim csvName As String = "未作成契約更新案内_" & dateNow.ToString("yyyyMMddHHmmss") & ".csv"
 
             'ファイル名作成
-            Dim strFullPath As String = strSavePath & "\" & csvName
+            Dim strFullPath As String = strSavePath & IO.Path.DirectorySeparatorChar & csvName
 
             '契約ID一覧設定
             stringBuilder.Append(_COLNAME_KEIYAKU_ID & vbCrLf)

@@ -352,7 +352,7 @@ Public Class repOwnerSeikyu
             oeApp.DisplayAlerts = False
             oeApp.Visible = False
 
-            oeBook = oeApp.Workbooks.Add(strTMPPath & "\" & _repName & ".xltx")
+            oeBook = oeApp.Workbooks.Add(strTMPPath & IO.Path.DirectorySeparatorChar & _repName & ".xltx")
             oeSheet = oeBook.ActiveSheet
             ' DataSet finds the first page by this name when it adds pages.
             oeSheet.Name = _repName
@@ -420,7 +420,7 @@ Public Class repOwnerSeikyu
                                     "_" & fmt.CNGLongYM(DateTime.Parse(drFirst.Item("SEIKYU_MONTH").ToString)).ToString &
                                     "_" & drFirst.Item("OWNER_SEIKYU_ID").ToString
 
-            Dim outFilePath As String = strSavePath & "\口座振込請求書" & outFilename & ".xlsx"
+            Dim outFilePath As String = strSavePath & IO.Path.DirectorySeparatorChar & "口座振込請求書" & outFilename & ".xlsx"
             ' SaveCopyAs writes the file and leaves the workbook unsaved, which is why Finally
             ' closes it with SaveChanges False.
             oeBook.SaveCopyAs(outFilePath)
@@ -656,7 +656,7 @@ Public Class repOwnerSeikyu
             Dim msgDt As DateTime = DateTime.Now
             '■ファイル名_________________________________
             Dim outFilename As String = "未作成家主請求ID_" & msgDt.ToString("yyyyMMddHHmmss") & ".csv"
-            Dim outFilepath As String = strSavePath & "\" & outFilename
+            Dim outFilepath As String = strSavePath & IO.Path.DirectorySeparatorChar & outFilename
 
             For Each ID As Integer In _arrErrSeikyuIDList
                 sb.Append(ID.ToString & vbCrLf)

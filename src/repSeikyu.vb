@@ -155,7 +155,7 @@ Public Class repSeikyu
             End If
 
             'テンプレートファイルチェック
-            Dim strTmpFile As String = strTMPPath & "\" & _repName & ".xltx"
+            Dim strTmpFile As String = strTMPPath & IO.Path.DirectorySeparatorChar & _repName & ".xltx"
             If Not IO.File.Exists(strTmpFile) Then
                 strMsg = _repName & "テンプレート"
                 cMsg.DispMsg("E0138", "請求書出力", strMsg, strTmpFile)
@@ -617,7 +617,7 @@ Public Class repSeikyu
             oeApp.Visible = False
             ' Workbooks.Add with a .xltx creates a new workbook based on the template, so the
             ' template file is not written.
-            oeBook = oeApp.Workbooks.Add(strTMPPath & "\" & _repName & ".xltx")
+            oeBook = oeApp.Workbooks.Add(strTMPPath & IO.Path.DirectorySeparatorChar & _repName & ".xltx")
 
             oeSheet = oeBook.ActiveSheet
             oeSheet.Name = _repName
@@ -682,7 +682,7 @@ Public Class repSeikyu
                     cFormat.CNGLongYM(DateTime.Parse(csvRecord("SEIKYU_MONTH").ToString)).ToString & "_" &
                     csvRecord("SEIKYU_ID").ToString
 
-            Dim savename As String = strSavePath & "\" & _repName & outFileName & ".xlsx"
+            Dim savename As String = strSavePath & IO.Path.DirectorySeparatorChar & _repName & outFileName & ".xlsx"
             ' SaveCopyAs writes the .xlsx and leaves the open workbook unsaved. It is then closed
             ' with Close(False).
             oeBook.SaveCopyAs(savename)
@@ -961,7 +961,7 @@ Public Class repSeikyu
             ' The timestamp has one-second resolution, so two runs in the same second write the
             ' same name, and the later one overwrites the earlier.
             Dim filename As String = "未作成請求書_" & ci.ToString("yyyyMMddHHmmss") & ".csv"
-            Dim savename As String = strSavePath & "\" & filename
+            Dim savename As String = strSavePath & IO.Path.DirectorySeparatorChar & filename
 
             If _repOutPutUnit.Equals(1) Then
                 ' The header names the kind of ID in the list: recipient IDs for unit 1, invoice

@@ -731,14 +731,13 @@ Partial Friend NotInheritable Class TGen
                 Case "m"c : pg.Append(If(run >= 2, "MI", "FMMI"))
                 Case "s"c : pg.Append(If(run >= 2, "SS", "FMSS"))
                 Case "f"c, "F"c
+                    ' PG keeps microseconds: fff = MS, ffffff = US, fffffff = US and a 0.
                     Select Case run
-                        Case 1 : pg.Append("MS") ' approximated below
-                        Case 2 : pg.Append("MS")
                         Case 3 : pg.Append("MS")
-                        Case 4, 5, 6 : pg.Append("US")
-                        Case Else : pg.Append("US""" & New String("0"c, run - 6) & """")
+                        Case 6 : pg.Append("US")
+                        Case 7 : pg.Append("US""0""")
+                        Case Else : Throw New TranslationException("Unsupported FORMAT fraction: " & fmt)
                     End Select
-                    If run < 3 OrElse (run > 3 AndAlso run < 6) Then Throw New TranslationException("Unsupported FORMAT fraction: " & fmt)
                 Case "t"c : pg.Append("AM")
                 Case "'"c, """"c
                     Dim k = fmt.IndexOf(ch, i + 1)
