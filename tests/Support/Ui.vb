@@ -140,6 +140,28 @@ Public NotInheritable Class Ui
         Return text
     End Function
 
+    ''' <summary>
+    ''' Waits for the program's file dialog (Mono's own, with its file list), types the full path into its
+    ''' file name box and presses its Save/Open button.
+    ''' </summary>
+    Public Shared Sub ChooseFile(path As String)
+        Dim dlg = WaitFor(Function(f) f.Controls.Cast(Of Control).Any(Function(c) c.GetType().Name = "MWFFileView"), "a file dialog")
+        Dim nameBox = [Get](Function() AllControls(dlg).OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown))
+        Dim okButton = [Get](Function() CType(dlg.AcceptButton, Button))
+        SetText(nameBox, path)
+        Click(okButton)
+    End Sub
+
+    ''' <summary>Every control inside a control, children first-level order then their children.</summary>
+    Public Shared Function AllControls(top As Control) As List(Of Control)
+        Dim list As New List(Of Control)
+        For Each c As Control In top.Controls
+            list.Add(c)
+            list.AddRange(AllControls(c))
+        Next
+        Return list
+    End Function
+
     ''' <summary>Closes every open window (the program's own close path runs).</summary>
     Public Shared Sub CloseAll()
         If _thread Is Nothing Then Return
