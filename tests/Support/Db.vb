@@ -13,10 +13,7 @@ Public NotInheritable Class Db
     Public Shared Function Table(sql As String, ParamArray args() As Object) As DataTable
         Using con = Connection()
             con.Open()
-            Using cmd As New SqlCommand(sql, con)
-                For i = 0 To args.Length - 1 Step 2
-                    cmd.Parameters.AddWithValue(CStr(args(i)), If(args(i + 1), DBNull.Value))
-                Next
+            Using cmd = Command(con, sql, args)
                 Dim dt As New DataTable
                 Using r = cmd.ExecuteReader()
                     dt.Load(r)
@@ -24,6 +21,24 @@ Public NotInheritable Class Db
                 Return dt
             End Using
         End Using
+    End Function
+
+    ''' <summary>Sets up what a test needs that no screen of the job makes; returns the rows affected.</summary>
+    Public Shared Function Execute(sql As String, ParamArray args() As Object) As Integer
+        Using con = Connection()
+            con.Open()
+            Using cmd = Command(con, sql, args)
+                Return cmd.ExecuteNonQuery()
+            End Using
+        End Using
+    End Function
+
+    Private Shared Function Command(con As SqlConnection, sql As String, args() As Object) As SqlCommand
+        Dim cmd As New SqlCommand(sql, con)
+        For i = 0 To args.Length - 1 Step 2
+            cmd.Parameters.AddWithValue(CStr(args(i)), If(args(i + 1), DBNull.Value))
+        Next
+        Return cmd
     End Function
 
     Public Shared Function Scalar(sql As String, ParamArray args() As Object) As Object
