@@ -134,7 +134,10 @@ Public NotInheritable Class Ui
         Dim box = WaitFor(Function(f) f.GetType().Name = "MessageBoxForm", "a message box")
         Dim text = MessageOf(box)
         Dim buttons = CType(box.GetType().GetField("buttons", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box), Button())
-        Dim button = buttons.FirstOrDefault(Function(b) b IsNot Nothing AndAlso b.DialogResult = result)
+        ' Mono's message box buttons set the result in their Click handlers (DialogResult stays None);
+        ' their captions are the result names (OK, Cancel, Yes, No, ...).
+        Dim button = buttons.FirstOrDefault(Function(b) b IsNot Nothing AndAlso
+                                                (b.DialogResult = result OrElse b.Text = result.ToString()))
         If button Is Nothing Then Throw New InvalidOperationException("the message box has no " & result.ToString() & " button: " & text)
         Act(Sub() button.PerformClick())
         Return text
