@@ -75,6 +75,13 @@ display() {
   if [ -n "${DISPLAY:-}" ]; then "$@"; else xvfb-run -a -s "-screen 0 1600x1200x24" "$@"; fi
 }
 
+# The count of one kind of result in xunit's XML results (the assembly's attribute).
+count() {
+  local n
+  n=$(grep -o "$1=\"[0-9]*\"" "$2" | head -1 | tr -dc 0-9)
+  echo "${n:-0}"
+}
+
 run_tests() {
   build
   services
@@ -82,11 +89,20 @@ run_tests() {
   for cls in $(grep -ho 'Public Class [A-Za-z0-9_]*Tests\b' "$ROOT"/tests/*.vb | awk '{print $3}' | sort -u); do
     fresh_db
     echo "== $cls"
-    (cd "$out" && display mono xunit.console.exe REMS.Tests.dll -class "REMS.Tests.$cls" -noshadow -parallel none \
-      -xml "$RUN/$cls.xml") || true
+    rm -f "$RUN/$cls.xml"
+    # A window the program left open can keep Mono's process alive after the last test: once the
+    # runner has written its results, or after 15 minutes, the class's processes are ended.
+    (cd "$out" && exec timeout -k 5 900 xvfb-run -a -s "-screen 0 1600x1200x24" mono xunit.console.exe REMS.Tests.dll \
+      -class "REMS.Tests.$cls" -noshadow -parallel none -xml "$RUN/$cls.xml") &
+    local pid=$!
+    while kill -0 $pid 2>/dev/null; do
+      if [ -s "$RUN/$cls.xml" ]; then sleep 5; kill $pid 2>/dev/null || true; break; fi
+      sleep 1
+    done
+    wait $pid 2>/dev/null || true
     if [ -f "$RUN/$cls.xml" ]; then
-      passed=$((passed + $(grep -o 'passed="[0-9]*"' "$RUN/$cls.xml" | head -1 | tr -dc 0-9)))
-      failed=$((failed + $(grep -o 'failed="[0-9]*"' "$RUN/$cls.xml" | head -1 | tr -dc 0-9)))
+      passed=$((passed + $(count passed "$RUN/$cls.xml")))
+      failed=$((failed + $(count failed "$RUN/$cls.xml") + $(count errors "$RUN/$cls.xml")))
     else
       failed=$((failed + 1))
     fi
