@@ -68,6 +68,8 @@ CREATE TABLE M_BANK (
 GO
 
 CREATE TABLE M_COMPANY (
+    -- The rounding, digit, month, day and contract-state columns are INT like M_KBN.KBN_CD:
+    -- frmKanrizyoho sets its combos' SelectedValue from them.
     COMPANY_ID                   SMALLINT NOT NULL,
     ADDR1                        NVARCHAR(100),
     ADDR2                        NVARCHAR(100),
@@ -81,8 +83,8 @@ CREATE TABLE M_COMPANY (
     COMPANY_MEI                  NVARCHAR(100),
     COMPANY_MEI_KANA             NVARCHAR(100),
     DAIHYO_MEI                   NVARCHAR(100),
-    DAILY_CALC_HASU_KBN          SMALLINT,
-    DAILY_CALC_KETA              SMALLINT,
+    DAILY_CALC_HASU_KBN          INT,
+    DAILY_CALC_KETA              INT,
     EMPTY_COUNT_ALERT            SMALLINT,
     EMPTY_COUNT_H                INT,
     EMPTY_COUNT_L                INT,
@@ -90,28 +92,28 @@ CREATE TABLE M_COMPANY (
     EMPTY_KIKAN_H                INT,
     EMPTY_KIKAN_L                INT,
     FAX                          VARCHAR(20),
-    KANRI_FEE_CALC_HASU_KBN      SMALLINT,
-    KANRI_FEE_CALC_KETA          SMALLINT,
+    KANRI_FEE_CALC_HASU_KBN      INT,
+    KANRI_FEE_CALC_KETA          INT,
     KANRI_FEE_INC_KBN            SMALLINT,
     KANRI_FEE_KAZEI_KBN          SMALLINT,
     KANRI_FEE_SEIKYU_KBN_CANCEL  SMALLINT,
     KANRI_FEE_SEIKYU_KBN_KEIYAKU SMALLINT,
-    KEIYAKU_STATUS_DEFAULT       SMALLINT,
+    KEIYAKU_STATUS_DEFAULT       INT,
     MACHING_PROCESSING_FLG       SMALLINT,
     MAIL                         VARCHAR(256),
     MANGAKU_SOKIN_KBN            SMALLINT,
-    NYUKIN_DATE_KBN              SMALLINT,
-    NYUKIN_MONTH_KBN             SMALLINT,
-    OTHER_HASU_KBN               SMALLINT,
+    NYUKIN_DATE_KBN              INT,
+    NYUKIN_MONTH_KBN             INT,
+    OTHER_HASU_KBN               INT,
     OWN_START_DATE_DEFAULT       DATETIME,
     POST_CD                      VARCHAR(10),
     REG_NUMBER                   VARCHAR(20),
-    SEIKYU_DATE                  SMALLINT,
-    SEIKYU_MONTH_KBN             SMALLINT,
-    SOKIN_DATE                   SMALLINT,
-    SOKIN_MONTH_KBN              SMALLINT,
+    SEIKYU_DATE                  INT,
+    SEIKYU_MONTH_KBN             INT,
+    SOKIN_DATE                   INT,
+    SOKIN_MONTH_KBN              INT,
     SOKIN_PROCESSING_FLG         SMALLINT,
-    TAX_HASU_KBN                 SMALLINT,
+    TAX_HASU_KBN                 INT,
     TAX_INC_KBN                  SMALLINT,
     TEIGAKU                      DECIMAL(18,0),
     TEL                          VARCHAR(20),
@@ -134,7 +136,7 @@ CREATE TABLE M_COMPANY_KOUZA (
     KOUZA_SEQ_NO     SMALLINT NOT NULL,
     BANK_CD          SMALLINT,
     BRANCH_CD        SMALLINT,
-    KOUZA_KIND       SMALLINT,
+    KOUZA_KIND       INT,      -- INT like M_KBN.KBN_CD: frmKanrizyoho's account grid shows it in a combo column
     KOUZA_MEIGI      NVARCHAR(100),
     KOUZA_MEIGI_KANA NVARCHAR(100),
     KOUZA_NO         INT,
@@ -212,6 +214,7 @@ CREATE TABLE M_HOSHO_GYS (
 GO
 
 CREATE TABLE M_KANREN_GYS (
+    -- The kind columns the screen shows in combos (SelectedValue) are INT like M_KBN.KBN_CD.
     KANREN_GYS_ID       INT NOT NULL,
     ADDR1               NVARCHAR(100),
     ADDR2               NVARCHAR(100),
@@ -226,8 +229,8 @@ CREATE TABLE M_KANREN_GYS (
     MOBILE2             VARCHAR(20),
     MOBILE_MAIL         VARCHAR(256),
     POST_CD             VARCHAR(10),
-    P_MAIL_KBN          SMALLINT,
-    P_TEL_KBN           SMALLINT,
+    P_MAIL_KBN          INT,
+    P_TEL_KBN           INT,
     TANTO_KANA          NVARCHAR(100),
     TANTO_MEI           NVARCHAR(100),
     TEL1                VARCHAR(20),
@@ -242,11 +245,12 @@ CREATE TABLE M_KANREN_GYS (
 GO
 
 CREATE TABLE M_KANREN_GYS_KOUZA (
+    -- KOUZA_KIND is INT like M_KBN.KBN_CD: the screen shows it in a combo (SelectedValue).
     BANK_CD          SMALLINT,
     BRANCH_CD        SMALLINT,
     KANREN_GYS_ID    INT,
     KANREN_KOUZA_KBN SMALLINT,
-    KOUZA_KIND       SMALLINT,
+    KOUZA_KIND       INT,
     KOUZA_MEIGI      NVARCHAR(100),
     KOUZA_MEIGI_KANA NVARCHAR(100),
     KOUZA_NO         INT,
@@ -263,7 +267,9 @@ GO
 
 CREATE TABLE M_KBN (
     KBN_KIND SMALLINT NOT NULL,
-    KBN_CD   SMALLINT NOT NULL,
+    -- INT: the combos (SetCmbKbn) hold KBN_CD as their value, and the code sets SelectedValue
+    -- with Integer literals; Mono's ComboBox finds a value only when the boxed types match.
+    KBN_CD   INT NOT NULL,
     DISPSORT SMALLINT,
     KBN_MEI  NVARCHAR(200),
     DFG      SMALLINT NOT NULL DEFAULT 0,
@@ -319,6 +325,7 @@ CREATE TABLE M_KOUZA_FURIKOMI_GAKU (
 GO
 
 CREATE TABLE M_KYS (
+    -- The kind columns the screen shows in combos (SelectedValue) are INT like M_KBN.KBN_CD.
     KYS_ID            INT NOT NULL,
     ADDR1             NVARCHAR(100),
     ADDR2             NVARCHAR(100),
@@ -350,8 +357,8 @@ CREATE TABLE M_KYS (
     MOBILE2           VARCHAR(20),
     MOBILE_MAIL       VARCHAR(256),
     POST_CD           VARCHAR(10),
-    P_MAIL_KBN        SMALLINT,
-    P_TEL_KBN         SMALLINT,
+    P_MAIL_KBN        INT,
+    P_TEL_KBN         INT,
     RENRAKU_ADDR1     NVARCHAR(100),
     RENRAKU_ADDR2     NVARCHAR(100),
     RENRAKU_ADDR3     NVARCHAR(100),
@@ -363,7 +370,7 @@ CREATE TABLE M_KYS (
     RENRAKU_MOBILE1   VARCHAR(20),
     RENRAKU_MOBILE2   VARCHAR(20),
     RENRAKU_POST_CD   VARCHAR(10),
-    RENRAKU_P_TEL_KBN SMALLINT,
+    RENRAKU_P_TEL_KBN INT,
     RENRAKU_RELATION  NVARCHAR(100),
     RENRAKU_TEL1      VARCHAR(20),
     RENRAKU_TEL2      VARCHAR(20),
@@ -372,7 +379,7 @@ CREATE TABLE M_KYS (
     SOFU_ADDR3        NVARCHAR(100),
     SOFU_BIKO         NVARCHAR(1000),
     SOFU_FAX          VARCHAR(20),
-    SOFU_KBN          SMALLINT,
+    SOFU_KBN          INT,
     SOFU_KEISHO       NVARCHAR(20),
     SOFU_MEI          NVARCHAR(100),
     SOFU_MEI_KANA     NVARCHAR(100),
@@ -391,6 +398,7 @@ CREATE TABLE M_KYS (
 GO
 
 CREATE TABLE M_KYS_HOSHO (
+    -- The kind columns the screen shows in combos (SelectedValue) are INT like M_KBN.KBN_CD.
     KYS_ID           INT NOT NULL,
     SEQ_NO           SMALLINT NOT NULL,
     ADDR1            NVARCHAR(100),
@@ -421,8 +429,8 @@ CREATE TABLE M_KYS_HOSHO (
     MOBILE2          VARCHAR(20),
     MOBILE_MAIL      VARCHAR(256),
     POST_CD          VARCHAR(10),
-    P_MAIL_KBN       SMALLINT,
-    P_TEL_KBN        SMALLINT,
+    P_MAIL_KBN       INT,
+    P_TEL_KBN        INT,
     RELATION         NVARCHAR(100),
     TEL1             VARCHAR(20),
     TEL2             VARCHAR(20),
@@ -436,12 +444,13 @@ CREATE TABLE M_KYS_HOSHO (
 GO
 
 CREATE TABLE M_KYS_KOUZA (
+    -- KOUZA_KIND is INT like M_KBN.KBN_CD: the screen shows it in a combo (SelectedValue).
     KYS_ID           INT NOT NULL,
     KYS_KOUZA_KBN    SMALLINT NOT NULL,
     BANK_CD          SMALLINT,
     BIKO             NVARCHAR(1000),
     BRANCH_CD        SMALLINT,
-    KOUZA_KIND       SMALLINT,
+    KOUZA_KIND       INT,
     KOUZA_MEIGI      NVARCHAR(100),
     KOUZA_MEIGI_KANA NVARCHAR(100),
     KOUZA_NO         INT,
@@ -497,6 +506,7 @@ CREATE TABLE M_NYUKIN_ITEM (
 GO
 
 CREATE TABLE M_OWNER (
+    -- The kind columns the screen shows in combos (SelectedValue) are INT like M_KBN.KBN_CD.
     OWNER_ID          INT NOT NULL,
     ADDR1             NVARCHAR(100),
     ADDR2             NVARCHAR(100),
@@ -527,8 +537,8 @@ CREATE TABLE M_OWNER (
     OWNER_MEI         NVARCHAR(100),
     OWNER_MEI_KANA    NVARCHAR(100),
     POST_CD           VARCHAR(10),
-    P_MAIL_KBN        SMALLINT,
-    P_TEL_KBN         SMALLINT,
+    P_MAIL_KBN        INT,
+    P_TEL_KBN         INT,
     RENRAKU_ADDR1     NVARCHAR(100),
     RENRAKU_ADDR2     NVARCHAR(100),
     RENRAKU_ADDR3     NVARCHAR(100),
@@ -540,7 +550,7 @@ CREATE TABLE M_OWNER (
     RENRAKU_MOBILE1   VARCHAR(20),
     RENRAKU_MOBILE2   VARCHAR(20),
     RENRAKU_POST_CD   VARCHAR(10),
-    RENRAKU_P_TEL_KBN SMALLINT,
+    RENRAKU_P_TEL_KBN INT,
     RENRAKU_RELATION  NVARCHAR(100),
     RENRAKU_TEL1      VARCHAR(20),
     RENRAKU_TEL2      VARCHAR(20),
@@ -549,7 +559,7 @@ CREATE TABLE M_OWNER (
     SOFU_ADDR3        NVARCHAR(100),
     SOFU_BIKO         NVARCHAR(1000),
     SOFU_FAX          VARCHAR(20),
-    SOFU_KBN          SMALLINT,
+    SOFU_KBN          INT,
     SOFU_KEISHO       NVARCHAR(20),
     SOFU_MEI          NVARCHAR(100),
     SOFU_MEI_KANA     NVARCHAR(100),
@@ -568,11 +578,12 @@ CREATE TABLE M_OWNER (
 GO
 
 CREATE TABLE M_OWNER_KOUZA (
+    -- KOUZA_KIND is INT like M_KBN.KBN_CD: the screen shows it in a combo (SelectedValue).
     OWNER_ID         INT NOT NULL,
     SEQ_NO           SMALLINT NOT NULL,
     BANK_CD          SMALLINT,
     BRANCH_CD        SMALLINT,
-    KOUZA_KIND       SMALLINT,
+    KOUZA_KIND       INT,
     KOUZA_MEIGI      NVARCHAR(100),
     KOUZA_MEIGI_KANA NVARCHAR(100),
     KOUZA_NO         INT,
@@ -880,7 +891,7 @@ CREATE TABLE T_FIX_KOUJO (
     KOUJO_ITEM      SMALLINT,
     ROOM_ID         INT,
     TAX_GAKU        DECIMAL(18,0),
-    TAX_KBN         SMALLINT,
+    TAX_KBN         INT,      -- INT like M_KBN.KBN_CD: the entry screen sets its tax combo's SelectedValue from it
     TAX_RATE        SMALLINT,
     DFG             SMALLINT NOT NULL DEFAULT 0,
     CREATEID        VARCHAR(20),
@@ -944,8 +955,9 @@ GO
 CREATE TABLE T_INQUIRY (
     INQUIRY_NO     INT NOT NULL,
     BUKKEN_ID      INT,
-    CLASS          SMALLINT,
-    INQUIRY_STATUS SMALLINT,
+    -- INT like M_KBN.KBN_CD: frmToiawaseEnt sets its combos' SelectedValue from these columns.
+    CLASS          INT,
+    INQUIRY_STATUS INT,
     KIGEN          DATETIME,
     KYS_ID         INT,
     RCPT_DATE      DATETIME,
@@ -1001,7 +1013,7 @@ CREATE TABLE T_JISHA_PAY (
     SOUSAI_FLG          SMALLINT,
     SURPLUS_ID          INT,
     TAX_GAKU            DECIMAL(18,0),
-    TAX_KBN             SMALLINT,
+    TAX_KBN             INT,      -- INT like M_KBN.KBN_CD: the entry screen sets its tax combo's SelectedValue from it
     TAX_RATE            SMALLINT,
     DFG                 SMALLINT NOT NULL DEFAULT 0,
     CREATEID            VARCHAR(20),
@@ -1245,7 +1257,7 @@ CREATE TABLE T_NYUKINM (
     NYUKIN_ID     INT NOT NULL,
     SEQ_NO        SMALLINT NOT NULL,
     NYUKIN_GAKU   DECIMAL(18,0),
-    NYUKIN_KBN    SMALLINT,
+    NYUKIN_KBN    INT,          -- INT like M_KBN.KBN_CD: frmKeiyakuNyukinEnt sets its combo's SelectedValue from it
     SEIKYU_ID     INT,
     SEIKYU_SEQ_NO SMALLINT,
     SURPLUS_ID    INT,
@@ -1294,7 +1306,7 @@ CREATE TABLE T_OWNER_KOUJO (
     SOKINSAKI_KOUZA_SEQ SMALLINT,
     SOKIN_END_FLG       SMALLINT,
     TAX_GAKU            DECIMAL(18,0),
-    TAX_KBN             SMALLINT,
+    TAX_KBN             INT,      -- INT like M_KBN.KBN_CD: the entry screen sets its tax combo's SelectedValue from it
     TAX_RATE            SMALLINT,
     DFG                 SMALLINT NOT NULL DEFAULT 0,
     CREATEID            VARCHAR(20),
@@ -1309,7 +1321,7 @@ CREATE TABLE T_OWNER_NYUKIN (
     OWNER_NYUKIN_ID     INT NOT NULL,
     NYUKIN_DATE         DATETIME,
     NYUKIN_GAKU         DECIMAL(18,0),
-    NYUKIN_KBN          SMALLINT,
+    NYUKIN_KBN          INT,        -- INT like M_KBN.KBN_CD: frmYanushiNyukin sets its combo's SelectedValue from it
     OWNER_SEIKYU_ID     INT,
     OWNER_SEIKYU_SEQ_NO SMALLINT,
     DFG                 SMALLINT NOT NULL DEFAULT 0,
@@ -1352,7 +1364,7 @@ CREATE TABLE T_OWNER_SEIKYUM (
     SEIKYU_GAKU     DECIMAL(18,0),
     SEIKYU_KBN      SMALLINT,
     TAX_GAKU        DECIMAL(18,0),
-    TAX_KBN         SMALLINT,
+    TAX_KBN         INT,      -- INT like M_KBN.KBN_CD: the entry screen sets its tax combo's SelectedValue from it
     TAX_RATE        SMALLINT,
     DFG             SMALLINT NOT NULL DEFAULT 0,
     CREATEID        VARCHAR(20),
@@ -1499,12 +1511,12 @@ CREATE TABLE T_SEIKYUM (
     BIKO          NVARCHAR(1000),
     NYUKIN_GAKU   DECIMAL(18,0),
     NYUKIN_ITEM   SMALLINT,
-    NYUKIN_KBN    SMALLINT,
+    NYUKIN_KBN    INT,          -- NYUKIN_KBN, TAX_KBN: INT like M_KBN.KBN_CD (combo values, e.g. frmSeikyuSokin)
     SEIKYUSAKI_ID INT,
     SEIKYU_GAKU   DECIMAL(18,0),
     SOKIN_END_FLG SMALLINT,
     TAX_GAKU      DECIMAL(18,0),
-    TAX_KBN       SMALLINT,
+    TAX_KBN       INT,
     TAX_RATE      SMALLINT,
     DFG           SMALLINT NOT NULL DEFAULT 0,
     CREATEID      VARCHAR(20),
@@ -1641,7 +1653,7 @@ CREATE TABLE T_SURPLUS (
     KY_SEQ            SMALLINT,
     NYUKIN_ID         INT,
     NYUKIN_ITEM       SMALLINT,
-    NYUKIN_KBN        SMALLINT,
+    NYUKIN_KBN        INT,          -- INT like M_KBN.KBN_CD: frmKazyoEnt sets its combo's SelectedValue from it
     ROOM_ID           INT,
     SEQ_NO            SMALLINT,
     SURPLUS_DATE      DATETIME2(7),

@@ -307,7 +307,9 @@ INSERT INTO M_KBN (KBN_KIND, KBN_CD, DISPSORT, KBN_MEI, DFG) VALUES
 GO
 
 -- M_KBN 64 分類区分
+-- 120 駐車場: the dashboard (frmOshiraseList) counts items of this class as parking (rental income, occupants)
 INSERT INTO M_KBN (KBN_KIND, KBN_CD, DISPSORT, KBN_MEI, DFG) VALUES
+    (64, 120, 0, N'駐車場', 0),
     (64, 200, 1, N'敷金', 0),
     (64, 201, 2, N'敷金控除', 0),
     (64, 210, 3, N'保証金', 0),
@@ -474,9 +476,9 @@ INSERT INTO M_USER (USER_ID, USER_MEI, USER_MEI_KANA, PASSWD, INIT_PASSWD, ROLE_
     ('admin', N'管理者', N'カンリシャ', NULL, '21232f297a57a5a743894a0e4a801fc3', '1', 0, '-9999', '2024-04-01T00:00:00', '-9999', '2024-04-01T00:00:00');
 GO
 
--- M_COMPANY: the company of App.config Company_id = 1; every column SetCompanyInfo reads is set, targets -1 (unset) and alerts 0
+-- M_COMPANY: the company of App.config Company_id = 1; every column SetCompanyInfo reads is set, targets -1 (unset) and alerts 0; the kana name in half-width kana, as frmKanrizyoho accepts it
 INSERT INTO M_COMPANY (COMPANY_ID, COMPANY_MEI, COMPANY_MEI_KANA, DAIHYO_MEI, TEL, FAX, MAIL, POST_CD, ADDR1, ADDR2, ADDR3, TAX_HASU_KBN, DAILY_CALC_KETA, DAILY_CALC_HASU_KBN, KANRI_FEE_CALC_KETA, KANRI_FEE_CALC_HASU_KBN, OTHER_HASU_KBN, NYUKIN_MONTH_KBN, NYUKIN_DATE_KBN, SOKIN_MONTH_KBN, SOKIN_DATE, CALC_RULE, TAX_INC_KBN, TEIGAKU, KANRI_FEE_KAZEI_KBN, KANRI_FEE_INC_KBN, KANRI_FEE_SEIKYU_KBN_KEIYAKU, KANRI_FEE_SEIKYU_KBN_CANCEL, MANGAKU_SOKIN_KBN, SEIKYU_MONTH_KBN, SEIKYU_DATE, MATCH_1, MATCH_2, MATCH_3, FUKUSU_SEIKYU_PTN, KOTEIGAKU, AUTO_HIWARI_CALC, KEIYAKU_STATUS_DEFAULT, OWN_START_DATE_DEFAULT, SOKIN_PROCESSING_FLG, MACHING_PROCESSING_FLG, CANCEL_DAYS, EMPTY_COUNT_L, EMPTY_COUNT_H, EMPTY_COUNT_ALERT, CANCEL_RATE_L, CANCEL_RATE_H, CANCEL_RATE_ALERT, EMPTY_KIKAN_L, EMPTY_KIKAN_H, EMPTY_KIKAN_ALERT, YACHIN_MIKAISHU_L, YACHIN_MIKAISHU_H, YACHIN_MIKAISHU_ALERT, REG_NUMBER, UPDATEID, UPDATETIME) VALUES
-    (1, N'株式会社サンプル不動産', N'カブシキガイシャサンプルフドウサン', N'山田 太郎', '03-1234-5678', '03-1234-5679', 'info@example.com', '100-0005', N'東京都千代田区', N'丸の内1-1-1', N'サンプルビル5階', 0, 0, 0, 0, 0, 0, 3, 27, 3, 10, 0, 0, 0, 1, 0, 0, 0, 0, 4, 25, 0, 0, 0, 0, 0, 1, 2, '2000-01-01T00:00:00', 0, 0, 30, -1, -1, 0, -1, -1, 0, -1, -1, 0, -1, -1, 0, 'T1234567890123', '-9999', '2024-04-01T00:00:00');
+    (1, N'株式会社サンプル不動産', N'ｶﾌﾞｼｷｶﾞｲｼｬｻﾝﾌﾟﾙﾌﾄﾞｳｻﾝ', N'山田 太郎', '03-1234-5678', '03-1234-5679', 'info@example.com', '100-0005', N'東京都千代田区', N'丸の内1-1-1', N'サンプルビル5階', 0, 0, 0, 0, 0, 0, 3, 27, 3, 10, 0, 0, 0, 1, 0, 0, 0, 0, 4, 25, 0, 0, 0, 0, 0, 1, 2, '2000-01-01T00:00:00', 0, 0, 30, -1, -1, 0, -1, -1, 0, -1, -1, 0, -1, -1, 0, 'T1234567890123', '-9999', '2024-04-01T00:00:00');
 GO
 
 -- M_COMPANY_KOUZA: account 1 of company 1
@@ -495,7 +497,7 @@ GO
 INSERT INTO M_NYUKIN_ITEM (NYUKIN_ITEM, NYUKIN_ITEM_MEI, NYUKIN_ITEM_MEI_PR, SETTEI_KBN, CLASS_KBN, NYUKIN_ITEM_KEIYAKU, DFG, CREATEID, CREATEDATE, UPDATEID, UPDATETIME) VALUES
     (1001, N'賃料', N'賃料', 1, 490, 0, 0, '-9999', '2024-04-01T00:00:00', '-9999', '2024-04-01T00:00:00'),
     (1002, N'共益費', N'共益費', 1, 490, 0, 0, '-9999', '2024-04-01T00:00:00', '-9999', '2024-04-01T00:00:00'),
-    (1003, N'駐車場代', N'駐車場代', 1, 490, 0, 0, '-9999', '2024-04-01T00:00:00', '-9999', '2024-04-01T00:00:00'),
+    (1003, N'駐車場代', N'駐車場代', 1, 120, 0, 0, '-9999', '2024-04-01T00:00:00', '-9999', '2024-04-01T00:00:00'),
     (1004, N'管理費', N'管理費', 1, 490, 0, 0, '-9999', '2024-04-01T00:00:00', '-9999', '2024-04-01T00:00:00'),
     (1005, N'水道代', N'水道代', 1, 490, 0, 0, '-9999', '2024-04-01T00:00:00', '-9999', '2024-04-01T00:00:00'),
     (2001, N'敷金', N'敷金', 2, 200, 2001, 0, '-9999', '2024-04-01T00:00:00', '-9999', '2024-04-01T00:00:00'),

@@ -344,7 +344,9 @@ Public Enum EnumOwnClass
 End Enum
 
 Public Enum NyukinClass
-    賃料 = intNyukinClass_CurrentMonth
+    ' The monthly rent rows of T_KEIYAKU_SEIKYU are 次月請求分 (2): frmOshiraseList's owner branch,
+    ' frmOshiraseList_Sub and frmKaiyakuEnt read the rent with NYUKIN_CLASS = 2.
+    賃料 = intNyukinClass_NextMonth
 End Enum
 
 Public Enum NyukinTarget
