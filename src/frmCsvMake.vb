@@ -631,7 +631,8 @@ Public Class frmCsvMake
 
         ' 出力用ファイル設定
         Using stream As New StreamWriter(retMst.Rows(i).Item("SEND_FILE_MEI"), False, EncSJ)
-          stream.WriteLine(buf)
+          ' The records end with CR LF as on Windows (WriteLine ends the file with the platform's LF under Mono).
+          stream.Write(buf & vbCrLf)
         End Using
 
         buf = Nothing

@@ -740,6 +740,8 @@ Public Class frmSeikyushoMake
     ''' (請求ID unit) or the same party ID (請求先 unit). This keeps selection in whole groups, matching
     ''' the lists built for the report. In 明細 unit only the current row changes.
     ''' </summary>
+    ' A box is set only when its value differs: Mono raises CellValueChanged on every set (Windows only on a change),
+    ' so setting the same value again re-entered this handler without end.
     Private Sub dgvSeikyuList_CellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvSeikyuList.CellValueChanged
         Try
             'チェックボックスが変更されたか調べ、変更された時は、同じ単位の行のチェックを更新
@@ -752,20 +754,20 @@ Public Class frmSeikyushoMake
                         For i As Integer = 0 To dgvSeikyuList.Rows.Count - 1
                             ' IDs are compared as text, because the value read from the clicked
                             ' row was converted to String.
-                            If dgvSeikyuList.Rows(i).Cells("colSeikyuID").Value = strSeikyuID Then
+                            If dgvSeikyuList.Rows(i).Cells("colSeikyuID").Value = strSeikyuID AndAlso Not Equals(dgvSeikyuList.Rows(i).Cells("colCheckBox").Value, checkCell.Value) Then
                                 dgvSeikyuList.Rows(i).Cells("colCheckBox").Value = checkCell.Value
                             End If
                         Next
                     ElseIf cmbShuturyokutanni.SelectedIndex = 0 Then '請求先
                         Dim strSeikyusaki = CType(dgvSeikyuList.Rows(e.RowIndex).Cells("colSeikyusakiID").Value, String)
                         For i As Integer = 0 To dgvSeikyuList.Rows.Count - 1
-                            If dgvSeikyuList.Rows(i).Cells("colSeikyusakiID").Value = strSeikyusaki Then
+                            If dgvSeikyuList.Rows(i).Cells("colSeikyusakiID").Value = strSeikyusaki AndAlso Not Equals(dgvSeikyuList.Rows(i).Cells("colCheckBox").Value, checkCell.Value) Then
                                 dgvSeikyuList.Rows(i).Cells("colCheckBox").Value = checkCell.Value
                             End If
                         Next
                     Else '明細
                         Dim r As Integer = CType(dgvSeikyuList.CurrentRow, DataGridViewRow).Index
-                        dgvSeikyuList.Rows(r).Cells("colCheckBox").Value = checkCell.Value
+                        If Not Equals(dgvSeikyuList.Rows(r).Cells("colCheckBox").Value, checkCell.Value) Then dgvSeikyuList.Rows(r).Cells("colCheckBox").Value = checkCell.Value
                     End If
 
                 End If

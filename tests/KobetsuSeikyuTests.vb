@@ -1,0 +1,264 @@
+''' <summary>J26-J27: ad-hoc tenant invoices (個別請求), registered, updated, deleted and issued.</summary>
+<Collection("REMS")>
+Public Class KobetsuSeikyuTests
+
+    ''' <summary>J26: register two ad-hoc invoices, update one (a new SEIKYU_ID replaces it), delete the other.</summary>
+    <Fact>
+    Public Sub RegisterUpdateDelete_AdHocInvoices()
+        Dim menu = Session.LoginAsAdmin()
+        Dim k = SeikyuData.Contract("個別A")
+        Dim list = SeikyuData.OpenKobetsuList(menu)
+        Dim id1 = SeikyuData.RegisterKobetsu(list, k, "水道代", "3300", "2026/11/01")
+        Dim id2 = SeikyuData.RegisterKobetsu(list, k, "修繕費", "12000", "2026/11/01")
+
+        ' The list searches again after each save and shows both invoices.
+        Dim rows = SeikyuData.GridTexts(list.dgvSeikyuList, "colNYUKIN_ITEM_MEI", "colSEIKYU_GAKU", "colSeikyusaki")
+        Assert.Contains("水道代|3300|" & k.KysMei, rows)
+        Assert.Contains("修繕費|12000|" & k.KysMei, rows)
+        Dim head = Db.Table("SELECT SAKUSEI_MOTO_FUNC, SEIKYU_GAKU_TOTAL, KEIYAKU_ID, FORMAT(SEIKYU_MONTH,'yyyy/MM') AS M FROM T_SEIKYU WHERE SEIKYU_ID = @I", "@I", id1)
+        Assert.Equal(2, CInt(head.Rows(0)("SAKUSEI_MOTO_FUNC")))
+        Assert.Equal(3300D, CDec(head.Rows(0)("SEIKYU_GAKU_TOTAL")))
+        Assert.Equal(k.KeiyakuId, CInt(head.Rows(0)("KEIYAKU_ID")))
+        Assert.Equal("2026/11", CStr(head.Rows(0)("M")))
+
+        ' 更新: the invoice is made again under a new ID, and the old one is removed.
+        SeikyuData.SelectRow(list.dgvSeikyuList, "colSEIKYU_ID", id1)
+        Ui.Click(list.btnUpd)
+        Dim ent = Ui.WaitForm(Of frmKeiyakushaSeikyuEnt)()
+        Assert.Equal("3,300", Ui.Get(Function() ent.txtSEIKYU_GAKU.Text))
+        Ui.SetText(ent.txtSEIKYU_GAKU, "4400")
+        Ui.Do(Sub() ent.btnExc.Focus())
+        Ui.Click(ent.btnExc)
+        Ui.Answer(DialogResult.Yes)
+        Dim updated = Ui.Answer()
+        Dim id3 = CInt(Db.Scalar("SELECT MAX(SEIKYU_ID) FROM T_SEIKYU"))
+        Assert.Contains("旧請求ID：" & id1 & " → 新請求ID：" & id3, updated)
+        Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM T_SEIKYU WHERE SEIKYU_ID = @I", "@I", id1)))
+        Assert.Equal(4400D, CDec(Db.Scalar("SELECT SEIKYU_GAKU FROM T_SEIKYUM WHERE SEIKYU_ID = @I AND DFG = 0", "@I", id3)))
+
+        ' 削除
+        SeikyuData.SelectRow(list.dgvSeikyuList, "colSEIKYU_ID", id2)
+        Ui.Click(list.btnDel)
+        Ui.Click(Ui.WaitForm(Of frmKeiyakushaSeikyuEnt)().btnExc)
+        Ui.Answer(DialogResult.Yes)
+        Assert.Contains("請求ID：" & id2, Ui.Answer())
+        Assert.Equal(1, CInt(Db.Scalar("SELECT DFG FROM T_SEIKYUM WHERE SEIKYU_ID = @I", "@I", id2)))
+
+        rows = SeikyuData.GridTexts(list.dgvSeikyuList, "colNYUKIN_ITEM_MEI", "colSEIKYU_GAKU", "colSeikyusaki")
+        Assert.Equal({"水道代|4400|" & k.KysMei}, rows.ToArray())
+
+        ' CSV of the list (J27).
+        Dim csv = IO.Path.Combine(IO.Path.GetTempPath(), "kobetsu_" & Guid.NewGuid().ToString("N") & ".csv")
+        Ui.Click(list.btnCsv)
+        Ui.ChooseFile(csv)
+        Assert.Contains(csv, Ui.Answer())
+        Dim lines = IO.File.ReadAllLines(csv, Text.Encoding.GetEncoding(932))
+        Assert.Equal(2, lines.Length)
+        Assert.Contains("4400", lines(1).Replace("""", "").Replace(",", ""))
+        Assert.Contains(k.KysMei, lines(1))
+        Ui.CloseAll()
+    End Sub
+
+    ''' <summary>J26 rules: a zero amount and a tax not below the amount are refused, and nothing is written.</summary>
+    <Fact>
+    Public Sub Register_ZeroAmountOrTaxNotBelowAmount_Refused()
+        Dim menu = Session.LoginAsAdmin()
+        Dim k = SeikyuData.Contract("個別B")
+        Dim list = SeikyuData.OpenKobetsuList(menu)
+        Dim before = CInt(Db.Scalar("SELECT COUNT(*) FROM T_SEIKYU"))
+        Ui.Click(list.btnIns)
+        Dim ent = Ui.WaitForm(Of frmKeiyakushaSeikyuEnt)()
+        SeikyuData.FillKobetsu(ent, k, "水道代", "0", "2026/11/01")
+        Ui.Click(ent.btnExc)
+        Ui.Answer(DialogResult.Yes)
+        Assert.Contains("0以外の数値", Ui.Answer())
+
+        Ui.SetText(ent.txtSEIKYU_GAKU, "1000")
+        SeikyuData.Pick(ent.cmbTaxKbn, "内税")
+        Ui.SetText(ent.txtTAX_GAKU, "1000")
+        Ui.Do(Sub() ent.btnExc.Focus())
+        Ui.Click(ent.btnExc)
+        Ui.Answer(DialogResult.Yes)
+        Assert.Contains("税額", Ui.Answer())
+        Assert.Equal(before, CInt(Db.Scalar("SELECT COUNT(*) FROM T_SEIKYU")))
+        Ui.CloseAll()
+    End Sub
+
+End Class
+
+''' <summary>
+''' J27. Its own class (so its own process): Mono's WinForms posts the progress dialog's completion to the
+''' first UI thread of the process, and each test starts a new one.
+''' </summary>
+<Collection("REMS")>
+Public Class KobetsuSeikyuHakkoTests
+
+    ''' <summary>J27: issue the listed ad-hoc invoices as .xlsx through repSeikyu, one workbook per invoice.</summary>
+    <Fact>
+    Public Sub Issue_TwoAdHocInvoices_WritesWorkbooks()
+        Dim menu = Session.LoginAsAdmin()
+        Dim k = SeikyuData.Contract("個別C")
+        Dim list = SeikyuData.OpenKobetsuList(menu)
+        Dim id1 = SeikyuData.RegisterKobetsu(list, k, "水道代", "5500", "2026/10/01")
+        Dim id2 = SeikyuData.RegisterKobetsu(list, k, "修繕費", "7700", "2026/10/01")
+        Dim outDir = SeikyuData.OutputDir("Seikyu")
+        Dim started = DateTime.Now.AddSeconds(-1)
+
+        Ui.Click(list.btnHakko)
+        Assert.Contains("出力", Ui.Answer())
+        For Each expected In {Tuple.Create(id1, "水道代", "5,500"), Tuple.Create(id2, "修繕費", "7,700")}
+            Dim f = SeikyuData.NewFiles(outDir, "*_" & expected.Item1 & ".xlsx", started).Single()
+            Assert.Contains(k.KysMei, IO.Path.GetFileName(f))
+            Dim cells = SeikyuData.XlsxCells(f)
+            Assert.StartsWith(k.KysMei, cells("sheet1!C10"))
+            Assert.StartsWith(k.BukkenMei, cells("sheet1!F17"))
+            Assert.Equal(expected.Item3, cells("sheet1!F18"))
+            Assert.Equal({"2026/10", expected.Item2, expected.Item3, expected.Item3},
+                         {cells("sheet1!C28"), cells("sheet1!F28"), cells("sheet1!L28"), cells("sheet1!T28")})
+        Next
+        Ui.CloseAll()
+    End Sub
+
+End Class
+
+''' <summary>
+''' Records the invoice jobs need: a contract (property, room, tenant) and invoices made through the
+''' program's own screens; reading the grids and the report files.
+''' </summary>
+Public NotInheritable Class SeikyuData
+
+    Private Shared _next As Integer = 0
+
+    Public Class KeiyakuRec
+        Public KeiyakuId As Integer
+        Public KysId As Integer
+        Public KysMei As String
+        Public BukkenId As Integer
+        Public BukkenMei As String
+        Public RoomNo As String
+    End Class
+
+    ''' <summary>A contract of a new tenant on a new room of a new property.</summary>
+    Public Shared Function Contract(name As String) As KeiyakuRec
+        _next += 1
+        Dim n = CInt(Db.Scalar("SELECT ISNULL(MAX(KYS_ID),0) FROM M_KYS")) + 1
+        Dim r As New KeiyakuRec With {.KysId = n, .KysMei = name & "様", .BukkenId = 900 + n, .BukkenMei = name & "ハイツ",
+                                      .RoomNo = "10" & _next, .KeiyakuId = 800 + n}
+        Db.Table("INSERT INTO M_KYS (KYS_ID, KYS_MEI, KYS_MEI_KANA, POST_CD, ADDR1, DFG, UPDATEID, UPDATETIME) VALUES (@I, @M, N'ｹｲﾔｸｼｬ', '1000001', N'東京都千代田区1-1', 0, 'admin', GETDATE())",
+                 "@I", r.KysId, "@M", r.KysMei)
+        Db.Table("INSERT INTO T_BUKKEN (BUKKEN_ID, BUKKEN_NO, BUKKEN_MEI, DFG, UPDATEID, UPDATETIME) VALUES (@I, @I, @M, 0, 'admin', GETDATE())",
+                 "@I", r.BukkenId, "@M", r.BukkenMei)
+        Db.Table("INSERT INTO T_ROOM (BUKKEN_ID, ROOM_ID, ROOM_NO, OWNER_ID, DFG, UPDATEID, UPDATETIME) VALUES (@B, 1, @R, 1, 0, 'admin', GETDATE())",
+                 "@B", r.BukkenId, "@R", r.RoomNo)
+        Db.Table("INSERT INTO T_KEIYAKU (KEIYAKU_ID, KY_SEQ, KY_RENEW_SEQ, KY_UPD_SEQ, BUKKEN_ID, ROOM_ID, KYS_ID, DFG, UPDATEID, UPDATETIME) VALUES (@K, 1, 1, 1, @B, 1, @Y, 0, 'admin', GETDATE())",
+                 "@K", r.KeiyakuId, "@B", r.BukkenId, "@Y", r.KysId)
+        Return r
+    End Function
+
+    ''' <summary>Chooses the combo's entry that shows the text, as a user picks it.</summary>
+    Public Shared Sub Pick(cmb As ComboBox, text As String)
+        Ui.Do(Sub()
+                  For i = 0 To cmb.Items.Count - 1
+                      If cmb.GetItemText(cmb.Items(i)) = text Then
+                          cmb.SelectedIndex = i
+                          Return
+                      End If
+                  Next
+                  Throw New InvalidOperationException(cmb.Name & " has no entry " & text)
+              End Sub)
+    End Sub
+
+    Public Shared Function OpenKobetsuList(menu As frmMenu) As frmKeiyakushaSeikyuList
+        Ui.Click(menu.btnKeiyakushaSeikyuList)
+        Return Ui.WaitForm(Of frmKeiyakushaSeikyuList)()
+    End Function
+
+    ''' <summary>Registers one ad-hoc invoice through 登録 of the list and returns its SEIKYU_ID.</summary>
+    Public Shared Function RegisterKobetsu(list As frmKeiyakushaSeikyuList, k As KeiyakuRec, item As String, gaku As String,
+                                    month As String) As Integer
+        Ui.Click(list.btnIns)
+        Dim ent = Ui.WaitForm(Of frmKeiyakushaSeikyuEnt)()
+        FillKobetsu(ent, k, item, gaku, month)
+        Ui.Click(ent.btnExc)
+        Assert.Contains("登録", Ui.Answer(DialogResult.Yes))
+        Dim done = Ui.Answer()
+        Dim m = System.Text.RegularExpressions.Regex.Match(done, "請求ID：(\d+)")
+        Assert.True(m.Success, done)
+        Return CInt(m.Groups(1).Value)
+    End Function
+
+    ''' <summary>Fills the entry screen: month, closing date (the 25th), payer, contract, item, amount, invoice あり.</summary>
+    Public Shared Sub FillKobetsu(ent As frmKeiyakushaSeikyuEnt, k As KeiyakuRec, item As String, gaku As String, month As String)
+        Ui.Do(Sub()
+                  ent.txtSEIKYU_MONTH.Value = Date.Parse(month)
+                  ent.txtSEIKYU_DATE.Value = Date.Parse(month).AddDays(24)
+              End Sub)
+        Ui.SetText(ent.txtSEIKYUSAKI_ID, CStr(k.KysId))
+        Ui.SetText(ent.txtKEIYAKU_ID, CStr(k.KeiyakuId))
+        Pick(ent.cmbNyukinItem, item)
+        Ui.SetText(ent.txtSEIKYU_GAKU, gaku)
+        Pick(ent.cmbSeikyushoHakkoFlg, "あり")
+        Ui.Do(Sub() ent.btnExc.Focus())
+    End Sub
+
+    ''' <summary>The grid's rows as "a|b|c" of the named columns' cell values.</summary>
+    Public Shared Function GridTexts(dgv As DataGridView, ParamArray cols() As String) As List(Of String)
+        Return Ui.Get(Function() dgv.Rows.Cast(Of DataGridViewRow).Where(Function(r) Not r.IsNewRow).
+                          Select(Function(r) String.Join("|", cols.Select(Function(c) Convert.ToString(r.Cells(c).Value)))).ToList())
+    End Function
+
+    ''' <summary>Selects the grid row whose column holds the value, as a user clicks it.</summary>
+    Public Shared Sub SelectRow(dgv As DataGridView, col As String, value As Object)
+        Ui.Do(Sub()
+                  Dim row = dgv.Rows.Cast(Of DataGridViewRow).First(Function(r) Convert.ToString(r.Cells(col).Value) = Convert.ToString(value))
+                  dgv.ClearSelection()
+                  dgv.CurrentCell = row.Cells(1)
+                  row.Selected = True
+              End Sub)
+    End Sub
+
+    ''' <summary>A report folder of the settings (Output/...), beside the program.</summary>
+    Public Shared Function OutputDir(name As String) As String
+        Return IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Output", name)
+    End Function
+
+    Public Shared Function NewFiles(dir As String, pattern As String, since As DateTime) As List(Of String)
+        If Not IO.Directory.Exists(dir) Then Return New List(Of String)
+        Return IO.Directory.GetFiles(dir, pattern).Where(Function(f) IO.File.GetLastWriteTime(f) >= since).ToList()
+    End Function
+
+    ''' <summary>Every non-empty cell of an .xlsx ("sheetN!A1" → text), read from the package's XML.</summary>
+    Public Shared Function XlsxCells(path As String) As Dictionary(Of String, String)
+        Dim result As New Dictionary(Of String, String)
+        Dim ns As Xml.Linq.XNamespace = "http://schemas.openxmlformats.org/spreadsheetml/2006/main"
+        Using zip = IO.Compression.ZipFile.OpenRead(path)
+            Dim strings As New List(Of String)
+            Dim sst = zip.GetEntry("xl/sharedStrings.xml")
+            If sst IsNot Nothing Then
+                Using st = sst.Open()
+                    For Each si In Xml.Linq.XDocument.Load(st).Root.Elements(ns + "si")
+                        strings.Add(String.Concat(si.Descendants(ns + "t").Select(Function(t) t.Value)))
+                    Next
+                End Using
+            End If
+            For Each e In zip.Entries.Where(Function(x) x.FullName.StartsWith("xl/worksheets/sheet"))
+                Using st = e.Open()
+                    For Each c In Xml.Linq.XDocument.Load(st).Descendants(ns + "c")
+                        Dim t = CStr(c.Attribute("t"))
+                        Dim v As String
+                        If t = "s" Then
+                            v = strings(CInt(c.Element(ns + "v").Value))
+                        ElseIf t = "inlineStr" Then
+                            v = String.Concat(c.Descendants(ns + "t").Select(Function(x) x.Value))
+                        Else
+                            v = If(c.Element(ns + "v") Is Nothing, "", c.Element(ns + "v").Value)
+                        End If
+                        If v <> "" Then result(IO.Path.GetFileNameWithoutExtension(e.Name) & "!" & CStr(c.Attribute("r"))) = v
+                    Next
+                End Using
+            Next
+        End Using
+        Return result
+    End Function
+
+End Class
