@@ -17,7 +17,7 @@ export LANG=ja_JP.UTF-8 MONO_IOMAP=all DOTNET_CLI_TELEMETRY_OPTOUT=1 DOTNET_NOLO
 install() {
   apt-get update -qq
   DEBIAN_FRONTEND=noninteractive apt-get install -y -qq mono-devel libmono-system-windows-forms4.0-cil \
-    libmono-i18n-cjk4.0-cil fonts-ipafont-gothic xvfb xauth kakasi postgresql-15 locales >/dev/null
+    libmono-i18n-cjk4.0-cil fonts-ipafont-gothic xvfb xauth kakasi xdg-utils postgresql-15 locales >/dev/null
   grep -q '^ja_JP.UTF-8 UTF-8' /etc/locale.gen || echo 'ja_JP.UTF-8 UTF-8' >> /etc/locale.gen
   locale-gen >/dev/null
 }

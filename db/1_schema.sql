@@ -298,7 +298,7 @@ CREATE TABLE M_KOUZA_FURIKOMI (
     FURIKOMI_CLIENT_KANA NVARCHAR(100),
     SEND_FILE_PATH       NVARCHAR(260),
     SEQ_NO               SMALLINT,
-    TESURYO_PAY_KBN      SMALLINT,
+    TESURYO_PAY_KBN      INT,      -- INT like M_KBN.KBN_CD: frmKanrizyohoFurikomiEnt sets its combo's SelectedValue from it
     WO_CONV_FLG          SMALLINT,
     UPDATEID             VARCHAR(20),
     UPDATETIME           DATETIME2(7) NOT NULL,
@@ -600,6 +600,7 @@ CREATE TABLE M_OWNER_KOUZA (
 GO
 
 CREATE TABLE M_OWNER_TRANSFER (
+    -- TAX_KBN, TESURYO_PAY_KBN: INT like M_KBN.KBN_CD (frmYanushiFurikomi sets its combos' SelectedValue from them).
     OWNER_ID        INT NOT NULL,
     SEQ_NO          SMALLINT NOT NULL,
     CALC_KBN        SMALLINT,
@@ -607,9 +608,9 @@ CREATE TABLE M_OWNER_TRANSFER (
     FEE_UNDER       DECIMAL(18,0),
     KOUZA_SEQ_NO    SMALLINT,
     STANDARD_VALUE  DECIMAL(18,0),
-    TAX_KBN         SMALLINT,
+    TAX_KBN         INT,
     TAX_RATE        SMALLINT,
-    TESURYO_PAY_KBN SMALLINT,
+    TESURYO_PAY_KBN INT,
     USE_TYPE        SMALLINT,
     DFG             SMALLINT NOT NULL DEFAULT 0,
     CREATEID        VARCHAR(20),

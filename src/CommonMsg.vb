@@ -49,6 +49,12 @@ Public Class CommonMsg
     '========================================================================
     ' メッセージの表示
     '========================================================================
+    ' Under Mono, ShowDialog disables every other open form and enables it again as the box
+    ' closes, which raises EnabledChanged (Windows leaves Enabled alone). The lists that search
+    ' again on EnabledChanged then ask for their "no data" message again from inside the closing
+    ' box, without end. A message asked for while another is still open is therefore not shown.
+    <ThreadStatic> Private Shared _blnShowing As Boolean
+
     Public Function DispMsg(msgcd As String, gmnid As String,
                         Optional msgstr1 As String = "",
                         Optional msgstr2 As String = "",
@@ -142,7 +148,15 @@ Public Class CommonMsg
 
         ' gmnid becomes the dialog caption. The chosen DialogResult is returned as its Integer
         ' value.
-        ret = MessageBox.Show(mstr, gmnid, btnType, msgIcon, msgDefBtn)
+        If _blnShowing Then
+            Return DialogResult.None
+        End If
+        _blnShowing = True
+        Try
+            ret = MessageBox.Show(mstr, gmnid, btnType, msgIcon, msgDefBtn)
+        Finally
+            _blnShowing = False
+        End Try
 
         Return ret
 

@@ -25,6 +25,9 @@ Public Class NullableDateTimePicker2
         ' フィールド初期化
         '--------------------
         _customFormat = MyBase.CustomFormat
+        ' Mono's DateTimePicker shows no text for the Custom format without a CustomFormat, where
+        ' Windows shows the short date.
+        If String.IsNullOrEmpty(_customFormat) Then _customFormat = Globalization.CultureInfo.CurrentCulture.DateTimeFormat.ShortDatePattern
         ' The base format is saved before the control switches to Custom, so it can be restored
         ' when a value is entered.
         _null = True
@@ -138,8 +141,9 @@ Public Class NullableDateTimePicker2
         Set(ByVal Value As String)
             Try
                 ' Any error from the base setter, such as unparsable text, leads to the Catch path
-                ' and the empty state.
-                MyBase.Text = Value
+                ' and the empty state. Mono's base setter reads the text only in the display format
+                ' (ParseExact); Windows reads any date text, as Date.Parse does here.
+                If String.IsNullOrEmpty(Trim(Value)) Then MyBase.Text = Value Else MyBase.Value = Date.Parse(Value)
                 If String.IsNullOrEmpty(Trim(Value)) Then
                     ' デフォルト書式設定
                     ' (CustomFormatはすべて同じため＝基本に戻る)
@@ -166,7 +170,9 @@ Public Class NullableDateTimePicker2
         End Get
         Set(value As String)
             ' for next use
-            _customFormat = value
+            ' A blank format (set so by some designers) is kept as the short date, as in New: Mono would
+            ' show no text for it once a date is entered.
+            _customFormat = If(String.IsNullOrEmpty(value), Globalization.CultureInfo.CurrentCulture.DateTimeFormat.ShortDatePattern, value)
             MyBase.CustomFormat = value
             ' set not null if value
             If Not String.IsNullOrEmpty(Trim(value)) Then

@@ -431,7 +431,8 @@ Partial Public Class frmKanrizyoho
                 ' Select Case True takes only the first branch whose test holds. This also empties
                 ' lblMessage, which SetUpd fills again right after Init.
                 Case c.Name.Contains("lbl"), c.Name.Contains("txt")
-                    c.Text = Nothing
+                    ' "" rather than Nothing: Mono's MaskedTextBox (txtPOST_CD) throws on Nothing.
+                    c.Text = ""
                     ' The -1 is stored as the text "-1".
                     lblRow.Text = -1
                 Case c.Name.Contains("cmb")

@@ -587,6 +587,9 @@ Partial Public Class frmMenu
         ' UseShellExecute must be True on .NET 6, where it defaults to False, so the folder can
         ' open in the shell's file browser.
         Dim startInfo As New ProcessStartInfo(ManualFolder) With {.UseShellExecute = True}
+        ' Mono's shell execute never reaches its own fallback to the desktop's opener (xdg-open), so
+        ' on Linux the opener is started with the folder.
+        If Environment.OSVersion.Platform = PlatformID.Unix Then startInfo = New ProcessStartInfo("xdg-open", """" & ManualFolder & """") With {.UseShellExecute = False}
         Dim o_myProcess = Process.Start(startInfo)
     End Sub
 #End Region
