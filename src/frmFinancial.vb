@@ -262,7 +262,9 @@ Public Class frmFinancial
         '呼び出し元フォームのロックを解除
         _frm.Enabled = True
         '自フォームを閉じる
-        Me.Close()
+        ' Closed once the grid's double-click has finished: Mono's grid goes on to read the mouse
+        ' position from its window after this handler, and a window closed here is already gone.
+        BeginInvoke(New MethodInvoker(AddressOf Close))
 
     End Sub
 

@@ -458,7 +458,8 @@ Public Class frmGyoushaEnt
         Dim cmn As New Common
         For Each ctl As Control In cmn.GetAllControls(Me)
             If ctl.Name.Contains("txt") Then
-                ctl.Text = Nothing
+                ' "" rather than Nothing: Mono's MaskedTextBox (txtPOST_CD) throws on a Nothing text.
+                ctl.Text = ""
             ElseIf ctl.Name.Contains("cmb") Then
                 ' SetCmb must run before Init, because SelectedIndex = 0 needs the combo to have
                 ' at least one item. The Load handler keeps that order.
@@ -543,7 +544,9 @@ Public Class frmGyoushaEnt
             txtKANREN_GYS_ID.Text = CStr(dr.Item("KANREN_GYS_ID"))
             txtKANREN_GYS_MEI.Text = CStr(dr.Item("KANREN_GYS_MEI"))
             txtKANREN_GYS_MEI_KANA.Text = dr.Item("KANREN_GYS_MEI_KANA").ToString
-            cmbKANREN_GYS_KEISHO.SelectedItem = dr.Item("KANREN_GYS_KEISHO")
+            ' The stored title is picked by its text: the items are DataRowViews, so setting SelectedItem to the
+            ' text matches none, and Mono then clears the selection (Windows keeps the first item).
+            cmbKANREN_GYS_KEISHO.SelectedIndex = Math.Max(cmbKANREN_GYS_KEISHO.FindStringExact(dr.Item("KANREN_GYS_KEISHO").ToString), 0)
             txtTANTO_MEI.Text = dr.Item("TANTO_MEI").ToString
             txtTANTO_KANA.Text = dr.Item("TANTO_KANA").ToString
             txtPOST_CD.Text = dr.Item("POST_CD").ToString

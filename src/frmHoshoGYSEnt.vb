@@ -396,7 +396,8 @@ Public Class frmHoshoGYSEnt
             ' txtPOST_CD. Clearing fires TextChanged and sets the dirty flag, which is why SetUpd
             ' resets it afterwards.
             If ctl.Name.Contains("txt") Then
-                ctl.Text = Nothing
+                ' "" rather than Nothing: Mono's MaskedTextBox (the postal codes) throws on a Nothing text.
+                ctl.Text = ""
             End If
         Next
 

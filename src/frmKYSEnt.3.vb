@@ -170,7 +170,8 @@ Partial Public Class frmKYSEnt
             ' A name containing "lbl" or "txt" is caught by this first branch before any later
             ' test is reached.
             If ctl.Name.Contains("lbl") Or ctl.Name.Contains("txt") Then
-                ctl.Text = vbNullString
+                ' "" rather than Nothing: Mono's MaskedTextBox (the postal codes) throws on a Nothing text.
+                ctl.Text = ""
             ElseIf ctl.Name.Contains("cmb") Then
                 ' SelectedIndex = 0 needs items in the list, so SetCmb has to run before Init.
                 CType(ctl, ComboBox).SelectedIndex = 0
@@ -460,7 +461,9 @@ Partial Public Class frmKYSEnt
             ' display return False.
             txtKYS_MEI.Text = dr("KYS_MEI")
             txtKYS_MEI_KANA.Text = dr("KYS_MEI_KANA").ToString
-            cmbKYS_Keisho.SelectedItem = dr("KYS_KEISHO")
+            ' The stored title is picked by its text: the items are DataRowViews, so setting SelectedItem to the
+            ' text matches none, and Mono then clears the selection (Windows keeps the first item).
+            cmbKYS_Keisho.SelectedIndex = Math.Max(cmbKYS_Keisho.FindStringExact(dr("KYS_KEISHO").ToString), 0)
             ' A blank GENDER defaults to male. Any non-blank value other than Man is shown as
             ' female.
             If Not String.IsNullOrWhiteSpace(dr("GENDER").ToString) Then
@@ -507,7 +510,7 @@ Partial Public Class frmKYSEnt
             txtKINMU_ENTRY_DATE.Text = dr("KINMU_ENTRY_DATE").ToString
             txtRENRAKU_MEI.Text = dr("RENRAKU_MEI").ToString
             txtRENRAKU_MEI_KANA.Text = dr("RENRAKU_MEI_KANA").ToString
-            cmbRenrakuKeisho.SelectedItem = dr("RENRAKU_KEISHO")
+            cmbRenrakuKeisho.SelectedIndex = Math.Max(cmbRenrakuKeisho.FindStringExact(dr("RENRAKU_KEISHO").ToString), 0)
             txtRENRAKU_POST_CD.Text = dr("RENRAKU_POST_CD").ToString
             txtRENRAKU_ADDR1.Text = dr("RENRAKU_ADDR1").ToString
             txtRENRAKU_ADDR2.Text = dr("RENRAKU_ADDR2").ToString
@@ -523,7 +526,7 @@ Partial Public Class frmKYSEnt
             cmbSofuKbn.SelectedValue = IIf(String.IsNullOrWhiteSpace(dr("SOFU_KBN").ToString), "", dr("SOFU_KBN"))
             txtSOFU_MEI.Text = dr("SOFU_MEI").ToString
             txtSOFU_MEI_KANA.Text = dr("SOFU_MEI_KANA").ToString
-            cmbSofuKeisho.SelectedItem = dr("SOFU_KEISHO")
+            cmbSofuKeisho.SelectedIndex = Math.Max(cmbSofuKeisho.FindStringExact(dr("SOFU_KEISHO").ToString), 0)
             txtSOFU_POST_CD.Text = dr("SOFU_POST_CD").ToString
             txtSOFU_ADDR1.Text = dr("SOFU_ADDR1").ToString
             txtSOFU_ADDR2.Text = dr("SOFU_ADDR2").ToString

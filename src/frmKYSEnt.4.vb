@@ -164,6 +164,10 @@ Partial Public Class frmKYSEnt
                 Case 0
                     '正常終了の場合
 
+                    ' The ID box now holds the saved ID; Mono validates the form's controls again as it
+                    ' closes, and the box would refuse its own new ID as taken (E0011).
+                    If intMode = 1 Then RemoveHandler txtKYS_ID.Validating, AddressOf TxtKYS_ID_Validating
+
                     'メッセージボックスを表示し利用者に通知します
                     objMsg.DispMsg("I0002", Text, Text)
 

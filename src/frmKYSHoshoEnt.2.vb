@@ -200,7 +200,8 @@ Partial Public Class frmKYSHoshoEnt
             ' Labels are cleared as well as text boxes, because the match is on "lbl" and "txt" in
             ' the control name.
             If ctl.Name.Contains("lbl") Or ctl.Name.Contains("txt") Then
-                ctl.Text = Nothing
+                ' "" rather than Nothing: Mono's MaskedTextBox (the postal codes) throws on a Nothing text.
+                ctl.Text = ""
             ElseIf ctl.Name.Contains("cmb") Then
                 DirectCast(ctl, ComboBox).SelectedIndex = 0
                 ctl.Controls.Clear()
@@ -375,7 +376,9 @@ Partial Public Class frmKYSHoshoEnt
             Me.txtHOSHO_MEI.Text = dr("HOSHO_MEI").ToString
             Me.txtHOSHO_MEI_KANA.Text = dr("HOSHO_MEI_KANA").ToString
             ' The stored title must match a combo item's text exactly to be selected.
-            Me.cmbHosho_Keisho.SelectedItem = dr("HOSHO_KEISHO").ToString
+            ' The stored title is picked by its text: the items are DataRowViews, so setting SelectedItem to the
+            ' text matches none, and Mono then clears the selection (Windows keeps the first item).
+            Me.cmbHosho_Keisho.SelectedIndex = Math.Max(Me.cmbHosho_Keisho.FindStringExact(dr("HOSHO_KEISHO").ToString), 0)
 
             ' 性別
             If Not String.IsNullOrWhiteSpace(dr("GENDER").ToString) Then
@@ -473,7 +476,7 @@ Partial Public Class frmKYSHoshoEnt
             Me.txtRELATION.Text = GetDtValue(dt, "@RELATION")
             Me.txtHOSHO_MEI.Text = GetDtValue(dt, "@HOSHO_MEI")
             Me.txtHOSHO_MEI_KANA.Text = GetDtValue(dt, "@HOSHO_MEI_KANA")
-            Me.cmbHosho_Keisho.SelectedItem = GetDtValue(dt, "@HOSHO_KEISHO")
+            Me.cmbHosho_Keisho.SelectedIndex = Math.Max(Me.cmbHosho_Keisho.FindStringExact(GetDtValue(dt, "@HOSHO_KEISHO").ToString), 0)
 
             ' OrElse skips the parse when the value is blank, so blank and 1 both select men and
             ' any other number selects women.

@@ -879,7 +879,9 @@ Public Class frmKYSList
                     ' The caller is re-enabled before closing. The Disposed handler does the same
                     ' again.
                     Me._frm.Enabled = True
-                    Me.Close()
+                    ' Closed once the grid's double-click has finished: Mono's grid goes on to read the mouse
+                    ' position from its window after this handler, and a window closed here is already gone.
+                    BeginInvoke(New MethodInvoker(AddressOf Close))
 
                 Case Else
                     If Not Me.ChkSelectedDgvList Then

@@ -269,7 +269,9 @@ Public Class frmPostal
         ' Re-enable the parent before closing so focus can return to it.
         _frm.Enabled = True
 
-        Close()
+        ' Closed once the grid's double-click has finished: Mono's grid goes on to read the mouse
+        ' position from its window after this handler, and a window closed here is already gone.
+        BeginInvoke(New MethodInvoker(AddressOf Close))
     End Sub
 
     ''' <summary>

@@ -96,7 +96,8 @@ Partial Public Class frmYanushi
             ' Controls are matched by substring of Name, tested in this order, so a name
             ' containing both "txt" and "cmb" is only cleared as a text box.
             If ctl.Name.Contains("txt") Then
-                ctl.Text = Nothing
+                ' "" rather than Nothing: Mono's MaskedTextBox (the postal codes) throws on a Nothing text.
+                ctl.Text = ""
             ElseIf ctl.Name.Contains("cmb") Then
                 ' Setting SelectedIndex to 0 needs at least one item, so every combo must be bound
                 ' before Init runs. With a blank row bound, index 0 is that blank entry.
@@ -328,7 +329,9 @@ Partial Public Class frmYanushi
             ' display returns False.
             txtOWNER_MEI.Text = dr.Item("OWNER_MEI")
             txtOWNER_MEI_KANA.Text = dr.Item("OWNER_MEI_KANA").ToString()
-            cmbOWNER_KEISHO.SelectedItem = dr.Item("OWNER_KEISHO")  'ComboBox内の任意の内容を明示的に指定してSelect
+            ' The stored title is picked by its text: the items are DataRowViews, so setting SelectedItem to the
+            ' text matches none, and Mono then clears the selection (Windows keeps the first item).
+            cmbOWNER_KEISHO.SelectedIndex = Math.Max(cmbOWNER_KEISHO.FindStringExact(dr.Item("OWNER_KEISHO").ToString), 0)  'ComboBox内の任意の内容を明示的に指定してSelect
             ' A null or blank GENDER falls back to the male option. Otherwise 1 is male and any
             ' other number is female.
             If Not String.IsNullOrWhiteSpace(dr.Item("GENDER").ToString()) Then
@@ -375,7 +378,7 @@ Partial Public Class frmYanushi
             txtKINMU_ENTRY_DATE.Text = dr.Item("KINMU_ENTRY_DATE").ToString()
             txtRENRAKU_MEI.Text = dr.Item("RENRAKU_MEI").ToString()
             txtRENRAKU_MEI_KANA.Text = dr.Item("RENRAKU_MEI_KANA").ToString()
-            cmbRENRAKU_KEISHO.SelectedItem = dr.Item("RENRAKU_KEISHO")
+            cmbRENRAKU_KEISHO.SelectedIndex = Math.Max(cmbRENRAKU_KEISHO.FindStringExact(dr.Item("RENRAKU_KEISHO").ToString), 0)
             txtRENRAKU_POST_CD.Text = dr.Item("RENRAKU_POST_CD").ToString()
             txtRENRAKU_ADDR1.Text = dr.Item("RENRAKU_ADDR1").ToString()
             txtRENRAKU_ADDR2.Text = dr.Item("RENRAKU_ADDR2").ToString()
@@ -391,7 +394,7 @@ Partial Public Class frmYanushi
             cmbSOFU_KBN.SelectedValue = IIf(String.IsNullOrWhiteSpace(dr.Item("SOFU_KBN").ToString()), "", dr.Item("SOFU_KBN"))
             txtSOFU_MEI.Text = dr.Item("SOFU_MEI").ToString()
             txtSOFU_MEI_KANA.Text = dr.Item("SOFU_MEI_KANA").ToString()
-            cmbSOFU_KEISHO.SelectedItem = dr.Item("SOFU_KEISHO")
+            cmbSOFU_KEISHO.SelectedIndex = Math.Max(cmbSOFU_KEISHO.FindStringExact(dr.Item("SOFU_KEISHO").ToString), 0)
             txtSOFU_POST_CD.Text = dr.Item("SOFU_POST_CD").ToString()
             txtSOFU_ADDR1.Text = dr.Item("SOFU_ADDR1").ToString()
             txtSOFU_ADDR2.Text = dr.Item("SOFU_ADDR2").ToString()

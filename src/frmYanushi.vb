@@ -83,10 +83,11 @@ Partial Public Class frmYanushi
     Dim colNo As Integer '列番号
     Dim rowNo As Integer '行番号
     ''' <summary>
-    ''' This array is Nothing until it is first assigned, so indexing it before then throws
-    ''' NullReferenceException.
+    ''' The five values of the chosen account (SEQ_NO, bank, branch, number, owner) that
+    ''' ChkSelectedDgvList fills for the transfer screen; nothing else allocates it, so it has
+    ''' its five elements from the start.
     ''' </summary>
-    Dim arrBank() As String
+    Dim arrBank(4) As String
 
     ''' <summary>
     ''' DataGridView reuses one editing control for all text cells in the grid, so handlers attached

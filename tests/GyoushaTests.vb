@@ -1,0 +1,62 @@
+''' <summary>J61: related vendors (関連業者) and their bank accounts.</summary>
+<Collection("REMS")>
+Public Class GyoushaTests
+
+    Private Shared Function Execute(btn As Button) As String
+        Return Grid16.Execute(btn)
+    End Function
+
+    <Fact>
+    Public Sub J61_Vendors_RegisterWithAccountUpdateDeleteCsv()
+        Dim menu = Session.LoginAsAdmin()
+        Ui.Click(menu.btnGyousha)
+        If Db.Scalar("SELECT COUNT(*) FROM M_KANREN_GYS WHERE DFG = 0").Equals(0) Then Ui.Answer()
+        Dim list = Ui.WaitForm(Of frmGyousha)()
+
+        For Each name In {"山本工務店", "中村設備"}
+            Ui.Click(list.btnIns)
+            Dim f = Ui.WaitForm(Of frmGyoushaEnt)()
+            Type(f.txtKANREN_GYS_MEI, name, f.txtTEL1)
+            Assert.NotEqual("", Ui.Get(Function() f.txtKANREN_GYS_MEI_KANA.Text))
+            If name = "山本工務店" Then
+                Ui.Do(Sub() f.tabMain.SelectedTab = f.tabKouza)
+                ClickCell(f.dgvKouzaList, "colBank_Search", 0)
+                Dim fin = Ui.WaitForm(Of frmFinancial)()
+                DoubleClickRow(fin.dgvBankList, RowOf(fin.dgvBankList, "colBANK_MEI", "三菱UFJ銀行"))
+                Dim kind = FirstItem(f.colKOUZA_KIND)
+                Ui.Do(Sub()
+                          Dim r = f.dgvKouzaList.Rows(0)
+                          r.Cells("colKOUZA_KIND").Value = kind
+                          r.Cells("colKOUZA_NO").Value = "2345678"
+                          r.Cells("colKOUZA_MEIGI").Value = name
+                          r.Cells("colKOUZAMEIGI_KANA").Value = "ﾔﾏﾓﾄｺｳﾑﾃﾝ"
+                      End Sub)
+            End If
+            Assert.EndsWith("の処理が完了しました。", Execute(f.btnExc))
+        Next
+
+        Dim id = CInt(Db.Scalar("SELECT KANREN_GYS_ID FROM M_KANREN_GYS WHERE KANREN_GYS_MEI = @M AND DFG = 0", "@M", "山本工務店"))
+        Assert.Equal(5, CInt(Db.Scalar("SELECT BANK_CD FROM M_KANREN_GYS_KOUZA WHERE KANREN_GYS_ID = @ID", "@ID", id)))
+        Ui.Click(list.btnSearch)
+        Assert.Equal({"中村設備", "山本工務店"}, Column(list.dgvGyoushaList, "colKANREN_GYS_MEI").OrderBy(Function(s) s, StringComparer.Ordinal).ToArray())
+
+        Ui.Do(Sub() SelectRow(list.dgvGyoushaList, RowOf(list.dgvGyoushaList, "colKANREN_GYS_MEI", "中村設備")))
+        Ui.Click(list.btnUpd)
+        Dim u = Ui.WaitForm(Of frmGyoushaEnt)()
+        Type(u.txtTANTO_MEI, "中村", u.txtTEL1)
+        Execute(u.btnExc)
+        Assert.Equal("中村", CStr(Db.Scalar("SELECT TANTO_MEI FROM M_KANREN_GYS WHERE KANREN_GYS_MEI = @M", "@M", "中村設備")))
+
+        Dim lines = Csv(list.btnCsv, "vendors")   ' no header line (OutPutCsv called with False)
+        Assert.Equal(2, lines.Length)
+        Assert.Contains(lines, Function(l) l.Contains("山本工務店"))
+
+        Ui.Do(Sub() SelectRow(list.dgvGyoushaList, RowOf(list.dgvGyoushaList, "colKANREN_GYS_MEI", "山本工務店")))
+        Ui.Click(list.btnDel)
+        Dim d = Ui.WaitForm(Of frmGyoushaEnt)()
+        Execute(d.btnExc)
+        Assert.Equal({"中村設備"}, Column(list.dgvGyoushaList, "colKANREN_GYS_MEI").ToArray())
+        Ui.CloseAll()
+    End Sub
+
+End Class
