@@ -174,7 +174,9 @@ Public Module TdsResults
         w.WriteUInt16(CUShort(rs.Columns.Count))
         For Each c In rs.Columns
             w.WriteUInt32(0)          ' UserType
-            w.WriteUInt16(&H1)        ' Flags: fNullable (DataTable.Load は AllowDBNull = True)
+            ' Flags: fNullable (DataTable.Load は AllowDBNull = True) + usUpdateable = 2 (不明: SQL Server が通常の
+            ' 結果列に返す値)。0 (読取専用) だと Mono の DataAdapter.Fill が列を ReadOnly にし、グリッドのチェックが入らない。
+            w.WriteUInt16(&H9)
             Select Case c.Kind
                 Case ColKind.Int2
                     w.WriteByte(TyIntN) : w.WriteByte(2)
