@@ -139,9 +139,11 @@ Partial Public Class frmKeiyakuEnt
         If Not IsNumeric(dgvYokutsuki.Rows(e.RowIndex).Cells("txtYokutsuki_Seikyugaku").Value) Then
             ' Writing a cell of dgvYokutsuki raises its CellValueChanged again, so this clearing
             ' goes back through the handler that called it.
-            dgvYokutsuki.Rows(e.RowIndex).Cells("txtYokutsuki_Seikyugaku").Value = ""
+            ' Mono raises CellValueChanged also for an unchanged value (Windows does not), so "" is
+            ' written only over a shown value; else the handler calls itself without end.
+            If Convert.ToString(dgvYokutsuki.Rows(e.RowIndex).Cells("txtYokutsuki_Seikyugaku").Value) <> "" Then dgvYokutsuki.Rows(e.RowIndex).Cells("txtYokutsuki_Seikyugaku").Value = ""
         ElseIf Not IsNumeric(dgvYokutsuki.Rows(e.RowIndex).Cells("txtYokutsuki_Zeigaku").Value) Then
-            dgvYokutsuki.Rows(e.RowIndex).Cells("txtYokutsuki_Zeigaku").Value = ""
+            If Convert.ToString(dgvYokutsuki.Rows(e.RowIndex).Cells("txtYokutsuki_Zeigaku").Value) <> "" Then dgvYokutsuki.Rows(e.RowIndex).Cells("txtYokutsuki_Zeigaku").Value = ""
         End If
 
         ' The visible amount and tax follow the source only when FncConvZeno of the free-rent flag

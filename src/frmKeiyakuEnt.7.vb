@@ -72,8 +72,8 @@ Partial Public Class frmKeiyakuEnt
 
 				Else
 
+					' The value is set once: Mono's DateTimePicker reads Text only in its display format.
 					dtpKaishiDate.Value = Date.Parse(dt.Rows(0).Item("GYOMU_KIKAN_FROM"))
-					dtpKaishiDate.Text = dt.Rows(0).Item("GYOMU_KIKAN_FROM").ToString
 					dtpKaishiDate.Update()
 
 				End If
