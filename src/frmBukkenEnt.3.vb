@@ -49,7 +49,8 @@ Partial Public Class frmBukkenEnt
             ' Controls are reset by a substring of their name. The first matching branch wins, and
             ' a control whose name holds none of these substrings keeps its value.
             If _ctrl.Name.Contains("lbl") Or _ctrl.Name.Contains("txt") Then
-                _ctrl.Text = Nothing
+                ' String.Empty, not Nothing: Mono's MaskedTextBox (txtPOST_CD) throws on a Nothing text.
+                _ctrl.Text = String.Empty
                 ' lblRow is reset to "-1", not to empty.
                 lblRow.Text = -1
             ElseIf _ctrl.Name.Contains("cmb") Then                      ' コンボボックス

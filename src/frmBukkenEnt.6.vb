@@ -588,6 +588,9 @@ Partial Public Class frmBukkenEnt
                 ' together or not at all.
                 If blnReturn Then
                     tran.Commit()
+                    ' The number box now holds the saved number; Mono validates the form's controls again as
+                    ' it closes, and the box would refuse its own new number as taken (E0110).
+                    RemoveHandler txtBUKKEN_NO.Validating, AddressOf TxtBUKKEN_NO_Validating
                     clsMsg.DispMsg("I0100", _strDefaultFormText, "物件の登録", "物件番号：" & txtBUKKEN_NO.Text)
                     Return 0
                 Else

@@ -1,0 +1,91 @@
+''' <summary>J44 家主請求 (register, update, delete, CSV), J45 請求書発行.</summary>
+<Collection("REMS")>
+Public Class YanushiSeikyuTests
+
+    ''' <summary>Opens 家主請求登録 from the list, fills an invoice to the owner and executes it.</summary>
+    Private Shared Function NewSeikyu(list As frmYanushiSeikyu, ownerId As Integer, item As String, gaku As String) As String
+        Ui.Click(list.btnIns)
+        Dim f = Ui.WaitForm(Of frmYanushiSeikyuEnt)()
+        Ui.Do(Sub() f.optYANUSHI.Checked = True)
+        Bk.Type(f.txtSEIKYUSAKI_ID, CStr(ownerId), f.txtSEIKYU_GAKU)
+        Ui.Do(Sub()
+                  f.txtSEIKYU_MONTH.Value = New Date(2026, 5, 1)
+                  f.txtSEIKYU_DATE.Value = New Date(2026, 4, 25)
+              End Sub)
+        Bk.Choose(f.cmbNYUKIN_ITEM, item)
+        Bk.Choose(f.cmbTAX_KBN, "非課税")
+        Bk.Type(f.txtSEIKYU_GAKU, gaku, f.txtTAX_GAKU)
+        Return Sk.Execute(f.btnExc)
+    End Function
+
+    <Fact>
+    Public Sub J44_YanushiSeikyu_RegisterUpdateDeleteCsv()
+        Try
+            Dim menu = Session.LoginAsAdmin()
+            Dim owners = Bk.RegisterOwners(menu, "請求家主")
+            Ui.Click(menu.btnYanushiSeikyu)
+            Dim list = Ui.WaitForm(Of frmYanushiSeikyu)()
+            Sk.AnswerIfShown()
+            Assert.Contains("登録", NewSeikyu(list, owners(0), "修繕費", "30000"))
+            Assert.Contains("登録", NewSeikyu(list, owners(0), "水道光熱費", "4500"))
+
+            ' 請求先 (家主) で検索
+            Ui.Do(Sub() list.optYANUSHI.Checked = True)
+            Bk.Type(list.txtSEIKYUSAKI_ID, CStr(owners(0)), list.txtSEIKYU_DATE_FROM)
+            Ui.Click(list.btnSearch)
+            Assert.Equal({"修繕費", "水道光熱費"}, Bk.Column(list.dgvSeikyuList, "colNYUKIN_ITEM_MEI").OrderBy(Function(s) s).ToArray())
+            Assert.Equal(34500D, CDec(Db.Scalar("SELECT SUM(m.SEIKYU_GAKU) FROM T_OWNER_SEIKYUM m JOIN T_OWNER_SEIKYU s ON s.OWNER_SEIKYU_ID = m.OWNER_SEIKYU_ID WHERE s.DFG = 0 AND m.SEIKYUSAKI_ID = @O", "@O", owners(0))))
+
+            ' 更新
+            Sk.ClickRow(list.dgvSeikyuList, Bk.RowOf(list.dgvSeikyuList, "colNYUKIN_ITEM_MEI", "修繕費"))
+            Ui.Click(list.btnUpd)
+            Dim f = Ui.WaitForm(Of frmYanushiSeikyuEnt)()
+            Bk.Type(f.txtSEIKYU_GAKU, "32000", f.txtTAX_GAKU)
+            Assert.Contains("更新", Sk.Execute(f.btnExc))
+            Assert.Equal(36500D, CDec(Db.Scalar("SELECT SUM(m.SEIKYU_GAKU) FROM T_OWNER_SEIKYUM m JOIN T_OWNER_SEIKYU s ON s.OWNER_SEIKYU_ID = m.OWNER_SEIKYU_ID WHERE s.DFG = 0 AND m.SEIKYUSAKI_ID = @O", "@O", owners(0))))
+
+            ' 削除
+            Ui.Click(list.btnSearch)
+            Sk.ClickRow(list.dgvSeikyuList, Bk.RowOf(list.dgvSeikyuList, "colNYUKIN_ITEM_MEI", "水道光熱費"))
+            Ui.Click(list.btnDel)
+            f = Ui.WaitForm(Of frmYanushiSeikyuEnt)()
+            Assert.Contains("削除", Sk.Execute(f.btnExc))
+            Ui.Click(list.btnSearch)
+            Assert.Equal({"修繕費"}, Bk.Column(list.dgvSeikyuList, "colNYUKIN_ITEM_MEI").ToArray())
+
+            Dim lines = Sk.Csv(list.btnCsv)
+            Assert.Equal(2, lines.Length)
+            Assert.Contains("請求家主", lines(1))
+        Finally
+            Ui.CloseAll()
+        End Try
+    End Sub
+
+    <Fact>
+    Public Sub J45_YanushiSeikyu_IssueInvoices_WritesWorkbook()
+        Try
+            Dim menu = Session.LoginAsAdmin()
+            Dim owners = Bk.RegisterOwners(menu, "発行家主一", "発行家主二")
+            Ui.Click(menu.btnYanushiSeikyu)
+            Dim list = Ui.WaitForm(Of frmYanushiSeikyu)()
+            Sk.AnswerIfShown()
+            Assert.Contains("登録", NewSeikyu(list, owners(0), "修繕費", "21000"))
+            Assert.Contains("登録", NewSeikyu(list, owners(1), "水道光熱費", "3300"))
+            Dim dir = IO.Path.Combine(Environment.CurrentDirectory, "Output", "Seikyu")
+            If IO.Directory.Exists(dir) Then IO.Directory.Delete(dir, True)
+
+            Ui.Click(list.btnSearch)
+            Ui.Click(list.btnSentaku)
+            Ui.Click(list.btnHakko)
+            Dim text = Ui.Answer()
+            Assert.Contains("出力", text)
+            ' one workbook an invoice, named by owner and rent month
+            Dim files = IO.Directory.GetFiles(dir, "*.xlsx").Select(Function(x) IO.Path.GetFileName(x)).ToList()
+            Assert.Contains(files, Function(x) x.StartsWith("口座振込請求書_(" & owners(0) & ")発行家主一_202605_"))
+            Assert.Contains(files, Function(x) x.StartsWith("口座振込請求書_(" & owners(1) & ")発行家主二_202605_"))
+        Finally
+            Ui.CloseAll()
+        End Try
+    End Sub
+
+End Class
