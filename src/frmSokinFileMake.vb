@@ -994,8 +994,8 @@ Public Class frmSokinFileMake
         Dim log As ILog = LogManager.GetLogger(MethodBase.GetCurrentMethod().Name)
 
         Try
-            ' End record, 1 + 119 = 120 characters. No line break is added here; WriteLine in
-            ' Make_CsvFile adds the one after it.
+            ' End record, 1 + 119 = 120 characters. No line break is added here; Make_CsvFile
+            ' adds the one after it.
             strResult = strResult &
                 "9" & _
                 Space(119)
@@ -1045,7 +1045,8 @@ Public Class frmSokinFileMake
             ' False overwrites a file of the same name instead of appending to it.
             Using sw As New StreamWriter(strSendFilePath, False, enc)
                 'ファイルに書き込む
-                sw.WriteLine(strResult)
+                ' The end record ends with CR LF as on Windows (WriteLine ends the file with the platform's LF under Mono).
+                sw.Write(strResult & vbCrLf)
 
             End Using
 

@@ -242,15 +242,17 @@ Partial Public Class frmSokinShuturyoku
                     ' The comparison uses the NumberFormat text. colFEE must hold the same format,
                     ' or an unchanged fee will not compare equal.
                     If NumberFormat(CStr(dgvKouzaSokin.Rows(dgvKouzaSokin.CurrentRow.Index).Cells("colFURIKOMI_FEE_KOUZA").Value)) = dgvKouzaSokin.Rows(dgvKouzaSokin.CurrentRow.Index).Cells("colFEE").Value Then
-                        dgvKouzaSokin.Rows(dgvKouzaSokin.CurrentRow.Index).Cells("colCHANGE").Value = 0
+                        If Not Equals(dgvKouzaSokin.Rows(dgvKouzaSokin.CurrentRow.Index).Cells("colCHANGE").Value, 0) Then dgvKouzaSokin.Rows(dgvKouzaSokin.CurrentRow.Index).Cells("colCHANGE").Value = 0
                         btnFeeUpd.Enabled = False
                     Else
-                        dgvKouzaSokin.Rows(dgvKouzaSokin.CurrentRow.Index).Cells("colCHANGE").Value = 1
+                        If Not Equals(dgvKouzaSokin.Rows(dgvKouzaSokin.CurrentRow.Index).Cells("colCHANGE").Value, 1) Then dgvKouzaSokin.Rows(dgvKouzaSokin.CurrentRow.Index).Cells("colCHANGE").Value = 1
                         btnFeeUpd.Enabled = True
                     End If
-                    dgvKouzaSokin.Rows(dgvKouzaSokin.CurrentRow.Index).Cells("colFURIKOMI_FEE_KOUZA").Value = NumberFormat(CStr(dgvKouzaSokin.Rows(dgvKouzaSokin.CurrentRow.Index).Cells("colFURIKOMI_FEE_KOUZA").Value))
+                    ' Each cell is set only when its value differs: Mono raises CellValueChanged on every set (Windows only on a
+                    ' change), so setting the same value again re-entered this handler without end.
+                    If Not Equals(dgvKouzaSokin.Rows(dgvKouzaSokin.CurrentRow.Index).Cells("colFURIKOMI_FEE_KOUZA").Value, NumberFormat(CStr(dgvKouzaSokin.Rows(dgvKouzaSokin.CurrentRow.Index).Cells("colFURIKOMI_FEE_KOUZA").Value))) Then dgvKouzaSokin.Rows(dgvKouzaSokin.CurrentRow.Index).Cells("colFURIKOMI_FEE_KOUZA").Value = NumberFormat(CStr(dgvKouzaSokin.Rows(dgvKouzaSokin.CurrentRow.Index).Cells("colFURIKOMI_FEE_KOUZA").Value))
                 Else
-                    dgvKouzaSokin.Rows(dgvKouzaSokin.CurrentRow.Index).Cells("colCHANGE").Value = 0
+                    If Not Equals(dgvKouzaSokin.Rows(dgvKouzaSokin.CurrentRow.Index).Cells("colCHANGE").Value, 0) Then dgvKouzaSokin.Rows(dgvKouzaSokin.CurrentRow.Index).Cells("colCHANGE").Value = 0
                     btnFeeUpd.Enabled = False
                 End If
             End If

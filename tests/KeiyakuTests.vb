@@ -79,7 +79,7 @@ Friend NotInheritable Class Ky
     ''' <summary>An owner, a property (number = id) with rooms 101 and 102, and tenants id and id + 1.</summary>
     Public Shared Sub Seed(id As Integer)
         Db.Table("INSERT INTO M_OWNER (OWNER_ID, OWNER_KBN, OWNER_MEI, OWNER_MEI_KANA, UPDATETIME) VALUES (@I, 1, N'家主一郎', N'ﾔﾇｼｲﾁﾛｳ', GETDATE())", "@I", id)
-        Db.Table("INSERT INTO T_BUKKEN (BUKKEN_ID, BUKKEN_NO, BUKKEN_MEI, BUKKEN_MEI_KANA, OWN_CLASS_CD, KASHINUSHI_ID, OWNER_ID, OWN_START_DATE, BK_CLASS_CD, UPDATETIME) VALUES (@I, @I, N'テスト荘', N'ﾃｽﾄｿｳ', 1, @I, @I, '2020-01-01', 1, GETDATE())", "@I", id)
+        Db.Table("INSERT INTO T_BUKKEN (BUKKEN_ID, BUKKEN_NO, BUKKEN_MEI, BUKKEN_MEI_KANA, OWN_CLASS_CD, KASHINUSHI_ID, OWNER_ID, OWN_START_DATE, BK_CLASS_CD, RENT_NYUKIN_KBN, NYUKIN_KOUZA1, NYUKIN_KOUZA2, SEIKYU_MONTH_KBN_DEF, UPDATETIME) VALUES (@I, @I, N'テスト荘', N'ﾃｽﾄｿｳ', 1, @I, @I, '2020-01-01', 1, 0, 1, 1, 1, GETDATE())", "@I", id)
         Db.Table("INSERT INTO T_ROOM (BUKKEN_ID, ROOM_ID, ROOM_NO, ROOM_CLASS_ID, UPDATETIME) VALUES (@I, 1, N'101', 1, GETDATE())", "@I", id)
         Db.Table("INSERT INTO T_ROOM (BUKKEN_ID, ROOM_ID, ROOM_NO, ROOM_CLASS_ID, UPDATETIME) VALUES (@I, 2, N'102', 1, GETDATE())", "@I", id)
         Db.Table("INSERT INTO M_KYS (KYS_ID, KYS_KBN, KYS_MEI, KYS_MEI_KANA, UPDATETIME) VALUES (@I, 1, N'山田太郎' + CAST(@I AS NVARCHAR(10)), N'ﾔﾏﾀﾞﾀﾛｳ', GETDATE())", "@I", id)
