@@ -142,9 +142,95 @@ Friend NotInheritable Class Bk
 
 End Class
 
-''' <summary>J11: properties (物件) with their lessor and owner.</summary>
+''' <summary>J10-J12: properties (物件): the list, registration with lessor and owner, owner changes.</summary>
 <Collection("REMS")>
 Public Class BukkenTests
+
+    <Fact>
+    Public Sub J10_BukkenList_SearchClearCsv()
+        Dim menu = Session.LoginAsAdmin()
+        Dim owners = Bk.RegisterOwners(menu, "検索貸主", "検索所有甲", "検索所有乙")
+        Dim list = Bk.OpenList(menu)
+        Bk.RegisterBukken(list, "検索荘甲", "ｹﾝｻｸｿｳｺｳ", "検索貸主", "検索所有甲")
+        Bk.RegisterBukken(list, "検索館乙", "ｹﾝｻｸｶﾝｵﾂ", "検索貸主", "検索所有乙")
+
+        ' by name (part of it)
+        Ui.Click(list.btnClear)
+        Ui.SetText(list.txtBUKKEN_MEI, "検索")
+        Ui.Click(list.btnSearch)
+        Assert.Equal({"検索荘甲", "検索館乙"}, Bk.Column(list.dgvBukkenList, "colBUKKEN_MEI").ToArray())
+        ' by kana
+        Ui.Click(list.btnClear)
+        Ui.SetText(list.txtBUKKEN_MEI_KANA, "ｶﾝｵﾂ")
+        Ui.Click(list.btnSearch)
+        Assert.Equal({"検索館乙"}, Bk.Column(list.dgvBukkenList, "colBUKKEN_MEI").ToArray())
+        ' by owner
+        Ui.Click(list.btnClear)
+        Bk.Type(list.txtOWNER_ID, CStr(owners(1)), list.txtBUKKEN_MEI)
+        Assert.Equal("検索所有甲", Ui.Get(Function() list.lblOWNER_MEI.Text))
+        Ui.Click(list.btnSearch)
+        Assert.Equal({"検索荘甲"}, Bk.Column(list.dgvBukkenList, "colBUKKEN_MEI").ToArray())
+
+        ' clear empties the criteria and the grid
+        Ui.Click(list.btnClear)
+        Assert.Equal("", Ui.Get(Function() list.txtOWNER_ID.Text & list.lblOWNER_MEI.Text))
+        Assert.Empty(Bk.Column(list.dgvBukkenList, "colBUKKEN_MEI"))
+        Assert.False(Ui.Get(Function() list.btnCsv.Enabled))
+
+        ' nothing found
+        Ui.SetText(list.txtBUKKEN_MEI, "該当なし")
+        Ui.Click(list.btnSearch)
+        Assert.NotEmpty(Ui.Answer())
+        Assert.Empty(Bk.Column(list.dgvBukkenList, "colBUKKEN_MEI"))
+
+        ' CSV of the grid
+        Ui.Click(list.btnClear)
+        Ui.SetText(list.txtBUKKEN_MEI, "検索")
+        Ui.Click(list.btnSearch)
+        Dim csv = Path.Combine(Path.GetTempPath(), "bukken_" & Guid.NewGuid().ToString("N") & ".csv")
+        Ui.Click(list.btnCsv)
+        Ui.ChooseFile(csv)
+        Assert.Contains("CSV", Ui.Answer())
+        Dim lines = File.ReadAllLines(csv, Text.Encoding.GetEncoding(932))
+        Assert.Equal(3, lines.Length)
+        Assert.Contains("検索荘甲", lines(1))
+        Assert.Contains("検索館乙", lines(2))
+        Ui.CloseAll()
+    End Sub
+
+    <Fact>
+    Public Sub J12_BukkenEnt_ChangeOwner_KeptInHistory()
+        Dim menu = Session.LoginAsAdmin()
+        Dim owners = Bk.RegisterOwners(menu, "変更貸主", "変更前所有", "変更後所有")
+        Dim list = Bk.OpenList(menu)
+        Dim id = Bk.RegisterBukken(list, "変更荘", "ﾍﾝｺｳｿｳ", "変更貸主", "変更前所有")
+
+        Dim f = Bk.OpenBukken(list, "変更荘")
+        Ui.Do(Sub()
+                  f.tabMain.SelectedTab = f.tabKeiyaku
+                  f.tabKeiyakuSub.SelectedTab = f.tabBukkenOwn
+              End Sub)
+        ' nothing changed on the screen: nothing to update
+        Bk.Press(f.btnUpdBukkenOwn)
+        Ui.Answer(DialogResult.OK)
+        Assert.Contains("更新するデータがありません", Ui.Answer())
+        Assert.Equal(1, CInt(Db.Scalar("SELECT COUNT(*) FROM T_BUKKEN_OWN WHERE BUKKEN_ID = @B", "@B", id)))
+
+        Bk.PickOwner(f.btnOwnerSearch, "変更後所有")
+        Ui.Do(Sub() f.txtOWN_START_DATE.Value = Date.Today.AddDays(30))
+        Bk.Press(f.btnUpdBukkenOwn)
+        Ui.Answer(DialogResult.OK)
+        Assert.Contains("所有者変更", Ui.Answer())
+
+        Dim hist = Db.Table("SELECT SEQ_NO, OWNER_ID, OWN_END_DATE FROM T_BUKKEN_OWN WHERE BUKKEN_ID = @B ORDER BY SEQ_NO", "@B", id)
+        Assert.Equal(2, hist.Rows.Count)
+        Assert.Equal(owners(1), CInt(hist.Rows(0)("OWNER_ID")))
+        ' the former owner's term ends the day before the new one starts
+        Assert.Equal(Date.Today.AddDays(29), CDate(hist.Rows(0)("OWN_END_DATE")))
+        Assert.Equal(owners(2), CInt(hist.Rows(1)("OWNER_ID")))
+        Assert.Equal(owners(2), CInt(Db.Scalar("SELECT OWNER_ID FROM T_BUKKEN WHERE BUKKEN_ID = @B", "@B", id)))
+        Ui.CloseAll()
+    End Sub
 
     <Fact>
     Public Sub J11_BukkenEnt_RegisterWithLookups()
