@@ -15,6 +15,9 @@ Public NotInheritable Class Ui
     ''' <summary>Runs the program's start (a Sub Main or Application.Run of a form) on a new UI thread.</summary>
     Public Shared Sub Start(program As Action)
         CloseAll()
+        ' Mono's file dialog first opens the desktop folder, and with none (a new machine) it says so in a
+        ' message box before the dialog shows.
+        IO.Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.DesktopDirectory))
         _failure = Nothing
         _thread = New Thread(Sub()
                                  Try
