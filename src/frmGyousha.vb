@@ -421,7 +421,9 @@ Public Class frmGyousha
 
                     '業者検索が終了したら親を操作可能にする
                     _frm.Enabled = True
-                    Me.Close()
+                    ' Closed once the grid's double-click has finished: Mono's grid goes on to read the mouse
+                    ' position from its window after this handler, and a window closed here is already gone.
+                    BeginInvoke(New MethodInvoker(AddressOf Close))
                 End If
             Case Else
                 '選択したデータをNavi独自クラスに格納

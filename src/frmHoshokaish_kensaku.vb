@@ -266,7 +266,9 @@ Public Class frmHoshokaish_kensaku
         End If
 
         _frm.Enabled = True
-        Me.Close()
+        ' Closed once the grid's double-click has finished: Mono's grid goes on to read the mouse
+        ' position from its window after this handler, and a window closed here is already gone.
+        BeginInvoke(New MethodInvoker(AddressOf Close))
     End Sub
 
     ''' <summary>

@@ -644,7 +644,9 @@ Public Class frmUser
                 ' The caller is re-enabled before this form closes, so a caller that refreshes on
                 ' EnabledChanged, such as frmUser, does so now.
                 _frm.Enabled = True
-                Me.Close()
+                ' Closed once the grid's double-click has finished: Mono's grid goes on to read the mouse
+                ' position from its window after this handler, and a window closed here is already gone.
+                BeginInvoke(New MethodInvoker(AddressOf Close))
             ' Outside picker mode a double-click opens the selected user for editing, like the
             ' edit button.
             Case Else
