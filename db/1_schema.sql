@@ -1193,14 +1193,15 @@ CREATE TABLE T_KEIYAKU_SOKIN_KOUJO_RULE (
 GO
 
 CREATE TABLE T_KEIYAKU_SOKIN_RULE (
+    -- The contract screen reads both rates back through its Integer FncConvZeno (Int32.Parse), so they hold whole numbers.
     BIKO             NVARCHAR(1000),
     GYOMU_KIKAN_FROM DATETIME,
     KEIYAKU_ID       INT,
     KY_SEQ           SMALLINT,
     NYUKIN_ITEM      SMALLINT,
-    SOKIN_RATE       DECIMAL(9,2),
+    SOKIN_RATE       DECIMAL(9,0),
     TAINOU_HOSHO_FLG SMALLINT,
-    TESURYO_RATE     DECIMAL(9,2),
+    TESURYO_RATE     DECIMAL(18,0),
     DFG              SMALLINT NOT NULL DEFAULT 0,
     CREATEID         VARCHAR(20),
     CREATEDATE       DATETIME2(7),
@@ -1599,6 +1600,7 @@ CREATE TABLE T_SOKIN_RESULT (
 GO
 
 CREATE TABLE T_SOKIN_RULE (
+    -- The month and day kinds the contract screen shows in combos (SelectedValue) are INT like M_KBN.KBN_CD.
     BUKKEN_ID                    INT,
     CALC_RULE_KBN                SMALLINT,
     CHUKAI_CANCEL_COST           SMALLINT,
@@ -1616,15 +1618,15 @@ CREATE TABLE T_SOKIN_RULE (
     KOUZA_COUNT                  SMALLINT,
     KY_SEQ                       SMALLINT,
     MANGAKU_SOKIN_KBN            SMALLINT,
-    NYUKIN_DATE_KBN              SMALLINT,
-    NYUKIN_MONTH_KBN             SMALLINT,
+    NYUKIN_DATE_KBN              INT,
+    NYUKIN_MONTH_KBN             INT,
     PROPORTIONAL_KBN             SMALLINT,
     ROOM_ID                      INT,
     SHITEI_KOZA_SOKIN_KBN        SMALLINT,
     SOKINSAKI_ID                 INT,
     SOKINSAKI_KOUZA_SEQ          SMALLINT,
-    SOKIN_DATE                   SMALLINT,
-    SOKIN_MONTH_KBN              SMALLINT,
+    SOKIN_DATE                   INT,
+    SOKIN_MONTH_KBN              INT,
     TAX_INC_KBN                  SMALLINT,
     TEIGAKU                      DECIMAL(18,0),
     DFG                          SMALLINT NOT NULL DEFAULT 0,

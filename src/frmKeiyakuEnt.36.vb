@@ -180,7 +180,9 @@ Partial Public Class frmKeiyakuEnt
         End If
     End Sub
     Private Sub dgvKeiyakuRireki_SelectionChanged(sender As Object, e As EventArgs) Handles dgvKeiyakuRireki.SelectionChanged
-        If (_blnFirst = True) Then
+        ' Mono's DataGridView clears its rows while the closing form is disposed, which changes the
+        ' selection (Windows raises nothing then); nothing is loaded during the disposal.
+        If (_blnFirst = True) AndAlso Not Disposing Then
             setDateDisp()
             ' 契約Ｔのset
             setDate()

@@ -1,4 +1,4 @@
-''' <summary>J17-J18: the contract list (契約一覧) and the contract entry (契約登録).</summary>
+''' <summary>J17-J19: the contract list (契約一覧) and the contract entry (契約登録, 契約更新).</summary>
 <Collection("REMS")>
 Public Class KeiyakuTests
 
@@ -42,6 +42,130 @@ Public Class KeiyakuTests
         Ui.CloseAll()
     End Sub
 
+    ''' <summary>
+    ''' The first invoice of a contract that starts on the 3rd is prorated by day, the others are the rent;
+    ''' a contract's key money is billed once, with its first month.
+    ''' </summary>
+    <Fact>
+    Public Sub J18_Keiyaku_RegisterWithRent_WritesInvoices_FirstMonthProrated()
+        Dim menu = Session.LoginAsAdmin()
+        Ky.Seed(40)
+        Ui.Click(menu.btnKeiyakuList)
+        Dim list = Ui.WaitForm(Of frmKeiyakuList)()
+        Dim first = New Date(Date.Today.Year, Date.Today.Month, 1).AddMonths(2)
+
+        Assert.Contains("完了", Ky.RegisterWithItems(list, 40, 0, 40, first.AddDays(2), 80000))
+        Assert.Contains("完了", Ky.RegisterWithItems(list, 40, 1, 41, first, 60000, 120000))
+
+        Dim a = Ky.Invoices(40, 40)
+        Dim days = Date.DaysInMonth(first.Year, first.Month)
+        Assert.Equal(25, a.Rows.Count)
+        Assert.Equal(Math.Floor(80000D * (days - 2) / days), CDec(a.Rows(0)("SEIKYU_GAKU_TOTAL")))
+        Assert.Equal(1, CInt(a.Rows(0)("HIWARI_KBN")))
+        Assert.Equal(first, CDate(a.Rows(0)("SEIKYU_MONTH")))
+        Assert.All(a.Rows.Cast(Of DataRow).Skip(1), Sub(r) Assert.Equal(80000D, CDec(r("SEIKYU_GAKU_TOTAL"))))
+        ' a contract from the 1st: the rent in full, and the key money (礼金) on the first invoice
+        Dim b = Ky.Invoices(40, 41)
+        Assert.Equal(24, b.Rows.Count)
+        Assert.Equal(180000D, CDec(b.Rows(0)("SEIKYU_GAKU_TOTAL")))
+        Assert.All(b.Rows.Cast(Of DataRow).Skip(1), Sub(r) Assert.Equal(60000D, CDec(r("SEIKYU_GAKU_TOTAL"))))
+        Dim m = Db.Table("SELECT M.NYUKIN_ITEM, SUM(M.SEIKYU_GAKU) AS GAKU, COUNT(*) AS N, MIN(M.SEIKYUSAKI_ID) AS SAKI FROM T_SEIKYUM M JOIN T_SEIKYU S ON S.SEIKYU_ID = M.SEIKYU_ID JOIN T_KEIYAKU K ON K.KEIYAKU_ID = S.KEIYAKU_ID AND K.KY_SEQ = S.KY_SEQ WHERE K.KYS_ID = 41 GROUP BY M.NYUKIN_ITEM ORDER BY M.NYUKIN_ITEM")
+        Assert.Equal({"1001:24:1440000:41", "2003:1:120000:41"},
+                     m.Rows.Cast(Of DataRow).Select(Function(r) r("NYUKIN_ITEM") & ":" & r("N") & ":" & CDec(r("GAKU")).ToString("0") & ":" & r("SAKI")).ToArray())
+        ' and the rent's remittance rule
+        Assert.Equal(100D, CDec(Db.Scalar("SELECT R.SOKIN_RATE FROM T_KEIYAKU_SOKIN_RULE R JOIN T_KEIYAKU K ON K.KEIYAKU_ID = R.KEIYAKU_ID AND K.KY_SEQ = R.KY_SEQ WHERE K.KYS_ID = 41 AND R.NYUKIN_ITEM = 1001")))
+        Ui.CloseAll()
+    End Sub
+
+    <Fact>
+    Public Sub J18_Keiyaku_UpdateRent_RewritesItsInvoicesOnly()
+        Dim menu = Session.LoginAsAdmin()
+        Ky.Seed(50)
+        Ui.Click(menu.btnKeiyakuList)
+        Dim list = Ui.WaitForm(Of frmKeiyakuList)()
+        Dim first = New Date(Date.Today.Year, Date.Today.Month, 1).AddMonths(2)
+        Assert.Contains("完了", Ky.RegisterWithItems(list, 50, 0, 50, first, 80000))
+        Assert.Contains("完了", Ky.RegisterWithItems(list, 50, 1, 51, first, 70000))
+
+        Dim ent = Ky.Open(list, 50, "101", list.btnKeiyakuUpd)
+        Assert.Equal("80000", Ui.Get(Function() CStr(ent.dgvYokutsuki.Rows(0).Cells("txtYokutsuki_Seikyugaku").Value)).Replace(",", ""))
+        Ui.Do(Sub()
+                  ent.tabMain.SelectedTab = ent.tabNyukin
+                  ent.tabNyukin1.SelectedTab = ent.tabMaitsuki
+              End Sub)
+        Ky.TypeCell(ent.dgvYokutsuki, 0, "txtYokutsuki_Seikyugaku", "85000")
+        Ui.Click(ent.btnExc)
+        Ui.Answer(DialogResult.Yes)
+        Assert.Contains("完了", Ui.Answer())
+
+        ' the revision is a new KY_SEQ of the same contract, and its invoices replace the old ones
+        Assert.Equal(2, CInt(Db.Scalar("SELECT MAX(KY_SEQ) FROM T_KEIYAKU WHERE KYS_ID = 50")))
+        Dim a = Ky.Invoices(50, 50)
+        Assert.Equal(24, a.Rows.Count)
+        Assert.All(a.Rows.Cast(Of DataRow), Sub(r)
+                                                   Assert.Equal(85000D, CDec(r("SEIKYU_GAKU_TOTAL")))
+                                                   Assert.Equal(2, CInt(r("KY_SEQ")))
+                                               End Sub)
+        Assert.All(Ky.Invoices(50, 51).Rows.Cast(Of DataRow), Sub(r) Assert.Equal(70000D, CDec(r("SEIKYU_GAKU_TOTAL"))))
+        Ui.CloseAll()
+    End Sub
+
+    <Fact>
+    Public Sub J18_Keiyaku_Delete_RefusedWhileAnInvoiceIsPaid()
+        Dim menu = Session.LoginAsAdmin()
+        Ky.Seed(60)
+        Ui.Click(menu.btnKeiyakuList)
+        Dim list = Ui.WaitForm(Of frmKeiyakuList)()
+        Dim first = New Date(Date.Today.Year, Date.Today.Month, 1).AddMonths(2)
+        Assert.Contains("完了", Ky.RegisterWithItems(list, 60, 0, 60, first, 80000))
+        Assert.Contains("完了", Ky.RegisterWithItems(list, 60, 1, 61, first, 70000))
+        ' a receipt line paying the first invoice of the contract of tenant 60
+        Db.Execute("INSERT INTO T_NYUKINM (NYUKIN_ID, SEQ_NO, SEIKYU_ID, SEIKYU_SEQ_NO, UPDATETIME) SELECT 60, 1, MIN(S.SEIKYU_ID), 1, GETDATE() FROM T_SEIKYU S JOIN T_KEIYAKU K ON K.KEIYAKU_ID = S.KEIYAKU_ID WHERE K.KYS_ID = 60")
+
+        Dim ent = Ky.Open(list, 60, "101", list.btnKeiyakuDel)
+        Ui.Click(ent.btnExc)
+        Ui.Answer(DialogResult.Yes)
+        Assert.Equal("入金済みの請求があるため、変更・削除できません。", Ui.Answer())
+        Ui.Click(ent.btnEnd)
+
+        ent = Ky.Open(list, 60, "102", list.btnKeiyakuDel)
+        Ui.Click(ent.btnExc)
+        Ui.Answer(DialogResult.Yes)
+        Assert.Contains("完了", Ui.Answer())
+
+        Assert.Equal(24, Ky.Invoices(60, 60).Rows.Count)
+        Assert.Equal(1, CInt(Db.Scalar("SELECT COUNT(*) FROM T_KEIYAKU WHERE KYS_ID = 60 AND DFG = 0")))
+        Assert.Equal(0, Ky.Invoices(60, 61).Rows.Count)
+        Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM T_KEIYAKU WHERE KYS_ID = 61 AND DFG = 0")))
+        Ui.CloseAll()
+    End Sub
+
+    <Fact>
+    Public Sub J19_Keiyaku_Renew_AddsKySeqWithTheLongerPeriod()
+        Dim menu = Session.LoginAsAdmin()
+        Ky.Seed(70)
+        Ui.Click(menu.btnKeiyakuList)
+        Dim list = Ui.WaitForm(Of frmKeiyakuList)()
+        Dim first = New Date(Date.Today.Year, Date.Today.Month, 1).AddMonths(2)
+        Assert.Contains("完了", Ky.RegisterWithItems(list, 70, 0, 70, first, 80000))
+        Assert.Contains("完了", Ky.RegisterWithItems(list, 70, 1, 71, first, 70000))
+
+        Dim ent = Ky.Open(list, 70, "101", list.btnKeiyakuUpd)
+        Dim newTo = first.AddYears(4).AddDays(-1)
+        Ui.Do(Sub() ent.txtKeiyaku_kikan_to.Value = newTo)
+        Ui.Click(ent.btnKeiyaku)
+        Ui.Answer(DialogResult.OK)
+        Assert.Contains("契約更新", Ui.Answer())
+
+        Dim t = Db.Table("SELECT KY_SEQ, KY_RENEW_SEQ, KEIYAKU_KIKAN_TO FROM T_KEIYAKU WHERE KYS_ID = 70 ORDER BY KY_SEQ")
+        Assert.Equal(2, t.Rows.Count)
+        Assert.Equal(2, CInt(t.Rows(1)("KY_SEQ")))
+        Assert.Equal(2, CInt(t.Rows(1)("KY_RENEW_SEQ")))
+        Assert.Equal(newTo, CDate(t.Rows(1)("KEIYAKU_KIKAN_TO")))
+        Assert.Equal(1, CInt(Db.Scalar("SELECT COUNT(*) FROM T_KEIYAKU WHERE KYS_ID = 71")))
+        Ui.CloseAll()
+    End Sub
+
 End Class
 
 ''' <summary>Contract steps as a user takes them, and what a contract needs.</summary>
@@ -74,6 +198,101 @@ Friend NotInheritable Class Ky
         Ui.Click(ent.btnExc)
         Ui.Answer(DialogResult.Yes)
         Return Ui.Answer()
+    End Function
+
+    ''' <summary>
+    ''' Types into a grid cell as a user does: the cell is clicked, edited and left. A combo cell takes the
+    ''' list item whose value is text: Mono commits a combo cell's shown text, so the editing combo shows
+    ''' values while the item is picked, and the cell gets the item's value as on Windows.
+    ''' </summary>
+    Public Shared Sub TypeCell(grid As DataGridView, row As Integer, col As String, text As String)
+        Ui.Do(Sub()
+                  grid.Focus()
+                  grid.CurrentCell = grid.Rows(row).Cells(col)
+                  grid.GetType().GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(grid.CurrentCell.ColumnIndex, row)})
+                  grid.BeginEdit(True)
+                  Dim cmb = TryCast(grid.EditingControl, ComboBox)
+                  If cmb IsNot Nothing Then
+                      cmb.SelectedValue = text
+                      cmb.DisplayMember = cmb.ValueMember
+                  Else
+                      grid.EditingControl.Text = text
+                  End If
+                  grid.NotifyCurrentCellDirty(True)
+                  grid.EndEdit()
+              End Sub)
+    End Sub
+
+    ''' <summary>
+    ''' 契約登録 from the list with a monthly rent (賃料, item 1001) typed into the 翌月分 grid: property
+    ''' number, the room at roomIndex of the ▲ list, tenant kysId, contract date ten days before from, the
+    ''' period from "from" for two years, the rent's remittance rule (送金率 100 %, 手数料率 5 %), then
+    ''' 実行. The screen writes the monthly invoices (T_SEIKYU/T_SEIKYUM) from the month of "from" on,
+    ''' the first prorated by day when "from" is not the 1st. With keyMoney, a 礼金 (item 2003) billed to
+    ''' the tenant is typed into the 契約時 grid (with its remittance rule) and goes on the first invoice.
+    ''' Returns the completion message. "from" must lie at least ten days ahead (no past-date questions).
+    ''' </summary>
+    Public Shared Function RegisterWithItems(list As frmKeiyakuList, bukkenNo As Integer, roomIndex As Integer, kysId As Integer, from As Date, rent As Integer, Optional keyMoney As Integer = 0) As String
+        Ui.Click(list.btnKeiyakuIns)
+        Dim ent = Ui.WaitForm(Of frmKeiyakuEnt)()
+        Type(ent.txtBukken_no, CStr(bukkenNo), ent.txtKys_id)
+        Ui.Click(ent.btnLst)
+        Ui.Act(Sub()
+                   ent.lstRoom.SelectedIndex = roomIndex
+                   ent.lstRoom.GetType().GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ent.lstRoom, {EventArgs.Empty})
+               End Sub)
+        Type(ent.txtKys_id, CStr(kysId), ent.txtKeiyaku_tanto_id)
+        Ui.Do(Sub()
+                  ent.txtKeiyaku_date.Value = from.AddDays(-10)
+                  ent.txtKeiyaku_kikan_from.Value = from
+                  ent.txtKeiyaku_kikan_to.Value = from.AddYears(2).AddDays(-1)
+                  ent.tabMain.SelectedTab = ent.tabNyukin
+                  ent.tabNyukin1.SelectedTab = ent.tabMaitsuki
+              End Sub)
+        ' Mono keeps the grid's new row as the new row until its first edit ends (its cells read
+        ' empty till then), so that first edit is left empty; the row it made takes the rent.
+        TypeCell(ent.dgvYokutsuki, 0, "cmbYokutsuki_Nyukin", "")
+        TypeCell(ent.dgvYokutsuki, 0, "cmbYokutsuki_Nyukin", "1001")
+        TypeCell(ent.dgvYokutsuki, 0, "txtYokutsuki_Seikyugaku", CStr(rent))
+        If keyMoney <> 0 Then
+            Ui.Do(Sub() ent.tabNyukin1.SelectedTab = ent.tabKeiyaku)
+            TypeCell(ent.dgvKeiyakusha, 0, "cmbKeiyakusha_Nyukin", "")
+            TypeCell(ent.dgvKeiyakusha, 0, "cmbKeiyakusha_Nyukin", "2003")
+            TypeCell(ent.dgvKeiyakusha, 0, "txtKeiyakusha_Seikyugaku", CStr(keyMoney))
+            TypeCell(ent.dgvKeiyakusha, 0, "txtKeiyakusha_Seikyu", CStr(kysId))
+        End If
+        Ui.Do(Sub()
+                  ent.tabMain.SelectedTab = ent.tabSokin
+                  ent.tabSokin1.SelectedTab = ent.tabRule
+              End Sub)
+        TypeCell(ent.dgvMaitsuki, 0, "txtMaitsuki_Sokin", "100")
+        TypeCell(ent.dgvMaitsuki, 0, "txtMaitsuki_Tesuryo", "5")
+        If keyMoney <> 0 Then
+            TypeCell(ent.dgvKeiyaku, 0, "txtKeiyaku_Sokin", "100")
+            TypeCell(ent.dgvKeiyaku, 0, "txtKeiyaku_Tesuryo", "5")
+        End If
+        Ui.Click(ent.btnExc)
+        Ui.Answer(DialogResult.Yes)
+        Return Ui.Answer()
+    End Function
+
+    ''' <summary>Searches the list by property number, selects the room's contract and presses the button (修正/削除).</summary>
+    Public Shared Function Open(list As frmKeiyakuList, bukkenNo As Integer, roomNo As String, button As Button) As frmKeiyakuEnt
+        Ui.SetText(list.txtBukkenNo, CStr(bukkenNo))
+        Ui.Click(list.btnSearch)
+        Ui.Do(Sub()
+                  Dim r = list.dgvKeiyakuList.Rows.Cast(Of DataGridViewRow).First(Function(x) CStr(x.Cells("colRoom_no").Value) = roomNo)
+                  list.dgvKeiyakuList.CurrentCell = r.Cells("colRoom_no")
+                  list.dgvKeiyakuList.ClearSelection()
+                  r.Selected = True
+              End Sub)
+        Ui.Click(button)
+        Return Ui.WaitForm(Of frmKeiyakuEnt)()
+    End Function
+
+    ''' <summary>The current invoices of the tenant's contract in the property, by month.</summary>
+    Public Shared Function Invoices(bukkenId As Integer, kysId As Integer) As DataTable
+        Return Db.Table("SELECT S.SEIKYU_MONTH, S.SEIKYU_GAKU_TOTAL, S.HIWARI_KBN, S.KY_SEQ FROM T_SEIKYU S JOIN T_KEIYAKU K ON K.KEIYAKU_ID = S.KEIYAKU_ID AND K.KY_SEQ = S.KY_SEQ WHERE K.BUKKEN_ID = @B AND K.KYS_ID = @K AND S.DFG = 0 ORDER BY S.SEIKYU_MONTH", "@B", bukkenId, "@K", kysId)
     End Function
 
     ''' <summary>An owner, a property (number = id) with rooms 101 and 102, and tenants id and id + 1.</summary>
