@@ -5,31 +5,34 @@ Imports System.Reflection
 Public Class OshiraseTests
 
     ''' <summary>
-    ''' A property with three rooms (two let, one empty) and a let parking space: this month's figures,
-    ''' the two charts drawn, ◀ to the month before, and the drill-downs behind the figures.
+    ''' Two contracts registered through 契約一覧 from the first of the month after next (rent 80,000 in room
+    ''' 101, 70,000 in room 102, room 103 empty); both paid for their first month, only 101 for the second.
+    ''' The second month's figures (a month ahead of today owes nothing yet), the two charts drawn, ◀ to the
+    ''' first month, and the drill-downs behind the figures.
     ''' </summary>
     <Fact>
-    Public Sub Search_PropertyByMonth_ShowsFiguresChartsAndDrillDowns()
+    Public Sub J51_Oshirase_PropertyByMonth_ShowsFiguresChartsAndDrillDowns()
         Dim menu = Session.LoginAsAdmin()
-        Dim b = OshiraseData.Property(3)
-        Dim f = OshiraseData.Open(menu, 0, b.BukkenNo)
-        Assert.Equal("目標ハイツ" & b.BukkenId, Ui.Get(Function() f.lblTAISHO_MEI.Text))
+        Dim first = OshiraseData.Contracts(menu, 9100)
+        OshiraseData.Pay(menu, 9100, first)
+        OshiraseData.Pay(menu, 9101, first)
+        OshiraseData.Pay(menu, 9100, first.AddMonths(1))
+        Dim f = OshiraseData.Open(menu, 0, 9100, first.AddMonths(1))
+        Assert.Equal("テスト荘", Ui.Get(Function() f.lblTAISHO_MEI.Text))
         Ui.Click(f.btnSearch)
-        ' this month: rent 70,000 unpaid, 80,000 paid, parking 10,000 paid
-        Assert.Equal("90,000円", Ui.Get(Function() f.lblShunyu_Gaku.Text))
-        Assert.Equal("56%", Ui.Get(Function() f.lblMonth_Shunyu.Text))      ' 90,000 / 160,000 last month
-        Assert.Equal("70,000円", Ui.Get(Function() f.lblYachin_Mikaishu.Text))
+        Assert.Equal("80,000円", Ui.Get(Function() f.lblShunyu_Gaku.Text))
+        Assert.Equal("53%", Ui.Get(Function() f.lblMonth_Shunyu.Text))      ' 80,000 / 150,000 the month before
+        Assert.Equal("0円", Ui.Get(Function() f.lblYachin_Mikaishu.Text))
         Assert.Equal("1部屋", Ui.Get(Function() f.lblEmptyRoom_Count.Text))
-        Assert.Equal("3人", Ui.Get(Function() f.lblNyukyo_Count.Text))
+        Assert.Equal("2人", Ui.Get(Function() f.lblNyukyo_Count.Text))
         Assert.Equal("0%", Ui.Get(Function() f.lblCancel_Rate.Text))
         Assert.Equal("75,000円/人", Ui.Get(Function() f.lblYachin_Tanka.Text))
-        ' the charts: bars of the last two months (green paid income, green occupied rooms)
+        ' the charts: bars of the two contract months (green paid income, green occupied rooms)
         Assert.Equal(2, OshiraseData.Bars(f, "pictureBox1"))
         Assert.Equal(2, OshiraseData.Bars(f, "PictureBox2"))
 
         Ui.Click(f.btnBefore)
-        Assert.Equal("160,000円", Ui.Get(Function() f.lblShunyu_Gaku.Text))
-        Assert.Equal("0円", Ui.Get(Function() f.lblYachin_Mikaishu.Text))
+        Assert.Equal("150,000円", Ui.Get(Function() f.lblShunyu_Gaku.Text))
         Assert.Equal(1, OshiraseData.Bars(f, "pictureBox1"))
 
         OshiraseData.DoubleClick(f.lblYachin_Mikaishu)
@@ -41,19 +44,19 @@ Public Class OshiraseTests
         Ui.CloseAll()
     End Sub
 
-    ''' <summary>J52: 詳細画面 behind the rent figure lists the property's rooms with their rent and contract period.</summary>
+    ''' <summary>J52: 詳細画面 behind the rent figure lists the property's rooms with the rent of their contracts.</summary>
     <Fact>
-    Public Sub Details_Property_ListRoomsWithRent()
+    Public Sub J52_OshiraseSub_Property_ListsRoomsWithRent()
         Dim menu = Session.LoginAsAdmin()
-        Dim b = OshiraseData.Property(2)
-        Dim f = OshiraseData.Open(menu, 0, b.BukkenNo)
+        Dim first = OshiraseData.Contracts(menu, 9200)
+        Dim f = OshiraseData.Open(menu, 0, 9200, first)
         Ui.Click(f.btnSearch)
         OshiraseData.DoubleClick(f.lblYachin_Tanka)
         Dim d = Ui.WaitForm(Of frmOshiraseList_Sub)()
         Dim rows = Ui.Get(Function() d.dgvOshirase.Rows.Cast(Of DataGridViewRow).
                               Select(Function(r) CStr(r.Cells(d.colROOM_NO.Name).Value) & ":" & CDec(r.Cells(d.colYACHIN_TANKA.Name).Value)).ToArray())
-        Assert.Equal({"101:0", "102:70000"}, rows)
-        Assert.Equal(CStr(b.BukkenId), Ui.Get(Function() d.lblTAISHO_ID.Text))
+        Assert.Equal({"101:80000", "102:70000", "103:0"}, rows)
+        Assert.Equal("9200", Ui.Get(Function() d.lblTAISHO_ID.Text))
         OshiraseData.CloseDrillDown(d, f)
         Ui.CloseAll()
     End Sub
@@ -122,11 +125,53 @@ Public Class OshiraseTests
 End Class
 
 ''' <summary>
-''' Properties, rooms, contracts and invoices for the dashboard. They are written to the tables directly: the
-''' dashboard reads contracts, their rent settings and invoices with their months and paid amounts, which the
-''' property, contract, invoice and receipt screens (other developers' jobs) make.
+''' Contracts for the dashboard, registered through the contract screen (which writes their invoices), and
+''' their receipts, through the receipt screen. [Property] writes a property with contracts and
+''' invoices of the months up to today to the tables (the contract screen takes no past periods), for the
+''' rule tests.
 ''' </summary>
 Public NotInheritable Class OshiraseData
+
+    ''' <summary>
+    ''' Ky.Seed(id) (property number id, tenants id and id + 1) and two contracts registered through
+    ''' 契約一覧 → 新規 from the first of the month after next: room 101 rent 80,000, room 102 rent 70,000;
+    ''' then a third room 103, left empty. Returns the contracts' first month.
+    ''' </summary>
+    Public Shared Function Contracts(menu As frmMenu, id As Integer) As Date
+        Ky.Seed(id)
+        Ui.Click(menu.btnKeiyakuList)
+        Dim list = Ui.WaitForm(Of frmKeiyakuList)()
+        Dim first = New Date(Today.Year, Today.Month, 1).AddMonths(2)
+        Assert.Contains("完了", Ky.RegisterWithItems(list, id, 0, id, first, 80000))
+        Assert.Contains("完了", Ky.RegisterWithItems(list, id, 1, id + 1, first, 70000))
+        Ui.Do(Sub() list.Close())
+        Db.Table("INSERT INTO T_ROOM (BUKKEN_ID, ROOM_ID, ROOM_NO, ROOM_CLASS_ID, UPDATETIME) VALUES (@I, 3, N'103', 1, GETDATE())", "@I", id)
+        Return first
+    End Function
+
+    ''' <summary>
+    ''' Receives the tenant's invoices of the month in full through 契約者別入金 (menu → 検索 by tenant and
+    ''' billing month → 全選択 → 一括消込, by transfer, dated today).
+    ''' </summary>
+    Public Shared Sub Pay(menu As frmMenu, kysId As Integer, month As Date)
+        Ui.Click(menu.btnKeiyakuNyukin)
+        Dim f = Ui.WaitForm(Of frmKeiyakuNyukin)()
+        Ui.SetText(f.txtKysId, CStr(kysId))
+        Ui.Do(Sub()
+                  f.txtSeikyutsuki_From.Value = month
+                  f.txtSeikyutsuki_To.Value = month
+              End Sub)
+        Ui.Click(f.btnSearch)
+        Ui.Click(f.btnZensentaku)
+        Ui.Do(Sub()
+                  f.txtNyukin.Value = Today
+                  f.cmbNyukin_KBN.SelectedValue = 2
+              End Sub)
+        Ui.Click(f.btnIkkatsu)
+        Ui.Answer(DialogResult.Yes)
+        Assert.Contains("一括消込", Ui.Answer())
+        Ui.Click(f.btnEnd)
+    End Sub
 
     Public Class Rec
         Public BukkenId As Integer
@@ -148,10 +193,9 @@ Public NotInheritable Class OshiraseData
             Db.Table("INSERT INTO T_ROOM (BUKKEN_ID, ROOM_ID, ROOM_NO, OWNER_ID, ROOM_CLASS_ID, DFG, UPDATEID, UPDATETIME) VALUES (@B, @R, @N, @O, @C, 0, 'admin', GETDATE())",
                      "@B", id, "@R", i, "@N", CStr(100 + i), "@O", owner, "@C", If(i = rooms + 1, 4, 1))
         Next
-        Dim k = CInt(Db.Scalar("SELECT ISNULL(MAX(KEIYAKU_ID),0) FROM T_KEIYAKU"))
-        Dim s = CInt(Db.Scalar("SELECT ISNULL(MAX(SEIKYU_ID),0) FROM T_SEIKYU"))
         For i = 2 To rooms + 1
-            k += 1
+            ' ids from the sequences the contract screen takes its ids from
+            Dim k = CInt(Db.Scalar("SELECT NEXT VALUE FOR seq_keiyaku"))
             Dim item = If(i = rooms + 1, 1003, 1001)
             Dim gaku = If(i = rooms + 1, 10000, 50000 + i * 10000)
             Db.Table("INSERT INTO T_KEIYAKU (KEIYAKU_ID, KY_SEQ, KY_RENEW_SEQ, KY_UPD_SEQ, BUKKEN_ID, ROOM_ID, KYS_ID, KEIYAKU_STATUS, KEIYAKU_KIKAN_FROM, KEIYAKU_KIKAN_TO, DFG, UPDATEID, UPDATETIME) VALUES (@K, 1, 1, 1, @B, @R, 1, 2, @F, @T, 0, 'admin', GETDATE())",
@@ -159,7 +203,7 @@ Public NotInheritable Class OshiraseData
             Db.Table("INSERT INTO T_KEIYAKU_SEIKYU (KEIYAKU_ID, KY_SEQ, NYUKIN_ITEM, NYUKIN_CLASS, SEIKYU_GAKU, TAX_GAKU, DFG, UPDATEID, UPDATETIME) VALUES (@K, 1, @I, 2, @G, 0, 0, 'admin', GETDATE())",
                      "@K", k, "@I", item, "@G", gaku)
             For m = -1 To 0
-                s += 1
+                Dim s = CInt(Db.Scalar("SELECT NEXT VALUE FOR seq_SEIKYU"))
                 Dim paid = If(m = 0 AndAlso i = 2, 0, gaku)
                 Db.Table("INSERT INTO T_SEIKYU (SEIKYU_ID, KEIYAKU_ID, KY_SEQ, OWNER_ID, SEIKYU_MONTH, SEIKYU_GAKU_TOTAL, NYUKIN_GAKU_TOTAL, DFG, UPDATEID, UPDATETIME) VALUES (@S, @K, 1, @O, @M, @G, @N, 0, 'admin', GETDATE())",
                          "@S", s, "@K", k, "@O", owner, "@M", month.AddMonths(m), "@G", gaku, "@N", paid)
@@ -170,13 +214,17 @@ Public NotInheritable Class OshiraseData
         Return r
     End Function
 
-    ''' <summary>Opens お知らせ一覧 from the menu and types the property number (kind 0) or owner id (kind 1).</summary>
-    Public Shared Function Open(menu As frmMenu, kind As Integer, no As Integer) As frmOshiraseList
+    ''' <summary>
+    ''' Opens お知らせ一覧 from the menu and types the property number (kind 0) or owner id (kind 1); by month,
+    ''' this month unless given.
+    ''' </summary>
+    Public Shared Function Open(menu As frmMenu, kind As Integer, no As Integer, Optional month As Date = Nothing) As frmOshiraseList
         Ui.Click(menu.btnOshiraseList)
         Dim f = Ui.WaitForm(Of frmOshiraseList)()
         Ui.Do(Sub()
                   f.cmbTAISHO_KBN.SelectedIndex = kind
                   f.cmbDATE_KBN.SelectedIndex = 0
+                  If month <> Nothing Then f.txtTAISHO_DATE.Value = month
                   f.txtTAISHO_NO.Focus()
                   f.txtTAISHO_NO.Text = CStr(no)
                   f.btnSearch.Focus()

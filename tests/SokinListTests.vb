@@ -1,37 +1,42 @@
 Imports System.IO
 
-''' <summary>J53-J56: income and remittance lists.</summary>
+''' <summary>J53, J54, J56: income and remittance lists (J55 in SokinNenkanTests below).</summary>
 <Collection("REMS")>
 Public Class SokinListTests
 
     ''' <summary>
-    ''' J53: 入金・送金一覧 lists each invoice line of a property with its receipt and its remittance; 未入金
-    ''' leaves the paid line out; CSV writes the rows.
+    ''' J53: 入金・送金一覧 lists each invoice line of a property's contracts in the chosen billing month with its
+    ''' receipt and its remittance; 未入金 leaves the paid line out; CSV writes the rows.
     ''' </summary>
     <Fact>
-    Public Sub NyukinSokin_Property_ListsInvoiceReceiptAndRemittance()
+    Public Sub J53_NyukinSokin_PropertyMonth_ListsInvoiceReceiptAndRemittance()
         Dim menu = Session.LoginAsAdmin()
-        Dim b = SokinListData.InvoiceReceiptRemittance(menu)
+        Dim first = SokinListData.InvoiceReceiptRemittance(menu, 9300)
         Ui.Click(menu.btnNyukinSokinList)
         Dim f = Ui.WaitForm(Of frmNyukinSokinList)()
-        Ui.SetText(f.txtBukkenNo, CStr(b))
+        Ui.SetText(f.txtBukkenNo, "9300")
+        Ui.Do(Sub()
+                  f.cmbSeikyuShiteiKbn.SelectedIndex = 1
+                  f.txtSeikyuDateFrom.Value = first
+                  f.txtSeikyuDateTo.Value = first
+              End Sub)
         Ui.Click(f.btnSearch)
-        Dim month = Today.ToString("yyyy/MM")
-        Assert.Equal({"賃料," & month & ",70000,振込,70000,66500", "共益費," & month & ",5000,,,"},
+        Dim month = first.ToString("yyyy/MM")
+        Assert.Equal({"賃料," & month & ",70000,,,", "礼金," & month & ",120000,,,", "賃料," & month & ",60000,振込,60000,57000"},
                      SokinListData.Rows(f.dgvNyukinSokinList, "colNYUKIN_ITEM_MEI", "colSEIKYU_MONTH", "colSEIKYU_GAKU", "colNYUKIN_KBN",
                                         "colNYUKIN_GAKU", "colFURIKOMI_GAKU"))
 
         Ui.Do(Sub() f.cmbNyukinShiteiKbn.SelectedIndex = 2)
         Ui.Click(f.btnSearch)
-        Assert.Equal({"共益費"}, SokinListData.Rows(f.dgvNyukinSokinList, "colNYUKIN_ITEM_MEI"))
+        Assert.Equal({"賃料,70000", "礼金,120000"}, SokinListData.Rows(f.dgvNyukinSokinList, "colNYUKIN_ITEM_MEI", "colSEIKYU_GAKU"))
 
         Dim csv = Path.Combine(Path.GetTempPath(), "nyukinsokin_" & Guid.NewGuid().ToString("N") & ".csv")
         Ui.Click(f.btnCsv)
         Ui.ChooseFile(csv)
         Ui.Answer()
         Dim text = File.ReadAllText(csv, System.Text.Encoding.GetEncoding(932))
-        Assert.Contains("共益費", text)
-        Assert.DoesNotContain("賃料", text)
+        Assert.Contains("礼金", text)
+        Assert.DoesNotContain("57000", text.Replace(",", ""))
         Ui.CloseAll()
     End Sub
 
@@ -40,10 +45,10 @@ Public Class SokinListTests
     ''' refund), the fee and the transfer total; another owner's remittance is not listed; CSV writes the rows.
     ''' </summary>
     <Fact>
-    Public Sub BukkenSokin_Owner_ListsAmountsByItemAndCsv()
+    Public Sub J54_BukkenSokin_Owner_ListsAmountsByItemAndCsv()
         Dim menu = Session.LoginAsAdmin()
-        Dim o = SokinListData.OwnerWithRemittances(menu, {60000, 70000})
-        Dim other = SokinListData.OwnerWithRemittances(menu, {90000})
+        Dim o = SokinListData.OwnerWithRemittances(menu, 9400, {60000, 70000})
+        Dim other = SokinListData.OwnerWithRemittances(menu, 9500, {90000})
         Ui.Click(menu.btnBukkenSokinList)
         Dim f = Ui.WaitForm(Of frmBukkenSokinList)()
         Ui.SetText(f.txtOWNER_ID, CStr(o))
@@ -56,7 +61,7 @@ Public Class SokinListTests
         Ui.ChooseFile(csv)
         Ui.Answer()
         Dim text = File.ReadAllText(csv, System.Text.Encoding.GetEncoding(932))
-        Assert.Contains("送金ハイツ", text)
+        Assert.Contains("テスト荘", text)
         Assert.Contains("128440", text)
         Assert.DoesNotContain(SokinListData.OwnerName(other), text)
         Ui.CloseAll()
@@ -67,15 +72,16 @@ Public Class SokinListTests
     ''' schedule row the invoices by room that the remittance comes from.
     ''' </summary>
     <Fact>
-    Public Sub SokinMeisai_Owner_ShowsSchedule()
+    Public Sub J56_SokinMeisai_Owner_ShowsSchedule()
         Dim menu = Session.LoginAsAdmin()
-        Dim o = SokinListData.OwnerWithRemittances(menu, {50000, 40000})
-        SokinListData.OwnerWithRemittances(menu, {90000})
+        Dim o = SokinListData.OwnerWithRemittances(menu, 9600, {50000, 40000})
+        SokinListData.OwnerWithRemittances(menu, 9700, {90000})
+        Dim first = New Date(Today.Year, Today.Month, 1).AddMonths(2)
         Ui.Click(menu.btnSokinMeisai)
         Dim m = Ui.WaitForm(Of frmSokinMeisai)()
         Ui.SetText(m.txtOwnerId, CStr(o))
         Ui.Click(m.btnSearch)
-        Assert.Equal({New Date(Today.Year, Today.Month, 25).ToString("yyyy/MM/dd") & "," & SokinListData.OwnerName(o) & ",90000,-5000,3000,440,88440"},
+        Assert.Equal({first.AddDays(24).ToString("yyyy/MM/dd") & "," & SokinListData.OwnerName(o) & ",90000,-5000,3000,440,88440"},
                      SokinListData.Rows(m.dgvSokinYoteiList, "colSOKIN_YOTEI_DATE", "colOWNER_MEI", "colNYUKIN_ITEM1", "colNYUKIN_ITEM2",
                                         "colNYUKIN_ITEM3", "colFurikomiTesuryo", "colSum1"))
         ' choosing the row shows its details by room
@@ -84,26 +90,33 @@ Public Class SokinListTests
                   m.dgvSokinYoteiList.CurrentCell = m.dgvSokinYoteiList.Rows(0).Cells(0)
                   m.dgvSokinYoteiList.Rows(0).Selected = True
               End Sub)
-        Assert.Equal({"201,50000,50000,成約", "202,40000,40000,成約"},
+        Assert.Equal({"101,50000,50000,成約", "102,40000,40000,成約"},
                      SokinListData.Rows(m.dgvBukkenInfo, "colROOM_NO", "colNyukinItem1", "colSum2", "colKEIYAKU_STATUS"))
         Ui.CloseAll()
     End Sub
 
+End Class
+
+''' <summary>J55 (its report runs on a BackgroundWorker, so it sits in a class of its own).</summary>
+<Collection("REMS")>
+Public Class SokinNenkanTests
+
     ''' <summary>J55: 物件別年間送金一覧 lists an owner's remittances of the year by room and writes the .xlsx report.</summary>
     <Fact>
-    Public Sub NenkanSokin_OwnerYear_ListsRoomsAndReport()
+    Public Sub J55_NenkanSokin_OwnerYear_ListsRoomsAndReport()
         Dim menu = Session.LoginAsAdmin()
-        Dim o = SokinListData.OwnerWithRemittances(menu, {60000, 70000})
+        Dim o = SokinListData.OwnerWithRemittances(menu, 9800, {60000, 70000})
+        Dim first = New Date(Today.Year, Today.Month, 1).AddMonths(2)
         Ui.Click(menu.btnBukkenNenkanSokinList)
         Dim f = Ui.WaitForm(Of frmBukkenNenkanSokinList)()
         Ui.SetText(f.txtOWNER_ID, CStr(o))
-        Ui.Do(Sub() f.txtSokinDate.Value = Today)
+        Ui.Do(Sub() f.txtSokinDate.Value = first)
         Ui.Click(f.btnSearch)
         Dim rows = Ui.Get(Function() f.dgvBukkenSokinList.Rows.Cast(Of DataGridViewRow).
                               Select(Function(r) CStr(r.Cells("colRoom_ID").Value) & ":" & CDec(r.Cells("colSokin_gaku").Value)).ToArray())
         Assert.Equal({"1:58000", "2:70000"}, rows)
-        ' the first row's year by month: this month's rent, deduction and refund, and the year's total with the fee
-        Dim ym = Today.ToString("yyyy年MM月")
+        ' the first row's year by month: the month's rent, deduction and refund, and the year's total with the fee
+        Dim ym = first.ToString("yyyy年MM月")
         Assert.Equal({ym & ",60000,-5000,3000,58000", "※※ 合計 ※※,60000,-5000,3000,58440"},
                      SokinListData.Rows(f.dgvNenkanSokinList, "colSokin_tsuki", "colNYUKIN_ITEM1", "colNYUKIN_ITEM2", "colNYUKIN_ITEM3", "colFurikomi_gaku2").
                          Where(Function(r) r.StartsWith(ym) OrElse r.StartsWith("※")).ToArray())
@@ -128,10 +141,10 @@ Public Class SokinListTests
                 texts = r.ReadToEnd()
             End Using
         End Using
-        Assert.Contains(">送金ハイツ", texts)
-        Assert.Contains(">201<", texts)
-        Assert.Contains(">202<", texts)
-        ' room 201: rent 60,000 and refund 3,000 make the income 63,000; room 202: rent 70,000
+        Assert.Contains(">テスト荘", texts)
+        Assert.Contains(">101<", texts)
+        Assert.Contains(">102<", texts)
+        ' room 101: rent 60,000 and refund 3,000 make the income 63,000; room 102: rent 70,000
         Assert.Contains(">60,000<", texts)
         Assert.Contains(">63,000<", texts)
         Assert.Contains(">70,000<", texts)
@@ -141,9 +154,9 @@ Public Class SokinListTests
 End Class
 
 ''' <summary>
-''' Records for the lists: owners through their own screen (家主情報); properties, contracts, invoices, receipts
-''' and remittances are written to the tables directly: they come from the contract, invoice, receipt and
-''' remittance processing screens (other developers' jobs).
+''' Records for the lists: owners through their own screen (家主情報), contracts and their invoices through the
+''' contract screen (契約登録) on Ky.Seed's properties, receipts through the receipt screen (契約者別入金);
+''' remittances are written to the tables directly, as the remittance processing jobs leave them.
 ''' </summary>
 Public NotInheritable Class SokinListData
 
@@ -176,74 +189,81 @@ Public NotInheritable Class SokinListData
     End Function
 
     ''' <summary>
-    ''' A property (returns its BUKKEN_NO) with a tenant's contract and this month's invoice: rent 70,000 paid by
-    ''' transfer and remitted (66,500), common fee 5,000 unpaid.
+    ''' On Ky.Seed(id)'s property, one contract per rent through 契約一覧 → 新規 (room i to tenant id + i) from
+    ''' the first of the month after next, the first with key money when given; the screen writes their
+    ''' invoices. Returns that month.
     ''' </summary>
-    Public Shared Function InvoiceReceiptRemittance(menu As frmMenu) As Integer
-        Dim o = CreateOwner(menu, "入送家主")
-        Dim b = CInt(Db.Scalar("SELECT ISNULL(MAX(BUKKEN_ID),0) FROM T_BUKKEN")) + 1
-        Db.Table("INSERT INTO T_BUKKEN (BUKKEN_ID, BUKKEN_NO, BUKKEN_MEI, OWNER_ID, OWN_CLASS_CD, DFG, UPDATEID, UPDATETIME) VALUES (@I, @N, @M, @O, 2, 0, 'admin', GETDATE())",
-                 "@I", b, "@N", 8500 + b, "@M", "入送ハイツ" & b, "@O", o)
-        Db.Table("INSERT INTO T_ROOM (BUKKEN_ID, ROOM_ID, ROOM_NO, OWNER_ID, ROOM_CLASS_ID, DFG, UPDATEID, UPDATETIME) VALUES (@B, 1, '101', @O, 1, 0, 'admin', GETDATE())", "@B", b, "@O", o)
-        Dim kys = CInt(Db.Scalar("SELECT ISNULL(MAX(KYS_ID),0) FROM M_KYS")) + 1
-        Db.Table("INSERT INTO M_KYS (KYS_ID, KYS_MEI, DFG, UPDATEID, UPDATETIME) VALUES (@I, N'入送 契約者', 0, 'admin', GETDATE())", "@I", kys)
-        Dim k = CInt(Db.Scalar("SELECT ISNULL(MAX(KEIYAKU_ID),0) FROM T_KEIYAKU")) + 1
-        Db.Table("INSERT INTO T_KEIYAKU (KEIYAKU_ID, KY_SEQ, KY_RENEW_SEQ, KY_UPD_SEQ, BUKKEN_ID, ROOM_ID, KYS_ID, DFG, UPDATEID, UPDATETIME) VALUES (@K, 1, 1, 1, @B, 1, @Y, 0, 'admin', GETDATE())",
-                 "@K", k, "@B", b, "@Y", kys)
-        Dim s = CInt(Db.Scalar("SELECT ISNULL(MAX(SEIKYU_ID),0) FROM T_SEIKYU")) + 1
-        Dim month = New Date(Today.Year, Today.Month, 1)
-        Db.Table("INSERT INTO T_SEIKYU (SEIKYU_ID, KEIYAKU_ID, KY_SEQ, SEIKYU_MONTH, SEIKYU_DATE, SEIKYU_GAKU_TOTAL, NYUKIN_GAKU_TOTAL, DFG, UPDATEID, UPDATETIME) VALUES (@S, @K, 1, @M, @D, 75000, 70000, 0, 'admin', GETDATE())",
-                 "@S", s, "@K", k, "@M", month, "@D", month.AddDays(-5))
-        For Each line In {Tuple.Create(1, 1001, 70000), Tuple.Create(2, 1002, 5000)}
-            Db.Table("INSERT INTO T_SEIKYUM (SEIKYU_ID, SEQ_NO, NYUKIN_ITEM, SEIKYUSAKI_ID, SEIKYU_GAKU, TAX_GAKU, DFG, UPDATEID, UPDATETIME) VALUES (@S, @Q, @I, @Y, @G, 0, 0, 'admin', GETDATE())",
-                     "@S", s, "@Q", line.Item1, "@I", line.Item2, "@Y", kys, "@G", line.Item3)
+    Public Shared Function Contracts(menu As frmMenu, id As Integer, rents As Integer(), Optional keyMoney As Integer = 0) As Date
+        Ui.Click(menu.btnKeiyakuList)
+        Dim list = Ui.WaitForm(Of frmKeiyakuList)()
+        Dim first = New Date(Today.Year, Today.Month, 1).AddMonths(2)
+        For i = 0 To rents.Length - 1
+            Assert.Contains("完了", Ky.RegisterWithItems(list, id, i, id + i, first, rents(i), If(i = 0, keyMoney, 0)))
         Next
-        Dim n = CInt(Db.Scalar("SELECT ISNULL(MAX(NYUKIN_ID),0) FROM T_NYUKIN")) + 1
-        Db.Table("INSERT INTO T_NYUKIN (NYUKIN_ID, NYUKIN_DATE, NYUKIN_GAKU, DFG, UPDATEID, UPDATETIME) VALUES (@N, @D, 70000, 0, 'admin', GETDATE())", "@N", n, "@D", month.AddDays(2))
-        Db.Table("INSERT INTO T_NYUKINM (NYUKIN_ID, SEQ_NO, NYUKIN_GAKU, NYUKIN_KBN, SEIKYU_ID, SEIKYU_SEQ_NO, DFG, UPDATEID, UPDATETIME) VALUES (@N, 1, 70000, 2, @S, 1, 0, 'admin', GETDATE())", "@N", n, "@S", s)
-        Dim m = CInt(Db.Scalar("SELECT ISNULL(MAX(SOKIN_MEISAI_ID),0) FROM T_SOKINM")) + 1
-        Db.Table("INSERT INTO T_SOKINM (SOKIN_MEISAI_ID, BUKKEN_ID, ROOM_ID, OWNER_ID, KEIYAKU_ID, KY_SEQ, NYUKIN_ITEM, SAKUSEI_MOTO_KBN, SAKUSEI_MOTO_ID, SAKUSEI_MOTO_SEQ, SOKIN_GAKU, SOKIN_TAISHO_DATE, SOKIN_YOTEI_DATE, DFG, UPDATEID, UPDATETIME) VALUES (@M, @B, 1, @O, @K, 1, 1001, 1, @S, 1, 66500, @T, @Y, 0, 'admin', GETDATE())",
-                 "@M", m, "@B", b, "@O", o, "@K", k, "@S", s, "@T", month.AddDays(9), "@Y", month.AddDays(24))
-        Return 8500 + b
+        Ui.Do(Sub() list.Close())
+        Return first
     End Function
 
-    ''' <summary>A new owner with one property (per-room ownership) whose rooms 1.. get a remittance of this month each, the first one less 5,000 deducted plus 3,000 refunded.</summary>
-    Public Shared Function OwnerWithRemittances(menu As frmMenu, amounts As Integer()) As Integer
-        Dim o = CreateOwner(menu, "送金家主" & (CInt(Db.Scalar("SELECT COUNT(*) FROM M_OWNER")) + 1))
-        Dim b = CInt(Db.Scalar("SELECT ISNULL(MAX(BUKKEN_ID),0) FROM T_BUKKEN")) + 1
-        Db.Table("INSERT INTO T_BUKKEN (BUKKEN_ID, BUKKEN_NO, BUKKEN_MEI, OWNER_ID, OWN_CLASS_CD, DFG, UPDATEID, UPDATETIME) VALUES (@I, @N, @M, @O, 2, 0, 'admin', GETDATE())",
-                 "@I", b, "@N", 8000 + b, "@M", "送金ハイツ" & b, "@O", o)
-        Dim s = CInt(Db.Scalar("SELECT ISNULL(MAX(SOKIN_MEISAI_ID),0) FROM T_SOKINM"))
-        Dim day = New Date(Today.Year, Today.Month, 25)
+    ''' <summary>The tenant's contract and the rent line (賃料) of its invoice of the month: KEIYAKU_ID, KY_SEQ, SEIKYU_ID, SEQ_NO.</summary>
+    Public Shared Function RentLine(kysId As Integer, month As Date) As DataRow
+        Return Db.Table("SELECT K.KEIYAKU_ID, K.KY_SEQ, S.SEIKYU_ID, M.SEQ_NO FROM T_KEIYAKU K JOIN T_SEIKYU S ON S.KEIYAKU_ID = K.KEIYAKU_ID AND S.KY_SEQ = K.KY_SEQ JOIN T_SEIKYUM M ON M.SEIKYU_ID = S.SEIKYU_ID WHERE K.KYS_ID = @K AND S.SEIKYU_MONTH = @M AND M.NYUKIN_ITEM = 1001 AND S.DFG = 0",
+                        "@K", kysId, "@M", month).Rows(0)
+    End Function
+
+    ''' <summary>
+    ''' J53's records: Ky.Seed(id) and two contracts through the contract screen (room 101: rent 70,000 and key
+    ''' money 120,000; room 102: rent 60,000). Of the first month's invoices room 102's is received through the
+    ''' receipt screen and its rent remitted (57,000: 送金率 100 %, 手数料率 5 %; the remittance line is written
+    ''' directly, as the remittance job leaves it); room 101's stays unpaid. Returns the month.
+    ''' </summary>
+    Public Shared Function InvoiceReceiptRemittance(menu As frmMenu, id As Integer) As Date
+        Ky.Seed(id)
+        Dim first = Contracts(menu, id, {70000, 60000}, 120000)
+        OshiraseData.Pay(menu, id + 1, first)
+        Dim r = RentLine(id + 1, first)
+        Db.Table("INSERT INTO T_SOKINM (SOKIN_MEISAI_ID, BUKKEN_ID, ROOM_ID, OWNER_ID, KEIYAKU_ID, KY_SEQ, NYUKIN_ITEM, SAKUSEI_MOTO_KBN, SAKUSEI_MOTO_ID, SAKUSEI_MOTO_SEQ, SOKIN_GAKU, SOKIN_TAISHO_DATE, SOKIN_YOTEI_DATE, DFG, UPDATEID, UPDATETIME) VALUES (NEXT VALUE FOR seq_SOKINM, @B, 2, @B, @K, @KS, 1001, 1, @S, @Q, 57000, @T, @Y, 0, 'admin', GETDATE())",
+                 "@B", id, "@K", r("KEIYAKU_ID"), "@KS", r("KY_SEQ"), "@S", r("SEIKYU_ID"), "@Q", r("SEQ_NO"), "@T", first.AddDays(9), "@Y", first.AddDays(24))
+        Return first
+    End Function
+
+    ''' <summary>
+    ''' A new owner (家主情報) whose property (Ky.Seed(id), rooms 101 and 102, owned room by room) gets one
+    ''' contract per amount through the contract screen, that rent; each first month is received through the
+    ''' receipt screen and its rent remitted on the 25th. The remittance lines, the property's amount and the
+    ''' owner's transfer (みずほ 東京営業部, fee 440) are written directly, as the remittance jobs leave them,
+    ''' and the destination of the remittance rules the contract screen wrote (left empty there) is set to the
+    ''' owner's account 1, as 送金ルール sets it. Room 101 also gets 5,000 deducted and 3,000 refunded.
+    ''' Returns the OWNER_ID.
+    ''' </summary>
+    Public Shared Function OwnerWithRemittances(menu As frmMenu, id As Integer, amounts As Integer()) As Integer
+        Dim o = CreateOwner(menu, "送金家主" & id)
+        Ky.Seed(id)
+        ' owned room by room (区分所有), both rooms by the new owner
+        Db.Table("UPDATE T_BUKKEN SET OWNER_ID = @O, KASHINUSHI_ID = @O, OWN_CLASS_CD = 2 WHERE BUKKEN_ID = @B", "@O", o, "@B", id)
+        Db.Table("UPDATE T_ROOM SET OWNER_ID = @O WHERE BUKKEN_ID = @B", "@O", o, "@B", id)
+        Dim first = Contracts(menu, id, amounts)
+        Dim day = first.AddDays(24)
+        Dim k1 As DataRow = Nothing
         For i = 1 To amounts.Length
-            Db.Table("INSERT INTO T_ROOM (BUKKEN_ID, ROOM_ID, ROOM_NO, OWNER_ID, ROOM_CLASS_ID, DFG, UPDATEID, UPDATETIME) VALUES (@B, @R, @N, @O, 1, 0, 'admin', GETDATE())",
-                     "@B", b, "@R", i, "@N", CStr(200 + i), "@O", o)
-            ' the room's contract and this month's rent invoice, which the remittance line comes from
-            Dim seikyu = CInt(Db.Scalar("SELECT ISNULL(MAX(SEIKYU_ID),0) FROM T_SEIKYU")) + 1
-            Db.Table("INSERT INTO T_KEIYAKU (KEIYAKU_ID, KY_SEQ, KY_RENEW_SEQ, KY_UPD_SEQ, BUKKEN_ID, ROOM_ID, KEIYAKU_STATUS, DFG, UPDATEID, UPDATETIME) VALUES (@K, 1, 1, 1, @B, @R, 2, 0, 'admin', GETDATE())",
-                     "@K", b * 100 + i, "@B", b, "@R", i)
-            Db.Table("INSERT INTO T_SEIKYU (SEIKYU_ID, KEIYAKU_ID, KY_SEQ, OWNER_ID, SEIKYU_MONTH, SEIKYU_DATE, DFG, UPDATEID, UPDATETIME) VALUES (@S, @K, 1, @O, @M, @D, 0, 'admin', GETDATE())",
-                     "@S", seikyu, "@K", b * 100 + i, "@O", o, "@M", day.AddDays(-24), "@D", day.AddDays(-29))
-            Db.Table("INSERT INTO T_SEIKYUM (SEIKYU_ID, SEQ_NO, NYUKIN_ITEM, SEIKYU_GAKU, TAX_GAKU, NYUKIN_GAKU, DFG, UPDATEID, UPDATETIME) VALUES (@S, 1, 1001, @G, 0, @G, 0, 'admin', GETDATE())",
-                     "@S", seikyu, "@G", amounts(i - 1))
-            Db.Table("INSERT INTO T_SOKINM (SOKIN_MEISAI_ID, BUKKEN_ID, ROOM_ID, OWNER_ID, KEIYAKU_ID, KY_SEQ, NYUKIN_ITEM, SAKUSEI_MOTO_KBN, SAKUSEI_MOTO_ID, SAKUSEI_MOTO_SEQ, SOKIN_GAKU, SOKIN_TAISHO_DATE, SOKIN_YOTEI_DATE, DFG, UPDATEID, UPDATETIME) VALUES (@S, @B, @R, @O, @K, 1, 1001, 1, @I, 1, @G, @T, @Y, 0, 'admin', GETDATE())",
-                     "@S", s + i, "@B", b, "@R", i, "@O", o, "@K", b * 100 + i, "@I", seikyu, "@G", amounts(i - 1), "@T", day.AddDays(-24), "@Y", day)
-            ' the contract's remittance rule: to the owner's account 1 from the start of the year
-            Db.Table("INSERT INTO T_SOKIN_RULE (KEIYAKU_ID, KY_SEQ, BUKKEN_ID, ROOM_ID, SOKINSAKI_ID, SOKINSAKI_KOUZA_SEQ, SHITEI_KOZA_SOKIN_KBN, GYOMU_KIKAN_FROM, DFG, UPDATEID, UPDATETIME) VALUES (@K, 1, @B, @R, @O, 1, 0, @F, 0, 'admin', GETDATE())",
-                     "@K", b * 100 + i, "@B", b, "@R", i, "@O", o, "@F", New Date(Today.Year, 1, 1))
+            OshiraseData.Pay(menu, id + i - 1, first)
+            Dim r = RentLine(id + i - 1, first)
+            If i = 1 Then k1 = r
+            Db.Table("INSERT INTO T_SOKINM (SOKIN_MEISAI_ID, BUKKEN_ID, ROOM_ID, OWNER_ID, KEIYAKU_ID, KY_SEQ, NYUKIN_ITEM, SAKUSEI_MOTO_KBN, SAKUSEI_MOTO_ID, SAKUSEI_MOTO_SEQ, SOKIN_GAKU, SOKIN_TAISHO_DATE, SOKIN_YOTEI_DATE, DFG, UPDATEID, UPDATETIME) VALUES (NEXT VALUE FOR seq_SOKINM, @B, @R, @O, @K, @KS, 1001, 1, @S, @Q, @G, @T, @Y, 0, 'admin', GETDATE())",
+                     "@B", id, "@R", i, "@O", o, "@K", r("KEIYAKU_ID"), "@KS", r("KY_SEQ"), "@S", r("SEIKYU_ID"), "@Q", r("SEQ_NO"), "@G", amounts(i - 1), "@T", first, "@Y", day)
+            ' the remittance destination of the rule the contract screen wrote: the owner's account 1
+            Db.Table("UPDATE T_SOKIN_RULE SET SOKINSAKI_ID = @O, SOKINSAKI_KOUZA_SEQ = 1 WHERE KEIYAKU_ID = @K AND KY_SEQ = @KS", "@O", o, "@K", r("KEIYAKU_ID"), "@KS", r("KY_SEQ"))
         Next
-        ' the first room also gets a deduction (作成元 2, 振込手数料) and a refund (作成元 3, 返金)
+        ' room 101 also gets a deduction (作成元 2, 振込手数料) and a refund (作成元 3, 返金)
         For Each x In {Tuple.Create(2, 9003, -5000), Tuple.Create(3, 8001, 3000)}
-            s += 1
-            Db.Table("INSERT INTO T_SOKINM (SOKIN_MEISAI_ID, BUKKEN_ID, ROOM_ID, OWNER_ID, KEIYAKU_ID, KY_SEQ, NYUKIN_ITEM, SAKUSEI_MOTO_KBN, SOKIN_GAKU, SOKIN_TAISHO_DATE, SOKIN_YOTEI_DATE, DFG, UPDATEID, UPDATETIME) VALUES (@S, @B, 1, @O, @C, 1, @I, @K, @G, @T, @Y, 0, 'admin', GETDATE())",
-                     "@S", s + amounts.Length, "@B", b, "@O", o, "@C", b * 100 + 1, "@I", x.Item2, "@K", x.Item1, "@G", x.Item3, "@T", day.AddDays(-24), "@Y", day)
+            Db.Table("INSERT INTO T_SOKINM (SOKIN_MEISAI_ID, BUKKEN_ID, ROOM_ID, OWNER_ID, KEIYAKU_ID, KY_SEQ, NYUKIN_ITEM, SAKUSEI_MOTO_KBN, SOKIN_GAKU, SOKIN_TAISHO_DATE, SOKIN_YOTEI_DATE, DFG, UPDATEID, UPDATETIME) VALUES (NEXT VALUE FOR seq_SOKINM, @B, 1, @O, @C, @KS, @I, @K, @G, @T, @Y, 0, 'admin', GETDATE())",
+                     "@B", id, "@O", o, "@C", k1("KEIYAKU_ID"), "@KS", k1("KY_SEQ"), "@I", x.Item2, "@K", x.Item1, "@G", x.Item3, "@T", first, "@Y", day)
         Next
-        ' the remittance of the month: the property's amount and the owner's transfer (みずほ 東京営業部, fee 440)
+        ' the remittance of the month: the property's amount and the owner's transfer
         Dim total = amounts.Sum() - 5000 + 3000
         Db.Table("INSERT INTO T_SOKIN_AMOUNT (BUKKEN_ID, OWNER_ID, SOKINSAKI_KOUZA_SEQ, SOKIN_GAKU, SOKIN_TAISHO_DATE, SOKIN_YOTEI_DATE, UPDATEID, UPDATETIME) VALUES (@B, @O, 1, @G, @T, @Y, 'admin', GETDATE())",
-                 "@B", b, "@O", o, "@G", total, "@T", day.AddDays(-24), "@Y", day)
+                 "@B", id, "@O", o, "@G", total, "@T", first, "@Y", day)
         Db.Table("INSERT INTO T_SOKIN_RESULT (OWNER_ID, SOKINSAKI_KOUZA_SEQ, SOKIN_TAISHO_DATE, BANK_CD, BRANCH_CD, YOKIN_KIND, KOUZA_NO, RCV_KOUZA_MEIGI_KANA, SOKIN_GAKU, FURIKOMI_FEE, FURIKOMI_GAKU, FURIKOMI_DATE, SOKIN_END_FLG, FILE_MAKE_FLG, UPDATEID, UPDATETIME) VALUES (@O, 1, @T, 1, 1, 1, 1234567, N'ｿｳｷﾝﾔﾇｼ', @G, 440, @F, @Y, 1, 1, 'admin', GETDATE())",
-                 "@O", o, "@T", day.AddDays(-24), "@G", total, "@F", total - 440, "@Y", day)
+                 "@O", o, "@T", first, "@G", total, "@F", total - 440, "@Y", day)
         Return o
     End Function
 

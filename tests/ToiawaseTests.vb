@@ -6,7 +6,7 @@ Imports System.Text
 Public Class ToiawaseTests
 
     <Fact>
-    Public Sub RegisterUpdateDelete_TwoInquiries_ListAndCsv()
+    Public Sub J50_Toiawase_RegisterUpdateDelete_TwoInquiries_ListAndCsv()
         Dim menu = Session.LoginAsAdmin()
         Dim list = ToiawaseData.OpenList(menu)
         Ui.SetText(list.txtRENRAKUSHA_MEI, "登録")
