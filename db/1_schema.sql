@@ -683,6 +683,7 @@ CREATE TABLE M_SHOHIZEI (
 GO
 
 CREATE TABLE M_SKRULE_BUKKEN_ROOM (
+    -- The month and day kinds frmSokinrule shows in combos (SelectedValue) are INT like M_KBN.KBN_CD.
     SEQ_NO                       INT NOT NULL,
     BUKKEN_ID                    INT,
     CALC_RULE_KBN                SMALLINT,
@@ -696,13 +697,13 @@ CREATE TABLE M_SKRULE_BUKKEN_ROOM (
     KANRI_FEE_SEIKYU_KBN_KEIYAKU SMALLINT,
     KANRI_KEITAI                 SMALLINT,
     MANGAKU_SOKIN_KBN            SMALLINT,
-    NYUKIN_DATE_KBN              SMALLINT,
-    NYUKIN_MONTH_KBN             SMALLINT,
+    NYUKIN_DATE_KBN              INT,
+    NYUKIN_MONTH_KBN             INT,
     ROOM_ID                      INT,
     SOKINSAKI_ID                 INT,
     SOKINSAKI_KOUZA_SEQ          SMALLINT,
-    SOKIN_DATE                   SMALLINT,
-    SOKIN_MONTH_KBN              SMALLINT,
+    SOKIN_DATE                   INT,
+    SOKIN_MONTH_KBN              INT,
     TAX_INC_KBN                  SMALLINT,
     TEIGAKU                      DECIMAL(18,0),
     DFG                          SMALLINT NOT NULL DEFAULT 0,
@@ -715,12 +716,13 @@ CREATE TABLE M_SKRULE_BUKKEN_ROOM (
 GO
 
 CREATE TABLE M_SKRULE_KOUJO_BUKKEN_ROOM (
+    -- TAX_KBN is INT like M_KBN.KBN_CD: frmSokinrule shows it in a grid combo.
     KOUJO_GAKU DECIMAL(18,0),
     KOUJO_ITEM SMALLINT,
     SEQ_NO     INT,
     SETTEI_KBN SMALLINT,
     TAX_GAKU   DECIMAL(18,0),
-    TAX_KBN    SMALLINT,
+    TAX_KBN    INT,
     TAX_RATE   SMALLINT,
     DFG        SMALLINT NOT NULL DEFAULT 0,
     CREATEID   VARCHAR(20),
@@ -731,11 +733,12 @@ CREATE TABLE M_SKRULE_KOUJO_BUKKEN_ROOM (
 GO
 
 CREATE TABLE M_SKRULE_KOUJO_INIT (
+    -- TAX_KBN is INT like M_KBN.KBN_CD: frmSokinrule shows it in a grid combo.
     KOUJO_GAKU DECIMAL(18,0),
     KOUJO_ITEM SMALLINT,
     SETTEI_KBN SMALLINT,
     TAX_GAKU   DECIMAL(18,0),
-    TAX_KBN    SMALLINT,
+    TAX_KBN    INT,
     TAX_RATE   SMALLINT,
     DFG        SMALLINT NOT NULL DEFAULT 0,
     CREATEID   VARCHAR(20),
@@ -1037,14 +1040,16 @@ CREATE TABLE T_KEIYAKU (
     FURIKAE_START_MONTH     DATETIME,
     HOSHO_DETAIL            NVARCHAR(1000),
     HOSHO_GYS_ID            INT,
-    KEIYAKU_CLASS_CD        SMALLINT,
+    -- INT, as M_KBN.KBN_CD: frmKeiyakuEnt sets its M_KBN combos' SelectedValue from KEIYAKU_CLASS_CD,
+    -- KEIYAKU_RENEW_FLG and KEIYAKU_STATUS (a revision or renewal writes them back from the combos).
+    KEIYAKU_CLASS_CD        INT,
     KEIYAKU_DATE            DATETIME,
     KEIYAKU_HIST_INFO_CNT   SMALLINT,
     KEIYAKU_KAKUTEI_DATE    DATETIME,
     KEIYAKU_KIKAN_FROM      DATETIME,
     KEIYAKU_KIKAN_TO        DATETIME,
-    KEIYAKU_RENEW_FLG       SMALLINT,
-    KEIYAKU_STATUS          SMALLINT,
+    KEIYAKU_RENEW_FLG       INT,
+    KEIYAKU_STATUS          INT,
     KEIYAKU_TANTO_ID        VARCHAR(20),
     KYS_HOSHO_SEQ_NO1       SMALLINT,
     KYS_HOSHO_SEQ_NO2       SMALLINT,
@@ -1082,7 +1087,7 @@ CREATE TABLE T_KEIYAKU_CANCEL (
     KYS_ID               INT,
     ROOM_ID              INT,
     SEISANGAK_FIX_DATE   DATETIME,
-    SEISAN_STATUS        SMALLINT,
+    SEISAN_STATUS        INT,      -- INT like M_KBN.KBN_CD: frmKaiyakuEnt sets its status combo's SelectedValue from it
     DFG                  SMALLINT NOT NULL DEFAULT 0,
     CREATEID             VARCHAR(20),
     CREATEDATE           DATETIME2(7),

@@ -134,6 +134,11 @@ Partial Public Class frmKaiyakuEnt
         'コンボボックス作成
         setCmb()
 
+        ' Mono creates a grid's handle only when its tab is first shown, and then removes the new
+        ' row (RowsRemoved), which marks that grid changed; creating the handles here, before the
+        ' loaders run and the change flags are reset, keeps that out of the flags.
+        For Each dgv As DataGridView In com.GetAllControls(Me).OfType(Of DataGridView)() : Dim h = dgv.Handle : Next
+
         ' An unknown mode only shows a message. The form still opens, and permission limits are
         ' still applied.
         Select Case intMode
