@@ -423,8 +423,9 @@ Public Class repKeiyakuKoshin
             End If
 
             ''ファイルパス（ファイル名）
-            Dim drw As DataRow = dtKeiyaku.Rows(0)
-            ' Header data comes from the first row. Example name: report name +
+            Dim drw As DataRow = dtKeiyaku.Select("KEIYAKU_KIKAN_TO IS NOT NULL")(0)
+            ' Header data comes from the first row that carries the term (the next term's rows,
+            ' NYUKIN_CLASS 99, carry none, and the query has no ORDER BY). Example name: report name +
             ' "_(123)NAME_20240331_45.xlsx". An exception here, for example from an unparsable end
             ' date, fills message and stops the whole run.
             Dim saveName As String = "_" & "(" & drw("KYS_ID").ToString & ")" & drw("KYS_MEI").ToString & "_" & Format(Date.Parse(drw("KEIYAKU_KIKAN_TO")), "yyyyMMdd").ToString & "_" & drw("KEIYAKU_ID").ToString
@@ -478,7 +479,7 @@ Public Class repKeiyakuKoshin
     Private Function HeaderDataSet(oeSheet As Microsoft.Office.Interop.Excel.Worksheet) As Boolean
 
         Dim cls_ExOut As New clsExcelOutPut
-        Dim drw As DataRow = dtKeiyaku.Rows(0)
+        Dim drw As DataRow = dtKeiyaku.Select("KEIYAKU_KIKAN_TO IS NOT NULL")(0)
 
         Try
 
@@ -517,7 +518,7 @@ Public Class repKeiyakuKoshin
     Private Function FooterDataSet(oeSheet As Microsoft.Office.Interop.Excel.Worksheet) As Boolean
 
         Dim cls_ExOut As New clsExcelOutPut
-        Dim drw As DataRow = dtKeiyaku.Rows(0)
+        Dim drw As DataRow = dtKeiyaku.Select("KEIYAKU_KIKAN_TO IS NOT NULL")(0)
 
         Try
             ' The payment deadline is the end of the month before the term ends: end 2024/03/31

@@ -5,23 +5,23 @@ Public Class KeiyakuTests
     <Fact>
     Public Sub J18_Keiyaku_RegisterTwo_ListFindsThem()
         Dim menu = Session.LoginAsAdmin()
-        Ky.Seed(10)
+        Dim s = Ky.SeedByScreens(menu, "一覧荘", "ｲﾁﾗﾝｿｳ", "山田太郎", "鈴木花子")
         Ui.Click(menu.btnKeiyakuList)
         Dim list = Ui.WaitForm(Of frmKeiyakuList)()
 
-        Assert.Contains("完了", Ky.Register(list, 10, 0, 10))
-        Assert.Contains("完了", Ky.Register(list, 10, 1, 11))
+        Assert.Contains("完了", Ky.Register(list, s.No, 0, s.Kys(0)))
+        Assert.Contains("完了", Ky.Register(list, s.No, 1, s.Kys(1)))
 
-        Dim t = Db.Table("SELECT K.KYS_ID, R.ROOM_NO, K.KEIYAKU_STATUS FROM T_KEIYAKU K JOIN T_ROOM R ON R.BUKKEN_ID = K.BUKKEN_ID AND R.ROOM_ID = K.ROOM_ID WHERE K.BUKKEN_ID = 10 ORDER BY R.ROOM_NO")
+        Dim t = Db.Table("SELECT K.KYS_ID, R.ROOM_NO, K.KEIYAKU_STATUS FROM T_KEIYAKU K JOIN T_ROOM R ON R.BUKKEN_ID = K.BUKKEN_ID AND R.ROOM_ID = K.ROOM_ID WHERE K.BUKKEN_ID = @B ORDER BY R.ROOM_NO", "@B", s.Id)
         Assert.Equal(2, t.Rows.Count)
         Assert.Equal("101", CStr(t.Rows(0)("ROOM_NO")))
-        Assert.Equal(11, CInt(t.Rows(1)("KYS_ID")))
-        Assert.Equal(2, CInt(Db.Scalar("SELECT COUNT(*) FROM T_KEIYAKU_TENANT T JOIN T_KEIYAKU K ON K.KEIYAKU_ID = T.KEIYAKU_ID WHERE K.BUKKEN_ID = 10")))
+        Assert.Equal(s.Kys(1), CInt(t.Rows(1)("KYS_ID")))
+        Assert.Equal(2, CInt(Db.Scalar("SELECT COUNT(*) FROM T_KEIYAKU_TENANT T JOIN T_KEIYAKU K ON K.KEIYAKU_ID = T.KEIYAKU_ID WHERE K.BUKKEN_ID = @B", "@B", s.Id)))
 
-        Ui.SetText(list.txtBukkenNo, "10")
+        Ui.SetText(list.txtBukkenNo, CStr(s.No))
         Ui.Click(list.btnSearch)
         Dim names = Ui.Get(Function() list.dgvKeiyakuList.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colKYS_mei").Value)).ToList())
-        Assert.Equal({"山田太郎10", "鈴木花子11"}, names.OrderBy(Function(n) n).ToArray())
+        Assert.Equal({"山田太郎", "鈴木花子"}, names.OrderBy(Function(n) n).ToArray())
         Ui.CloseAll()
     End Sub
 
@@ -49,15 +49,15 @@ Public Class KeiyakuTests
     <Fact>
     Public Sub J18_Keiyaku_RegisterWithRent_WritesInvoices_FirstMonthProrated()
         Dim menu = Session.LoginAsAdmin()
-        Ky.Seed(40)
+        Dim s = Ky.SeedByScreens(menu, "家賃荘", "ﾔﾁﾝｿｳ", "田中一郎", "佐藤花子")
         Ui.Click(menu.btnKeiyakuList)
         Dim list = Ui.WaitForm(Of frmKeiyakuList)()
         Dim first = New Date(Date.Today.Year, Date.Today.Month, 1).AddMonths(2)
 
-        Assert.Contains("完了", Ky.RegisterWithItems(list, 40, 0, 40, first.AddDays(2), 80000))
-        Assert.Contains("完了", Ky.RegisterWithItems(list, 40, 1, 41, first, 60000, 120000))
+        Assert.Contains("完了", Ky.RegisterWithItems(list, s.No, 0, s.Kys(0), first.AddDays(2), 80000))
+        Assert.Contains("完了", Ky.RegisterWithItems(list, s.No, 1, s.Kys(1), first, 60000, 120000))
 
-        Dim a = Ky.Invoices(40, 40)
+        Dim a = Ky.Invoices(s.Id, s.Kys(0))
         Dim days = Date.DaysInMonth(first.Year, first.Month)
         Assert.Equal(25, a.Rows.Count)
         Assert.Equal(Math.Floor(80000D * (days - 2) / days), CDec(a.Rows(0)("SEIKYU_GAKU_TOTAL")))
@@ -65,15 +65,15 @@ Public Class KeiyakuTests
         Assert.Equal(first, CDate(a.Rows(0)("SEIKYU_MONTH")))
         Assert.All(a.Rows.Cast(Of DataRow).Skip(1), Sub(r) Assert.Equal(80000D, CDec(r("SEIKYU_GAKU_TOTAL"))))
         ' a contract from the 1st: the rent in full, and the key money (礼金) on the first invoice
-        Dim b = Ky.Invoices(40, 41)
+        Dim b = Ky.Invoices(s.Id, s.Kys(1))
         Assert.Equal(24, b.Rows.Count)
         Assert.Equal(180000D, CDec(b.Rows(0)("SEIKYU_GAKU_TOTAL")))
         Assert.All(b.Rows.Cast(Of DataRow).Skip(1), Sub(r) Assert.Equal(60000D, CDec(r("SEIKYU_GAKU_TOTAL"))))
-        Dim m = Db.Table("SELECT M.NYUKIN_ITEM, SUM(M.SEIKYU_GAKU) AS GAKU, COUNT(*) AS N, MIN(M.SEIKYUSAKI_ID) AS SAKI FROM T_SEIKYUM M JOIN T_SEIKYU S ON S.SEIKYU_ID = M.SEIKYU_ID JOIN T_KEIYAKU K ON K.KEIYAKU_ID = S.KEIYAKU_ID AND K.KY_SEQ = S.KY_SEQ WHERE K.KYS_ID = 41 GROUP BY M.NYUKIN_ITEM ORDER BY M.NYUKIN_ITEM")
-        Assert.Equal({"1001:24:1440000:41", "2003:1:120000:41"},
+        Dim m = Db.Table("SELECT M.NYUKIN_ITEM, SUM(M.SEIKYU_GAKU) AS GAKU, COUNT(*) AS N, MIN(M.SEIKYUSAKI_ID) AS SAKI FROM T_SEIKYUM M JOIN T_SEIKYU S ON S.SEIKYU_ID = M.SEIKYU_ID JOIN T_KEIYAKU K ON K.KEIYAKU_ID = S.KEIYAKU_ID AND K.KY_SEQ = S.KY_SEQ WHERE K.KYS_ID = @K GROUP BY M.NYUKIN_ITEM ORDER BY M.NYUKIN_ITEM", "@K", s.Kys(1))
+        Assert.Equal({"1001:24:1440000:" & s.Kys(1), "2003:1:120000:" & s.Kys(1)},
                      m.Rows.Cast(Of DataRow).Select(Function(r) r("NYUKIN_ITEM") & ":" & r("N") & ":" & CDec(r("GAKU")).ToString("0") & ":" & r("SAKI")).ToArray())
         ' and the rent's remittance rule
-        Assert.Equal(100D, CDec(Db.Scalar("SELECT R.SOKIN_RATE FROM T_KEIYAKU_SOKIN_RULE R JOIN T_KEIYAKU K ON K.KEIYAKU_ID = R.KEIYAKU_ID AND K.KY_SEQ = R.KY_SEQ WHERE K.KYS_ID = 41 AND R.NYUKIN_ITEM = 1001")))
+        Assert.Equal(100D, CDec(Db.Scalar("SELECT R.SOKIN_RATE FROM T_KEIYAKU_SOKIN_RULE R JOIN T_KEIYAKU K ON K.KEIYAKU_ID = R.KEIYAKU_ID AND K.KY_SEQ = R.KY_SEQ WHERE K.KYS_ID = @K AND R.NYUKIN_ITEM = 1001", "@K", s.Kys(1))))
         Ui.CloseAll()
     End Sub
 
@@ -143,26 +143,26 @@ Public Class KeiyakuTests
     <Fact>
     Public Sub J19_Keiyaku_Renew_AddsKySeqWithTheLongerPeriod()
         Dim menu = Session.LoginAsAdmin()
-        Ky.Seed(70)
+        Dim s = Ky.SeedByScreens(menu, "更新荘", "ｺｳｼﾝｿｳ", "高橋三郎", "伊藤四郎")
         Ui.Click(menu.btnKeiyakuList)
         Dim list = Ui.WaitForm(Of frmKeiyakuList)()
         Dim first = New Date(Date.Today.Year, Date.Today.Month, 1).AddMonths(2)
-        Assert.Contains("完了", Ky.RegisterWithItems(list, 70, 0, 70, first, 80000))
-        Assert.Contains("完了", Ky.RegisterWithItems(list, 70, 1, 71, first, 70000))
+        Assert.Contains("完了", Ky.RegisterWithItems(list, s.No, 0, s.Kys(0), first, 80000))
+        Assert.Contains("完了", Ky.RegisterWithItems(list, s.No, 1, s.Kys(1), first, 70000))
 
-        Dim ent = Ky.Open(list, 70, "101", list.btnKeiyakuUpd)
+        Dim ent = Ky.Open(list, s.No, "101", list.btnKeiyakuUpd)
         Dim newTo = first.AddYears(4).AddDays(-1)
         Ui.Do(Sub() ent.txtKeiyaku_kikan_to.Value = newTo)
         Ui.Click(ent.btnKeiyaku)
         Ui.Answer(DialogResult.OK)
         Assert.Contains("契約更新", Ui.Answer())
 
-        Dim t = Db.Table("SELECT KY_SEQ, KY_RENEW_SEQ, KEIYAKU_KIKAN_TO FROM T_KEIYAKU WHERE KYS_ID = 70 ORDER BY KY_SEQ")
+        Dim t = Db.Table("SELECT KY_SEQ, KY_RENEW_SEQ, KEIYAKU_KIKAN_TO FROM T_KEIYAKU WHERE KYS_ID = @K ORDER BY KY_SEQ", "@K", s.Kys(0))
         Assert.Equal(2, t.Rows.Count)
         Assert.Equal(2, CInt(t.Rows(1)("KY_SEQ")))
         Assert.Equal(2, CInt(t.Rows(1)("KY_RENEW_SEQ")))
         Assert.Equal(newTo, CDate(t.Rows(1)("KEIYAKU_KIKAN_TO")))
-        Assert.Equal(1, CInt(Db.Scalar("SELECT COUNT(*) FROM T_KEIYAKU WHERE KYS_ID = 71")))
+        Assert.Equal(1, CInt(Db.Scalar("SELECT COUNT(*) FROM T_KEIYAKU WHERE KYS_ID = @K", "@K", s.Kys(1))))
         Ui.CloseAll()
     End Sub
 
@@ -293,6 +293,39 @@ Friend NotInheritable Class Ky
     ''' <summary>The current invoices of the tenant's contract in the property, by month.</summary>
     Public Shared Function Invoices(bukkenId As Integer, kysId As Integer) As DataTable
         Return Db.Table("SELECT S.SEIKYU_MONTH, S.SEIKYU_GAKU_TOTAL, S.HIWARI_KBN, S.KY_SEQ FROM T_SEIKYU S JOIN T_KEIYAKU K ON K.KEIYAKU_ID = S.KEIYAKU_ID AND K.KY_SEQ = S.KY_SEQ WHERE K.BUKKEN_ID = @B AND K.KYS_ID = @K AND S.DFG = 0 ORDER BY S.SEIKYU_MONTH", "@B", bukkenId, "@K", kysId)
+    End Function
+
+    ''' <summary>
+    ''' What contracts need, registered through the screens as a user does: an owner (家主一覧 → 登録),
+    ''' a property of that name with the owner as lessor and owner (物件一覧 → 新規登録), one room a
+    ''' tenant, numbered 101, 102, … (部屋登録), and the tenants (契約者一覧 → 登録). Returns the
+    ''' property's number and ID and the tenants' IDs in the order given.
+    ''' </summary>
+    Public Shared Function SeedByScreens(menu As frmMenu, name As String, kana As String, ParamArray tenants() As String) As (No As Integer, Id As Integer, Kys As Integer())
+        Dim owner = name & "家主"
+        Bk.RegisterOwners(menu, owner)
+        Dim list = Bk.OpenList(menu)
+        Dim id = Bk.RegisterBukken(list, name, kana, owner, owner)
+        Dim f = Bk.OpenBukken(list, name)
+        Rm.AddRooms(f, tenants.Select(Function(t, i) CStr(101 + i)).ToArray())
+        Ui.Click(f.btnEnd)
+        Ui.Click(list.btnEnd)
+
+        Ui.Click(menu.btnKYSList)
+        ' the list searches as it opens; with no tenants yet it says so
+        If CInt(Db.Scalar("SELECT COUNT(*) FROM M_KYS WHERE DFG = 0")) = 0 Then Ui.Answer()
+        Dim kysList = Ui.WaitForm(Of frmKYSList)()
+        Dim kys As New List(Of Integer)
+        For Each t In tenants
+            Ui.Click(kysList.btnIns)
+            Dim k = Ui.WaitForm(Of frmKYSEnt)()
+            Ui.Do(Sub() k.optKojin.Checked = True)
+            Type(k.txtKYS_MEI, t, k.txtTEL1)
+            Grid16.Execute(k.btnExc)
+            kys.Add(CInt(Db.Scalar("SELECT MAX(KYS_ID) FROM M_KYS WHERE KYS_MEI = @M AND DFG = 0", "@M", t)))
+        Next
+        Ui.Click(kysList.btnEnd)
+        Return (CInt(Db.Scalar("SELECT BUKKEN_NO FROM T_BUKKEN WHERE BUKKEN_ID = @B", "@B", id)), id, kys.ToArray())
     End Function
 
     ''' <summary>An owner, a property (number = id) with rooms 101 and 102, and tenants id and id + 1.</summary>
