@@ -3,7 +3,7 @@
 Public Class ImpNyukinTests
 
     <Fact>
-    Public Sub ImpNyukin_ImportsTheDepositLines()
+    Public Sub J34_ImpNyukin_ImportsTheDepositLines()
         Dim file = ImpNyukinData.WriteFile("imp_ok", {ImpNyukinData.Today("50000", "ﾄﾘｺﾐ ｲﾁﾛｳ"), ImpNyukinData.Today("23000", "ﾄﾘｺﾐ ｼﾞﾛｳ")})
         Dim before = CInt(Db.Scalar("SELECT COUNT(*) FROM T_IMP_NYUKINM"))
 
@@ -42,12 +42,13 @@ Public Class ImpNyukinTests
 
 
     <Fact>
-    Public Sub NyukinMaching_PostsPayment_KeepsSurplus_LearnsKana()
-        Dim kys = NyukinData.NewKys("照合　九郎", "ｼﾖｳｺﾞｳ ｸﾛｳ")
-        Dim s1 = NyukinData.NewSeikyu(kys, "2026/12/01", 70000, 0)
+    Public Sub J35_NyukinMaching_PostsPayment_KeepsSurplus_LearnsKana()
+        Dim menu = Session.LoginAsAdmin()
+        Dim first = NyukinData.Contracts(menu, 700, 70000, 0)
+        Dim kys = 700
+        Dim s1 = NyukinData.SeikyuOf(kys, first)
         Dim file = ImpNyukinData.WriteFile("imp_match", {ImpNyukinData.Today("75000", "ｼﾖｳｺﾞｳ ｸﾛｳ"), ImpNyukinData.Today("80000", "ﾀﾞﾚｶ ｼﾗﾅｲ")})
 
-        Dim menu = Session.LoginAsAdmin()
         Dim imp = ImpNyukinData.Import(menu, file)
         Ui.Answer()
         Dim impId = CInt(Db.Scalar("SELECT MAX(IMP_ID) FROM T_IMP_NYUKIN"))
@@ -56,15 +57,8 @@ Public Class ImpNyukinTests
         Dim row = MatchingRow(m, "ｼﾖｳｺﾞｳ ｸﾛｳ")
         Assert.Equal("対象なし", Ui.Get(Function() CStr(m.dgvMatchingList.Rows(row).Cells("colSHOGO").Value)))
 
-        ' 🔍 → 請求選択: the tenant's open line, ticked and chosen
-        ClickCellContent(m.dgvMatchingList, row, 9)
-        Dim subFrm = Ui.WaitForm(Of frmNyukinMaching_Sub)()
-        Ui.SetText(subFrm.txtKana, "")
-        Ui.SetText(subFrm.txtSEIKYUSAKI_ID, CStr(kys))
-        Ui.Click(subFrm.btnSearch)
-        Assert.Equal(1, Ui.Get(Function() subFrm.dgvMinyukin.Rows.Count))
-        Ui.Do(Sub() subFrm.dgvMinyukin.Rows(0).Cells("colChk").Value = True)
-        Ui.Click(subFrm.btnSelect)
+        ' 🔍 → 請求選択: the tenant's open line of the first month, ticked and chosen
+        PickInvoice(m, row, kys, first)
         Assert.Equal("金額不一致", Ui.Get(Function() CStr(m.dgvMatchingList.Rows(row).Cells("colSHOGO").Value)))
 
         ' 入金処理: 70,000 clears the invoice, 5,000 is kept as a surplus, the kana is learned
@@ -101,18 +95,19 @@ Public Class ImpNyukinTests
     End Sub
 
     <Fact>
-    Public Sub ImpNyukinSub_ShowsWhatTheImportCleared()
-        Dim kys = NyukinData.NewKys("消込　十一郎", "ｹｼｺﾐ ｼﾞﾕｳｲﾁﾛｳ")
-        Dim s1 = NyukinData.NewSeikyu(kys, "2026/12/01", 33000, 0)
-        NyukinData.Exec("INSERT INTO M_KYS_SHOUGOU (KYS_ID, SEQ_NO, SHOUGOU_MEI_KANA, DFG, UPDATETIME) VALUES (@K, 1, 'ｹｼｺﾐ ｼﾞﾕｳｲﾁﾛｳ', 0, SYSDATETIME())", "@K", kys)
+    Public Sub J36_ImpNyukinSub_ShowsWhatTheImportCleared()
+        Dim menu = Session.LoginAsAdmin()
+        Dim first = NyukinData.Contracts(menu, 710, 33000, 0)
+        Dim kys = 710
+        Dim s1 = NyukinData.SeikyuOf(kys, first)
         Dim file = ImpNyukinData.WriteFile("imp_result", {ImpNyukinData.Today("33000", "ｹｼｺﾐ ｼﾞﾕｳｲﾁﾛｳ"), ImpNyukinData.Today("4000", "ﾐｼﾖｳｺﾞｳ")})
 
-        Dim menu = Session.LoginAsAdmin()
         Dim imp = ImpNyukinData.Import(menu, file)
         Ui.Answer()
         Dim impId = CStr(Db.Scalar("SELECT MAX(IMP_ID) FROM T_IMP_NYUKIN"))
         Ui.Click(imp.btnMaching)
         Dim m = Ui.WaitForm(Of frmNyukinMaching)()
+        PickInvoice(m, MatchingRow(m, "ｹｼｺﾐ ｼﾞﾕｳｲﾁﾛｳ"), kys, first)
         Ui.Click(m.btnNyukin)
         Ui.Answer(DialogResult.Yes)
         Ui.Answer()
@@ -127,10 +122,26 @@ Public Class ImpNyukinTests
         Dim lines = Ui.Get(Function() subFrm.dgvResult.Rows.Cast(Of DataGridViewRow).Select(
             Function(r) CStr(r.Cells("colFURIKOMIMEI_KANA").FormattedValue) & "|" & CStr(r.Cells("colKINGAKU").FormattedValue) & "|" & CStr(r.Cells("colNYUKIN_TARGET").FormattedValue)).ToList())
         Assert.Equal({"ｹｼｺﾐ ｼﾞﾕｳｲﾁﾛｳ|33,000|消込済", "ﾐｼﾖｳｺﾞｳ|4,000|未定"}, lines)
-        Assert.Equal("消込　十一郎", Ui.Get(Function() CStr(subFrm.dgvImpNyukinm.Rows(0).Cells("colSEIKYUSHA").FormattedValue)))
+        Assert.Equal("山田太郎710", Ui.Get(Function() CStr(subFrm.dgvImpNyukinm.Rows(0).Cells("colSEIKYUSHA").FormattedValue)))
         Assert.Equal("33,000", Ui.Get(Function() CStr(subFrm.dgvImpNyukinm.Rows(0).Cells("colKESHIKOMIGAKU").FormattedValue)))
         Assert.Equal(CStr(s1), CStr(Db.Scalar("SELECT M.SEIKYU_ID FROM T_IMP_RESULT R JOIN T_NYUKINM M ON M.NYUKIN_ID = R.NYUKIN_ID AND M.SEQ_NO = R.NYUKIN_SEQ_NO WHERE R.IMP_ID = @I", "@I", CInt(impId))))
         Ui.CloseAll()
+    End Sub
+
+    ''' <summary>🔍 of a deposit → 請求選択: the tenant's open invoice of the month, ticked and chosen.</summary>
+    Private Shared Sub PickInvoice(m As frmNyukinMaching, row As Integer, kys As Integer, month As Date)
+        ClickCellContent(m.dgvMatchingList, row, 9)
+        Dim subFrm = Ui.WaitForm(Of frmNyukinMaching_Sub)()
+        Ui.SetText(subFrm.txtKana, "")
+        Ui.SetText(subFrm.txtSEIKYUSAKI_ID, CStr(kys))
+        Ui.Do(Sub()
+                  subFrm.txtSEIKYU_MONTH_From.Value = month
+                  subFrm.txtSEIKYU_MONTH_To.Value = month
+              End Sub)
+        Ui.Click(subFrm.btnSearch)
+        Assert.Equal(1, Ui.Get(Function() subFrm.dgvMinyukin.Rows.Count))
+        Ui.Do(Sub() subFrm.dgvMinyukin.Rows(0).Cells("colChk").Value = True)
+        Ui.Click(subFrm.btnSelect)
     End Sub
 
     Private Shared Function MatchingRow(m As frmNyukinMaching, kana As String) As Integer

@@ -3,17 +3,19 @@
 Public Class KazyoTests
 
     <Fact>
-    Public Sub KazyoList_ListsTheTenantsSurplusesWithTotal()
-        Dim kys = NyukinData.NewKys("過剰　一子")
+    Public Sub J39_KazyoList_ListsTheTenantsSurplusesWithTotal()
+        Dim menu = Session.LoginAsAdmin()
+        NyukinData.Contracts(menu, 800, 60000, 0)
+        Dim kys = 800
+        ' overpayments, as receipts beyond the invoice (J30) leave them
         KazyoData.NewSurplus(kys, "2026/10/05", 3000)
         KazyoData.NewSurplus(kys, "2026/11/05", 4500)
 
-        Dim menu = Session.LoginAsAdmin()
         Dim list = OpenList(menu, kys)
         Dim grid = list.dgvSurplusList
         Dim rows = Ui.Get(Function() grid.Rows.Cast(Of DataGridViewRow).Select(
             Function(r) CStr(r.Cells("colSURPLUS_MEI").FormattedValue) & "|" & CStr(r.Cells("colSURPLUS_GAKU").FormattedValue) & "|" & CStr(r.Cells("colSURPLUS_ZANDAKA").FormattedValue)).ToList())
-        Assert.Equal({"過剰　一子|3,000|3,000", "過剰　一子|4,500|4,500", "合計||7,500"}, rows)
+        Assert.Equal({"山田太郎800|3,000|3,000", "山田太郎800|4,500|4,500", "合計||7,500"}, rows)
 
         ' 詳細: both surpluses of the tenant with their balances
         NyukinData.SelectRow(grid, 0)
@@ -25,13 +27,14 @@ Public Class KazyoTests
 
 
     <Fact>
-    Public Sub KazyoEnt_RegisterUpdateDelete()
-        Dim kys = NyukinData.NewKys("過剰　二子")
+    Public Sub J40_KazyoEnt_RegisterUpdateDelete()
+        Dim menu = Session.LoginAsAdmin()
+        NyukinData.Contracts(menu, 810, 60000, 0)
+        Dim kys = 810
         KazyoData.NewSurplus(kys, "2026/10/05", 2000)
         KazyoData.NewSurplus(kys, "2026/10/20", 2500)
         Dim keiyaku = NyukinData.KeiyakuOf(kys)
 
-        Dim menu = Session.LoginAsAdmin()
         Dim detail = OpenDetail(menu, kys)
         Assert.Equal(2, Ui.Get(Function() detail.dgvDetail.Rows.Count))
 
@@ -41,7 +44,7 @@ Public Class KazyoTests
         Ui.SetText(ent.txtKEIYAKU_ID, CStr(keiyaku))
         Ui.SetText(ent.txtDEPOSIT_GAKU, "6000")
         Ui.Do(Sub()
-                  ent.txtDEPOSIT_DATE.Value = New Date(2026, 11, 10)
+                  ent.txtDEPOSIT_DATE.Value = Date.Today
                   ent.cmbNYUKIN_KBN.SelectedValue = 1
                   ent.btnExc.Focus()
               End Sub)
@@ -78,17 +81,18 @@ Public Class KazyoTests
 
 
     <Fact>
-    Public Sub HenkinEnt_RefundsToTheTenant_ByOffsetAgainstTheMonthsInvoice()
-        Dim kys = NyukinData.NewKys("返金　三子")
+    Public Sub J41_HenkinEnt_RefundsToTheTenant_ByOffsetAgainstTheMonthsInvoice()
+        Dim menu = Session.LoginAsAdmin()
+        Dim first = NyukinData.Contracts(menu, 820, 50000, 0)
+        Dim kys = 820
         Dim s1 = KazyoData.NewSurplus(kys, "2026/10/05", 8000)
         KazyoData.NewSurplus(kys, "2026/10/25", 1200)
-        Dim seikyu = NyukinData.NewSeikyu(kys, "2026/12/01", 50000, 0)
+        Dim seikyu = NyukinData.SeikyuOf(kys, first)
 
-        Dim menu = Session.LoginAsAdmin()
         Dim detail = OpenDetail(menu, kys)
         Dim ent = OpenHenkin(detail, s1)
         Assert.Equal("8,000", Ui.Get(Function() ent.txtREPAY_GAKU.Text))
-        FillHenkin(ent, "5000")
+        FillHenkin(ent, "5000", first.AddDays(24))
         Ui.Click(ent.btnExc)
         Ui.Answer(DialogResult.Yes)
         Assert.Contains("完了", Ui.Answer())
@@ -99,7 +103,7 @@ Public Class KazyoTests
         ' 過剰金詳細: the planned refund of this surplus, and its balance
         Ui.Click(ent.btnEnd)
         NyukinData.SelectRow(detail.dgvDetail, DetailRow(detail, s1))
-        Assert.Equal({"2026/12/25|返金|5,000|返金　三子"}, Ui.Get(Function() detail.dgvYotei.Rows.Cast(Of DataGridViewRow).Select(
+        Assert.Equal({first.AddDays(24).ToString("yyyy/MM/dd") & "|返金|5,000|山田太郎820"}, Ui.Get(Function() detail.dgvYotei.Rows.Cast(Of DataGridViewRow).Select(
             Function(r) CStr(r.Cells("colPAY_DATE").FormattedValue) & "|" & CStr(r.Cells("colPROC_KBN").FormattedValue) & "|" & CStr(r.Cells("colPAY_GAKU").FormattedValue) & "|" & CStr(r.Cells("colPAYEE_MEI").FormattedValue)).ToArray()))
         Assert.Equal("3,000", Ui.Get(Function() CStr(detail.dgvDetail.Rows(DetailRow(detail, s1)).Cells("colZANGAKU").FormattedValue)))
         Ui.CloseAll()
@@ -114,7 +118,7 @@ Public Class KazyoTests
         Dim menu = Session.LoginAsAdmin()
         Dim detail = OpenDetail(menu, kys)
         Dim ent = OpenHenkin(detail, s1)
-        FillHenkin(ent, "3000")
+        FillHenkin(ent, "3000", New Date(2026, 12, 25))
         Ui.Click(ent.btnExc)
         Ui.Answer(DialogResult.Yes)
         Assert.Equal("相殺処理に失敗しました。", Ui.Answer())
@@ -128,10 +132,10 @@ Public Class KazyoTests
         Return Ui.WaitForm(Of frmHenkinEnt)()
     End Function
 
-    ''' <summary>返金登録: planned 2026/12/25, item 返金, not taxed, the amount.</summary>
-    Private Shared Sub FillHenkin(ent As frmHenkinEnt, amount As String)
+    ''' <summary>返金登録: planned on the day, item 返金, not taxed, the amount.</summary>
+    Private Shared Sub FillHenkin(ent As frmHenkinEnt, amount As String, day As Date)
         Ui.Do(Sub()
-                  ent.txtREPAY_YOTEI_DATE.Value = New Date(2026, 12, 25)
+                  ent.txtREPAY_YOTEI_DATE.Value = day
                   ent.cmbREPAY_ITEM.SelectedIndex = 1
                   ent.cmbTAX_KBN.SelectedValue = 1
               End Sub)

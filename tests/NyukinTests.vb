@@ -3,30 +3,37 @@
 Public Class NyukinTests
 
     <Fact>
-    Public Sub KeiyakuNyukin_BulkClearing_PostsFullPayments()
-        Dim kys = NyukinData.NewKys("入金　一郎")
-        Dim s1 = NyukinData.NewSeikyu(kys, "2026/10/01", 50000, 3000)
-        Dim s2 = NyukinData.NewSeikyu(kys, "2026/11/01", 50000, 3000)
-
+    Public Sub J28_KeiyakuNyukin_BulkClearing_PostsFullPayments()
         Dim menu = Session.LoginAsAdmin()
+        ' 賃料 50,000 a month, 礼金 3,000 on the first invoice
+        Dim first = NyukinData.Contracts(menu, 500, 50000, 0, 3000)
+        Dim s1 = NyukinData.SeikyuOf(500, first)
+        Dim s2 = NyukinData.SeikyuOf(500, first.AddMonths(1))
+
         Ui.Click(menu.btnKeiyakuNyukin)
         Dim frm = Ui.WaitForm(Of frmKeiyakuNyukin)()
-        Ui.SetText(frm.txtKysId, CStr(kys))
+        Ui.SetText(frm.txtKysId, "500")
+        Ui.Do(Sub()
+                  frm.txtSeikyutsuki_From.Value = first
+                  frm.txtSeikyutsuki_To.Value = first.AddMonths(1)
+              End Sub)
         Ui.Click(frm.btnSearch)
         Assert.Equal(2, Ui.Get(Function() frm.dgvMinyukin.Rows.Count))
-        Assert.Equal("106,000", Ui.Get(Function() frm.lblMishu_Gaku_Gokei.Text))
+        Assert.Equal("103,000", Ui.Get(Function() frm.lblMishu_Gaku_Gokei.Text))
 
         Ui.Click(frm.btnZensentaku)
         Ui.Do(Sub()
-                  frm.txtNyukin.Value = New Date(2026, 11, 5)
+                  frm.txtNyukin.Value = Date.Today
                   frm.cmbNyukin_KBN.SelectedValue = 2
               End Sub)
         Ui.Click(frm.btnIkkatsu)
         Ui.Answer(DialogResult.Yes)
         Assert.Contains("一括消込", Ui.Answer())
 
-        Assert.Equal(106000D, CDec(Db.Scalar("SELECT SUM(NYUKIN_GAKU) FROM T_SEIKYUM WHERE SEIKYU_ID IN (@A, @B)", "@A", s1, "@B", s2)))
+        Assert.Equal(103000D, CDec(Db.Scalar("SELECT SUM(NYUKIN_GAKU) FROM T_SEIKYUM WHERE SEIKYU_ID IN (@A, @B)", "@A", s1, "@B", s2)))
         Assert.Equal(2, CInt(Db.Scalar("SELECT COUNT(DISTINCT SEIKYU_ID) FROM T_NYUKINM WHERE SEIKYU_ID IN (@A, @B) AND NYUKIN_KBN = 2", "@A", s1, "@B", s2)))
+        ' the month after the range stays open
+        Assert.Equal(0D, CDec(Db.Scalar("SELECT SUM(NYUKIN_GAKU) FROM T_SEIKYUM WHERE SEIKYU_ID = @A", "@A", NyukinData.SeikyuOf(500, first.AddMonths(2)))))
         Assert.Equal("0", Ui.Get(Function() frm.lblMishu_Gaku_Gokei.Text))
         Ui.CloseAll()
     End Sub
@@ -71,44 +78,49 @@ Public Class NyukinTests
     End Sub
 
     <Fact>
-    Public Sub KozaNyukin_ByProperty_ListsAndClearsThatPropertyOnly()
-        Dim kys1 = NyukinData.NewKys("口座　花子")
-        Dim kys2 = NyukinData.NewKys("口座　次郎")
-        Dim s1 = NyukinData.NewSeikyu(kys1, "2026/10/01", 60000, 0)
-        Dim s2 = NyukinData.NewSeikyu(kys1, "2026/11/01", 60000, 0)
-        Dim other = NyukinData.NewSeikyu(kys2, "2026/11/01", 70000, 0)
-        Dim bukkenNo = NyukinData.BukkenNoOf(kys1)
-
+    Public Sub J29_KozaNyukin_ByProperty_ListsAndClearsThatPropertyOnly()
         Dim menu = Session.LoginAsAdmin()
+        ' property 510: tenants 510 (60,000) and 511 (65,000); property 520: tenant 520 (70,000)
+        Dim first = NyukinData.Contracts(menu, 510, 60000, 65000)
+        NyukinData.Contracts(menu, 520, 70000, 0)
+        Dim s1 = NyukinData.SeikyuOf(510, first)
+        Dim s2 = NyukinData.SeikyuOf(511, first)
+        Dim other = NyukinData.SeikyuOf(520, first)
+
         Ui.Click(menu.btnKozaNyukin)
         Dim frm = Ui.WaitForm(Of frmKozaNyukin)()
-        Ui.Do(Sub() frm.rbBukken.Checked = True)
-        Ui.SetText(frm.txtBukken_no, CStr(bukkenNo))
+        Ui.Do(Sub()
+                  frm.rbBukken.Checked = True
+                  frm.txtSeikyutsuki_From.Value = first
+                  frm.txtSeikyutsuki_To.Value = first
+              End Sub)
+        Ui.SetText(frm.txtBukken_no, "510")
         Ui.Click(frm.btnSearch)
         Assert.Equal(2, Ui.Get(Function() frm.dgvMinyukin.Rows.Count))
-        Assert.Equal("120,000", Ui.Get(Function() frm.lblMishu_Gaku_Gokei.Text))
+        Assert.Equal("125,000", Ui.Get(Function() frm.lblMishu_Gaku_Gokei.Text))
 
         Ui.Click(frm.btnZensentaku)
         Ui.Do(Sub()
-                  frm.txtNyukin.Value = New Date(2026, 11, 5)
+                  frm.txtNyukin.Value = Date.Today
                   frm.cmbNyukin_KBN.SelectedValue = 1
               End Sub)
         Ui.Click(frm.btnIkkatsu)
         Ui.Answer(DialogResult.Yes)
         Ui.Answer()
 
-        Assert.Equal(120000D, CDec(Db.Scalar("SELECT SUM(NYUKIN_GAKU) FROM T_SEIKYUM WHERE SEIKYU_ID IN (@A, @B)", "@A", s1, "@B", s2)))
+        Assert.Equal(125000D, CDec(Db.Scalar("SELECT SUM(NYUKIN_GAKU) FROM T_SEIKYUM WHERE SEIKYU_ID IN (@A, @B)", "@A", s1, "@B", s2)))
         Assert.Equal(0D, CDec(Db.Scalar("SELECT SUM(NYUKIN_GAKU) FROM T_SEIKYUM WHERE SEIKYU_ID = @A", "@A", other)))
+        Assert.Equal(0D, CDec(Db.Scalar("SELECT SUM(NYUKIN_GAKU) FROM T_SEIKYUM WHERE SEIKYU_ID = @A", "@A", NyukinData.SeikyuOf(510, first.AddMonths(1)))))
         Ui.CloseAll()
     End Sub
 
     <Fact>
-    Public Sub KeiyakuNyukinEnt_PartAndOverPayment_LeavesBalanceAndSurplus()
-        Dim kys = NyukinData.NewKys("明細　三郎")
-        Dim s1 = NyukinData.NewSeikyu(kys, "2026/10/01", 50000, 3000)
-        NyukinData.NewSeikyu(kys, "2026/11/01", 50000, 3000)
-
+    Public Sub J30_KeiyakuNyukinEnt_PartAndOverPayment_LeavesBalanceAndSurplus()
         Dim menu = Session.LoginAsAdmin()
+        ' the first invoice: 賃料 50,000 and 礼金 3,000
+        Dim first = NyukinData.Contracts(menu, 530, 50000, 0, 3000)
+        Dim kys = 530
+        Dim s1 = NyukinData.SeikyuOf(kys, first)
         Dim detail = OpenDetail(menu, kys, 0)
         Assert.Equal(2, Ui.Get(Function() detail.dgvSeikyu.Rows.Count))
 
@@ -116,7 +128,7 @@ Public Class NyukinTests
         Pay(detail, 0, "30000")
         Assert.Contains("未収", Ui.Answer(DialogResult.Yes))
         Ui.Answer()
-        ' 共益費 3,000 に 5,000: 過剰 2,000
+        ' 礼金 3,000 に 5,000: 過剰 2,000
         Pay(detail, 1, "5000")
         Ui.Answer(DialogResult.Yes)
         Ui.Answer()
@@ -199,12 +211,12 @@ Public Class NyukinTests
     End Sub
 
     <Fact>
-    Public Sub SeikyuSokin_CorrectsTheInvoiceAmount()
-        Dim kys = NyukinData.NewKys("訂正　五郎")
-        Dim s1 = NyukinData.NewSeikyu(kys, "2026/10/01", 45000, 2000)
-        NyukinData.NewSeikyu(kys, "2026/11/01", 45000, 2000)
-
+    Public Sub J31_SeikyuSokin_CorrectsTheInvoiceAmount()
         Dim menu = Session.LoginAsAdmin()
+        ' the first invoice: 賃料 45,000 and 礼金 2,000
+        Dim first = NyukinData.Contracts(menu, 540, 45000, 0, 2000)
+        Dim kys = 540
+        Dim s1 = NyukinData.SeikyuOf(kys, first)
         Dim detail = OpenDetail(menu, kys, 0)
         NyukinData.SelectRow(detail.dgvSeikyu, 0)
         Ui.Click(detail.btnSeikyuSokin)
@@ -272,7 +284,7 @@ Public Class NyukinTests
         Dim ent = Ui.WaitForm(Of frmKeiyakuNyukinEnt)()
         Ui.SetText(ent.txtNyukin_gaku, amount)
         Ui.Do(Sub()
-                  ent.txtNyukinhi.Value = New Date(2026, 10, 3)
+                  ent.txtNyukinhi.Value = Date.Today
                   ent.cmbNyukin_kbn.SelectedValue = 1
               End Sub)
         Ui.Do(Sub() ent.btnExc.Focus())
@@ -283,8 +295,9 @@ Public Class NyukinTests
 End Class
 
 ''' <summary>
-''' Tenants, contracts and their invoices for the receipt tests. frmKeiyakuEnt (which makes contracts
-''' and their invoices) is not usable yet, so the rows it would write are put in directly.
+''' Tenants, contracts and their invoices for the receipt tests. Contracts registers them through the
+''' contract screen (frmKeiyakuEnt writes the invoices); NewKys/NewSeikyu put such rows in directly for
+''' the tests of a rule that needs a fixed invoice (and for other test files).
 ''' </summary>
 Friend NotInheritable Class NyukinData
 
@@ -311,6 +324,33 @@ Friend NotInheritable Class NyukinData
              "@K", keiyaku, "@KYS", kys, "@B", bukken, "@R", room)
         Exec("INSERT INTO T_KEIYAKU_TENANT (KEIYAKU_ID, KY_SEQ, KYS_ID, SEQ_NO, TENANT_FLG, DFG, UPDATETIME) VALUES (@K, 1, @KYS, 1, 1, 0, SYSDATETIME())", "@K", keiyaku, "@KYS", kys)
         Return kys
+    End Function
+
+    ''' <summary>
+    ''' Ky.Seed(id), then through 契約一覧 → 新規 (frmKeiyakuEnt) the contracts of tenant id in room 101
+    ''' (rent, optional key money 礼金) and, when rent2 is not 0, of tenant id + 1 in room 102, from the
+    ''' first of the month after next; the screen writes their monthly invoices. Returns that month.
+    ''' </summary>
+    Shared Function Contracts(menu As frmMenu, id As Integer, rent As Integer, rent2 As Integer, Optional keyMoney As Integer = 0) As Date
+        Ky.Seed(id)
+        ' the room screen numbers rooms from seq_ROOM, unique over all properties (入金状況表 and
+        ' 未入金一覧 join rooms on ROOM_ID alone); Ky.Seed numbers them 1 and 2 in each property
+        Dim r101 = NextId("seq_ROOM")
+        Dim r102 = NextId("seq_ROOM")
+        Exec("UPDATE T_ROOM SET ROOM_ID = @N WHERE BUKKEN_ID = @B AND ROOM_ID = 2", "@N", r102, "@B", id)
+        Exec("UPDATE T_ROOM SET ROOM_ID = @N WHERE BUKKEN_ID = @B AND ROOM_ID = 1", "@N", r101, "@B", id)
+        Ui.Click(menu.btnKeiyakuList)
+        Dim list = Ui.WaitForm(Of frmKeiyakuList)()
+        Dim first = New Date(Date.Today.Year, Date.Today.Month, 1).AddMonths(2)
+        Assert.Contains("完了", Ky.RegisterWithItems(list, id, 0, id, first, rent, keyMoney))
+        If rent2 <> 0 Then Assert.Contains("完了", Ky.RegisterWithItems(list, id, 1, id + 1, first, rent2))
+        Ui.Do(Sub() list.Close())
+        Return first
+    End Function
+
+    ''' <summary>The tenant's invoice (as its contract wrote it) for the month.</summary>
+    Shared Function SeikyuOf(kys As Integer, month As Date) As Integer
+        Return CInt(Db.Scalar("SELECT S.SEIKYU_ID FROM T_SEIKYU S JOIN T_KEIYAKU K ON K.KEIYAKU_ID = S.KEIYAKU_ID AND K.KY_SEQ = S.KY_SEQ WHERE K.KYS_ID = @K AND S.SEIKYU_MONTH = @M AND S.DFG = 0", "@K", kys, "@M", month))
     End Function
 
     Shared Function BukkenNoOf(kys As Integer) As Integer

@@ -3,12 +3,18 @@
 Public Class YanushiNyukinTests
 
     <Fact>
-    Public Sub YanushiNyukin_RegisterUpdateDelete_AgainstOwnerInvoice()
+    Public Sub J32_YanushiNyukin_RegisterUpdateDelete_AgainstOwnerInvoice()
         Dim owner = YanushiNyukinData.NewOwner("家主　太郎")
-        Dim s1 = YanushiNyukinData.NewOwnerSeikyu(owner, "2026/10/01", 11000)
-        YanushiNyukinData.NewOwnerSeikyu(owner, "2026/11/01", 22000)
-
         Dim menu = Session.LoginAsAdmin()
+        ' the owner's invoices, through 家主請求 → 登録
+        Ui.Click(menu.btnYanushiSeikyu)
+        Dim seikyuList = Ui.WaitForm(Of frmYanushiSeikyu)()
+        Sk.AnswerIfShown()
+        Assert.Contains("登録", NewOwnerSeikyu(seikyuList, owner, "修繕費", "11000"))
+        Assert.Contains("登録", NewOwnerSeikyu(seikyuList, owner, "水道光熱費", "22000"))
+        Ui.Do(Sub() seikyuList.Close())
+        Dim s1 = CInt(Db.Scalar("SELECT S.OWNER_SEIKYU_ID FROM T_OWNER_SEIKYU S JOIN T_OWNER_SEIKYUM M ON M.OWNER_SEIKYU_ID = S.OWNER_SEIKYU_ID WHERE M.SEIKYUSAKI_ID = @O AND M.SEIKYU_GAKU = 11000 AND S.DFG = 0", "@O", owner))
+
         Ui.Click(menu.btnYanushiNyukinList)
         Dim list = Ui.WaitForm(Of frmYanushiNyukinList)()
         Ui.Do(Sub() list.rbYanushi.Checked = True)
@@ -23,7 +29,7 @@ Public Class YanushiNyukinTests
         Dim ent = Ui.WaitForm(Of frmYanushiNyukin)()
         Ui.SetText(ent.txtNyukin_Gaku, "5000")
         Ui.Do(Sub()
-                  ent.txtNyukinHi.Value = New Date(2026, 10, 10)
+                  ent.txtNyukinHi.Value = Date.Today
                   ent.cmbNyukin_KBN.SelectedValue = 2
                   ent.btnExc.Focus()
               End Sub)
@@ -56,6 +62,22 @@ Public Class YanushiNyukinTests
         Ui.CloseAll()
     End Sub
 
+    ''' <summary>家主請求 → 登録 (frmYanushiSeikyuEnt): an invoice of this month to the owner, not taxed.</summary>
+    Private Shared Function NewOwnerSeikyu(list As frmYanushiSeikyu, ownerId As Integer, item As String, gaku As String) As String
+        Ui.Click(list.btnIns)
+        Dim f = Ui.WaitForm(Of frmYanushiSeikyuEnt)()
+        Ui.Do(Sub() f.optYANUSHI.Checked = True)
+        Bk.Type(f.txtSEIKYUSAKI_ID, CStr(ownerId), f.txtSEIKYU_GAKU)
+        Ui.Do(Sub()
+                  f.txtSEIKYU_MONTH.Value = New Date(Date.Today.Year, Date.Today.Month, 1)
+                  f.txtSEIKYU_DATE.Value = Date.Today
+              End Sub)
+        Bk.Choose(f.cmbNYUKIN_ITEM, item)
+        Bk.Choose(f.cmbTAX_KBN, "非課税")
+        Bk.Type(f.txtSEIKYU_GAKU, gaku, f.txtTAX_GAKU)
+        Return Sk.Execute(f.btnExc)
+    End Function
+
     Private Shared Function RowOf(list As frmYanushiNyukinList, seikyu As Integer) As Integer
         Return Ui.Get(Function() list.dgvYanishiNyukinList.Rows.Cast(Of DataGridViewRow).First(
             Function(r) CStr(r.Cells("colOWNER_SEIKYU_ID").Value) = CStr(seikyu)).Index)
@@ -63,23 +85,12 @@ Public Class YanushiNyukinTests
 
 End Class
 
-''' <summary>Owners and their invoices (家主請求), as frmYanushiSeikyuEnt would write them.</summary>
+''' <summary>Owners (家主) for the owner receipt test.</summary>
 Friend NotInheritable Class YanushiNyukinData
 
     Shared Function NewOwner(name As String) As Integer
         Dim id = NyukinData.NextId("seq_OWNER")
         NyukinData.Exec("INSERT INTO M_OWNER (OWNER_ID, OWNER_KBN, OWNER_MEI, OWNER_MEI_KANA, DFG, UPDATETIME) VALUES (@ID, 1, @MEI, 'ﾔﾇｼ', 0, SYSDATETIME())", "@ID", id, "@MEI", name)
-        Return id
-    End Function
-
-    ''' <summary>An owner invoice with one line (SEIKYU_KBN 200 = owner) of the given amount.</summary>
-    Shared Function NewOwnerSeikyu(owner As Integer, month As String, gaku As Decimal) As Integer
-        Dim id = NyukinData.NextId("seq_OWNER_SEIKYU")
-        Dim m = Date.Parse(month)
-        NyukinData.Exec("INSERT INTO T_OWNER_SEIKYU (OWNER_SEIKYU_ID, NYUKIN_FLG, NYUKIN_GAKU_TOTAL, NYUKIN_YOTEI_DATE, SAKUSEI_MOTO_FUNC, SEIKYUSHO_HAKKO_FLG, SEIKYU_DATE, SEIKYU_GAKU_TOTAL, SEIKYU_MONTH, DFG, UPDATETIME) " &
-             "VALUES (@ID, 0, 0, @D, 1, 0, @D, @G, @M, 0, SYSDATETIME())", "@ID", id, "@D", m.AddDays(-5), "@G", gaku, "@M", m)
-        NyukinData.Exec("INSERT INTO T_OWNER_SEIKYUM (OWNER_SEIKYU_ID, SEQ_NO, NYUKIN_GAKU, NYUKIN_ITEM, SEIKYUSAKI_ID, SEIKYU_GAKU, SEIKYU_KBN, TAX_GAKU, TAX_KBN, TAX_RATE, DFG, UPDATETIME) " &
-             "VALUES (@ID, 1, 0, 1004, @O, @G, 200, 0, 1, 0, 0, SYSDATETIME())", "@ID", id, "@O", owner, "@G", gaku)
         Return id
     End Function
 
