@@ -53,12 +53,13 @@ End Class
 <Collection("REMS")>
 Public Class YanushiKozyoTests
 
-    ''' <summary>Opens 固定控除登録 from the menu, fills a deduction for the property and executes it.</summary>
-    Friend Shared Function NewKoteiKoujo(list As frmKoteiKoujoList, bukkenNo As String, item As String, gaku As String) As String
+    ''' <summary>Opens 固定控除登録 from the list, fills a deduction for the property (or its room) from 2026/04/01 (or from) and executes it.</summary>
+    Friend Shared Function NewKoteiKoujo(list As frmKoteiKoujoList, bukkenNo As String, item As String, gaku As String, Optional from As Date = Nothing, Optional roomNo As String = Nothing) As String
         Ui.Click(list.btnIns)
         Dim f = Ui.WaitForm(Of frmKoteiKoujoEnt)()
         Bk.Type(f.txtBUKKEN_NO, bukkenNo, f.txtBIKO)
-        Ui.Do(Sub() f.txtKOUJO_DATE_FROM.Value = New Date(2026, 4, 1))
+        If roomNo IsNot Nothing Then Bk.Type(f.txtROOM_NO, roomNo, f.txtBIKO)
+        Ui.Do(Sub() f.txtKOUJO_DATE_FROM.Value = If(from = Nothing, New Date(2026, 4, 1), from))
         Bk.Choose(f.cmbKOUJO_ITEM, item)
         Bk.Choose(f.cmbTAX_KBN, "非課税")
 
@@ -66,13 +67,13 @@ Public Class YanushiKozyoTests
         Return Sk.Execute(f.btnExc)
     End Function
 
-    ''' <summary>Opens 家主控除(登録) from the list, fills a deduction of the owner for the property and executes it.</summary>
-    Friend Shared Function NewKozyo(list As frmYanushiKozyoList, ownerId As Integer, bukkenNo As String, item As String, gaku As String) As String
+    ''' <summary>Opens 家主控除(登録) from the list, fills a deduction of the owner for the property on 2026/04/10 (or on day) and executes it.</summary>
+    Friend Shared Function NewKozyo(list As frmYanushiKozyoList, ownerId As Integer, bukkenNo As String, item As String, gaku As String, Optional day As Date = Nothing) As String
         Ui.Click(list.btnIns)
         Dim f = Ui.WaitForm(Of frmYanushiKozyoEnt)()
         Bk.Type(f.txtKOUJOSAKI_ID, CStr(ownerId), f.txtBiko)
         Bk.Type(f.txtBUKKEN_NO, bukkenNo, f.txtBiko)
-        Ui.Do(Sub() f.txtKOUJO_DATE.Value = New Date(2026, 4, 10))
+        Ui.Do(Sub() f.txtKOUJO_DATE.Value = If(day = Nothing, New Date(2026, 4, 10), day))
         Bk.Choose(f.cmbKoujo, item)
         Bk.Choose(f.cmbTaxKbn, "非課税")
         Bk.Type(f.txtKOUJO_GAKU, gaku, f.txtBiko)
