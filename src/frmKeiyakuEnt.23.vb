@@ -87,7 +87,6 @@ Partial Public Class frmKeiyakuEnt
             ' 業務期間自
             If Not String.IsNullOrWhiteSpace(dtSKRule.Rows(0)("GYOMU_KIKAN_FROM").ToString) Then
                 dtpKaishiDate.Value = Date.Parse(dtSKRule.Rows(0)("GYOMU_KIKAN_FROM"))
-                dtpKaishiDate.Text = dtSKRule.Rows(0)("GYOMU_KIKAN_FROM").ToString
             Else
                 ' An empty start date is shown as the picker's minimum date rather than leaving
                 ' the previous value.
