@@ -2,14 +2,15 @@
 <Collection("REMS")>
 Public Class KobetsuSeikyuTests
 
-    ''' <summary>J26: register two ad-hoc invoices, update one (a new SEIKYU_ID replaces it), delete the other.</summary>
+    ''' <summary>J26: register two ad-hoc invoices on a contract registered through the contract screen, update one (a new SEIKYU_ID replaces it), delete the other.</summary>
     <Fact>
     Public Sub RegisterUpdateDelete_AdHocInvoices()
         Dim menu = Session.LoginAsAdmin()
-        Dim k = SeikyuData.Contract("個別A")
+        Dim k = SeikyuData.Registered(menu, "個別", "ｺﾍﾞﾂ", 80000, 60000)(0)
+        Dim month = SeikyuData.FirstMonth.ToString("yyyy/MM/dd")
         Dim list = SeikyuData.OpenKobetsuList(menu)
-        Dim id1 = SeikyuData.RegisterKobetsu(list, k, "水道代", "3300", "2026/11/01")
-        Dim id2 = SeikyuData.RegisterKobetsu(list, k, "修繕費", "12000", "2026/11/01")
+        Dim id1 = SeikyuData.RegisterKobetsu(list, k, "水道代", "3300", month)
+        Dim id2 = SeikyuData.RegisterKobetsu(list, k, "修繕費", "12000", month)
 
         ' The list searches again after each save and shows both invoices.
         Dim rows = SeikyuData.GridTexts(list.dgvSeikyuList, "colNYUKIN_ITEM_MEI", "colSEIKYU_GAKU", "colSeikyusaki")
@@ -19,7 +20,7 @@ Public Class KobetsuSeikyuTests
         Assert.Equal(2, CInt(head.Rows(0)("SAKUSEI_MOTO_FUNC")))
         Assert.Equal(3300D, CDec(head.Rows(0)("SEIKYU_GAKU_TOTAL")))
         Assert.Equal(k.KeiyakuId, CInt(head.Rows(0)("KEIYAKU_ID")))
-        Assert.Equal("2026/11", CStr(head.Rows(0)("M")))
+        Assert.Equal(SeikyuData.FirstMonth.ToString("yyyy/MM"), CStr(head.Rows(0)("M")))
 
         ' 更新: the invoice is made again under a new ID, and the old one is removed.
         SeikyuData.SelectRow(list.dgvSeikyuList, "colSEIKYU_ID", id1)
@@ -63,12 +64,12 @@ Public Class KobetsuSeikyuTests
     <Fact>
     Public Sub Register_ZeroAmountOrTaxNotBelowAmount_Refused()
         Dim menu = Session.LoginAsAdmin()
-        Dim k = SeikyuData.Contract("個別B")
+        Dim k = SeikyuData.Registered(menu, "規則", "ｷｿｸ", 80000, 60000)(0)
         Dim list = SeikyuData.OpenKobetsuList(menu)
         Dim before = CInt(Db.Scalar("SELECT COUNT(*) FROM T_SEIKYU"))
         Ui.Click(list.btnIns)
         Dim ent = Ui.WaitForm(Of frmKeiyakushaSeikyuEnt)()
-        SeikyuData.FillKobetsu(ent, k, "水道代", "0", "2026/11/01")
+        SeikyuData.FillKobetsu(ent, k, "水道代", "0", SeikyuData.FirstMonth.ToString("yyyy/MM/dd"))
         Ui.Click(ent.btnExc)
         Ui.Answer(DialogResult.Yes)
         Assert.Contains("0以外の数値", Ui.Answer())
@@ -93,14 +94,15 @@ End Class
 <Collection("REMS")>
 Public Class KobetsuSeikyuHakkoTests
 
-    ''' <summary>J27: issue the listed ad-hoc invoices as .xlsx through repSeikyu, one workbook per invoice.</summary>
+    ''' <summary>J27: issue the listed ad-hoc invoices of a screen-registered contract as .xlsx through repSeikyu, one workbook per invoice.</summary>
     <Fact>
     Public Sub Issue_TwoAdHocInvoices_WritesWorkbooks()
         Dim menu = Session.LoginAsAdmin()
-        Dim k = SeikyuData.Contract("個別C")
+        Dim k = SeikyuData.Registered(menu, "発行", "ﾊｯｺｳ", 80000, 60000)(0)
+        Dim month = SeikyuData.FirstMonth.ToString("yyyy/MM/dd")
         Dim list = SeikyuData.OpenKobetsuList(menu)
-        Dim id1 = SeikyuData.RegisterKobetsu(list, k, "水道代", "5500", "2026/10/01")
-        Dim id2 = SeikyuData.RegisterKobetsu(list, k, "修繕費", "7700", "2026/10/01")
+        Dim id1 = SeikyuData.RegisterKobetsu(list, k, "水道代", "5500", month)
+        Dim id2 = SeikyuData.RegisterKobetsu(list, k, "修繕費", "7700", month)
         Dim outDir = SeikyuData.OutputDir("Seikyu")
         Dim started = DateTime.Now.AddSeconds(-1)
 
@@ -113,7 +115,7 @@ Public Class KobetsuSeikyuHakkoTests
             Assert.StartsWith(k.KysMei, cells("sheet1!C10"))
             Assert.StartsWith(k.BukkenMei, cells("sheet1!F17"))
             Assert.Equal(expected.Item3, cells("sheet1!F18"))
-            Assert.Equal({"2026/10", expected.Item2, expected.Item3, expected.Item3},
+            Assert.Equal({SeikyuData.FirstMonth.ToString("yyyy/MM"), expected.Item2, expected.Item3, expected.Item3},
                          {cells("sheet1!C28"), cells("sheet1!F28"), cells("sheet1!L28"), cells("sheet1!T28")})
         Next
         Ui.CloseAll()
@@ -127,8 +129,6 @@ End Class
 ''' </summary>
 Public NotInheritable Class SeikyuData
 
-    Private Shared _next As Integer = 0
-
     Public Class KeiyakuRec
         Public KeiyakuId As Integer
         Public KysId As Integer
@@ -138,21 +138,32 @@ Public NotInheritable Class SeikyuData
         Public RoomNo As String
     End Class
 
-    ''' <summary>A contract of a new tenant on a new room of a new property.</summary>
-    Public Shared Function Contract(name As String) As KeiyakuRec
-        _next += 1
-        Dim n = CInt(Db.Scalar("SELECT ISNULL(MAX(KYS_ID),0) FROM M_KYS")) + 1
-        Dim r As New KeiyakuRec With {.KysId = n, .KysMei = name & "様", .BukkenId = 900 + n, .BukkenMei = name & "ハイツ",
-                                      .RoomNo = "10" & _next, .KeiyakuId = 800 + n}
-        Db.Table("INSERT INTO M_KYS (KYS_ID, KYS_MEI, KYS_MEI_KANA, POST_CD, ADDR1, DFG, UPDATEID, UPDATETIME) VALUES (@I, @M, N'ｹｲﾔｸｼｬ', '1000001', N'東京都千代田区1-1', 0, 'admin', GETDATE())",
-                 "@I", r.KysId, "@M", r.KysMei)
-        Db.Table("INSERT INTO T_BUKKEN (BUKKEN_ID, BUKKEN_NO, BUKKEN_MEI, DFG, UPDATEID, UPDATETIME) VALUES (@I, @I, @M, 0, 'admin', GETDATE())",
-                 "@I", r.BukkenId, "@M", r.BukkenMei)
-        Db.Table("INSERT INTO T_ROOM (BUKKEN_ID, ROOM_ID, ROOM_NO, OWNER_ID, DFG, UPDATEID, UPDATETIME) VALUES (@B, 1, @R, 1, 0, 'admin', GETDATE())",
-                 "@B", r.BukkenId, "@R", r.RoomNo)
-        Db.Table("INSERT INTO T_KEIYAKU (KEIYAKU_ID, KY_SEQ, KY_RENEW_SEQ, KY_UPD_SEQ, BUKKEN_ID, ROOM_ID, KYS_ID, DFG, UPDATEID, UPDATETIME) VALUES (@K, 1, 1, 1, @B, 1, @Y, 0, 'admin', GETDATE())",
-                 "@K", r.KeiyakuId, "@B", r.BukkenId, "@Y", r.KysId)
-        Return r
+    ''' <summary>The first month of the screen-registered contracts: the first of the month after next.</summary>
+    Public Shared ReadOnly Property FirstMonth As Date
+        Get
+            Return New Date(Date.Today.Year, Date.Today.Month, 1).AddMonths(2)
+        End Get
+    End Property
+
+    ''' <summary>
+    ''' Two contracts registered through the screens (Ky.SeedByScreens: owner, property name & "荘" with rooms
+    ''' 101 and 102, tenants name & "一郎" and name & "二郎"; then 契約一覧 → 新規 → 契約登録, Ky.RegisterWithItems)
+    ''' from FirstMonth: the first tenant in room 101 with the rent, the second in room 102 with rent2 and the
+    ''' key money (礼金) on its first invoice; the contract screen writes their monthly invoices.
+    ''' </summary>
+    Public Shared Function Registered(menu As frmMenu, name As String, kana As String, rent As Integer, rent2 As Integer, Optional keyMoney As Integer = 0) As KeiyakuRec()
+        Dim s = Ky.SeedByScreens(menu, name & "荘", kana & "ｿｳ", name & "一郎", name & "二郎")
+        Ui.Click(menu.btnKeiyakuList)
+        Dim list = Ui.WaitForm(Of frmKeiyakuList)()
+        Assert.Contains("完了", Ky.RegisterWithItems(list, s.No, 0, s.Kys(0), FirstMonth, rent))
+        Assert.Contains("完了", Ky.RegisterWithItems(list, s.No, 1, s.Kys(1), FirstMonth, rent2, keyMoney))
+        Ui.Click(list.btnEnd)
+        Return s.Kys.Select(Function(kys)
+                                Dim t = Db.Table("SELECT K.KEIYAKU_ID, Y.KYS_MEI, B.BUKKEN_MEI, R.ROOM_NO FROM T_KEIYAKU K JOIN M_KYS Y ON Y.KYS_ID = K.KYS_ID JOIN T_BUKKEN B ON B.BUKKEN_ID = K.BUKKEN_ID JOIN T_ROOM R ON R.BUKKEN_ID = K.BUKKEN_ID AND R.ROOM_ID = K.ROOM_ID WHERE K.BUKKEN_ID = @B AND K.KYS_ID = @K AND K.DFG = 0",
+                                                 "@B", s.Id, "@K", kys).Rows(0)
+                                Return New KeiyakuRec With {.KeiyakuId = CInt(t("KEIYAKU_ID")), .KysId = kys, .KysMei = CStr(t("KYS_MEI")),
+                                                            .BukkenId = s.Id, .BukkenMei = CStr(t("BUKKEN_MEI")), .RoomNo = CStr(t("ROOM_NO"))}
+                            End Function).ToArray()
     End Function
 
     ''' <summary>Chooses the combo's entry that shows the text, as a user picks it.</summary>
