@@ -345,7 +345,8 @@ Partial Public Class frmKaiyakuEnt
             If _blnFirst = False Then Exit Sub
 
             '入金区分が変更された場合、消費税区分・入金区分のデフォルト値を設定
-            If dgvYanushi.CurrentCell.ColumnIndex.Equals(dgvYanushi.Columns("colNyukin_Yanushi").Index) Then
+            ' 再表示(行の読込)で値を設定したセルでも発生するため、変更されたのが現在のセルの場合のみ
+            If dgvYanushi.CurrentCell.ColumnIndex.Equals(dgvYanushi.Columns("colNyukin_Yanushi").Index) AndAlso e.ColumnIndex = dgvYanushi.CurrentCell.ColumnIndex Then
                 SetDefaultValueDgvYanushi(e.RowIndex)
             End If
         Catch ex As Exception

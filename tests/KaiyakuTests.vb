@@ -60,13 +60,18 @@ Public Class KaiyakuTests
         Next
 
         ' the cancelled contract's row opens the cancellation (update) on a double-click;
-        ' the repair cost billed to the tenants only
+        ' the repair cost billed to the tenants, and a share invoiced to the owner (請求)
         Dim ent = Kc.Open(list, a, Nothing)
         Assert.Equal("解約登録(更新)", Ui.Get(Function() ent.Text))
         Kc.GenjoTab(ent)
-        Ui.Do(Sub() ent.txtSeikyuhi_Keiyaku.Value = New Date(2027, 6, 10))
+        Ui.Do(Sub()
+                  ent.txtSeikyuhi_Keiyaku.Value = New Date(2027, 6, 10)
+                  ent.rbSeikyu.Checked = True
+                  ent.txtSeikyuhi.Value = New Date(2027, 6, 20)
+              End Sub)
         Kc.Line(ent.dgvSeikyu, "4006", 50000, 50)
         Kc.Line(ent.dgvSeikyu, "6001", 20000, 51)
+        Kc.Line(ent.dgvYanushi, "9004", 10000, 50)
         Assert.Equal("解約修繕(原状回復)費の登録の処理が完了しました。", Kc.ExecGenjo(ent))
         Dim t = Db.Table("SELECT M.NYUKIN_ITEM, M.SEIKYU_GAKU, M.SEIKYUSAKI_ID, S.SEIKYU_GAKU_TOTAL, S.SEIKYU_DATE FROM T_SEIKYU S JOIN T_SEIKYUM M ON M.SEIKYU_ID = S.SEIKYU_ID WHERE S.KEIYAKU_ID = @K AND S.SAKUSEI_MOTO_FUNC = 3 ORDER BY M.SEQ_NO", "@K", a)
         Assert.Equal(2, t.Rows.Count)
@@ -74,6 +79,12 @@ Public Class KaiyakuTests
         Assert.Equal(51, CInt(t.Rows(1)("SEIKYUSAKI_ID")))
         Assert.Equal(70000D, CDec(t.Rows(0)("SEIKYU_GAKU_TOTAL")))
         Assert.Equal(New Date(2027, 6, 10), CDate(t.Rows(0)("SEIKYU_DATE")))
+        Dim o = Db.Table("SELECT M.NYUKIN_ITEM, M.SEIKYU_GAKU, M.SEIKYUSAKI_ID, S.SEIKYU_DATE FROM T_OWNER_SEIKYU S JOIN T_OWNER_SEIKYUM M ON M.OWNER_SEIKYU_ID = S.OWNER_SEIKYU_ID WHERE S.KEIYAKU_ID = @K", "@K", a)
+        Assert.Equal(1, o.Rows.Count)
+        Assert.Equal(10000D, CDec(o.Rows(0)("SEIKYU_GAKU")))
+        Assert.Equal(New Date(2027, 6, 20), CDate(o.Rows(0)("SEIKYU_DATE")))
+        ' an invoice lowers the owner's balance (as 家主請求登録 books it)
+        Assert.Equal(-10000D, CDec(Db.Scalar("SELECT URIKAKE_GAKU FROM T_OWNER_URIKAKE WHERE URIKAKE_KBN = 200 AND URIKAKESAKI_ID = 50")))
         ' the screen shows what it registered when it reloads
         Assert.Equal(3, Ui.Get(Function() ent.dgvSeikyu.Rows.Count))
         Ui.Click(ent.btnEnd)
@@ -92,6 +103,9 @@ Public Class KaiyakuTests
         Assert.Equal(30000D, CDec(k.Rows(0)("KOUJO_GAKU")))
         Assert.Equal(50, CInt(k.Rows(0)("KOUJOSAKI_ID")))
         Assert.Equal(New Date(2027, 6, 15), CDate(k.Rows(0)("KOUJO_DATE")))
+        ' the screen reloads the deduction without a message
+        Assert.Equal(2, Ui.Get(Function() ent.dgvYanushi.Rows.Count))
+        Assert.DoesNotContain(Ui.OpenForms(), Function(f) f.GetType().Name = "MessageBoxForm" AndAlso Ui.Get(Function() f.Visible))
         Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM T_SEIKYU WHERE KEIYAKU_ID = @K AND SAKUSEI_MOTO_FUNC = 3", "@K", b)))
         Ui.CloseAll()
     End Sub
