@@ -87,6 +87,9 @@ run_tests() {
   services
   local out=$ROOT/tests/bin/Release/net48 passed=0 failed=0 cls
   for cls in $(grep -ho 'Public Class [A-Za-z0-9_]*Tests\b' "$ROOT"/tests/*.vb | awk '{print $3}' | sort -u); do
+  # Mono can crash in libgdiplus while it ends after the last test, before the results are written:
+  # such a class runs once more.
+  for attempt in 1 2; do
     fresh_db
     echo "== $cls"
     rm -f "$RUN/$cls.xml" "$RUN/$cls.log"
@@ -103,6 +106,8 @@ run_tests() {
       sleep 1
     done
     wait $pid 2>/dev/null || true
+    [ -f "$RUN/$cls.xml" ] && break
+  done
     if [ -f "$RUN/$cls.xml" ]; then
       passed=$((passed + $(count passed "$RUN/$cls.xml")))
       failed=$((failed + $(count failed "$RUN/$cls.xml") + $(count errors "$RUN/$cls.xml")))
