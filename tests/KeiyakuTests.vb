@@ -86,6 +86,54 @@ Public Class KeiyakuTests
         Ui.CloseAll()
     End Sub
 
+    ''' <summary>
+    ''' A free first month (フリーレント 適用区分 1) is kept in T_KEIYAKU_SEIKYU_FREERENT and bills no rent for
+    ''' that month; a vendor cost (関連業者, 入金区分 支払) becomes an own-company payment (T_JISHA_PAY).
+    ''' </summary>
+    <Fact>
+    Public Sub J18_Keiyaku_FreeRentAndVendorCost()
+        Dim menu = Session.LoginAsAdmin()
+        Ky.Seed(70)
+        Db.Table("INSERT INTO M_KANREN_GYS (KANREN_GYS_ID, KANREN_GYS_MEI, UPDATETIME) VALUES (70, N'関連工務店', GETDATE())")
+        Ui.Click(menu.btnKeiyakuList)
+        Dim list = Ui.WaitForm(Of frmKeiyakuList)()
+        Dim first = New Date(Date.Today.Year, Date.Today.Month, 1).AddMonths(2)
+        Assert.Contains("完了", Ky.RegisterWithItemsAnd(list, 70, 0, 70, first, 80000, 0,
+            Sub(ent)
+                Ky.TypeCell(ent.dgvTougetsu, 0, "txtTougetsu_Freerent_tekiyokbn", 1)
+                Ui.Do(Sub() ent.tabNyukin1.SelectedTab = ent.tabKeiyaku)
+                Ky.TypeCell(ent.dgvGyosha, 0, "cmbGyosha_Nyukin", "")
+                Ky.TypeCell(ent.dgvGyosha, 0, "cmbGyosha_Nyukin", "8002")
+                Ky.TypeCell(ent.dgvGyosha, 0, "txtGyosha_Kingaku", "30000")
+                Ky.TypeCell(ent.dgvGyosha, 0, "cmbGyosha_Zeikubun", 1)
+                Ky.TypeCell(ent.dgvGyosha, 0, "cmbGyosha_Nyukinkubun", 2)
+                Ui.Do(Sub() ent.dgvGyosha.Rows(0).Cells("txtGyosha_Jikkou").Value = first)
+                Ky.TypeCell(ent.dgvGyosha, 0, "txtGyosha_Shiharai", "70")
+            End Sub))
+        Assert.Contains("完了", Ky.RegisterWithItems(list, 70, 1, 71, first, 70000))
+
+        Dim f = Db.Table("SELECT F.FREERENT_TEKIYOKBN, F.FREERENT_FROM, F.FREERENT_TO FROM T_KEIYAKU_SEIKYU_FREERENT F JOIN T_KEIYAKU K ON K.KEIYAKU_ID = F.KEIYAKU_ID AND K.KY_SEQ = F.KY_SEQ WHERE K.KYS_ID = 70")
+        Assert.Equal(1, f.Rows.Count)
+        Assert.Equal(1, CInt(f.Rows(0)("FREERENT_TEKIYOKBN")))
+        Assert.Equal(first, CDate(f.Rows(0)("FREERENT_FROM")))
+        Assert.Equal(first.AddMonths(1).AddDays(-1), CDate(f.Rows(0)("FREERENT_TO")))
+        Dim a = Ky.Invoices(70, 70)
+        Assert.Equal(first.AddMonths(1), CDate(a.Rows(0)("SEIKYU_MONTH")))
+        Assert.Equal(23, a.Rows.Count)
+        Assert.All(a.Rows.Cast(Of DataRow), Sub(r) Assert.Equal(80000D, CDec(r("SEIKYU_GAKU_TOTAL"))))
+        Dim p = Db.Table("SELECT P.PAY_ITEM, P.PAY_GAKU, P.PAYEE_ID, P.PAY_MONTH FROM T_JISHA_PAY P JOIN T_KEIYAKU K ON K.KEIYAKU_ID = P.KEIYAKU_ID WHERE K.KYS_ID = 70")
+        Assert.Equal(1, p.Rows.Count)
+        Assert.Equal(8002, CInt(p.Rows(0)("PAY_ITEM")))
+        Assert.Equal(30000D, CDec(p.Rows(0)("PAY_GAKU")))
+        Assert.Equal(70, CInt(p.Rows(0)("PAYEE_ID")))
+        Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM T_KEIYAKU_SEIKYU_FREERENT F JOIN T_KEIYAKU K ON K.KEIYAKU_ID = F.KEIYAKU_ID WHERE K.KYS_ID = 71 AND F.FREERENT_TEKIYOKBN = 1")))
+        Dim b = Ky.Invoices(70, 71)
+        Assert.Equal(first, CDate(b.Rows(0)("SEIKYU_MONTH")))
+        Assert.Equal(24, b.Rows.Count)
+        Assert.All(b.Rows.Cast(Of DataRow), Sub(r) Assert.Equal(70000D, CDec(r("SEIKYU_GAKU_TOTAL"))))
+        Ui.CloseAll()
+    End Sub
+
     <Fact>
     Public Sub J18_Keiyaku_UpdateRent_RewritesItsInvoicesOnly()
         Dim menu = Session.LoginAsAdmin()
@@ -214,7 +262,7 @@ Friend NotInheritable Class Ky
     ''' list item whose value is text: Mono commits a combo cell's shown text, so the editing combo shows
     ''' values while the item is picked, and the cell gets the item's value as on Windows.
     ''' </summary>
-    Public Shared Sub TypeCell(grid As DataGridView, row As Integer, col As String, text As String)
+    Public Shared Sub TypeCell(grid As DataGridView, row As Integer, col As String, text As Object)
         Ui.Do(Sub()
                   grid.Focus()
                   grid.CurrentCell = grid.Rows(row).Cells(col)
@@ -225,7 +273,7 @@ Friend NotInheritable Class Ky
                       cmb.SelectedValue = text
                       cmb.DisplayMember = cmb.ValueMember
                   Else
-                      grid.EditingControl.Text = text
+                      grid.EditingControl.Text = CStr(text)
                   End If
                   grid.NotifyCurrentCellDirty(True)
                   grid.EndEdit()
@@ -242,6 +290,11 @@ Friend NotInheritable Class Ky
     ''' Returns the completion message. "from" must lie at least ten days ahead (no past-date questions).
     ''' </summary>
     Public Shared Function RegisterWithItems(list As frmKeiyakuList, bukkenNo As Integer, roomIndex As Integer, kysId As Integer, from As Date, rent As Integer, Optional keyMoney As Integer = 0) As String
+        Return RegisterWithItemsAnd(list, bukkenNo, roomIndex, kysId, from, rent, keyMoney, Nothing)
+    End Function
+
+    ''' <summary>RegisterWithItems; more (when given) fills further grids after the rent and key money.</summary>
+    Public Shared Function RegisterWithItemsAnd(list As frmKeiyakuList, bukkenNo As Integer, roomIndex As Integer, kysId As Integer, from As Date, rent As Integer, keyMoney As Integer, more As Action(Of frmKeiyakuEnt)) As String
         Ui.Click(list.btnKeiyakuIns)
         Dim ent = Ui.WaitForm(Of frmKeiyakuEnt)()
         Type(ent.txtBukken_no, CStr(bukkenNo), ent.txtKys_id)
@@ -270,6 +323,7 @@ Friend NotInheritable Class Ky
             TypeCell(ent.dgvKeiyakusha, 0, "txtKeiyakusha_Seikyugaku", CStr(keyMoney))
             TypeCell(ent.dgvKeiyakusha, 0, "txtKeiyakusha_Seikyu", CStr(kysId))
         End If
+        If more IsNot Nothing Then more(ent)
         Ui.Do(Sub()
                   ent.tabMain.SelectedTab = ent.tabSokin
                   ent.tabSokin1.SelectedTab = ent.tabRule
