@@ -87,27 +87,27 @@ run_tests() {
   services
   local out=$ROOT/tests/bin/Release/net48 passed=0 failed=0 cls
   for cls in $(grep -ho 'Public Class [A-Za-z0-9_]*Tests\b' "$ROOT"/tests/*.vb | awk '{print $3}' | sort -u); do
-  # Mono can crash in libgdiplus while it ends after the last test, before the results are written:
-  # such a class runs once more.
-  for attempt in 1 2; do
-    fresh_db
-    echo "== $cls"
-    rm -f "$RUN/$cls.xml" "$RUN/$cls.log"
-    # A window the program left open can keep Mono's process alive after the last test: once the
-    # runner has written its results, or after 15 minutes, the class's processes are ended.
-    (cd "$out" && exec timeout -k 5 900 xvfb-run -a -s "-screen 0 1600x1200x24" mono xunit.console.exe REMS.Tests.dll \
-      -class "REMS.Tests.$cls" -noshadow -parallel none -xml "$RUN/$cls.xml") > >(tee "$RUN/$cls.log") 2>&1 &
-    local pid=$! finished=0
-    while kill -0 $pid 2>/dev/null; do
-      if [ -s "$RUN/$cls.xml" ]; then sleep 5; kill $pid 2>/dev/null || true; break; fi
-      # A failed test can leave the runner hanging after its last test, before it writes the results.
-      if grep -q "Finished:" "$RUN/$cls.log" 2>/dev/null; then finished=$((finished + 1)); fi
-      if [ $finished -gt 30 ]; then kill $pid 2>/dev/null || true; break; fi
-      sleep 1
+    # Mono can crash in libgdiplus while it ends after the last test, before the results are written:
+    # such a class runs once more.
+    for attempt in 1 2; do
+      fresh_db
+      echo "== $cls"
+      rm -f "$RUN/$cls.xml" "$RUN/$cls.log"
+      # A window the program left open can keep Mono's process alive after the last test: once the
+      # runner has written its results, or after 15 minutes, the class's processes are ended.
+      (cd "$out" && exec timeout -k 5 900 xvfb-run -a -s "-screen 0 1600x1200x24" mono xunit.console.exe REMS.Tests.dll \
+        -class "REMS.Tests.$cls" -noshadow -parallel none -xml "$RUN/$cls.xml") > >(tee "$RUN/$cls.log") 2>&1 &
+      local pid=$! finished=0
+      while kill -0 $pid 2>/dev/null; do
+        if [ -s "$RUN/$cls.xml" ]; then sleep 5; kill $pid 2>/dev/null || true; break; fi
+        # A failed test can leave the runner hanging after its last test, before it writes the results.
+        if grep -q "Finished:" "$RUN/$cls.log" 2>/dev/null; then finished=$((finished + 1)); fi
+        if [ $finished -gt 30 ]; then kill $pid 2>/dev/null || true; break; fi
+        sleep 1
+      done
+      wait $pid 2>/dev/null || true
+      [ -f "$RUN/$cls.xml" ] && break
     done
-    wait $pid 2>/dev/null || true
-    [ -f "$RUN/$cls.xml" ] && break
-  done
     if [ -f "$RUN/$cls.xml" ]; then
       passed=$((passed + $(count passed "$RUN/$cls.xml")))
       failed=$((failed + $(count failed "$RUN/$cls.xml") + $(count errors "$RUN/$cls.xml")))

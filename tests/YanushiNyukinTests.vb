@@ -10,8 +10,8 @@ Public Class YanushiNyukinTests
         Ui.Click(menu.btnYanushiSeikyu)
         Dim seikyuList = Ui.WaitForm(Of frmYanushiSeikyu)()
         Sk.AnswerIfShown()
-        Assert.Contains("登録", NewOwnerSeikyu(seikyuList, owner, "修繕費", "11000"))
-        Assert.Contains("登録", NewOwnerSeikyu(seikyuList, owner, "水道光熱費", "22000"))
+        Assert.Contains("登録", YanushiSeikyuTests.NewSeikyu(seikyuList, owner, "修繕費", "11000", New Date(Date.Today.Year, Date.Today.Month, 1)))
+        Assert.Contains("登録", YanushiSeikyuTests.NewSeikyu(seikyuList, owner, "水道光熱費", "22000", New Date(Date.Today.Year, Date.Today.Month, 1)))
         Ui.Do(Sub() seikyuList.Close())
         Dim s1 = CInt(Db.Scalar("SELECT S.OWNER_SEIKYU_ID FROM T_OWNER_SEIKYU S JOIN T_OWNER_SEIKYUM M ON M.OWNER_SEIKYU_ID = S.OWNER_SEIKYU_ID WHERE M.SEIKYUSAKI_ID = @O AND M.SEIKYU_GAKU = 11000 AND S.DFG = 0", "@O", owner))
 
@@ -61,22 +61,6 @@ Public Class YanushiNyukinTests
         Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM T_OWNER_NYUKIN WHERE OWNER_SEIKYU_ID = @S AND DFG = 0", "@S", s1)))
         Ui.CloseAll()
     End Sub
-
-    ''' <summary>家主請求 → 登録 (frmYanushiSeikyuEnt): an invoice of this month to the owner, not taxed.</summary>
-    Private Shared Function NewOwnerSeikyu(list As frmYanushiSeikyu, ownerId As Integer, item As String, gaku As String) As String
-        Ui.Click(list.btnIns)
-        Dim f = Ui.WaitForm(Of frmYanushiSeikyuEnt)()
-        Ui.Do(Sub() f.optYANUSHI.Checked = True)
-        Bk.Type(f.txtSEIKYUSAKI_ID, CStr(ownerId), f.txtSEIKYU_GAKU)
-        Ui.Do(Sub()
-                  f.txtSEIKYU_MONTH.Value = New Date(Date.Today.Year, Date.Today.Month, 1)
-                  f.txtSEIKYU_DATE.Value = Date.Today
-              End Sub)
-        Bk.Choose(f.cmbNYUKIN_ITEM, item)
-        Bk.Choose(f.cmbTAX_KBN, "非課税")
-        Bk.Type(f.txtSEIKYU_GAKU, gaku, f.txtTAX_GAKU)
-        Return Sk.Execute(f.btnExc)
-    End Function
 
     Private Shared Function RowOf(list As frmYanushiNyukinList, seikyu As Integer) As Integer
         Return Ui.Get(Function() list.dgvYanishiNyukinList.Rows.Cast(Of DataGridViewRow).First(

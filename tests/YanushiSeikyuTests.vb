@@ -2,15 +2,15 @@
 <Collection("REMS")>
 Public Class YanushiSeikyuTests
 
-    ''' <summary>Opens 家主請求登録 from the list, fills an invoice to the owner and executes it.</summary>
-    Private Shared Function NewSeikyu(list As frmYanushiSeikyu, ownerId As Integer, item As String, gaku As String) As String
+    ''' <summary>Opens 家主請求登録 from the list, fills an invoice of month to the owner (dated six days before it, not taxed) and executes it.</summary>
+    Friend Shared Function NewSeikyu(list As frmYanushiSeikyu, ownerId As Integer, item As String, gaku As String, month As Date) As String
         Ui.Click(list.btnIns)
         Dim f = Ui.WaitForm(Of frmYanushiSeikyuEnt)()
         Ui.Do(Sub() f.optYANUSHI.Checked = True)
         Bk.Type(f.txtSEIKYUSAKI_ID, CStr(ownerId), f.txtSEIKYU_GAKU)
         Ui.Do(Sub()
-                  f.txtSEIKYU_MONTH.Value = New Date(2026, 5, 1)
-                  f.txtSEIKYU_DATE.Value = New Date(2026, 4, 25)
+                  f.txtSEIKYU_MONTH.Value = month
+                  f.txtSEIKYU_DATE.Value = month.AddDays(-6)
               End Sub)
         Bk.Choose(f.cmbNYUKIN_ITEM, item)
         Bk.Choose(f.cmbTAX_KBN, "非課税")
@@ -26,8 +26,8 @@ Public Class YanushiSeikyuTests
             Ui.Click(menu.btnYanushiSeikyu)
             Dim list = Ui.WaitForm(Of frmYanushiSeikyu)()
             Sk.AnswerIfShown()
-            Assert.Contains("登録", NewSeikyu(list, owners(0), "修繕費", "30000"))
-            Assert.Contains("登録", NewSeikyu(list, owners(0), "水道光熱費", "4500"))
+            Assert.Contains("登録", NewSeikyu(list, owners(0), "修繕費", "30000", New Date(2026, 5, 1)))
+            Assert.Contains("登録", NewSeikyu(list, owners(0), "水道光熱費", "4500", New Date(2026, 5, 1)))
 
             ' 請求先 (家主) で検索
             Ui.Do(Sub() list.optYANUSHI.Checked = True)
@@ -69,8 +69,8 @@ Public Class YanushiSeikyuTests
             Ui.Click(menu.btnYanushiSeikyu)
             Dim list = Ui.WaitForm(Of frmYanushiSeikyu)()
             Sk.AnswerIfShown()
-            Assert.Contains("登録", NewSeikyu(list, owners(0), "修繕費", "21000"))
-            Assert.Contains("登録", NewSeikyu(list, owners(1), "水道光熱費", "3300"))
+            Assert.Contains("登録", NewSeikyu(list, owners(0), "修繕費", "21000", New Date(2026, 5, 1)))
+            Assert.Contains("登録", NewSeikyu(list, owners(1), "水道光熱費", "3300", New Date(2026, 5, 1)))
             Dim dir = IO.Path.Combine(Environment.CurrentDirectory, "Output", "Seikyu")
             If IO.Directory.Exists(dir) Then IO.Directory.Delete(dir, True)
 
