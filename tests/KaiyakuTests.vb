@@ -45,6 +45,11 @@ Public Class KaiyakuTests
         Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM T_KEIYAKU_CANCEL WHERE KEIYAKU_ID = @K AND DFG = 0", "@K", b)))
         Assert.Equal(1, CInt(Db.Scalar("SELECT MAX(KY_SEQ) FROM T_KEIYAKU WHERE KEIYAKU_ID = @K", "@K", b)))
         Assert.Equal(1, CInt(Db.Scalar("SELECT COUNT(*) FROM T_KEIYAKU_CANCEL WHERE KEIYAKU_ID = @K AND DFG = 0", "@K", a)))
+
+        ' J17: the list's 検索対象 解約 finds the cancelled contract only
+        Bk.Choose(list.cmbKensakuTaisho, "解約")
+        Ui.Click(list.btnSearch)
+        Assert.Equal({a}, Ui.Get(Function() list.dgvKeiyakuList.Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells("colKeiyaku_id").Value)).ToArray()))
         Ui.CloseAll()
     End Sub
 
