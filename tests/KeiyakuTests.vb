@@ -31,6 +31,10 @@ Public Class KeiyakuTests
         Assert.Equal(3, lines.Length)
         Assert.Single(lines.Skip(1), Function(l) l.Contains("山田太郎") AndAlso l.Contains("101"))
         Assert.Single(lines.Skip(1), Function(l) l.Contains("鈴木花子") AndAlso l.Contains("102"))
+        ' J17 search by tenant (契約者ID, through the contract's tenants)
+        Ui.SetText(list.txtKysId, CStr(s.Kys(1)))
+        Ui.Click(list.btnSearch)
+        Assert.Equal({"鈴木花子"}, Ui.Get(Function() list.dgvKeiyakuList.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colKYS_mei").Value)).ToArray()))
         Ui.CloseAll()
     End Sub
 
@@ -144,7 +148,8 @@ Public Class KeiyakuTests
         Assert.Contains("完了", Ky.RegisterWithItems(list, 50, 0, 50, first, 80000))
         Assert.Contains("完了", Ky.RegisterWithItems(list, 50, 1, 51, first, 70000))
 
-        Dim ent = Ky.Open(list, 50, "101", list.btnKeiyakuUpd)
+        ' J17: a contract opens for revision by double-click
+        Dim ent = Ky.Open(list, 50, "101", Nothing)
         Assert.Equal("80000", Ui.Get(Function() CStr(ent.dgvYokutsuki.Rows(0).Cells("txtYokutsuki_Seikyugaku").Value)).Replace(",", ""))
         Ui.Do(Sub()
                   ent.tabMain.SelectedTab = ent.tabNyukin
@@ -339,7 +344,7 @@ Friend NotInheritable Class Ky
         Return Ui.Answer()
     End Function
 
-    ''' <summary>Searches the list by property number, selects the room's contract and presses the button (修正/削除).</summary>
+    ''' <summary>Searches the list by property number, selects the room's contract and presses the button (修正/削除), or double-clicks it when button is Nothing.</summary>
     Public Shared Function Open(list As frmKeiyakuList, bukkenNo As Integer, roomNo As String, button As Button) As frmKeiyakuEnt
         Ui.SetText(list.txtBukkenNo, CStr(bukkenNo))
         Ui.Click(list.btnSearch)
@@ -349,7 +354,11 @@ Friend NotInheritable Class Ky
                   list.dgvKeiyakuList.ClearSelection()
                   r.Selected = True
               End Sub)
-        Ui.Click(button)
+        If button Is Nothing Then
+            Ui.Act(Sub() list.dgvKeiyakuList.GetType().GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(list.dgvKeiyakuList, {EventArgs.Empty}))
+        Else
+            Ui.Click(button)
+        End If
         Return Ui.WaitForm(Of frmKeiyakuEnt)()
     End Function
 
