@@ -141,12 +141,8 @@ Public Class KeiyakuTests
     <Fact>
     Public Sub J18_Keiyaku_UpdateRent_RewritesItsInvoicesOnly()
         Dim menu = Session.LoginAsAdmin()
-        Ky.Seed(50)
-        Ui.Click(menu.btnKeiyakuList)
-        Dim list = Ui.WaitForm(Of frmKeiyakuList)()
         Dim first = New Date(Date.Today.Year, Date.Today.Month, 1).AddMonths(2)
-        Assert.Contains("完了", Ky.RegisterWithItems(list, 50, 0, 50, first, 80000))
-        Assert.Contains("完了", Ky.RegisterWithItems(list, 50, 1, 51, first, 70000))
+        Dim list = Ky.TwoWithRent(menu, 50, first)
 
         ' J17: a contract opens for revision by double-click
         Dim ent = Ky.Open(list, 50, "101", Nothing)
@@ -175,12 +171,8 @@ Public Class KeiyakuTests
     <Fact>
     Public Sub J18_Keiyaku_Delete_RefusedWhileAnInvoiceIsPaid()
         Dim menu = Session.LoginAsAdmin()
-        Ky.Seed(60)
-        Ui.Click(menu.btnKeiyakuList)
-        Dim list = Ui.WaitForm(Of frmKeiyakuList)()
         Dim first = New Date(Date.Today.Year, Date.Today.Month, 1).AddMonths(2)
-        Assert.Contains("完了", Ky.RegisterWithItems(list, 60, 0, 60, first, 80000))
-        Assert.Contains("完了", Ky.RegisterWithItems(list, 60, 1, 61, first, 70000))
+        Dim list = Ky.TwoWithRent(menu, 60, first)
         ' a receipt line paying the first invoice of the contract of tenant 60
         Db.Execute("INSERT INTO T_NYUKINM (NYUKIN_ID, SEQ_NO, SEIKYU_ID, SEIKYU_SEQ_NO, UPDATETIME) SELECT 60, 1, MIN(S.SEIKYU_ID), 1, GETDATE() FROM T_SEIKYU S JOIN T_KEIYAKU K ON K.KEIYAKU_ID = S.KEIYAKU_ID WHERE K.KYS_ID = 60")
 
@@ -296,6 +288,19 @@ Friend NotInheritable Class Ky
     ''' </summary>
     Public Shared Function RegisterWithItems(list As frmKeiyakuList, bukkenNo As Integer, roomIndex As Integer, kysId As Integer, from As Date, rent As Integer, Optional keyMoney As Integer = 0) As String
         Return RegisterWithItemsAnd(list, bukkenNo, roomIndex, kysId, from, rent, keyMoney, Nothing)
+    End Function
+
+    ''' <summary>
+    ''' Ky.Seed(id), then from the menu's 契約一覧 two contracts with rent from first (RegisterWithItems): room 101
+    ''' to tenant id at 80,000, room 102 to tenant id + 1 at 70,000. Returns the list.
+    ''' </summary>
+    Public Shared Function TwoWithRent(menu As frmMenu, id As Integer, first As Date) As frmKeiyakuList
+        Seed(id)
+        Ui.Click(menu.btnKeiyakuList)
+        Dim list = Ui.WaitForm(Of frmKeiyakuList)()
+        Assert.Contains("完了", RegisterWithItems(list, id, 0, id, first, 80000))
+        Assert.Contains("完了", RegisterWithItems(list, id, 1, id + 1, first, 70000))
+        Return list
     End Function
 
     ''' <summary>RegisterWithItems; more (when given) fills further grids after the rent and key money.</summary>

@@ -138,12 +138,8 @@ Public NotInheritable Class OshiraseData
     ''' then a third room 103, left empty. Returns the contracts' first month.
     ''' </summary>
     Public Shared Function Contracts(menu As frmMenu, id As Integer) As Date
-        Ky.Seed(id)
-        Ui.Click(menu.btnKeiyakuList)
-        Dim list = Ui.WaitForm(Of frmKeiyakuList)()
         Dim first = New Date(Today.Year, Today.Month, 1).AddMonths(2)
-        Assert.Contains("完了", Ky.RegisterWithItems(list, id, 0, id, first, 80000))
-        Assert.Contains("完了", Ky.RegisterWithItems(list, id, 1, id + 1, first, 70000))
+        Dim list = Ky.TwoWithRent(menu, id, first)
         Ui.Do(Sub() list.Close())
         Db.Table("INSERT INTO T_ROOM (BUKKEN_ID, ROOM_ID, ROOM_NO, ROOM_CLASS_ID, UPDATETIME) VALUES (@I, 3, N'103', 1, GETDATE())", "@I", id)
         Return first
