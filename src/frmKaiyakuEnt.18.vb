@@ -165,7 +165,7 @@ Partial Public Class frmKaiyakuEnt
                     dgvIchiran.Rows(curRow).Cells("colHenkingaku_Ichiran").Value = dgvKazyo.Rows(i).Cells("colNyukingaku_Kazyo").Value
                     ' Overpayments go to the refund side only and carry no tax.
                     dgvIchiran.Rows(curRow).Cells("colHenkinzeigaku_Ichiran").Value = 0D
-                    dgvIchiran.Rows(curRow).Cells("colHenkinzngaku_Ichiran").Value = com.FncConvZeno(dgvKazyo.Rows(i).Cells("colHenkingaku_Azukari").Value)
+                    dgvIchiran.Rows(curRow).Cells("colHenkinzngaku_Ichiran").Value = com.FncConvZeno(dgvKazyo.Rows(i).Cells("colNyukingaku_Kazyo").Value)
                     curRow = curRow + 1
                 Next
             End If

@@ -147,12 +147,12 @@ Partial Public Class frmRoomEnt
                 Else
                     AddParamDataTable(wDt, "@MONTH_CNT", SqlDbType.Decimal, IIf(String.IsNullOrWhiteSpace(dgvKeiyaku.Rows(intCnt).Cells("txtKeiyaku_Tsuki").Value.ToString()), "", dgvKeiyaku.Rows(intCnt).Cells("txtKeiyaku_Tsuki").Value))
                 End If
-                ' DEPOSIT_FLG is never passed empty from this grid. A Nothing or blank cell gives
-                ' 0, and any other value gives 1.
+                ' DEPOSIT_FLG is never passed empty from this grid. A Nothing cell gives 0, and
+                ' otherwise the box gives 1 when ticked (True, or the stored 1 after a reload).
                 If IsNothing(dgvKeiyaku.Rows(intCnt).Cells("chkKeiyaku_Azukari").Value) Then
                     AddParamDataTable(wDt, "@DEPOSIT_FLG", SqlDbType.SmallInt, 0)
                 Else
-                    AddParamDataTable(wDt, "@DEPOSIT_FLG", SqlDbType.SmallInt, IIf(String.IsNullOrWhiteSpace(dgvKeiyaku.Rows(intCnt).Cells("chkKeiyaku_Azukari").Value.ToString()), 0, 1))
+                    AddParamDataTable(wDt, "@DEPOSIT_FLG", SqlDbType.SmallInt, IIf(CBool(dgvKeiyaku.Rows(intCnt).Cells("chkKeiyaku_Azukari").Value), 1, 0))
                 End If
                 If IsNothing(dgvKeiyaku.Rows(intCnt).Cells("cmbKeiyaku_Azukari").Value) Then
                     AddParamDataTable(wDt, "@DEPOSIT_KBN", SqlDbType.SmallInt, "")

@@ -1821,6 +1821,7 @@ Public Class frmYanushiSeikyuEnt
             If keiyakuDt.Rows.Count = 0 Then
                 Return False
             End If
+            Me.txtKy_seq.Text = keiyakuDt.Rows(0)("KY_SEQ").ToString
             Return True
         Catch ex As Exception
             MessageBox.Show(ex.Message)
