@@ -2,12 +2,16 @@
 <Collection("REMS")>
 Public Class YanushiSeikyuTests
 
-    ''' <summary>Opens 家主請求登録 from the list, fills an invoice of month to the owner (dated six days before it, not taxed) and executes it.</summary>
-    Friend Shared Function NewSeikyu(list As frmYanushiSeikyu, ownerId As Integer, item As String, gaku As String, month As Date) As String
+    ''' <summary>
+    ''' Opens 家主請求登録 from the list, fills an invoice of month to the owner (dated six days before it, not
+    ''' taxed), with keiyakuId (when given) typed into 契約ID, not picked with 🔍, and executes it.
+    ''' </summary>
+    Friend Shared Function NewSeikyu(list As frmYanushiSeikyu, ownerId As Integer, item As String, gaku As String, month As Date, Optional keiyakuId As Integer = 0) As String
         Ui.Click(list.btnIns)
         Dim f = Ui.WaitForm(Of frmYanushiSeikyuEnt)()
         Ui.Do(Sub() f.optYANUSHI.Checked = True)
         Bk.Type(f.txtSEIKYUSAKI_ID, CStr(ownerId), f.txtSEIKYU_GAKU)
+        If keiyakuId <> 0 Then Bk.Type(f.txtKEIYAKU_ID, CStr(keiyakuId), f.txtSEIKYU_GAKU)
         Ui.Do(Sub()
                   f.txtSEIKYU_MONTH.Value = month
                   f.txtSEIKYU_DATE.Value = month.AddDays(-6)
@@ -66,10 +70,15 @@ Public Class YanushiSeikyuTests
         Try
             Dim menu = Session.LoginAsAdmin()
             Dim owners = Bk.RegisterOwners(menu, "発行家主一", "発行家主二")
+            ' a contract in テスト荘 room 101, whose property pays into the company's account 1
+            NyukinData.Contracts(menu, 450, 80000, 0)
+            Dim keiyaku = CInt(Db.Scalar("SELECT KEIYAKU_ID FROM T_KEIYAKU WHERE BUKKEN_ID = 450 AND DFG = 0"))
             Ui.Click(menu.btnYanushiSeikyu)
             Dim list = Ui.WaitForm(Of frmYanushiSeikyu)()
             Sk.AnswerIfShown()
-            Assert.Contains("登録", NewSeikyu(list, owners(0), "修繕費", "21000", New Date(2026, 5, 1)))
+            Assert.Contains("登録", NewSeikyu(list, owners(0), "修繕費", "21000", New Date(2026, 5, 1), keiyaku))
+            Assert.Equal(Db.Scalar("SELECT MAX(KY_SEQ) FROM T_KEIYAKU WHERE KEIYAKU_ID = @K", "@K", keiyaku).ToString(),
+                         Db.Scalar("SELECT KY_SEQ FROM T_OWNER_SEIKYU WHERE KEIYAKU_ID = @K AND DFG = 0", "@K", keiyaku).ToString())
             Assert.Contains("登録", NewSeikyu(list, owners(1), "水道光熱費", "3300", New Date(2026, 5, 1)))
             Dim dir = IO.Path.Combine(Environment.CurrentDirectory, "Output", "Seikyu")
             If IO.Directory.Exists(dir) Then IO.Directory.Delete(dir, True)
@@ -83,6 +92,10 @@ Public Class YanushiSeikyuTests
             Dim files = IO.Directory.GetFiles(dir, "*.xlsx").Select(Function(x) IO.Path.GetFileName(x)).ToList()
             Assert.Contains(files, Function(x) x.StartsWith("口座振込請求書_(" & owners(0) & ")発行家主一_202605_"))
             Assert.Contains(files, Function(x) x.StartsWith("口座振込請求書_(" & owners(1) & ")発行家主二_202605_"))
+            ' the contract's property and room as 件名, its account as the bank block
+            Dim cells = SeikyuData.XlsxCells(IO.Path.Combine(dir, files.Single(Function(x) x.StartsWith("口座振込請求書_(" & owners(0) & ")"))))
+            Assert.Equal({"テスト荘  101", "みずほ銀行  東京営業部", "普通", "1234567", "株式会社サンプル不動産", "ｶ)ｻﾝﾌﾟﾙﾌﾄﾞｳｻﾝ"},
+                         {"F17", "F20", "F21", "F22", "F23", "F24"}.Select(Function(c) If(cells.ContainsKey("sheet1!" & c), cells("sheet1!" & c), "")).ToArray())
         Finally
             Ui.CloseAll()
         End Try
