@@ -49,6 +49,8 @@ Public Class CompanySettingsTests
         Ui.SetText(ent.txtSEND_FILE_MEI, sendFile)
         Ui.SetText(ent.txtRCV_FILE_MEI, rcvFile)
         Ui.SetText(ent.txtFURIKAE_FEE, "110")
+        Bk.Choose(ent.cmbFurikaeDate, "27日")
+        Bk.Choose(ent.cmbTaxKbn, "外税")
         Ui.Click(ent.btnExc)
         Assert.Equal("登録してよろしいですか？", Ui.Answer(DialogResult.Yes))
         Dim done = Ui.Answer()
@@ -67,6 +69,15 @@ Public Class CompanySettingsTests
         Assert.Contains("りそな口座振替", names)
         Assert.Equal("SEND502.txt", Db.Scalar("SELECT SEND_FILE_MEI FROM M_FURIKAE_INFO WHERE FURIKAE_INFO_MEI = @M", "@M", "りそな口座振替"))
         Assert.Equal(110, CInt(Db.Scalar("SELECT FURIKAE_FEE FROM M_FURIKAE_INFO WHERE FURIKAE_INFO_MEI = @M", "@M", "みずほ口座振替")))
+
+        ' 更新: a double-click opens the contract with its 振替日 and 税区分; only the fee is changed.
+        Bk.DoubleClickRow(frm.dgvFurikaeInfoList, Bk.RowOf(frm.dgvFurikaeInfoList, "colFURIKAE_INFO_MEI", "みずほ口座振替"))
+        Dim upd = Ui.WaitForm(Of frmKanrizyohoFurikaeInfoEnt)()
+        Assert.Equal({"27日", "外税"}, Ui.Get(Function() {upd.cmbFurikaeDate.Text, upd.cmbTaxKbn.Text}))
+        Ui.SetText(upd.txtFURIKAE_FEE, "220")
+        Assert.Contains("口座振替ID：", Grid16.Execute(upd.btnExc))
+        Dim row = Db.Table("SELECT FURIKAE_FEE, FURIKAE_DATE, TAX_KBN FROM M_FURIKAE_INFO WHERE FURIKAE_INFO_MEI = @M", "@M", "みずほ口座振替").Rows(0)
+        Assert.Equal({220, 27, 2}, {CInt(row("FURIKAE_FEE")), CInt(row("FURIKAE_DATE")), CInt(row("TAX_KBN"))})
         Ui.CloseAll()
     End Sub
 

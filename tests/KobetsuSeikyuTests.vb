@@ -2,7 +2,7 @@
 <Collection("REMS")>
 Public Class KobetsuSeikyuTests
 
-    ''' <summary>J26: register two ad-hoc invoices on a contract registered through the contract screen, update one (a new SEIKYU_ID replaces it), delete the other.</summary>
+    ''' <summary>J26: register two ad-hoc invoices on a contract registered through the contract screen, update one by double-click (a new SEIKYU_ID replaces it, 請求書発行 kept), delete the other.</summary>
     <Fact>
     Public Sub RegisterUpdateDelete_AdHocInvoices()
         Dim menu = Session.LoginAsAdmin()
@@ -22,11 +22,12 @@ Public Class KobetsuSeikyuTests
         Assert.Equal(k.KeiyakuId, CInt(head.Rows(0)("KEIYAKU_ID")))
         Assert.Equal(SeikyuData.FirstMonth.ToString("yyyy/MM"), CStr(head.Rows(0)("M")))
 
-        ' 更新: the invoice is made again under a new ID, and the old one is removed.
+        ' 更新 (double-click): the invoice is made again under a new ID, keeping 請求書発行 あり, and the old one is removed.
         SeikyuData.SelectRow(list.dgvSeikyuList, "colSEIKYU_ID", id1)
-        Ui.Click(list.btnUpd)
+        OshiraseData.DoubleClick(list.dgvSeikyuList)
         Dim ent = Ui.WaitForm(Of frmKeiyakushaSeikyuEnt)()
         Assert.Equal("3,300", Ui.Get(Function() ent.txtSEIKYU_GAKU.Text))
+        Assert.Equal("あり", Ui.Get(Function() ent.cmbSeikyushoHakkoFlg.Text))
         Ui.SetText(ent.txtSEIKYU_GAKU, "4400")
         Ui.Do(Sub() ent.btnExc.Focus())
         Ui.Click(ent.btnExc)
@@ -36,6 +37,7 @@ Public Class KobetsuSeikyuTests
         Assert.Contains("旧請求ID：" & id1 & " → 新請求ID：" & id3, updated)
         Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM T_SEIKYU WHERE SEIKYU_ID = @I", "@I", id1)))
         Assert.Equal(4400D, CDec(Db.Scalar("SELECT SEIKYU_GAKU FROM T_SEIKYUM WHERE SEIKYU_ID = @I AND DFG = 0", "@I", id3)))
+        Assert.Equal(1, CInt(Db.Scalar("SELECT SEIKYUSHO_HAKKO_FLG FROM T_SEIKYU WHERE SEIKYU_ID = @I AND DFG = 0", "@I", id3)))
 
         ' 削除
         SeikyuData.SelectRow(list.dgvSeikyuList, "colSEIKYU_ID", id2)
