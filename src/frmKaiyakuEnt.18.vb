@@ -178,7 +178,7 @@ Partial Public Class frmKaiyakuEnt
 
             ' Each row is checked on its own, so a row can add to both the charge and the refund
             ' total.
-            For i As Integer = 0 To dgvIchiran.Rows.Count - 2
+            For i As Integer = 0 To dgvIchiran.Rows.Count - 1
                 Dim SeiGaku As Decimal
                 Dim KaiGaku As Decimal
                 '請求額合計

@@ -139,6 +139,28 @@ Public Class KaiyakuTests
         Next
         ' nothing is billed after the cancellation month
         Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM T_SEIKYU WHERE KEIYAKU_ID IN (@A, @B) AND SEIKYU_MONTH > '2027-03-01'", "@A", a, "@B", b)))
+
+        ' 過剰金: a's final month paid beyond its prorated invoice (入金登録) is a refund in 解約修正's 精算合計
+        Ui.Click(list.btnEnd)
+        Dim detail = NyukinTests.OpenDetail(menu, 60, 0)
+        NyukinTests.Pay(detail, 0, "50000")
+        Ui.Answer(DialogResult.Yes)
+        Ui.Answer()
+        Ui.Click(detail.btnEnd)
+        Ui.Click(Ui.WaitForm(Of frmKeiyakuNyukin)().btnEnd)
+        Ui.Click(menu.btnKeiyakuList)
+        list = Ui.WaitForm(Of frmKeiyakuList)()
+        Ui.SetText(list.txtBukkenNo, "60")
+        Dim kz = Kc.Open(list, a, list.btnCancelUpd)
+        Ui.Do(Sub()
+                  kz.tabInfo.SelectedTab = kz.tabSeisan
+                  kz.tabSeisan_detail.SelectedTab = kz.tabSeisangoukei
+              End Sub)
+        Dim refunds = Bk.Column(kz.dgvIchiran, "colHenkinzngaku_Ichiran")
+        Assert.Equal("50,000", refunds(Bk.RowOf(kz.dgvIchiran, "colNyukin_Class_ichiran", "過剰金")))
+        ' the total: 50,000 refunded against the final month's 48,387 leaves 1,613 to refund
+        Assert.Equal("50,000", refunds.Last())
+        Assert.Equal("1,613", Ui.Get(Function() kz.lblHenkin_Gaku.Text))
         Ui.CloseAll()
     End Sub
 

@@ -267,7 +267,7 @@ Public Class NyukinTests
     End Function
 
     ''' <summary>契約者別入金一覧 → 検索 → row → 請求詳細.</summary>
-    Private Shared Function OpenDetail(menu As frmMenu, kys As Integer, row As Integer) As frmKeiyakuNyukinDetail
+    Friend Shared Function OpenDetail(menu As frmMenu, kys As Integer, row As Integer) As frmKeiyakuNyukinDetail
         Ui.Click(menu.btnKeiyakuNyukin)
         Dim frm = Ui.WaitForm(Of frmKeiyakuNyukin)()
         Ui.SetText(frm.txtKysId, CStr(kys))
@@ -278,7 +278,7 @@ Public Class NyukinTests
     End Function
 
     ''' <summary>請求詳細: a line → 入金登録 → amount, date, kind → 実行.</summary>
-    Private Shared Sub Pay(detail As frmKeiyakuNyukinDetail, row As Integer, amount As String)
+    Friend Shared Sub Pay(detail As frmKeiyakuNyukinDetail, row As Integer, amount As String)
         NyukinData.SelectRow(detail.dgvSeikyu, row)
         Ui.Click(detail.btnIns)
         Dim ent = Ui.WaitForm(Of frmKeiyakuNyukinEnt)()

@@ -17,17 +17,24 @@ Friend NotInheritable Class Rm
         Return Ui.WaitForm(Of frmRoomEnt)()
     End Function
 
-    ''' <summary>Adds a row to the 月次 billing grid: 入金項目 code, amount, 税区分 and 請求月 codes.</summary>
-    Public Shared Sub AddMonthly(r As frmRoomEnt, item As String, amount As String, taxKbn As Integer, month As Integer)
+    ''' <summary>Adds a row to the 月次 billing grid (grid "Keiyaku": the 契約時 one): 入金項目 code, amount, 税区分 and 請求月 codes.</summary>
+    Public Shared Sub AddMonthly(r As frmRoomEnt, item As String, amount As String, taxKbn As Integer, month As Integer, Optional grid As String = "Maitsuki")
         Ui.Do(Sub()
                   r.tabMain.SelectedTab = r.tabBase
                   r.tabDetail.SelectedTab = r.tabNyukin
-                  Dim row = r.dgvMaitsuki.Rows(r.dgvMaitsuki.Rows.Add())
-                  row.Cells("cmbMaitsuki_Nyukin").Value = item
-                  row.Cells("txtMaitsuki_Seikyugaku").Value = amount
-                  row.Cells("cmbMaitsuki_Zeikubun").Value = taxKbn
-                  row.Cells("cmbMaitsuki_Seikyutsuki").Value = month
+                  Dim g = If(grid = "Keiyaku", r.dgvKeiyaku, r.dgvMaitsuki)
+                  Dim row = g.Rows(g.Rows.Add())
+                  row.Cells("cmb" & grid & "_Nyukin").Value = item
+                  row.Cells("txt" & grid & "_Seikyugaku").Value = amount
+                  row.Cells("cmb" & grid & "_Zeikubun").Value = taxKbn
+                  row.Cells("cmb" & grid & "_Seikyutsuki").Value = month
               End Sub)
+    End Sub
+
+    ''' <summary>Clicks the 預り対象 box of a 契約時 row (ticking or unticking it) and leaves the cell.</summary>
+    Public Shared Sub ClickDeposit(r As frmRoomEnt, row As Integer)
+        Grid16.ClickCell(r.dgvKeiyaku, "chkKeiyaku_Azukari", row)
+        Ui.Do(Sub() r.dgvKeiyaku.EndEdit())
     End Sub
 
     ''' <summary>Presses 実行, confirms and returns the message that follows.</summary>
@@ -81,6 +88,13 @@ Public Class RoomTests
         Bk.Choose(r.cmbKeiyakuClass, "定期借家")
         Rm.AddMonthly(r, "1001", "50000", 1, 3)
         Rm.AddMonthly(r, "1002", "3000", 1, 3)
+        ' 契約時: 敷金 ticked as 預り対象, 礼金 ticked and unticked again, 仲介手数料 never ticked
+        For Each item In {"2001", "2003", "2004"}
+            Rm.AddMonthly(r, item, "10000", 1, 3, "Keiyaku")
+        Next
+        Rm.ClickDeposit(r, 0)
+        Rm.ClickDeposit(r, 1)
+        Rm.ClickDeposit(r, 1)
         Assert.Contains("部屋の更新が完了", Rm.Execute(r.btnExc))
 
         Dim rows = Db.Table("SELECT ROOM_NO, FLOOR_COUNT, ROOM_SIZE, FLOOR_PLAN_CD, KEIYAKU_CLASS_CD FROM T_ROOM WHERE BUKKEN_ID = @B AND DFG = 0 ORDER BY ROOM_NO", "@B", id)
@@ -90,8 +104,9 @@ Public Class RoomTests
         Assert.Equal(6, CInt(rows.Rows(0)("FLOOR_PLAN_CD")))
         Assert.Equal(2, CInt(rows.Rows(0)("KEIYAKU_CLASS_CD")))
         Assert.Equal({"201A", "202"}, Bk.Column(f.dgvRoomList, "colROOM_NO").ToArray())
-        Dim items = Db.Table("SELECT NYUKIN_ITEM, SEIKYU_GAKU, TAX_KBN, SEIKYU_MONTH_KBN FROM T_ROOM_SEIKYU WHERE BUKKEN_ID = @B ORDER BY NYUKIN_ITEM", "@B", id)
-        Assert.Equal({"1001 50000 1 3", "1002 3000 1 3"}, items.Rows.Cast(Of DataRow).Select(Function(x) String.Join(" ", x.ItemArray.Select(Function(v) CStr(CDec(v))))).ToArray())
+        Dim items = Function() Db.Table("SELECT NYUKIN_ITEM, SEIKYU_GAKU, TAX_KBN, SEIKYU_MONTH_KBN, DEPOSIT_FLG FROM T_ROOM_SEIKYU WHERE BUKKEN_ID = @B ORDER BY NYUKIN_ITEM", "@B", id).Rows.Cast(Of DataRow).Select(Function(x) String.Join(" ", x.ItemArray.Select(Function(v) If(IsDBNull(v), "-", CStr(CDec(v)))))).ToArray()
+        ' (the 月次 rows have no 預り対象 flag)
+        Assert.Equal({"1001 50000 1 3 -", "1002 3000 1 3 -", "2001 10000 1 3 1", "2003 10000 1 3 0", "2004 10000 1 3 0"}, items())
 
         ' opened again, the room shows its billing items
         r = Rm.OpenRoom(f, "201A")
@@ -99,6 +114,10 @@ Public Class RoomTests
         ' (Mono's grid combo cells show the codes)
         Assert.Equal({"1001", "1002"}, Bk.Column(r.dgvMaitsuki, "cmbMaitsuki_Nyukin").Where(Function(x) x <> "").ToArray())
         Assert.Equal({"50,000", "3,000"}, Bk.Column(r.dgvMaitsuki, "txtMaitsuki_Seikyugaku").Where(Function(x) x <> "").ToArray())
+        ' saved again with a 契約時 amount changed and the boxes untouched: each keeps its flag
+        Ky.TypeCell(r.dgvKeiyaku, Bk.RowOf(r.dgvKeiyaku, "cmbKeiyaku_Nyukin", "2004"), "txtKeiyaku_Seikyugaku", "20000")
+        Assert.Contains("部屋の更新が完了", Rm.Execute(r.btnExc))
+        Assert.Equal({"1001 50000 1 3 -", "1002 3000 1 3 -", "2001 10000 1 3 1", "2003 10000 1 3 0", "2004 20000 1 3 0"}, items())
         Ui.CloseAll()
     End Sub
 
