@@ -137,6 +137,12 @@ Public Class NyukinTests
         Assert.Equal(30000D, CDec(lines.Rows(0)("NYUKIN_GAKU")))
         Assert.Equal(5000D, CDec(lines.Rows(1)("NYUKIN_GAKU")))
         Assert.Equal(2000D, CDec(Db.Scalar("SELECT SUM(SURPLUS_GAKU) FROM T_SURPLUS WHERE KEIYAKU_ID = @K", "@K", NyukinData.KeiyakuOf(kys))))
+
+        ' the next 入金登録 opens on the blank 消込(過剰金): 残 20,000 paid in cash, the surplus left unused
+        Assert.Equal("", Pay(detail, 0, "20000"))
+        Ui.Answer()
+        Assert.Equal(50000D, CDec(Db.Scalar("SELECT NYUKIN_GAKU FROM T_SEIKYUM WHERE SEIKYU_ID = @S AND SEQ_NO = 1", "@S", s1)))
+        Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM T_NYUKINM WHERE SURPLUS_ID IS NOT NULL AND SEIKYU_ID = @S", "@S", s1)))
         Ui.CloseAll()
     End Sub
 
@@ -277,11 +283,12 @@ Public Class NyukinTests
         Return Ui.WaitForm(Of frmKeiyakuNyukinDetail)()
     End Function
 
-    ''' <summary>請求詳細: a line → 入金登録 → amount, date, kind → 実行.</summary>
-    Friend Shared Sub Pay(detail As frmKeiyakuNyukinDetail, row As Integer, amount As String)
+    ''' <summary>請求詳細: a line → 入金登録 → amount, date, kind → 実行. Returns what 消込(過剰金) showed on opening.</summary>
+    Friend Shared Function Pay(detail As frmKeiyakuNyukinDetail, row As Integer, amount As String) As String
         NyukinData.SelectRow(detail.dgvSeikyu, row)
         Ui.Click(detail.btnIns)
         Dim ent = Ui.WaitForm(Of frmKeiyakuNyukinEnt)()
+        Dim surplus = Ui.Get(Function() ent.cmbSurplus.Text)
         Ui.SetText(ent.txtNyukin_gaku, amount)
         Ui.Do(Sub()
                   ent.txtNyukinhi.Value = Date.Today
@@ -290,7 +297,8 @@ Public Class NyukinTests
         Ui.Do(Sub() ent.btnExc.Focus())
         Ui.Click(ent.btnExc)
         Ui.Answer(DialogResult.Yes)
-    End Sub
+        Return surplus
+    End Function
 
 End Class
 

@@ -189,6 +189,12 @@ Partial Friend NotInheritable Class TGen
         Dim sc As New Scope(Nothing)
         Dim withSql = GenCtes(st.WithCtesAndXmlNamespaces, sc)
         Dim q = GenQuery(st.QueryExpression, sc, True, Nothing)
+        ' SQL Server answers a UNION (duplicates removed) with no ORDER BY sorted on its columns, NULLs first.
+        Dim u = TryCast(st.QueryExpression, BinaryQueryExpression)
+        If u IsNot Nothing AndAlso u.BinaryQueryExpressionType = BinaryQueryExpressionType.Union AndAlso Not u.All AndAlso
+           u.OrderByClause Is Nothing AndAlso Not q.NamesUnknown Then
+            q.Sql &= " ORDER BY " & String.Join(", ", Enumerable.Range(1, q.Cols.Count).Select(Function(i) i & " NULLS FIRST"))
+        End If
         Dim names As List(Of String) = Nothing
         If Not q.NamesUnknown Then names = q.Cols.Select(Function(c) If(c.Name, "")).ToList()
         Return Stmt(withSql & q.Sql, "SELECT", names)
