@@ -932,7 +932,7 @@ CREATE TABLE T_IMP_NYUKINM (
     FURIKOMIMEI_KANA NVARCHAR(100),
     KINGAKU          VARCHAR(20),
     NYUKIN_DATE      DATETIME,
-    NYUKIN_TARGET    SMALLINT,
+    NYUKIN_TARGET    INT,      -- INT like M_KBN.KBN_CD: frmNyukinMaching's grid shows it in a combo column
     CREATEID         VARCHAR(20),
     CREATEDATE       DATETIME2(7),
     UPDATEID         VARCHAR(20),
@@ -1056,7 +1056,7 @@ CREATE TABLE T_KEIYAKU (
     KYS_ID                  INT,
     KY_RENEW_SEQ            INT,
     KY_UPD_SEQ              INT,
-    MONTHLY_NYUKIN_KBN      SMALLINT,
+    MONTHLY_NYUKIN_KBN      INT,      -- INT like M_KBN.KBN_CD: frmKeiyakuEnt sets its combo's SelectedValue from it
     NOTICE_PRINT_DATE       DATETIME,
     NYUKIN_CUTOFF_DATE      SMALLINT,
     NYUKIN_CUTOFF_MONTH_KBN SMALLINT,
@@ -1111,6 +1111,7 @@ CREATE TABLE T_KEIYAKU_RIREKI (
 GO
 
 CREATE TABLE T_KEIYAKU_SEIKYU (
+    -- NYUKIN_KBN, SEIKYU_MONTH_KBN, TAX_KBN: INT like M_KBN.KBN_CD (frmKeiyakuEnt and frmKaiyakuEnt show them in grid combos).
     BIKO             NVARCHAR(1000),
     DEPOSIT_FLG      SMALLINT,
     DEPOSIT_KBN      INT,
@@ -1119,13 +1120,13 @@ CREATE TABLE T_KEIYAKU_SEIKYU (
     MONTH_CNT        DECIMAL(18,0),
     NYUKIN_CLASS     SMALLINT,
     NYUKIN_ITEM      SMALLINT,
-    NYUKIN_KBN       SMALLINT,
+    NYUKIN_KBN       INT,
     SEIKYUSAKI_ID    INT,
     SEIKYU_EXEC_DATE DATETIME,
     SEIKYU_GAKU      DECIMAL(18,0),
-    SEIKYU_MONTH_KBN SMALLINT,
+    SEIKYU_MONTH_KBN INT,
     TAX_GAKU         DECIMAL(18,0),
-    TAX_KBN          SMALLINT,
+    TAX_KBN          INT,
     TAX_RATE         SMALLINT,
     DFG              SMALLINT NOT NULL DEFAULT 0,
     CREATEID         VARCHAR(20),
@@ -1139,7 +1140,7 @@ CREATE TABLE T_KEIYAKU_SEIKYU_FREERENT (
     BIKO                 NVARCHAR(1000),
     FREERENT_FROM        DATETIME,
     FREERENT_SEIKYUGAKU  DECIMAL(18,0),
-    FREERENT_TEKIYOKBN   SMALLINT,
+    FREERENT_TEKIYOKBN   INT,      -- INT like M_KBN.KBN_CD: frmKeiyakuEnt shows it in a grid combo
     FREERENT_TEKIYOUGAKU DECIMAL(18,0),
     FREERENT_TO          DATETIME,
     KEIYAKU_ID           INT,
@@ -1155,6 +1156,7 @@ CREATE TABLE T_KEIYAKU_SEIKYU_FREERENT (
 GO
 
 CREATE TABLE T_KEIYAKU_SEIKYU_NEXT (
+    -- NYUKIN_KBN, SEIKYU_MONTH_KBN, TAX_KBN: INT like M_KBN.KBN_CD (frmKeiyakuEnt shows them in grid combos).
     BIKO             NVARCHAR(1000),
     DEPOSIT_FLG      SMALLINT,
     DEPOSIT_KBN      INT,
@@ -1163,13 +1165,13 @@ CREATE TABLE T_KEIYAKU_SEIKYU_NEXT (
     MONTH_CNT        DECIMAL(18,0),
     NYUKIN_CLASS     SMALLINT,
     NYUKIN_ITEM      SMALLINT,
-    NYUKIN_KBN       SMALLINT,
+    NYUKIN_KBN       INT,
     SEIKYUSAKI_ID    INT,
     SEIKYU_EXEC_DATE DATETIME,
     SEIKYU_GAKU      DECIMAL(18,0),
-    SEIKYU_MONTH_KBN SMALLINT,
+    SEIKYU_MONTH_KBN INT,
     TAX_GAKU         DECIMAL(18,0),
-    TAX_KBN          SMALLINT,
+    TAX_KBN          INT,
     TAX_RATE         SMALLINT,
     DFG              SMALLINT NOT NULL DEFAULT 0,
     CREATEID         VARCHAR(20),
@@ -1180,6 +1182,7 @@ CREATE TABLE T_KEIYAKU_SEIKYU_NEXT (
 GO
 
 CREATE TABLE T_KEIYAKU_SOKIN_KOUJO_RULE (
+    -- TAX_KBN is INT like M_KBN.KBN_CD: frmKeiyakuEnt and frmKaiyakuEnt show it in grid combos.
     GYOMU_KIKAN_FROM DATETIME,
     KEIYAKU_ID       INT,
     KOUJO_GAKU       DECIMAL(18,0),
@@ -1187,7 +1190,7 @@ CREATE TABLE T_KEIYAKU_SOKIN_KOUJO_RULE (
     KY_SEQ           SMALLINT,
     SETTEI_KBN       SMALLINT,
     TAX_GAKU         DECIMAL(18,0),
-    TAX_KBN          SMALLINT,
+    TAX_KBN          INT,
     TAX_RATE         SMALLINT,
     DFG              SMALLINT NOT NULL DEFAULT 0,
     CREATEID         VARCHAR(20),
@@ -1366,7 +1369,7 @@ CREATE TABLE T_OWNER_SEIKYUM (
     SEQ_NO          SMALLINT NOT NULL,
     NYUKIN_GAKU     DECIMAL(18,0),
     NYUKIN_ITEM     SMALLINT,
-    NYUKIN_KBN      SMALLINT,
+    NYUKIN_KBN      INT,      -- INT like M_KBN.KBN_CD: frmKaiyakuEnt shows it in a grid combo
     SEIKYUSAKI_ID   INT,
     SEIKYU_GAKU     DECIMAL(18,0),
     SEIKYU_KBN      SMALLINT,
@@ -1413,7 +1416,7 @@ CREATE TABLE T_REPAY (
     SOUSAI_FLG          SMALLINT,
     SURPLUS_ID          INT,
     TAX_GAKU            DECIMAL(18,0),
-    TAX_KBN             SMALLINT,
+    TAX_KBN             INT,      -- INT like M_KBN.KBN_CD: the entry screen sets its tax combo's SelectedValue from it
     TAX_RATE            SMALLINT,
     DFG                 SMALLINT NOT NULL DEFAULT 0,
     CREATEID            VARCHAR(20),
@@ -1469,6 +1472,7 @@ CREATE TABLE T_ROOM_OWN (
 GO
 
 CREATE TABLE T_ROOM_SEIKYU (
+    -- SEIKYU_MONTH_KBN, TAX_KBN: INT like M_KBN.KBN_CD (frmRoomEnt and frmKeiyakuEnt show them in grid combos).
     BIKO             NVARCHAR(1000),
     BUKKEN_ID        INT,
     DEPOSIT_FLG      SMALLINT,
@@ -1478,9 +1482,9 @@ CREATE TABLE T_ROOM_SEIKYU (
     NYUKIN_KBN       SMALLINT,
     ROOM_ID          INT,
     SEIKYU_GAKU      DECIMAL(18,0),
-    SEIKYU_MONTH_KBN SMALLINT,
+    SEIKYU_MONTH_KBN INT,
     TAX_GAKU         DECIMAL(18,0),
-    TAX_KBN          SMALLINT,
+    TAX_KBN          INT,
     TAX_RATE         SMALLINT,
     DFG              SMALLINT NOT NULL DEFAULT 0,
     CREATEID         VARCHAR(20),

@@ -240,12 +240,28 @@ Public Class BukkenTests
 
         Dim f = Bk.NewBukken(list, "新築荘", "ｼﾝﾁｸｿｳ", "登録貸主", "登録所有")
         Assert.Contains("登録", Bk.Execute(f))
+        ' a property of 区分 has neither lessor nor owner
+        f = Bk.NewBukken(list, "区分館", "ｸﾌﾞﾝｶﾝ", Nothing, Nothing)
+        Ui.Do(Sub() f.tabMain.SelectedTab = f.tabBase)
+        Bk.Choose(f.cmbOwnClassCD, "区分")
+        Assert.Contains("登録", Bk.Execute(f))
 
         Dim row = Db.Table("SELECT * FROM T_BUKKEN WHERE BUKKEN_MEI = @M", "@M", "新築荘").Rows(0)
         Assert.Equal(owners(0), CInt(row("KASHINUSHI_ID")))
         Assert.Equal(owners(1), CInt(row("OWNER_ID")))
         Assert.Equal(1, CInt(row("OWN_CLASS_CD")))
         Assert.Equal(owners(1), CInt(Db.Scalar("SELECT OWNER_ID FROM T_BUKKEN_OWN WHERE BUKKEN_ID = @B AND SEQ_NO = 1", "@B", row("BUKKEN_ID"))))
+
+        ' 編集 (物件情報(更新)) of each 所有形態: it opens with its 所有形態, and a changed 備考 is saved
+        For Each p In {New With {.Mei = "新築荘", .Own = "一棟", .Cd = 1}, New With {.Mei = "区分館", .Own = "区分", .Cd = 2}}
+            f = Bk.OpenBukken(list, p.Mei)
+            Assert.Equal(p.Own, Ui.Get(Function() f.cmbOwnClassCD.Text))
+            Ui.SetText(f.txtBIKO, p.Own & "の備考")
+            Assert.Contains("物件の更新", Bk.Execute(f))
+            row = Db.Table("SELECT BIKO, OWN_CLASS_CD FROM T_BUKKEN WHERE BUKKEN_MEI = @M", "@M", p.Mei).Rows(0)
+            Assert.Equal(p.Own & "の備考", CStr(row("BIKO")))
+            Assert.Equal(p.Cd, CInt(row("OWN_CLASS_CD")))
+        Next
         Ui.CloseAll()
     End Sub
 
