@@ -31,11 +31,7 @@ Public Class KeiyakuKoshinTests
         Dim rows = Ui.Get(Function() frm.dgvKeiyakuKoshinList.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colROOM_NO").Value) & "|" & CStr(r.Cells("colKYS_MEI").Value) & "|" & CStr(r.Cells("colRENEWAL_FEE").Value)).ToList())
         Assert.Equal({"101|山田太郎|8000", "102|鈴木花子|9000"}, rows.ToArray())
 
-        Dim csv = IO.Path.Combine(IO.Path.GetTempPath(), "koshin_" & Guid.NewGuid().ToString("N") & ".csv")
-        Ui.Click(frm.btnCsv)
-        Ui.ChooseFile(csv)
-        Assert.Contains("CSV", Ui.Answer())
-        Dim lines = IO.File.ReadAllLines(csv, Text.Encoding.GetEncoding(932))
+        Dim lines = Sk.Csv(frm.btnCsv)
         Assert.Equal(3, lines.Length)
         Assert.Contains("山田太郎", lines(1))
         Assert.Contains("鈴木花子", lines(2))

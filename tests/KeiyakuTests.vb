@@ -23,11 +23,7 @@ Public Class KeiyakuTests
         Dim names = Ui.Get(Function() list.dgvKeiyakuList.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colKYS_mei").Value)).ToList())
         Assert.Equal({"山田太郎", "鈴木花子"}, names.OrderBy(Function(n) n).ToArray())
         ' J17 CSV of the grid: a header and the two contracts
-        Dim csv = IO.Path.Combine(IO.Path.GetTempPath(), "keiyaku_" & Guid.NewGuid().ToString("N") & ".csv")
-        Ui.Click(list.btnCsv)
-        Ui.ChooseFile(csv)
-        Assert.Contains("CSV", Ui.Answer())
-        Dim lines = IO.File.ReadAllLines(csv, Text.Encoding.GetEncoding(932))
+        Dim lines = Sk.Csv(list.btnCsv)
         Assert.Equal(3, lines.Length)
         Assert.Single(lines.Skip(1), Function(l) l.Contains("山田太郎") AndAlso l.Contains("101"))
         Assert.Single(lines.Skip(1), Function(l) l.Contains("鈴木花子") AndAlso l.Contains("102"))
