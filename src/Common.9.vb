@@ -128,6 +128,7 @@ Partial Public Class Common
             ' These names must match the columns created above.
             objCmb.ValueMember = "id"
             objCmb.DisplayMember = "Name"
+            ValueComboBoxCell.Bind(objCmb)
         End Function
 
         ''' <summary>

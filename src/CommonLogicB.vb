@@ -605,6 +605,7 @@ Partial Public Class Common
                 .ValueMember = "id"
                 .DisplayMember = "Name"
             End With
+            ValueComboBoxCell.Bind(objCmb)
 
         End Function
 
@@ -746,6 +747,7 @@ Partial Public Class Common
                 .ValueMember = "id"
                 .DisplayMember = "Name"
             End With
+            ValueComboBoxCell.Bind(objCmb)
         End Function
 
 #End Region
@@ -818,6 +820,7 @@ Partial Public Class Common
                 .ValueMember = "id"
                 .DisplayMember = "Name"
             End With
+            ValueComboBoxCell.Bind(objCmb)
 
         End Function
 #End Region

@@ -233,6 +233,7 @@ Public Class frmNyukinMaching
         objCmb.DataSource = cmbList
         objCmb.ValueMember = "id"
         objCmb.DisplayMember = "Name"
+        ValueComboBoxCell.Bind(objCmb)
 
     End Function
 

@@ -251,9 +251,8 @@ Friend NotInheritable Class Ky
     End Function
 
     ''' <summary>
-    ''' Types into a grid cell as a user does: the cell is clicked, edited and left. A combo cell takes the
-    ''' list item whose value is text: Mono commits a combo cell's shown text, so the editing combo shows
-    ''' values while the item is picked, and the cell gets the item's value as on Windows.
+    ''' Types into a grid cell as a user does: the cell is clicked, edited and left. In a combo cell the
+    ''' user picks the list item whose value is text.
     ''' </summary>
     Public Shared Sub TypeCell(grid As DataGridView, row As Integer, col As String, text As Object)
         Ui.Do(Sub()
@@ -264,7 +263,6 @@ Friend NotInheritable Class Ky
                   Dim cmb = TryCast(grid.EditingControl, ComboBox)
                   If cmb IsNot Nothing Then
                       cmb.SelectedValue = text
-                      cmb.DisplayMember = cmb.ValueMember
                   Else
                       grid.EditingControl.Text = CStr(text)
                   End If
