@@ -148,7 +148,7 @@ Partial Public Class frmRoomEnt
                     AddParamDataTable(wDt, "@MONTH_CNT", SqlDbType.Decimal, IIf(String.IsNullOrWhiteSpace(dgvKeiyaku.Rows(intCnt).Cells("txtKeiyaku_Tsuki").Value.ToString()), "", dgvKeiyaku.Rows(intCnt).Cells("txtKeiyaku_Tsuki").Value))
                 End If
                 ' DEPOSIT_FLG is never passed empty from this grid. A Nothing cell gives 0, and
-                ' otherwise the box gives 1 when ticked (True, or the stored 1 after a reload).
+                ' otherwise the box gives 1 when ticked (True, as a reload also shows a stored 1).
                 If IsNothing(dgvKeiyaku.Rows(intCnt).Cells("chkKeiyaku_Azukari").Value) Then
                     AddParamDataTable(wDt, "@DEPOSIT_FLG", SqlDbType.SmallInt, 0)
                 Else

@@ -97,7 +97,7 @@ Partial Public Class frmRoomEnt
                 Me.dgvKeiyaku.Rows(i).Cells("cmbKeiyaku_Zeiritsu").Value = dt.Rows(i)("TAX_RATE")
                 Me.dgvKeiyaku.Rows(i).Cells("cmbKeiyaku_Seikyutsuki").Value = dt.Rows(i)("SEIKYU_MONTH_KBN")
                 Me.dgvKeiyaku.Rows(i).Cells("txtKeiyaku_Tsuki").Value = dt.Rows(i)("MONTH_CNT")
-                Me.dgvKeiyaku.Rows(i).Cells("chkKeiyaku_Azukari").Value = dt.Rows(i)("DEPOSIT_FLG")
+                Me.dgvKeiyaku.Rows(i).Cells("chkKeiyaku_Azukari").Value = IIf(dt.Rows(i)("DEPOSIT_FLG") = 0, False, True)
                 Me.dgvKeiyaku.Rows(i).Cells("cmbKeiyaku_Azukari").Value = dt.Rows(i)("DEPOSIT_KBN")
                 Me.dgvKeiyaku.Rows(i).Cells("txtKeiyaku_Biko").Value = dt.Rows(i)("BIKO")
 

@@ -159,7 +159,7 @@ Partial Public Class frmSokinrule
 				' "5.5".
 				_tarDgv.Rows(intRowCnt).Cells(1).Value = Format(dtSokinIinit.Rows(intRowCnt)("SOKIN_RATE"), "#0.##")
 				_tarDgv.Rows(intRowCnt).Cells(2).Value = Format(dtSokinIinit.Rows(intRowCnt)("TESURYO_RATE"), "#0.##")
-				_tarDgv.Rows(intRowCnt).Cells(3).Value = dtSokinIinit.Rows(intRowCnt)("TAINOU_HOSHO_FLG")
+				_tarDgv.Rows(intRowCnt).Cells(3).Value = IIf(dtSokinIinit.Rows(intRowCnt)("TAINOU_HOSHO_FLG") = 0, False, True)
 			Next
 			Cursor.Current = Cursors.Default
 			Return True

@@ -176,7 +176,7 @@ Partial Public Class frmSokinrule
                 ' shows "2.5" and 3.456 shows "3.46".
                 _tarDgv.Rows(i).Cells(1).Value = Format(com.FncConvZeno(dt.Rows(i)("SOKIN_RATE")), "#0.##")
                 _tarDgv.Rows(i).Cells(2).Value = Format(com.FncConvZeno(dt.Rows(i)("TESURYO_RATE")), "#0.##")
-                _tarDgv.Rows(i).Cells(3).Value = dt.Rows(i)("TAINOU_HOSHO_FLG")
+                _tarDgv.Rows(i).Cells(3).Value = IIf(dt.Rows(i)("TAINOU_HOSHO_FLG") = 0, False, True)
             Next
 
             System.Windows.Forms.Cursor.Current = Cursors.Default

@@ -17,24 +17,24 @@ Friend NotInheritable Class Rm
         Return Ui.WaitForm(Of frmRoomEnt)()
     End Function
 
-    ''' <summary>Adds a row to the 月次 billing grid (grid "Keiyaku": the 契約時 one): 入金項目 code, amount, 税区分 and 請求月 codes.</summary>
+    ''' <summary>Fills the bottom new row of the 月次 billing grid (grid "Keiyaku": the 契約時 one): picks the 入金項目, types the amount (Nothing: left blank), picks the 税区分 and 請求月 of the codes.</summary>
     Public Shared Sub AddMonthly(r As frmRoomEnt, item As String, amount As String, taxKbn As Integer, month As Integer, Optional grid As String = "Maitsuki")
         Ui.Do(Sub()
                   r.tabMain.SelectedTab = r.tabBase
                   r.tabDetail.SelectedTab = r.tabNyukin
-                  Dim g = If(grid = "Keiyaku", r.dgvKeiyaku, r.dgvMaitsuki)
-                  Dim row = g.Rows(g.Rows.Add())
-                  row.Cells("cmb" & grid & "_Nyukin").Value = item
-                  row.Cells("txt" & grid & "_Seikyugaku").Value = amount
-                  row.Cells("cmb" & grid & "_Zeikubun").Value = taxKbn
-                  row.Cells("cmb" & grid & "_Seikyutsuki").Value = month
               End Sub)
+        Dim g = If(grid = "Keiyaku", r.dgvKeiyaku, r.dgvMaitsuki)
+        Dim row = Ui.Get(Function() g.NewRowIndex)
+        Ky.TypeCell(g, row, "cmb" & grid & "_Nyukin", item)
+        If amount IsNot Nothing Then Ky.TypeCell(g, row, "txt" & grid & "_Seikyugaku", amount)
+        Ky.TypeCell(g, row, "cmb" & grid & "_Zeikubun", taxKbn)
+        Ky.TypeCell(g, row, "cmb" & grid & "_Seikyutsuki", month)
     End Sub
 
-    ''' <summary>Clicks the 預り対象 box of a 契約時 row (ticking or unticking it) and leaves the cell.</summary>
-    Public Shared Sub ClickDeposit(r As frmRoomEnt, row As Integer)
-        Grid16.ClickCell(r.dgvKeiyaku, "chkKeiyaku_Azukari", row)
-        Ui.Do(Sub() r.dgvKeiyaku.EndEdit())
+    ''' <summary>Clicks a grid's check box (e.g. a 契約時 row's 預り対象), ticking or unticking it, and leaves the cell.</summary>
+    Public Shared Sub ClickBox(grid As DataGridView, col As String, row As Integer)
+        Grid16.ClickCell(grid, col, row)
+        Ui.Do(Sub() grid.EndEdit())
     End Sub
 
     ''' <summary>Presses 実行, confirms and returns the message that follows.</summary>
@@ -92,9 +92,9 @@ Public Class RoomTests
         For Each item In {"2001", "2003", "2004"}
             Rm.AddMonthly(r, item, "10000", 1, 3, "Keiyaku")
         Next
-        Rm.ClickDeposit(r, 0)
-        Rm.ClickDeposit(r, 1)
-        Rm.ClickDeposit(r, 1)
+        Rm.ClickBox(r.dgvKeiyaku, "chkKeiyaku_Azukari", 0)
+        Rm.ClickBox(r.dgvKeiyaku, "chkKeiyaku_Azukari", 1)
+        Rm.ClickBox(r.dgvKeiyaku, "chkKeiyaku_Azukari", 1)
         Assert.Contains("部屋の更新が完了", Rm.Execute(r.btnExc))
 
         Dim rows = Db.Table("SELECT ROOM_NO, FLOOR_COUNT, ROOM_SIZE, FLOOR_PLAN_CD, KEIYAKU_CLASS_CD FROM T_ROOM WHERE BUKKEN_ID = @B AND DFG = 0 ORDER BY ROOM_NO", "@B", id)
@@ -108,16 +108,20 @@ Public Class RoomTests
         ' (the 月次 rows have no 預り対象 flag)
         Assert.Equal({"1001 50000 1 3 -", "1002 3000 1 3 -", "2001 10000 1 3 1", "2003 10000 1 3 0", "2004 10000 1 3 0"}, items())
 
-        ' opened again, the room shows its billing items
+        ' opened again, the room shows its billing items by name and its ticked 預り対象 box ticked
         r = Rm.OpenRoom(f, "201A")
         Assert.Equal("2DK 定期借家", Ui.Get(Function() r.cmbFloorPlan.Text & " " & r.cmbKeiyakuClass.Text))
-        ' (Mono's grid combo cells show the codes)
-        Assert.Equal({"1001", "1002"}, Bk.Column(r.dgvMaitsuki, "cmbMaitsuki_Nyukin").Where(Function(x) x <> "").ToArray())
-        Assert.Equal({"50,000", "3,000"}, Bk.Column(r.dgvMaitsuki, "txtMaitsuki_Seikyugaku").Where(Function(x) x <> "").ToArray())
-        ' saved again with a 契約時 amount changed and the boxes untouched: each keeps its flag
-        Ky.TypeCell(r.dgvKeiyaku, Bk.RowOf(r.dgvKeiyaku, "cmbKeiyaku_Nyukin", "2004"), "txtKeiyaku_Seikyugaku", "20000")
+        Assert.Equal({"賃料", "共益費"}, Bk.Column(r.dgvMaitsuki, "cmbMaitsuki_Nyukin"))
+        Assert.Equal({"非課税", "非課税"}, Bk.Column(r.dgvMaitsuki, "cmbMaitsuki_Zeikubun"))
+        Assert.Equal({"当月", "当月"}, Bk.Column(r.dgvMaitsuki, "cmbMaitsuki_Seikyutsuki"))
+        Assert.Equal({"50,000", "3,000"}, Bk.Column(r.dgvMaitsuki, "txtMaitsuki_Seikyugaku"))
+        Assert.Equal({"True", "False", "False"}, Bk.Column(r.dgvKeiyaku, "chkKeiyaku_Azukari"))
+        ' saved again with picks in an existing row (共益費 内税, 翌月), a 契約時 amount changed and the boxes untouched: each keeps its flag
+        Ky.TypeCell(r.dgvMaitsuki, 1, "cmbMaitsuki_Zeikubun", 3)
+        Ky.TypeCell(r.dgvMaitsuki, 1, "cmbMaitsuki_Seikyutsuki", 4)
+        Ky.TypeCell(r.dgvKeiyaku, Bk.RowOf(r.dgvKeiyaku, "cmbKeiyaku_Nyukin", "仲介手数料"), "txtKeiyaku_Seikyugaku", "20000")
         Assert.Contains("部屋の更新が完了", Rm.Execute(r.btnExc))
-        Assert.Equal({"1001 50000 1 3 -", "1002 3000 1 3 -", "2001 10000 1 3 1", "2003 10000 1 3 0", "2004 20000 1 3 0"}, items())
+        Assert.Equal({"1001 50000 1 3 -", "1002 3000 3 4 -", "2001 10000 1 3 1", "2003 10000 1 3 0", "2004 20000 1 3 0"}, items())
         Ui.CloseAll()
     End Sub
 

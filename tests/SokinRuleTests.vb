@@ -25,14 +25,6 @@ Friend NotInheritable Class Sr
         Bk.Choose(s.cmbSokin, "1:")
     End Sub
 
-    ''' <summary>Sets a grid cell as the user's edit does.</summary>
-    Public Shared Sub Cell(grid As DataGridView, row As Integer, col As Integer, value As Object)
-        Ui.Do(Sub()
-                  If row >= grid.Rows.Count - 1 AndAlso grid.AllowUserToAddRows Then grid.Rows.Add()
-                  grid.Rows(row).Cells(col).Value = value
-              End Sub)
-    End Sub
-
     ''' <summary>Presses 実行, answers Yes to the confirmation(s) and returns the message that follows.</summary>
     Public Shared Function Execute(s As frmSokinrule, ParamArray answers() As DialogResult) As String
         Bk.Press(s.btnExc)
@@ -54,11 +46,19 @@ Public Class SokinRuleTests
         Sr.Seed(30, "送金荘")
         Dim f = Sr.OpenBukken(menu, "送金荘")
 
-        ' 登録: the default lines (M_SKRULE_*_INIT) with one rate changed, a deduction line and the 送金先
+        ' 登録: the default lines (M_SKRULE_*_INIT) with one rate changed and 滞納保証 ticked, a line and a
+        ' deduction line (非課税) picked in the grids' new rows, and the 送金先
         Bk.Press(f.btnInsSokin)
         Dim s = Ui.WaitForm(Of frmSokinrule)()
         Ui.Do(Sub() s.tabSokin1.SelectedTab = s.tabRule)
-        Sr.Cell(s.dgvMaitsuki, 0, 1, "90")
+        Ky.TypeCell(s.dgvMaitsuki, 0, "txtMaitsuki_Sokin", "90")
+        Rm.ClickBox(s.dgvMaitsuki, "chkMaitsuki_Taino", 0)
+        Ky.TypeCell(s.dgvMaitsuki, 3, "cmbMaitsuki_Nyukin", "1004")
+        Ky.TypeCell(s.dgvMaitsuki, 3, "txtMaitsuki_Sokin", "100")
+        Ky.TypeCell(s.dgvMaitsuki, 3, "txtMaitsuki_Tesuryo", "5")
+        Ky.TypeCell(s.dgvMaitsuki_koujo, 0, "cmbMaitsuki_Kozyo_Nyukin", "9004")
+        Ky.TypeCell(s.dgvMaitsuki_koujo, 0, "txtMaitsuki_Kozyo_Kozyo", "1000")
+        Ky.TypeCell(s.dgvMaitsuki_koujo, 0, "cmbMaitsuki_Kozyo_Zeikubun", 1)
         Sr.Sokinsaki(s, 30)
         Assert.Contains("完了", Sr.Execute(s, DialogResult.Yes))
 
@@ -68,32 +68,30 @@ Public Class SokinRuleTests
         Assert.Equal(30, CInt(head.Rows(0)("SOKINSAKI_ID")))
         Assert.Equal(1, CInt(head.Rows(0)("SOKINSAKI_KOUZA_SEQ")))
         Assert.True(IsDBNull(head.Rows(0)("ROOM_ID")))
-        Dim lines = Db.Table("SELECT NYUKIN_ITEM, SOKIN_RATE, TESURYO_RATE FROM M_SKRULE_SEIKYU_BUKKEN_ROOM WHERE SEQ_NO = @S ORDER BY NYUKIN_ITEM", "@S", seq)
-        Assert.Equal({1001, 1002, 1003, 2003, 3001}, lines.Rows.Cast(Of DataRow).Select(Function(r) CInt(r(0))).ToArray())
-        Assert.Equal(90D, CDec(lines.Rows(0)("SOKIN_RATE")))
+        Dim lines = Function() Db.Table("SELECT NYUKIN_ITEM, SOKIN_RATE, TAINOU_HOSHO_FLG FROM M_SKRULE_SEIKYU_BUKKEN_ROOM WHERE SEQ_NO = @S ORDER BY NYUKIN_ITEM", "@S", seq).Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray.Select(Function(v) Format(v, "0.##")))).ToArray()
+        Assert.Equal({"1001 90 1", "1002 100 0", "1003 100 0", "1004 100 0", "2003 100 0", "3001 100 0"}, lines())
+        Dim koujo = Function() Db.Table("SELECT KOUJO_ITEM, KOUJO_GAKU, TAX_KBN, TAX_RATE, TAX_GAKU, SETTEI_KBN FROM M_SKRULE_KOUJO_BUKKEN_ROOM WHERE SEQ_NO = @S", "@S", seq).Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray.Select(Function(v) If(IsDBNull(v), "-", Format(v, "0.##"))))).ToArray()
+        Assert.Equal({"9004 1000 1 - - 1"}, koujo())
         ' the property's list shows the rule
         Assert.Equal(1, Ui.Get(Function() f.dgvSokinRoleList.Rows.Count))
 
-        ' 変更: the rule's lines come back; a rate changed and a deduction line added
+        ' 変更: the rule's lines come back by name, 滞納保証 ticked; a rate changed, the deduction picked 外税 (its
+        ' rate and tax follow)
         Bk.SelectRow(f.dgvSokinRoleList, 0)
         Bk.Press(f.btnUpdSokin)
         s = Ui.WaitForm(Of frmSokinrule)()
         Ui.Do(Sub() s.tabSokin1.SelectedTab = s.tabRule)
-        Assert.Equal("90", Ui.Get(Function() CStr(s.dgvMaitsuki.Rows(0).Cells(1).Value)))
-        Sr.Cell(s.dgvKeiyaku, 0, 1, "80")
-        Sr.Cell(s.dgvMaitsuki_koujo, 0, 0, "9004")
-        Sr.Cell(s.dgvMaitsuki_koujo, 0, 1, "1,000")
-        Sr.Cell(s.dgvMaitsuki_koujo, 0, 2, 1)
+        Assert.Equal({"賃料", "共益費", "駐車場代", "管理費"}, Bk.Column(s.dgvMaitsuki, "cmbMaitsuki_Nyukin"))
+        Assert.Equal({"90", "100", "100", "100"}, Bk.Column(s.dgvMaitsuki, "txtMaitsuki_Sokin"))
+        Assert.Equal({"True", "False", "False", "False"}, Bk.Column(s.dgvMaitsuki, "chkMaitsuki_Taino"))
+        Assert.Equal({"修繕費控除"}, Bk.Column(s.dgvMaitsuki_koujo, "cmbMaitsuki_Kozyo_Nyukin"))
+        Assert.Equal({"非課税"}, Bk.Column(s.dgvMaitsuki_koujo, "cmbMaitsuki_Kozyo_Zeikubun"))
+        Ky.TypeCell(s.dgvKeiyaku, 0, "txtKeiyaku_Sokin", "80")
+        Ky.TypeCell(s.dgvMaitsuki_koujo, 0, "cmbMaitsuki_Kozyo_Zeikubun", 2)
         ' no contract to carry the rules to
         Assert.Contains("完了", Sr.Execute(s, DialogResult.Yes, DialogResult.No))
-        lines = Db.Table("SELECT NYUKIN_ITEM, SOKIN_RATE FROM M_SKRULE_SEIKYU_BUKKEN_ROOM WHERE SEQ_NO = @S ORDER BY NYUKIN_ITEM", "@S", seq)
-        Assert.Equal(5, lines.Rows.Count)
-        Assert.Equal(80D, CDec(lines.Rows(3)("SOKIN_RATE")))
-        Dim koujo = Db.Table("SELECT KOUJO_ITEM, KOUJO_GAKU, TAX_KBN, SETTEI_KBN FROM M_SKRULE_KOUJO_BUKKEN_ROOM WHERE SEQ_NO = @S", "@S", seq)
-        Assert.Equal(1, koujo.Rows.Count)
-        Assert.Equal(9004, CInt(koujo.Rows(0)("KOUJO_ITEM")))
-        Assert.Equal(1000D, CDec(koujo.Rows(0)("KOUJO_GAKU")))
-        Assert.Equal(1, CInt(koujo.Rows(0)("SETTEI_KBN")))
+        Assert.Equal({"1001 90 1", "1002 100 0", "1003 100 0", "1004 100 0", "2003 80 0", "3001 100 0"}, lines())
+        Assert.Equal({"9004 1000 2 10 100 1"}, koujo())
 
         ' 削除
         Bk.SelectRow(f.dgvSokinRoleList, 0)
@@ -140,14 +138,14 @@ Public Class SokinRuleTests
         Sr.Sokinsaki(s, 50)
 
         ' a line with its item but no rate
-        Sr.Cell(s.dgvMaitsuki, 1, 1, "")
+        Ky.TypeCell(s.dgvMaitsuki, 1, "txtMaitsuki_Sokin", "")
         Assert.Equal("送金率(%)を入力してください。", Sr.Execute(s, DialogResult.Yes))
         ' a rate over 100
-        Sr.Cell(s.dgvMaitsuki, 1, 1, "101")
+        Ky.TypeCell(s.dgvMaitsuki, 1, "txtMaitsuki_Sokin", "101")
         Assert.Equal("送金率(%)は100以下の値を入力してください。", Sr.Execute(s, DialogResult.Yes))
         ' 満額送金 with a line under 滞納保証
-        Sr.Cell(s.dgvMaitsuki, 1, 1, "100")
-        Sr.Cell(s.dgvMaitsuki, 1, 3, True)
+        Ky.TypeCell(s.dgvMaitsuki, 1, "txtMaitsuki_Sokin", "100")
+        Rm.ClickBox(s.dgvMaitsuki, "chkMaitsuki_Taino", 1)
         Ui.Do(Sub() s.chkMangaku.Checked = True)
         Assert.Contains("滞納保障", Sr.Execute(s, DialogResult.Yes))
 
