@@ -238,7 +238,7 @@ Partial Public Class frmKaiyakuEnt
     End Sub
 
     ''' <summary>
-    ''' The trigger is the column of CurrentCell, not e.ColumnIndex. If no cell is current the
+    ''' The trigger is a change in the column of CurrentCell, the payment column. If no cell is current the
     ''' lookup throws. Like any other error here, it is shown in a message box and only the stack
     ''' trace is logged.
     ''' </summary>
@@ -249,7 +249,7 @@ Partial Public Class frmKaiyakuEnt
             If _blnFirst = False Then Exit Sub
 
             '入金区分が変更された場合、消費税区分・入金区分のデフォルト値を設定
-            If dgvKaiyakutsuki.CurrentCell.ColumnIndex.Equals(dgvKaiyakutsuki.Columns("colNyukin_Kaiyaku").Index) Then
+            If dgvKaiyakutsuki.CurrentCell.ColumnIndex.Equals(dgvKaiyakutsuki.Columns("colNyukin_Kaiyaku").Index) AndAlso e.ColumnIndex = dgvKaiyakutsuki.CurrentCell.ColumnIndex Then
                 SetDefaultValueDgvKaiyakutsuki(e.RowIndex)
             End If
         Catch ex As Exception
@@ -260,9 +260,8 @@ Partial Public Class frmKaiyakuEnt
 
     ''' <summary>
     ''' Each category is filled only when its cell is blank, so a value the user already chose is
-    ''' kept. Writing a cell raises CellValueChanged again while the current cell is still the
-    ''' payment column, so this method runs a second time. That pass finds both cells filled and
-    ''' changes nothing.
+    ''' kept. Writing a cell raises CellValueChanged for a column that is not the current one, so
+    ''' this method does not run again.
     ''' </summary>
     Private Sub SetDefaultValueDgvKaiyakutsuki(curRow As Integer)
         '消費税区分のデフォルト値設定
@@ -284,7 +283,7 @@ Partial Public Class frmKaiyakuEnt
             If _blnFirst = False Then Exit Sub
 
             '入金区分が変更された場合、消費税区分・入金区分のデフォルト値を設定
-            If dgvKaiyakuhi.CurrentCell.ColumnIndex.Equals(dgvKaiyakuhi.Columns("colNyukin_Kaiyakuhi").Index) Then
+            If dgvKaiyakuhi.CurrentCell.ColumnIndex.Equals(dgvKaiyakuhi.Columns("colNyukin_Kaiyakuhi").Index) AndAlso e.ColumnIndex = dgvKaiyakuhi.CurrentCell.ColumnIndex Then
                 SetDefaultValueDgvKaiyakuhi(e.RowIndex)
             End If
         Catch ex As Exception
@@ -315,7 +314,7 @@ Partial Public Class frmKaiyakuEnt
             If _blnFirst = False Then Exit Sub
 
             '入金区分が変更された場合、消費税区分・入金区分のデフォルト値を設定
-            If dgvSeikyu.CurrentCell.ColumnIndex.Equals(dgvSeikyu.Columns("colNyukin_Seikyu").Index) Then
+            If dgvSeikyu.CurrentCell.ColumnIndex.Equals(dgvSeikyu.Columns("colNyukin_Seikyu").Index) AndAlso e.ColumnIndex = dgvSeikyu.CurrentCell.ColumnIndex Then
                 SetDefaultValueDgvSeikyu(e.RowIndex)
             End If
         Catch ex As Exception
