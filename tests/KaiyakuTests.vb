@@ -16,13 +16,26 @@ Public Class KaiyakuTests
             Dim ent = Kc.Open(list, k, list.btnCancelIns)
             Assert.Equal(If(k = a, 80000D, 70000D), Ui.Get(Function() CDec(ent.dgvKaiyakutsuki.Rows(0).Cells("colSeikyugaku_Kaiyaku").Value)))
             Ui.Do(Sub() ent.txtCancel_date.Value = New Date(2027, 3, 31))
+            If k = a Then
+                ' picks in the grids' bottom (new) rows: 共益費 in 解約月賃料 and 原状回復費 in 解約費 take 税区分 1
+                ' (非課税) and 入金区分 2 (振込); in 送金ルール a remittance rule and a deduction
+                Ui.Do(Sub() ent.tabInfo.SelectedTab = ent.tabSeisan)
+                Kc.Line(ent.dgvKaiyakutsuki, "1002", 5000, 40)
+                Kc.Line(ent.dgvKaiyakuhi, "4006", 30000, 40)
+                Assert.Equal({"原状回復費", "非課税", "振込"}, Ui.Get(Function() {0, 2, 5}.Select(Function(i) CStr(ent.dgvKaiyakuhi.Rows(0).Cells(i).FormattedValue)).ToArray()))
+                Ui.Do(Sub() ent.tabInfo.SelectedTab = ent.tabSokin)
+                Kc.Line(ent.dgvKaiyakutsuki_sokin, "1002", 100, 5, 2)
+                Kc.Line(ent.dgvKaiyakutsuki_koujo, "9003", 500, 1, 2)
+            End If
             Assert.Contains("完了", Kc.Exec(ent))
         Next
+        Assert.Equal("41 1002 1 2|42 4006 1 2|1002|9003 1", Kc.Saved(a))
         Dim c = Db.Table("SELECT KEIYAKU_ID, KY_SEQ, CANCEL_DATE, SEISAN_STATUS FROM T_KEIYAKU_CANCEL WHERE DFG = 0 AND BUKKEN_ID = 40 ORDER BY KEIYAKU_ID")
         Assert.Equal(2, c.Rows.Count)
         Assert.Equal(2, CInt(c.Rows(0)("KY_SEQ")))
         Assert.Equal(New Date(2027, 3, 31), CDate(c.Rows(1)("CANCEL_DATE")))
-        Assert.Equal(80000D, CDec(Db.Scalar("SELECT SUM(M.SEIKYU_GAKU) FROM T_SEIKYU S JOIN T_SEIKYUM M ON M.SEIKYU_ID = S.SEIKYU_ID WHERE S.KEIYAKU_ID = @K AND S.SEIKYU_MONTH = '2027-03-01'", "@K", a)))
+        ' the final month's invoice: the rent with the lines added (80,000 + 5,000 + 30,000)
+        Assert.Equal(115000D, CDec(Db.Scalar("SELECT SUM(M.SEIKYU_GAKU) FROM T_SEIKYU S JOIN T_SEIKYUM M ON M.SEIKYU_ID = S.SEIKYU_ID WHERE S.KEIYAKU_ID = @K AND S.SEIKYU_MONTH = '2027-03-01'", "@K", a)))
 
         ' 解約修正: settled (精算済) — the deposit held becomes a surplus to refund and is marked settled
         Dim upd = Kc.Open(list, a, list.btnCancelUpd)
@@ -30,8 +43,15 @@ Public Class KaiyakuTests
         Ui.Do(Sub()
                   upd.cmbSeisan_status.SelectedValue = 1
                   upd.txtSeisangak_fix_date.Value = New Date(2027, 4, 10)
+                  upd.tabInfo.SelectedTab = upd.tabSeisan
               End Sub)
+        ' other picks in existing rows: 解約費's item, the remittance rule's and the deduction's
+        Ky.TypeCell(upd.dgvKaiyakuhi, 0, "colNyukin_Kaiyakuhi", "4005")
+        Ui.Do(Sub() upd.tabInfo.SelectedTab = upd.tabSokin)
+        Ky.TypeCell(upd.dgvKaiyakutsuki_sokin, 0, "colNyukin_Kaiyakutsuki_sokin", "1003")
+        Ky.TypeCell(upd.dgvKaiyakutsuki_koujo, 0, "colKozyo_Kaiyakutsuki_koujo", "9004")
         Assert.Contains("完了", Kc.Exec(upd))
+        Assert.Equal("41 1002 1 2|42 4005 1 2|1003|9004 1", Kc.Saved(a))
         Assert.Equal(1, CInt(Db.Scalar("SELECT SEISAN_STATUS FROM T_KEIYAKU_CANCEL WHERE KEIYAKU_ID = @K", "@K", a)))
         Dim s = Db.Table("SELECT SURPLUS_GAKU, SURPLUS_TARGET_ID, SURPLUS_DATE FROM T_SURPLUS WHERE KEIYAKU_ID = @K", "@K", a)
         Assert.Equal(1, s.Rows.Count)
@@ -78,10 +98,12 @@ Public Class KaiyakuTests
         Kc.Line(ent.dgvSeikyu, "6001", 20000, 51)
         Kc.Line(ent.dgvYanushi, "9004", 10000, 50)
         Assert.Equal("解約修繕(原状回復)費の登録の処理が完了しました。", Kc.ExecGenjo(ent))
-        Dim t = Db.Table("SELECT M.NYUKIN_ITEM, M.SEIKYU_GAKU, M.SEIKYUSAKI_ID, S.SEIKYU_GAKU_TOTAL, S.SEIKYU_DATE FROM T_SEIKYU S JOIN T_SEIKYUM M ON M.SEIKYU_ID = S.SEIKYU_ID WHERE S.KEIYAKU_ID = @K AND S.SAKUSEI_MOTO_FUNC = 3 ORDER BY M.SEQ_NO", "@K", a)
+        Dim t = Db.Table("SELECT M.NYUKIN_ITEM, M.SEIKYU_GAKU, M.SEIKYUSAKI_ID, M.TAX_KBN, M.NYUKIN_KBN, S.SEIKYU_GAKU_TOTAL, S.SEIKYU_DATE FROM T_SEIKYU S JOIN T_SEIKYUM M ON M.SEIKYU_ID = S.SEIKYU_ID WHERE S.KEIYAKU_ID = @K AND S.SAKUSEI_MOTO_FUNC = 3 ORDER BY M.SEQ_NO", "@K", a)
         Assert.Equal(2, t.Rows.Count)
         Assert.Equal(4006, CInt(t.Rows(0)("NYUKIN_ITEM")))
         Assert.Equal(51, CInt(t.Rows(1)("SEIKYUSAKI_ID")))
+        ' each line picked in the new row took 税区分 1 and 入金区分 2
+        Assert.Equal({"1 2", "1 2"}, t.Rows.Cast(Of DataRow).Select(Function(r) r("TAX_KBN") & " " & r("NYUKIN_KBN")))
         Assert.Equal(70000D, CDec(t.Rows(0)("SEIKYU_GAKU_TOTAL")))
         Assert.Equal(New Date(2027, 6, 10), CDate(t.Rows(0)("SEIKYU_DATE")))
         Dim o = Db.Table("SELECT M.NYUKIN_ITEM, M.SEIKYU_GAKU, M.SEIKYUSAKI_ID, S.SEIKYU_DATE FROM T_OWNER_SEIKYU S JOIN T_OWNER_SEIKYUM M ON M.OWNER_SEIKYU_ID = S.OWNER_SEIKYU_ID WHERE S.KEIYAKU_ID = @K", "@K", a)
@@ -255,18 +277,28 @@ Friend NotInheritable Class Kc
               End Sub)
     End Sub
 
-    ''' <summary>A settlement line typed into a grid: the item first (its defaults follow), the amount, the payer/payee.</summary>
-    Public Shared Sub Line(grid As DataGridView, item As String, gaku As Decimal, id As Integer)
-        Ui.Do(Sub()
-                  Dim r = grid.Rows(grid.Rows.Add())
-                  grid.CurrentCell = r.Cells(0)
-                  r.Cells(0).Value = item
-                  grid.CurrentCell = r.Cells(1)
-                  r.Cells(1).Value = gaku.ToString("#,0")
-                  grid.CurrentCell = r.Cells(6)
-                  r.Cells(6).Value = CStr(id)
-              End Sub)
+    ''' <summary>
+    ''' A line typed into a grid's bottom (new) row as a user does: the item picked first (its defaults
+    ''' follow), the amount, then value in column col (the payer/payee; a rate or tax kind elsewhere).
+    ''' </summary>
+    Public Shared Sub Line(grid As DataGridView, item As String, gaku As Decimal, value As Object, Optional col As Integer = 6)
+        Dim row = Ui.Get(Function() grid.NewRowIndex)
+        Dim names = Ui.Get(Function() grid.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.Name).ToArray())
+        Ky.TypeCell(grid, row, names(0), item)
+        Ky.TypeCell(grid, row, names(1), gaku.ToString("#,0"))
+        Ky.TypeCell(grid, row, names(col), value)
     End Sub
+
+    ''' <summary>
+    ''' The codes a cancellation saved from its grids: the 解約月/解約費 lines other than the rent (class, item,
+    ''' 税区分, 入金区分), the remittance rules' items, the deductions (item, 税区分).
+    ''' </summary>
+    Public Shared Function Saved(keiyaku As Integer) As String
+        Return String.Join("|", {"SELECT NYUKIN_CLASS, NYUKIN_ITEM, TAX_KBN, NYUKIN_KBN FROM T_KEIYAKU_SEIKYU WHERE KEIYAKU_ID = @K AND NYUKIN_CLASS IN (41, 42) AND NYUKIN_ITEM <> 1001 AND DFG = 0 ORDER BY NYUKIN_CLASS",
+                                 "SELECT NYUKIN_ITEM FROM T_KEIYAKU_SOKIN_RULE WHERE KEIYAKU_ID = @K AND DFG = 0",
+                                 "SELECT KOUJO_ITEM, TAX_KBN FROM T_KEIYAKU_SOKIN_KOUJO_RULE WHERE KEIYAKU_ID = @K AND DFG = 0"}.
+                           SelectMany(Function(q) Db.Table(q, "@K", keiyaku).Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray))))
+    End Function
 
     ''' <summary>The tab 精算 → 解約修繕(原状回復).</summary>
     Public Shared Sub GenjoTab(ent As frmKaiyakuEnt)
