@@ -59,7 +59,7 @@ Partial Public Class frmKaiyakuEnt
                 ' leading 0 keeps a zero rate visible as "0" rather than blank.
                 dgvKaiyakutsuki_sokin.Rows(intRow).Cells("colSokin_Kaiyakutsuki_sokin").Value = Format(com.FncConvZeno(dsKaiyakutsuki.Rows(intRow)("SOKIN_RATE")), "#0.##")
                 dgvKaiyakutsuki_sokin.Rows(intRow).Cells("colTesuryo_Kaiyakutsuki_sokin").Value = Format(com.FncConvZeno(dsKaiyakutsuki.Rows(intRow)("TESURYO_RATE")), "#0.##")
-                dgvKaiyakutsuki_sokin.Rows(intRow).Cells("colTaino_Kaiyakutsuki_sokin").Value = dsKaiyakutsuki.Rows(intRow)("TAINOU_HOSHO_FLG")
+                dgvKaiyakutsuki_sokin.Rows(intRow).Cells("colTaino_Kaiyakutsuki_sokin").Value = IIf(dsKaiyakutsuki.Rows(intRow)("TAINOU_HOSHO_FLG") = 0, False, True)
 
             Next
             ' The cursor is reset separately on the success path and in the Catch block. Any new
@@ -131,7 +131,7 @@ Partial Public Class frmKaiyakuEnt
                 ' With "#0.##" a rate of 3 shows as "3", 12.5 as "12.5" and 3.456 as "3.46".
                 dgvKaiyakuhi_sokin.Rows(intRow).Cells("colSokin_Kaiyakuhi_sokin").Value = Format(com.FncConvZeno(dsKaiyakuhi.Rows(intRow)("SOKIN_RATE")), "#0.##")
                 dgvKaiyakuhi_sokin.Rows(intRow).Cells("colTesuryo_Kaiyakuhi_sokin").Value = Format(com.FncConvZeno(dsKaiyakuhi.Rows(intRow)("TESURYO_RATE")), "#0.##")
-                dgvKaiyakuhi_sokin.Rows(intRow).Cells("colTaino_Kaiyakuhi_sokin").Value = dsKaiyakuhi.Rows(intRow)("TAINOU_HOSHO_FLG")
+                dgvKaiyakuhi_sokin.Rows(intRow).Cells("colTaino_Kaiyakuhi_sokin").Value = IIf(dsKaiyakuhi.Rows(intRow)("TAINOU_HOSHO_FLG") = 0, False, True)
             Next
             Cursor.Current = Cursors.Default
 

@@ -193,7 +193,7 @@ Partial Public Class frmKanrizyoho
                     dgvTaxList.Rows(i).Cells("colTAX_RATE").Value = dt.Rows(i)("TAX_RATE")
                     dgvTaxList.Rows(i).Cells("colUNYOBI_FROM").Value = dt.Rows(i)("UNYOBI_FROM")
                     dgvTaxList.Rows(i).Cells("colBIKO").Value = dt.Rows(i)("BIKO").ToString
-                    dgvTaxList.Rows(i).Cells("colUSE_FLG").Value = dt.Rows(i)("USE_FLG")
+                    dgvTaxList.Rows(i).Cells("colUSE_FLG").Value = IIf(dt.Rows(i)("USE_FLG") = 0, False, True)
                 Next
             Else
                 dgvTaxList.Rows.Clear()

@@ -111,7 +111,7 @@ Partial Public Class frmKeiyakuEnt
             ' Only the contract-time and next-time grids carry a month count. The contract-time
             ' grid also carries deposit settings and a note.
             dgvKeiyakusha.Rows(i).Cells("txtKeiyakusha_Tsuki").Value = dtr.Rows(i)("MONTH_CNT")
-            dgvKeiyakusha.Rows(i).Cells("chkKeiyakusha_Azukari").Value = dtr.Rows(i)("DEPOSIT_FLG")
+            dgvKeiyakusha.Rows(i).Cells("chkKeiyakusha_Azukari").Value = IIf(com.FncConvZeno(dtr.Rows(i)("DEPOSIT_FLG")) = 0, False, True)
             dgvKeiyakusha.Rows(i).Cells("cmbKeiyakusha_Azukari").Value = dtr.Rows(i)("DEPOSIT_KBN")
             dgvKeiyakusha.Rows(i).Cells("txtKeiyakusha_Biko").Value = dtr.Rows(i)("BIKO")
         Next

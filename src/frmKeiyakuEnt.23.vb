@@ -265,7 +265,7 @@ Partial Public Class frmKeiyakuEnt
                     ' 手数料率
                     _tarDgv.Rows(intIdx).Cells(2).Value = Format(com.FncConvZeno(dt.Rows(intIdx)("TESURYO_RATE")), "#0.##")
                     ' 滞納保証フラグ
-                    _tarDgv.Rows(intIdx).Cells(3).Value = dt.Rows(intIdx)("TAINOU_HOSHO_FLG")
+                    _tarDgv.Rows(intIdx).Cells(3).Value = IIf(dt.Rows(intIdx)("TAINOU_HOSHO_FLG") = 0, False, True)
                 Next
 
             End If

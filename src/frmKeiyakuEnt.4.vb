@@ -279,7 +279,7 @@ Partial Public Class frmKeiyakuEnt
                 dgvKys.Rows(i).Cells("txtBase_kys_kana").Value = Dt.Rows(i)("KYS_MEI_KANA")
                 dgvKys.Rows(i).Cells("txtBase_kubun").Value = Dt.Rows(i)("KBN_MEI")
                 ' Any TENANT_FLG other than 1 leaves the box unchecked.
-                dgvKys.Rows(i).Cells("chkBase_tenant_flg").Value = IIf(Int32.Parse(Dt.Rows(i)("TENANT_FLG")).Equals(1), 1, 0)
+                dgvKys.Rows(i).Cells("chkBase_tenant_flg").Value = IIf(Int32.Parse(Dt.Rows(i)("TENANT_FLG")).Equals(1), True, False)
                 dgvKys.Rows(i).Cells("txtBase_renraku").Value = Dt.Rows(i)("RENRAKU")
             Next i
 

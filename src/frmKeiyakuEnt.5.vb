@@ -196,7 +196,7 @@ Partial Public Class frmKeiyakuEnt
 
                 dgvKeiyakusha.Rows(lngIndex).Cells("txtKeiyakusha_Seikyu").Value = dt.Rows(lngIndex).Item("SEIKYUSAKI_ID").ToString()
                 dgvKeiyakusha.Rows(lngIndex).Cells("txtKeiyakusha_Seikyusakimei").Value = dt.Rows(lngIndex).Item("KYS_MEI")
-                dgvKeiyakusha.Rows(lngIndex).Cells("chkKeiyakusha_Azukari").Value = dt.Rows(lngIndex).Item("DEPOSIT_FLG")
+                dgvKeiyakusha.Rows(lngIndex).Cells("chkKeiyakusha_Azukari").Value = IIf(com.FncConvZeno(dt.Rows(lngIndex).Item("DEPOSIT_FLG")) = 0, False, True)
                 dgvKeiyakusha.Rows(lngIndex).Cells("cmbKeiyakusha_Azukari").Value = dt.Rows(lngIndex).Item("DEPOSIT_KBN")
                 dgvKeiyakusha.Rows(lngIndex).Cells("txtKeiyakusha_Biko").Value = dt.Rows(lngIndex).Item("BIKO")
 

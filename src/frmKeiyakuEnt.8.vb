@@ -53,7 +53,7 @@ Partial Public Class frmKeiyakuEnt
                 ' 3.5 as "3.5".
                 _tarDgv.Rows(i).Cells(1).Value = Format(FncConvZeno(_rtnDt.Rows(i)("SOKIN_RATE")), "#0.##")
                 _tarDgv.Rows(i).Cells(2).Value = Format(FncConvZeno(_rtnDt.Rows(i)("TESURYO_RATE")), "#0.##")
-                _tarDgv.Rows(i).Cells(3).Value = _rtnDt.Rows(i)("TAINOU_HOSHO_FLG")
+                _tarDgv.Rows(i).Cells(3).Value = IIf(_rtnDt.Rows(i)("TAINOU_HOSHO_FLG") = 0, False, True)
             Next
             Cursor.Current = Cursors.Default
             ' No row is left selected after loading.

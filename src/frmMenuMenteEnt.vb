@@ -606,7 +606,7 @@ Public Class frmMenuMenteEnt
                     ' Tick state is loaded only for existing roles. In new mode the check cell
                     ' stays Nothing.
                     If intMode = 2 Or intMode = 3 Then
-                        dgv.Rows(Row).Cells(0).Value = retDt.Rows(Row).Item("USE_FLG")
+                        dgv.Rows(Row).Cells(0).Value = IIf(retDt.Rows(Row).Item("USE_FLG") = 0, False, True)
                     End If
                     dgv.Rows(Row).Cells(1).Value = retDt.Rows(Row).Item("KENGEM_MEI")
                     dgv.Rows(Row).Cells(2).Value = retDt.Rows(Row).Item("KENGEN_ID")

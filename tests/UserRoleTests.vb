@@ -196,6 +196,12 @@ Public Class UserRoleTests
         SelectRow(list.dgvRoleList, "colROLE_ID", id)
     End Sub
 
+    ''' <summary>Whether the right's box on frmMenuMenteEnt shows ticked.</summary>
+    Private Shared Function Ticked(ent As frmMenuMenteEnt, kengen As String) As Boolean
+        Return Ui.Get(Function() RightGrids.SelectMany(Function(n) CType(ent.Controls.Find(n, True)(0), DataGridView).Rows.Cast(Of DataGridViewRow)) _
+                          .First(Function(r) CStr(r.Cells(2).Value) = kengen).Cells(0).FormattedValue.Equals(True))
+    End Function
+
     <Fact>
     Public Sub J65_Roles_RegisterUpdateDeleteWithTheirRights()
         Dim list = OpenRoles(Session.LoginAsAdmin())
@@ -214,6 +220,8 @@ Public Class UserRoleTests
         Ui.Click(list.btnUpd)
         Dim ent = Ui.WaitForm(Of frmMenuMenteEnt)()
         Assert.Equal("一般", Ui.Get(Function() ent.txtROLE_MEI.Text))
+        Assert.True(Ticked(ent, "KEIYAKU_LIST_01"))
+        Assert.False(Ticked(ent, "USER_01"))
         Ui.SetText(ent.txtROLE_MEI, "一般職")
         TickRights(ent, "USER_02")
         Ui.Click(ent.btnExc)
