@@ -7,7 +7,7 @@
 Public Class ValueComboBoxCell
     Inherits DataGridViewComboBoxCell
 
-    Private pNewRowValue As Object
+    Private Shared ReadOnly HeldValue As Reflection.FieldInfo = GetType(DataGridViewCell).GetField("valuex", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
 
     ''' <summary>
     ''' Gives a bound grid column this cell: its template, and the cells of the rows it has, values kept.
@@ -73,14 +73,10 @@ Public Class ValueComboBoxCell
         cmb.SelectedIndex = cmb.FindStringExact(Convert.ToString(initialFormattedValue))
     End Sub
 
-    ' Mono reads a cell of the new row as empty until the edit ends; Windows has made the row by then.
-    Protected Overrides Function SetValue(ByVal rowIndex As Integer, ByVal value As Object) As Boolean
-        pNewRowValue = value
-        Return MyBase.SetValue(rowIndex, value)
-    End Function
-
+    ' Mono reads a cell of the new row as empty until the edit ends (Windows has made the row by then):
+    ' the new row's cell gives the value it holds.
     Protected Overrides Function GetValue(ByVal rowIndex As Integer) As Object
-        If DataGridView IsNot Nothing AndAlso rowIndex >= 0 AndAlso rowIndex = DataGridView.NewRowIndex Then Return pNewRowValue
+        If HeldValue IsNot Nothing AndAlso DataGridView IsNot Nothing AndAlso rowIndex >= 0 AndAlso rowIndex = DataGridView.NewRowIndex Then Return HeldValue.GetValue(Me)
         Return MyBase.GetValue(rowIndex)
     End Function
 

@@ -355,7 +355,7 @@ Partial Public Class frmSokinShuturyoku
 
                     'SQL
                     SQL_Sokin_Meisai.Append("SELECT SOKIN_MEISAI_ID, NYUKIN_ITEM_MEI AS NYUKIN_ITEM, CASE a.SAKUSEI_MOTO_KBN WHEN 1 THEN FORMAT(SEIKYU_MONTH,'yyyy/MM') WHEN 2 THEN FORMAT(KOUJO_DATE,'yyyy/MM') WHEN 3 THEN FORMAT(PAY_MONTH,'yyyy/MM') END SEIKYU_MONTH,")
-                    SQL_Sokin_Meisai.Append(" ZEINUKI_GAKU + a.TAX_GAKU AS SEIKYU_KOUJO, SOKIN_GAKU, CAST(SOKIN_OPE_FLG AS BIT) AS SOKIN_OPE_FLG, SAKUSEI_MOTO_KBN, SAKUSEI_MOTO_ID, SAKUSEI_MOTO_SEQ, a.OWNER_ID, a.BUKKEN_ID, ISNULL(a.ROOM_ID,0) AS ROOM_ID,")
+                    SQL_Sokin_Meisai.Append(" ZEINUKI_GAKU + a.TAX_GAKU AS SEIKYU_KOUJO, SOKIN_GAKU, SOKIN_OPE_FLG, SAKUSEI_MOTO_KBN, SAKUSEI_MOTO_ID, SAKUSEI_MOTO_SEQ, a.OWNER_ID, a.BUKKEN_ID, ISNULL(a.ROOM_ID,0) AS ROOM_ID,")
                     ' The deposit amount comes from T_SEIKYUM for kind 1 and from T_OWNER_KOUJO
                     ' for kind 2. Every other kind shows NULL.
                     SQL_Sokin_Meisai.Append(" CASE SAKUSEI_MOTO_KBN WHEN 1 THEN c.NYUKIN_GAKU WHEN 2 THEN e.NYUKIN_GAKU ELSE NULL END AS NYUKIN_GAKU ")
@@ -393,7 +393,11 @@ Partial Public Class frmSokinShuturyoku
                     If dt.Rows.Count > 0 Then
 
                         'データグリッドビューにデータを設定
-                        Me.dgvSokinDetail.DataSource = dt
+                        ' 送金済 is bound to the 0/1 flag; it is given as a Boolean, which the check box draws.
+                        Dim dtShown As DataTable = dt.Clone()
+                        dtShown.Columns("SOKIN_OPE_FLG").DataType = GetType(Boolean)
+                        For Each dr As DataRow In dt.Rows : dtShown.Rows.Add(dr.ItemArray) : Next
+                        Me.dgvSokinDetail.DataSource = dtShown
                         ' Detail buttons are enabled only when lines exist. The empty branch
                         ' disables the grid but leaves these buttons as they were.
                         Me.dgvSokinDetail.Enabled = True
