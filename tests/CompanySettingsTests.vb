@@ -19,6 +19,23 @@ Public Class CompanySettingsTests
         Ui.Do(Sub() frm.chkEMPTY_COUNT_ALERT.Checked = True)
         Ui.SetText(frm.txtEMPTY_COUNT_L, "1")
         Ui.SetText(frm.txtEMPTY_COUNT_H, "3")
+        ' picked in the grids: 口座種別 貯蓄 in the account row; 送金ルール 管理費 for 賃料 in a row it has,
+        ' 水道代 in the new row; a 控除 振込手数料 with 外税 10% in the new row
+        Ui.Do(Sub() frm.tabSub.SelectedTab = frm.tabYachin)
+        Ky.TypeCell(frm.dgvBankList, 0, "colKOUZA_KIND", 4)
+        Ui.Do(Sub() frm.tabMain.SelectedTab = frm.tabBukken)
+        Ui.Do(Sub() frm.tabSub2.SelectedTab = frm.tabSeikyuNyukin)
+        Dim s = frm.dgvSeikyuNyukinList_Maitsuki
+        Ky.TypeCell(s, 0, "colNYUKIN_ITEM_Maitsuki", "1004")
+        Ky.TypeCell(s, 3, "colNYUKIN_ITEM_Maitsuki", "1005")
+        Ky.TypeCell(s, 3, "colSOKIN_RATE_Maitsuki", "90")
+        Ky.TypeCell(s, 3, "colTESURYO_RATE_Maitsuki", "3")
+        Ui.Do(Sub() frm.tabSub2.SelectedTab = frm.tabKojoNyukin)
+        Dim k = frm.dgvKojoNyukinList_Maitsuki
+        Ky.TypeCell(k, 0, "colKOUJO_ITEM_Maitsuki", "9003")
+        Ky.TypeCell(k, 0, "colKOUJO_GAKU_Maitsuki", "440")
+        Ky.TypeCell(k, 0, "colTAX_KBN_Maitsuki", 2)
+        Ky.TypeCell(k, 0, "colTAX_RATE_Maitsuki", 10S)
         Ui.Click(frm.btnExc)
         Assert.Equal("実行してよろしいですか？", Ui.Answer(DialogResult.Yes))
         Assert.Contains("処理が完了しました。", Ui.Answer())
@@ -28,6 +45,11 @@ Public Class CompanySettingsTests
         Assert.Equal(45, CInt(row("CANCEL_DAYS")))
         Assert.Equal(1, CInt(row("EMPTY_COUNT_ALERT")))
         Assert.Equal(3, CInt(row("EMPTY_COUNT_H")))
+        Assert.Equal(4, CInt(Db.Scalar("SELECT KOUZA_KIND FROM M_COMPANY_KOUZA WHERE COMPANY_ID = 1")))
+        Dim rules = Db.Table("SELECT a.NYUKIN_ITEM, a.SOKIN_RATE, a.TESURYO_RATE FROM M_SKRULE_SEIKYU_INIT a JOIN M_NYUKIN_ITEM b ON b.NYUKIN_ITEM = a.NYUKIN_ITEM WHERE b.SETTEI_KBN = 1 ORDER BY a.NYUKIN_ITEM")
+        Assert.Equal({"1002|100|5", "1003|100|5", "1004|100|5", "1005|90|3"}, rules.Rows.Cast(Of DataRow).Select(Function(r) $"{r(0)}|{CDec(r(1)):0}|{CDec(r(2)):0}").ToArray())
+        Dim kojo = Db.Table("SELECT SETTEI_KBN, KOUJO_ITEM, KOUJO_GAKU, TAX_KBN, TAX_RATE, TAX_GAKU FROM M_SKRULE_KOUJO_INIT").Rows(0)
+        Assert.Equal({1D, 9003D, 440D, 2D, 10D, 44D}, kojo.ItemArray.Select(Function(v) CDec(v)).ToArray())
         Ui.Click(frm.btnEnd)
         Ui.WaitForm(Of frmMenu)()
 
@@ -36,6 +58,7 @@ Public Class CompanySettingsTests
         Assert.Equal("45", Ui.Get(Function() frm.txtCANCEL_DAYS.Text))
         Assert.Equal("3", Ui.Get(Function() frm.txtEMPTY_COUNT_H.Text))
         Assert.True(Ui.Get(Function() frm.chkEMPTY_COUNT_ALERT.Checked))
+        Assert.Equal("貯蓄", Ui.Get(Function() CStr(frm.dgvBankList.Rows(0).Cells("colKOUZA_KIND").FormattedValue)))
         Ui.CloseAll()
     End Sub
 

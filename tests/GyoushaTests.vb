@@ -20,32 +20,34 @@ Public Class GyoushaTests
             Assert.NotEqual("", Ui.Get(Function() f.txtKANREN_GYS_MEI_KANA.Text))
             If name = "山本工務店" Then
                 Ui.Do(Sub() f.tabMain.SelectedTab = f.tabKouza)
+                Ky.TypeCell(f.dgvKouzaList, 0, "colKOUZA_KIND", 2)     ' 当座, picked in the new row
                 ClickCell(f.dgvKouzaList, "colBank_Search", 0)
                 Dim fin = Ui.WaitForm(Of frmFinancial)()
                 DoubleClickRow(fin.dgvBankList, RowOf(fin.dgvBankList, "colBANK_MEI", "三菱UFJ銀行"))
-                Dim kind = FirstItem(f.colKOUZA_KIND)
-                Ui.Do(Sub()
-                          Dim r = f.dgvKouzaList.Rows(0)
-                          r.Cells("colKOUZA_KIND").Value = kind
-                          r.Cells("colKOUZA_NO").Value = "2345678"
-                          r.Cells("colKOUZA_MEIGI").Value = name
-                          r.Cells("colKOUZAMEIGI_KANA").Value = "ﾔﾏﾓﾄｺｳﾑﾃﾝ"
-                      End Sub)
+                Ky.TypeCell(f.dgvKouzaList, 0, "colKOUZA_NO", "2345678")
+                Ky.TypeCell(f.dgvKouzaList, 0, "colKOUZA_MEIGI", name)
+                Ky.TypeCell(f.dgvKouzaList, 0, "colKOUZAMEIGI_KANA", "ﾔﾏﾓﾄｺｳﾑﾃﾝ")
             End If
             Assert.EndsWith("の処理が完了しました。", Execute(f.btnExc))
         Next
 
         Dim id = CInt(Db.Scalar("SELECT KANREN_GYS_ID FROM M_KANREN_GYS WHERE KANREN_GYS_MEI = @M AND DFG = 0", "@M", "山本工務店"))
         Assert.Equal(5, CInt(Db.Scalar("SELECT BANK_CD FROM M_KANREN_GYS_KOUZA WHERE KANREN_GYS_ID = @ID", "@ID", id)))
+        Assert.Equal(2, CInt(Db.Scalar("SELECT KOUZA_KIND FROM M_KANREN_GYS_KOUZA WHERE KANREN_GYS_ID = @ID", "@ID", id)))
         Ui.Click(list.btnSearch)
         Assert.Equal({"中村設備", "山本工務店"}, Column(list.dgvGyoushaList, "colKANREN_GYS_MEI").OrderBy(Function(s) s, StringComparer.Ordinal).ToArray())
 
-        Ui.Do(Sub() SelectRow(list.dgvGyoushaList, RowOf(list.dgvGyoushaList, "colKANREN_GYS_MEI", "中村設備")))
+        ' 更新: the person in charge, and 口座種別 picked in the account row it shows (当座 → 貯蓄)
+        Ui.Do(Sub() SelectRow(list.dgvGyoushaList, RowOf(list.dgvGyoushaList, "colKANREN_GYS_MEI", "山本工務店")))
         Ui.Click(list.btnUpd)
         Dim u = Ui.WaitForm(Of frmGyoushaEnt)()
-        Type(u.txtTANTO_MEI, "中村", u.txtTEL1)
+        Type(u.txtTANTO_MEI, "山本", u.txtTEL1)
+        Ui.Do(Sub() u.tabMain.SelectedTab = u.tabKouza)
+        Assert.Equal("当座", Ui.Get(Function() CStr(u.dgvKouzaList.Rows(0).Cells("colKOUZA_KIND").FormattedValue)))
+        Ky.TypeCell(u.dgvKouzaList, 0, "colKOUZA_KIND", 4)
         Execute(u.btnExc)
-        Assert.Equal("中村", CStr(Db.Scalar("SELECT TANTO_MEI FROM M_KANREN_GYS WHERE KANREN_GYS_MEI = @M", "@M", "中村設備")))
+        Assert.Equal("山本", CStr(Db.Scalar("SELECT TANTO_MEI FROM M_KANREN_GYS WHERE KANREN_GYS_MEI = @M", "@M", "山本工務店")))
+        Assert.Equal(4, CInt(Db.Scalar("SELECT KOUZA_KIND FROM M_KANREN_GYS_KOUZA WHERE KANREN_GYS_ID = @ID", "@ID", id)))
 
         Dim lines = Csv(list.btnCsv, "vendors")   ' no header line (OutPutCsv called with False)
         Assert.Equal(2, lines.Length)

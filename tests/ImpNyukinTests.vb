@@ -60,6 +60,9 @@ Public Class ImpNyukinTests
         ' 🔍 → 請求選択: the tenant's open line of the first month, ticked and chosen
         PickInvoice(m, row, kys, first)
         Assert.Equal("金額不一致", Ui.Get(Function() CStr(m.dgvMatchingList.Rows(row).Cells("colSHOGO").Value)))
+        ' picked in the list: its 入金区分 口座振替; the other deposit's 入金対象 対象外
+        Ky.TypeCell(m.dgvMatchingList, row, "colKBN_MEI", 3)
+        Ky.TypeCell(m.dgvMatchingList, MatchingRow(m, "ﾀﾞﾚｶ ｼﾗﾅｲ"), "colTAISHO", 2)
 
         ' 入金処理: 70,000 clears the invoice, 5,000 is kept as a surplus, the kana is learned
         Ui.Click(m.btnNyukin)
@@ -69,9 +72,12 @@ Public Class ImpNyukinTests
         Assert.Equal(5000D, CDec(Db.Scalar("SELECT SUM(SURPLUS_GAKU) FROM T_SURPLUS WHERE KEIYAKU_ID = @K", "@K", NyukinData.KeiyakuOf(kys))))
         Assert.Equal("ｼﾖｳｺﾞｳ ｸﾛｳ", CStr(Db.Scalar("SELECT SHOUGOU_MEI_KANA FROM M_KYS_SHOUGOU WHERE KYS_ID = @K", "@K", kys)))
         Assert.Equal(70000D, CDec(Db.Scalar("SELECT SUM(KESHIKOMIGAKU) FROM T_IMP_RESULT WHERE IMP_ID = @I", "@I", impId)))
-        ' the unmatched deposit stays in the list; the posted one leaves it
+        Assert.Equal(3, CInt(Db.Scalar("SELECT M.NYUKIN_KBN FROM T_IMP_RESULT R JOIN T_NYUKINM M ON M.NYUKIN_ID = R.NYUKIN_ID AND M.SEQ_NO = R.NYUKIN_SEQ_NO WHERE R.IMP_ID = @I", "@I", impId)))
+        Assert.Equal(3, CInt(Db.Scalar("SELECT NYUKIN_KBN FROM T_SURPLUS WHERE KEIYAKU_ID = @K", "@K", NyukinData.KeiyakuOf(kys))))
+        Assert.Equal(2, CInt(Db.Scalar("SELECT NYUKIN_TARGET FROM T_IMP_NYUKINM WHERE IMP_ID = @I AND FURIKOMIMEI_KANA = @F", "@I", impId, "@F", "ﾀﾞﾚｶ ｼﾗﾅｲ")))
+        ' both leave the list: the posted deposit and the one set aside
         Assert.Equal(-1, MatchingRow(m, "ｼﾖｳｺﾞｳ ｸﾛｳ"))
-        Assert.NotEqual(-1, MatchingRow(m, "ﾀﾞﾚｶ ｼﾗﾅｲ"))
+        Assert.Equal(-1, MatchingRow(m, "ﾀﾞﾚｶ ｼﾗﾅｲ"))
         Ui.CloseAll()
     End Sub
 

@@ -85,14 +85,6 @@ Friend Module Grid16
               End Sub)
     End Sub
 
-    ''' <summary>The first non-blank value of a combo column's list.</summary>
-    Public Function FirstItem(col As DataGridViewComboBoxColumn) As Object
-        Return Ui.Get(Function()
-                          Dim dt = CType(col.DataSource, DataTable)
-                          Return dt.Rows.Cast(Of DataRow).Select(Function(r) r(col.ValueMember)).First(Function(v) Not String.IsNullOrWhiteSpace(Convert.ToString(v)))
-                      End Function)
-    End Function
-
     ''' <summary>Saves a list through the CSV button and returns the file's lines (Shift_JIS).</summary>
     Public Function Csv(button As Button, name As String) As String()
         Dim path = System.IO.Path.Combine(System.IO.Path.GetTempPath(), name & "_" & Guid.NewGuid().ToString("N") & ".csv")
@@ -121,17 +113,13 @@ Public Class YanushiTests
         Type(f.txtOWNER_MEI, name, f.txtTEL1)
         If bank Then
             Ui.Do(Sub() f.tabMain.SelectedTab = f.tabKouza)
+            Ky.TypeCell(f.dgvBankList, 0, "colKOUZA_KIND", 2)     ' 当座, picked in the new row
             ClickCell(f.dgvBankList, "colBank_Search", 0)
             Dim fin = Ui.WaitForm(Of frmFinancial)()
             DoubleClickRow(fin.dgvBankList, RowOf(fin.dgvBankList, "colBANK_MEI", "みずほ銀行"))
-            Dim kind = FirstItem(f.colKOUZA_KIND)
-            Ui.Do(Sub()
-                      Dim r = f.dgvBankList.Rows(0)
-                      r.Cells("colKOUZA_KIND").Value = kind
-                      r.Cells("colKOUZA_NO").Value = "1234567"
-                      r.Cells("colKOUZA_MEIGI").Value = name
-                      r.Cells("colKOUZAMEIGI_KANA").Value = "ﾔﾏﾀﾞ ﾀﾛｳ"
-                  End Sub)
+            Ky.TypeCell(f.dgvBankList, 0, "colKOUZA_NO", "1234567")
+            Ky.TypeCell(f.dgvBankList, 0, "colKOUZA_MEIGI", name)
+            Ky.TypeCell(f.dgvBankList, 0, "colKOUZAMEIGI_KANA", "ﾔﾏﾀﾞ ﾀﾛｳ")
         End If
         Return f
     End Function
@@ -160,18 +148,23 @@ Public Class YanushiTests
         Dim id1 = CInt(Db.Scalar("SELECT OWNER_ID FROM M_OWNER WHERE OWNER_MEI = @M AND DFG = 0", "@M", "山田太郎"))
         Assert.Equal("1234567", CStr(Db.Scalar("SELECT KOUZA_NO FROM M_OWNER_KOUZA WHERE OWNER_ID = @ID", "@ID", id1)))
         Assert.Equal(1, CInt(Db.Scalar("SELECT BANK_CD FROM M_OWNER_KOUZA WHERE OWNER_ID = @ID", "@ID", id1)))
+        Assert.Equal(2, CInt(Db.Scalar("SELECT KOUZA_KIND FROM M_OWNER_KOUZA WHERE OWNER_ID = @ID", "@ID", id1)))
 
         Ui.Click(list.btnSearch)
         Assert.Contains("佐藤花子", Column(list.dgvOWNERList, "colOWNER_MEI"))
         Assert.Contains("山田太郎", Column(list.dgvOWNERList, "colOWNER_MEI"))
 
-        ' 修正
-        Ui.Do(Sub() SelectRow(list.dgvOWNERList, RowOf(list.dgvOWNERList, "colOWNER_MEI", "佐藤花子")))
+        ' 修正: the TEL, and 口座種別 picked in the account row it shows (当座 → 貯蓄)
+        Ui.Do(Sub() SelectRow(list.dgvOWNERList, RowOf(list.dgvOWNERList, "colOWNER_MEI", "山田太郎")))
         Ui.Click(list.btnUpd)
         f = Ui.WaitForm(Of frmYanushi)()
         Type(f.txtTEL1, "03-1234-5678", f.txtOWNER_MEI)
+        Ui.Do(Sub() f.tabMain.SelectedTab = f.tabKouza)
+        Assert.Equal("当座", Ui.Get(Function() CStr(f.dgvBankList.Rows(0).Cells("colKOUZA_KIND").FormattedValue)))
+        Ky.TypeCell(f.dgvBankList, 0, "colKOUZA_KIND", 4)
         Execute(f.btnExc)
-        Assert.Equal("03-1234-5678", CStr(Db.Scalar("SELECT TEL1 FROM M_OWNER WHERE OWNER_MEI = @M", "@M", "佐藤花子")))
+        Assert.Equal("03-1234-5678", CStr(Db.Scalar("SELECT TEL1 FROM M_OWNER WHERE OWNER_MEI = @M", "@M", "山田太郎")))
+        Assert.Equal(4, CInt(Db.Scalar("SELECT KOUZA_KIND FROM M_OWNER_KOUZA WHERE OWNER_ID = @ID", "@ID", id1)))
 
         ' CSV
         Dim lines = Csv(list.btnCsv, "owners")
