@@ -66,8 +66,6 @@ Friend NotInheritable Class KoshinData
                   ent.tabMain.SelectedTab = ent.tabNyukin
                   ent.tabNyukin1.SelectedTab = ent.tabJikai
               End Sub)
-        ' the grid's first edit is left empty (see Ky.RegisterWithItems)
-        Ky.TypeCell(ent.dgvJikai, 0, "cmbJikai_Nyukin", "")
         Ky.TypeCell(ent.dgvJikai, 0, "cmbJikai_Nyukin", "3001")
         Ky.TypeCell(ent.dgvJikai, 0, "txtJikai_Seikyugaku", CStr(fee))
         Ky.TypeCell(ent.dgvJikai, 0, "txtJikai_Seikyu", CStr(kysId))

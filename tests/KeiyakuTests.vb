@@ -89,6 +89,8 @@ Public Class KeiyakuTests
     ''' <summary>
     ''' A free first month (フリーレント 適用区分 1) is kept in T_KEIYAKU_SEIKYU_FREERENT and bills no rent for
     ''' that month; a vendor cost (関連業者, 入金区分 支払) becomes an own-company payment (T_JISHA_PAY).
+    ''' The grids' combo picks, in the new row and in a row it made, show names and save codes: the rent
+    ''' picked in the new row gets its defaults, and a deduction (控除) takes a tax class.
     ''' </summary>
     <Fact>
     Public Sub J18_Keiyaku_FreeRentAndVendorCost()
@@ -102,13 +104,20 @@ Public Class KeiyakuTests
             Sub(ent)
                 Ky.TypeCell(ent.dgvTougetsu, 0, "txtTougetsu_Freerent_tekiyokbn", 1)
                 Ui.Do(Sub() ent.tabNyukin1.SelectedTab = ent.tabKeiyaku)
-                Ky.TypeCell(ent.dgvGyosha, 0, "cmbGyosha_Nyukin", "")
                 Ky.TypeCell(ent.dgvGyosha, 0, "cmbGyosha_Nyukin", "8002")
                 Ky.TypeCell(ent.dgvGyosha, 0, "txtGyosha_Kingaku", "30000")
                 Ky.TypeCell(ent.dgvGyosha, 0, "cmbGyosha_Zeikubun", 1)
                 Ky.TypeCell(ent.dgvGyosha, 0, "cmbGyosha_Nyukinkubun", 2)
                 Ui.Do(Sub() ent.dgvGyosha.Rows(0).Cells("txtGyosha_Jikkou").Value = first)
                 Ky.TypeCell(ent.dgvGyosha, 0, "txtGyosha_Shiharai", "70")
+                ' a monthly deduction: its tax class (非課税) picked in the new row, then the item (振込手数料)
+                Ui.Do(Sub()
+                          ent.tabMain.SelectedTab = ent.tabSokin
+                          ent.tabSokin1.SelectedTab = ent.tabRule
+                      End Sub)
+                Ky.TypeCell(ent.dgvMaitsuki_koujo, 0, "cmbMaitsuki_Koujo_Zeikubun", 1)
+                Ky.TypeCell(ent.dgvMaitsuki_koujo, 0, "cmbMaitsuki_Koujo_Nyukin", "9003")
+                Ky.TypeCell(ent.dgvMaitsuki_koujo, 0, "txtMaitsuki_Koujo_Koujo", "1000")
             End Sub))
         Assert.Contains("完了", Ky.RegisterWithItems(list, 70, 1, 71, first, 70000))
 
@@ -126,6 +135,10 @@ Public Class KeiyakuTests
         Assert.Equal(8002, CInt(p.Rows(0)("PAY_ITEM")))
         Assert.Equal(30000D, CDec(p.Rows(0)("PAY_GAKU")))
         Assert.Equal(70, CInt(p.Rows(0)("PAYEE_ID")))
+        ' the codes: the rent's (当月分 1, 翌月分 2) with its defaults, the vendor cost's (32), the deduction's
+        Dim codes = Db.Table("SELECT S.NYUKIN_CLASS, S.NYUKIN_ITEM, S.TAX_KBN, S.NYUKIN_KBN, S.SEIKYU_MONTH_KBN FROM T_KEIYAKU_SEIKYU S JOIN T_KEIYAKU K ON K.KEIYAKU_ID = S.KEIYAKU_ID WHERE K.KYS_ID = 70 ORDER BY S.NYUKIN_CLASS")
+        Assert.Equal({"1:1001:1:2:4", "2:1001:1:2:4", "32:8002:1:2:"}, codes.Rows.Cast(Of DataRow).Select(Function(r) String.Join(":", r.ItemArray)).ToArray())
+        Assert.Equal("9003:1000:1", String.Join(":", Db.Table("SELECT R.KOUJO_ITEM, R.KOUJO_GAKU, R.TAX_KBN FROM T_KEIYAKU_SOKIN_KOUJO_RULE R JOIN T_KEIYAKU K ON K.KEIYAKU_ID = R.KEIYAKU_ID WHERE K.KYS_ID = 70").Rows(0).ItemArray))
         Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM T_KEIYAKU_SEIKYU_FREERENT F JOIN T_KEIYAKU K ON K.KEIYAKU_ID = F.KEIYAKU_ID WHERE K.KYS_ID = 71 AND F.FREERENT_TEKIYOKBN = 1")))
         Dim b = Ky.Invoices(70, 71)
         Assert.Equal(first, CDate(b.Rows(0)("SEIKYU_MONTH")))
@@ -252,23 +265,22 @@ Friend NotInheritable Class Ky
 
     ''' <summary>
     ''' Types into a grid cell as a user does: the cell is clicked, edited and left. In a combo cell the
-    ''' user picks the list item whose value is text.
+    ''' user picks the list item whose value is text (the editing combo's selected item changes).
     ''' </summary>
     Public Shared Sub TypeCell(grid As DataGridView, row As Integer, col As String, text As Object)
-        Ui.Do(Sub()
-                  grid.Focus()
-                  grid.CurrentCell = grid.Rows(row).Cells(col)
-                  grid.GetType().GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(grid.CurrentCell.ColumnIndex, row)})
-                  grid.BeginEdit(True)
-                  Dim cmb = TryCast(grid.EditingControl, ComboBox)
-                  If cmb IsNot Nothing Then
-                      cmb.SelectedValue = text
-                  Else
-                      grid.EditingControl.Text = CStr(text)
-                  End If
-                  grid.NotifyCurrentCellDirty(True)
-                  grid.EndEdit()
-              End Sub)
+        Ui.Act(Sub()
+                   grid.Focus()
+                   grid.CurrentCell = grid.Rows(row).Cells(col)
+                   grid.GetType().GetMethod("OnCellClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(grid, {New DataGridViewCellEventArgs(grid.CurrentCell.ColumnIndex, row)})
+                   grid.BeginEdit(True)
+                   Dim cmb = TryCast(grid.EditingControl, ComboBox)
+                   If cmb IsNot Nothing Then
+                       cmb.SelectedValue = text
+                   Else
+                       grid.EditingControl.Text = CStr(text)
+                   End If
+                   grid.EndEdit()
+               End Sub)
     End Sub
 
     ''' <summary>
@@ -315,14 +327,12 @@ Friend NotInheritable Class Ky
                   ent.tabMain.SelectedTab = ent.tabNyukin
                   ent.tabNyukin1.SelectedTab = ent.tabMaitsuki
               End Sub)
-        ' Mono keeps the grid's new row as the new row until its first edit ends (its cells read
-        ' empty till then), so that first edit is left empty; the row it made takes the rent.
-        TypeCell(ent.dgvYokutsuki, 0, "cmbYokutsuki_Nyukin", "")
         TypeCell(ent.dgvYokutsuki, 0, "cmbYokutsuki_Nyukin", "1001")
+        ' the pick in the new row fills the row's defaults: 税区分, 入金区分 and 請求先
+        Assert.Equal({"非課税", "振込", CStr(kysId)}, Ui.Get(Function() {"cmbYokutsuki_Zeikubun", "cmbYokutsuki_Nyukinkubun", "txtYokutsuki_Seikyu"}.Select(Function(c) CStr(ent.dgvYokutsuki.Rows(0).Cells(c).FormattedValue)).ToArray()))
         TypeCell(ent.dgvYokutsuki, 0, "txtYokutsuki_Seikyugaku", CStr(rent))
         If keyMoney <> 0 Then
             Ui.Do(Sub() ent.tabNyukin1.SelectedTab = ent.tabKeiyaku)
-            TypeCell(ent.dgvKeiyakusha, 0, "cmbKeiyakusha_Nyukin", "")
             TypeCell(ent.dgvKeiyakusha, 0, "cmbKeiyakusha_Nyukin", "2003")
             TypeCell(ent.dgvKeiyakusha, 0, "txtKeiyakusha_Seikyugaku", CStr(keyMoney))
             TypeCell(ent.dgvKeiyakusha, 0, "txtKeiyakusha_Seikyu", CStr(kysId))
