@@ -26,4 +26,29 @@ Public Class CustomDataGridView
 
         Return MyBase.ProcessDataGridViewKey(e)
     End Function
+
+    Private Shared ReadOnly MonoFlags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
+    Private Shared ReadOnly NewRowEditing As Reflection.FieldInfo = GetType(DataGridView).GetField("new_row_editing", MonoFlags)
+    Private pAddingRow As Boolean
+
+    ' Windows makes the new row a row of the grid at its first change and raises UserAddedRow then, so
+    ' CellValueChanged and CellEndEdit see it with a new row below and the edit ends in it. Mono raises
+    ' UserAddedRow when the new row is entered and makes the row after CellEndEdit; here the row is made
+    ' as a value is about to be stored in it.
+    Protected Overrides Sub OnUserAddedRow(ByVal e As DataGridViewRowEventArgs)
+        If pAddingRow OrElse NewRowEditing Is Nothing Then MyBase.OnUserAddedRow(e)
+    End Sub
+
+    Protected Overrides Sub OnCellValidating(ByVal e As DataGridViewCellValidatingEventArgs)
+        MyBase.OnCellValidating(e)
+        If NewRowEditing Is Nothing OrElse e.Cancel OrElse Not IsCurrentCellInEditMode OrElse e.RowIndex <> NewRowIndex OrElse
+            Convert.ToString(e.FormattedValue) = "" Then Return
+        NewRowEditing.SetValue(Me, False)
+        GetType(DataGridView).GetField("editing_row", MonoFlags).SetValue(Me, Nothing)
+        GetType(DataGridView).GetMethod("PrepareEditingRow", MonoFlags).Invoke(Me, New Object() {False, False})
+        pAddingRow = True
+        OnUserAddedRow(New DataGridViewRowEventArgs(Rows(NewRowIndex)))
+        pAddingRow = False
+        NewRowEditing.SetValue(Me, False)
+    End Sub
 End Class

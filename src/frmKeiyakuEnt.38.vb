@@ -247,13 +247,10 @@ Partial Public Class frmKeiyakuEnt
     ''' there.
     ''' </summary>
     Private Sub dgvYokutsuki_UserAddedRow(sender As Object, e As DataGridViewRowEventArgs) Handles dgvYokutsuki.UserAddedRow
-        ' Windows raises UserAddedRow once, at a new row's first edit; Mono raises it whenever the current
-        ' cell enters the new row, also when it moves there by itself after that first edit. So a row is
-        ' added only while these grids have fewer rows than this one.
         '当月請求の行を追加する
-        If dgvTougetsu.Rows.Count < dgvYokutsuki.Rows.Count Then dgvTougetsu.Rows.Add()
+        dgvTougetsu.Rows.Add()
         '次回毎月請求の行を追加する
-        If dgvJikaiMaitsuki.Rows.Count < dgvYokutsuki.Rows.Count Then dgvJikaiMaitsuki.Rows.Add()
+        dgvJikaiMaitsuki.Rows.Add()
     End Sub
 
     Private Sub dgvKeiyakusha_CellValueChanged(sender As Object, e As DataGridViewCellEventArgs) Handles dgvKeiyakusha.CellValueChanged
