@@ -29,6 +29,8 @@ Public Class CustomDataGridView
 
     Private Shared ReadOnly MonoFlags As Reflection.BindingFlags = Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance
     Private Shared ReadOnly NewRowEditing As Reflection.FieldInfo = GetType(DataGridView).GetField("new_row_editing", MonoFlags)
+    Private Shared ReadOnly EditingRow As Reflection.FieldInfo = GetType(DataGridView).GetField("editing_row", MonoFlags)
+    Private Shared ReadOnly PrepareEditingRow As Reflection.MethodInfo = GetType(DataGridView).GetMethod("PrepareEditingRow", MonoFlags)
     Private pAddingRow As Boolean
 
     ' Windows makes the new row a row of the grid at its first change and raises UserAddedRow then, so
@@ -44,11 +46,12 @@ Public Class CustomDataGridView
         If NewRowEditing Is Nothing OrElse e.Cancel OrElse Not IsCurrentCellInEditMode OrElse e.RowIndex <> NewRowIndex OrElse
             Convert.ToString(e.FormattedValue) = "" Then Return
         NewRowEditing.SetValue(Me, False)
-        GetType(DataGridView).GetField("editing_row", MonoFlags).SetValue(Me, Nothing)
-        GetType(DataGridView).GetMethod("PrepareEditingRow", MonoFlags).Invoke(Me, New Object() {False, False})
+        EditingRow.SetValue(Me, Nothing)
+        PrepareEditingRow.Invoke(Me, New Object() {False, False})
         pAddingRow = True
         OnUserAddedRow(New DataGridViewRowEventArgs(Rows(NewRowIndex)))
         pAddingRow = False
+        ' Mono's OnUserAddedRow marks the new row as being edited; it is not.
         NewRowEditing.SetValue(Me, False)
     End Sub
 End Class
