@@ -431,7 +431,7 @@ Partial Public Class frmKeiyakuEnt
             Next
             For i As Integer = 0 To dgvGyosha.Rows.Count - 2
                 If (String.IsNullOrWhiteSpace(dgvGyosha.Rows(i).Cells("txtGyosha_Shiharai").Value) = False) Then
-                    DataTable = getKys(dgvGyosha.Rows(i).Cells("txtGyosha_Shiharai").Value)
+                    DataTable = getGyosha(dgvGyosha.Rows(i).Cells("txtGyosha_Shiharai").Value)
                     If DataTable.Rows.Count = 0 Then
                         'xxxは存在しません。
                         objCommonMsg.DispMsg("E0100", _strDefaultFormText, dgvGyosha.Rows(i).Cells("txtGyosha_Shiharai").Value, "関連業者マスタ", "", "", "")

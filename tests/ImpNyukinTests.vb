@@ -56,12 +56,14 @@ Public Class ImpNyukinTests
         Dim m = Ui.WaitForm(Of frmNyukinMaching)()
         Dim row = MatchingRow(m, "ｼﾖｳｺﾞｳ ｸﾛｳ")
         Assert.Equal("対象なし", Ui.Get(Function() CStr(m.dgvMatchingList.Rows(row).Cells("colSHOGO").Value)))
+        ' picked in the list while the deposit matches nobody: its 入金区分 口座振替
+        Ky.TypeCell(m.dgvMatchingList, row, "colKBN_MEI", 3)
+        Assert.Equal("口座振替", Ui.Get(Function() CStr(m.dgvMatchingList.Rows(row).Cells("colKBN_MEI").FormattedValue)))
 
         ' 🔍 → 請求選択: the tenant's open line of the first month, ticked and chosen
         PickInvoice(m, row, kys, first)
         Assert.Equal("金額不一致", Ui.Get(Function() CStr(m.dgvMatchingList.Rows(row).Cells("colSHOGO").Value)))
-        ' picked in the list: its 入金区分 口座振替; the other deposit's 入金対象 対象外
-        Ky.TypeCell(m.dgvMatchingList, row, "colKBN_MEI", 3)
+        ' the other deposit's 入金対象 対象外
         Ky.TypeCell(m.dgvMatchingList, MatchingRow(m, "ﾀﾞﾚｶ ｼﾗﾅｲ"), "colTAISHO", 2)
 
         ' 入金処理: 70,000 clears the invoice, 5,000 is kept as a surplus, the kana is learned

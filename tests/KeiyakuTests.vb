@@ -88,7 +88,8 @@ Public Class KeiyakuTests
 
     ''' <summary>
     ''' A free first month (フリーレント 適用区分 1) is kept in T_KEIYAKU_SEIKYU_FREERENT and bills no rent for
-    ''' that month; a vendor cost (関連業者, 入金区分 支払) becomes an own-company payment (T_JISHA_PAY).
+    ''' that month; a vendor cost (関連業者, 入金区分 支払) to a vendor that is no tenant becomes an own-company
+    ''' payment (T_JISHA_PAY).
     ''' The grids' combo picks, in the new row and in a row it made, show names and save codes: the rent
     ''' picked in the new row gets its defaults, and a deduction (控除) takes a tax class.
     ''' </summary>
@@ -96,7 +97,7 @@ Public Class KeiyakuTests
     Public Sub J18_Keiyaku_FreeRentAndVendorCost()
         Dim menu = Session.LoginAsAdmin()
         Ky.Seed(70)
-        Db.Table("INSERT INTO M_KANREN_GYS (KANREN_GYS_ID, KANREN_GYS_MEI, UPDATETIME) VALUES (70, N'関連工務店', GETDATE())")
+        Db.Table("INSERT INTO M_KANREN_GYS (KANREN_GYS_ID, KANREN_GYS_MEI, UPDATETIME) VALUES (700, N'関連工務店', GETDATE())")
         Ui.Click(menu.btnKeiyakuList)
         Dim list = Ui.WaitForm(Of frmKeiyakuList)()
         Dim first = New Date(Date.Today.Year, Date.Today.Month, 1).AddMonths(2)
@@ -109,7 +110,7 @@ Public Class KeiyakuTests
                 Ky.TypeCell(ent.dgvGyosha, 0, "cmbGyosha_Zeikubun", 1)
                 Ky.TypeCell(ent.dgvGyosha, 0, "cmbGyosha_Nyukinkubun", 2)
                 Ui.Do(Sub() ent.dgvGyosha.Rows(0).Cells("txtGyosha_Jikkou").Value = first)
-                Ky.TypeCell(ent.dgvGyosha, 0, "txtGyosha_Shiharai", "70")
+                Ky.TypeCell(ent.dgvGyosha, 0, "txtGyosha_Shiharai", "700")
                 ' a monthly deduction: its tax class (非課税) picked in the new row, then the item (振込手数料)
                 Ui.Do(Sub()
                           ent.tabMain.SelectedTab = ent.tabSokin
@@ -134,7 +135,7 @@ Public Class KeiyakuTests
         Assert.Equal(1, p.Rows.Count)
         Assert.Equal(8002, CInt(p.Rows(0)("PAY_ITEM")))
         Assert.Equal(30000D, CDec(p.Rows(0)("PAY_GAKU")))
-        Assert.Equal(70, CInt(p.Rows(0)("PAYEE_ID")))
+        Assert.Equal(700, CInt(p.Rows(0)("PAYEE_ID")))
         ' the codes: the rent's (当月分 1, 翌月分 2) with its defaults, the vendor cost's (32), the deduction's
         Dim codes = Db.Table("SELECT S.NYUKIN_CLASS, S.NYUKIN_ITEM, S.TAX_KBN, S.NYUKIN_KBN, S.SEIKYU_MONTH_KBN FROM T_KEIYAKU_SEIKYU S JOIN T_KEIYAKU K ON K.KEIYAKU_ID = S.KEIYAKU_ID WHERE K.KYS_ID = 70 ORDER BY S.NYUKIN_CLASS")
         Assert.Equal({"1:1001:1:2:4", "2:1001:1:2:4", "32:8002:1:2:"}, codes.Rows.Cast(Of DataRow).Select(Function(r) String.Join(":", r.ItemArray)).ToArray())
@@ -144,6 +145,10 @@ Public Class KeiyakuTests
         Assert.Equal(first, CDate(b.Rows(0)("SEIKYU_MONTH")))
         Assert.Equal(24, b.Rows.Count)
         Assert.All(b.Rows.Cast(Of DataRow), Sub(r) Assert.Equal(70000D, CDec(r("SEIKYU_GAKU_TOTAL"))))
+        ' the vendor (no tenant) is the vendor cost's payee, and the reopened contract names it
+        Assert.Equal(700, CInt(Db.Scalar("SELECT S.SEIKYUSAKI_ID FROM T_KEIYAKU_SEIKYU S JOIN T_KEIYAKU K ON K.KEIYAKU_ID = S.KEIYAKU_ID WHERE K.KYS_ID = 70 AND S.NYUKIN_CLASS = 32")))
+        Dim ent2 = Ky.Open(list, 70, "101", Nothing)
+        Assert.Equal("関連工務店", Ui.Get(Function() CStr(ent2.dgvGyosha.Rows(0).Cells("txtGyosha_Shiharaisaki").Value)))
         Ui.CloseAll()
     End Sub
 
