@@ -68,11 +68,11 @@ Public Class ValueComboBoxCell
     End Function
 
     Public Overrides Sub InitializeEditingControl(ByVal rowIndex As Integer, ByVal initialFormattedValue As Object, ByVal dataGridViewCellStyle As DataGridViewCellStyle)
+        Dim cmb As ComboBox = CType(DataGridView.EditingControl, ComboBox)
         ' Mono binds the editing combo through the form's BindingContext; a form that has made none yet
         ' makes it then and rebinds the grid, which ends this edit. The combo is given its own.
-        DataGridView.EditingControl.BindingContext = New BindingContext()
+        cmb.BindingContext = New BindingContext()
         MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
-        Dim cmb As ComboBox = CType(DataGridView.EditingControl, ComboBox)
         cmb.SelectedIndex = cmb.FindStringExact(Convert.ToString(initialFormattedValue))
     End Sub
 
