@@ -41,6 +41,14 @@ Public Class CustomDataGridView
         If pAddingRow OrElse NewRowEditing Is Nothing Then MyBase.OnUserAddedRow(e)
     End Sub
 
+    ' Mono takes its own new row out of the grid and puts it back as the grid is bound or a column is
+    ' added (PrepareEditingRow), raising RowsRemoved, which Windows does not raise then.
+    Protected Overrides Sub OnRowsRemoved(ByVal e As DataGridViewRowsRemovedEventArgs)
+        Dim row As DataGridViewRow = If(EditingRow Is Nothing, Nothing, CType(EditingRow.GetValue(Me), DataGridViewRow))
+        If row IsNot Nothing AndAlso row.DataGridView Is Nothing AndAlso AllowUserToAddRows Then Return
+        MyBase.OnRowsRemoved(e)
+    End Sub
+
     Protected Overrides Sub OnCellValidating(ByVal e As DataGridViewCellValidatingEventArgs)
         MyBase.OnCellValidating(e)
         If NewRowEditing Is Nothing OrElse e.Cancel OrElse Not IsCurrentCellInEditMode OrElse e.RowIndex <> NewRowIndex OrElse

@@ -149,6 +149,8 @@ Public Class KeiyakuTests
         Assert.Equal(700, CInt(Db.Scalar("SELECT S.SEIKYUSAKI_ID FROM T_KEIYAKU_SEIKYU S JOIN T_KEIYAKU K ON K.KEIYAKU_ID = S.KEIYAKU_ID WHERE K.KYS_ID = 70 AND S.NYUKIN_CLASS = 32")))
         Dim ent2 = Ky.Open(list, 70, "101", Nothing)
         Assert.Equal("関連工務店", Ui.Get(Function() CStr(ent2.dgvGyosha.Rows(0).Cells("txtGyosha_Shiharaisaki").Value)))
+        ' the reopened contract's totals take in each grid's last row
+        Assert.Equal({"80,000", "30,000"}, Ui.Get(Function() {ent2.lblMaitsuki_Yokutsuki_Goukei.Text, ent2.lblKeiyaku_Gyosha_Goukei.Text}))
         Ui.CloseAll()
     End Sub
 
@@ -219,6 +221,7 @@ Public Class KeiyakuTests
         Assert.Contains("完了", Ky.RegisterWithItems(list, s.No, 1, s.Kys(1), first, 70000))
 
         Dim ent = Ky.Open(list, s.No, "101", list.btnKeiyakuUpd)
+        Assert.Equal("80,000", Ui.Get(Function() ent.lblMaitsuki_Yokutsuki_Goukei.Text))
         Dim newTo = first.AddYears(4).AddDays(-1)
         Ui.Do(Sub() ent.txtKeiyaku_kikan_to.Value = newTo)
         Ui.Click(ent.btnKeiyaku)
