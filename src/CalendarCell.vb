@@ -54,7 +54,7 @@ Public Class CalendarColumn
         End Get
         Set(value As DataGridViewCell)
             ' Null is passed to the base unchecked; other templates must pass this type check.
-            If value IsNot Nothing AndAlso Not value.GetType().IsAssignableFrom(GetType(CalendarCell)) Then
+            If value IsNot Nothing AndAlso Not GetType(CalendarCell).IsAssignableFrom(value.GetType()) Then
                 Throw New InvalidCastException("Must be a CalendarCell")
             End If
             MyBase.CellTemplate = value
