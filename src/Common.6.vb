@@ -108,6 +108,7 @@ Partial Public Class Common
                 ' wRow is passed ByRef so that each offset row takes the next line number under
                 ' seq. This also covers rows added earlier by fncSousai.
                 _Result = doJishaSousai(command, _seq, _wRow, dtJisha.Rows(ii), _NyukinDate, _createDate, _strTimeout)
+                If Not _Result Then Exit For
 
             Next
 
@@ -475,6 +476,7 @@ Partial Public Class Common
                 If _Result Then
                     Dim srcDt As DataTable = _pDt
                     Dim _NyukinGaku2 As Decimal = 0
+                    Dim lastDt As DataTable = Nothing
                     For idx As Integer = 0 To srcDt.Rows.Count - 1
                         If Not row Is Nothing Then
                             _pDt = chkSeikyu(command, srcDt.Rows(idx)("SEIKYU_ID"), srcDt.Rows(idx)("SEIKYU_SEQ_NO"), _Type)
@@ -502,6 +504,7 @@ Partial Public Class Common
                                 Else
                                     '入力金額<明細金額
                                     gaku = _NyukinGaku2
+                                    _NyukinGaku2 = 0
                                 End If
                             Else
                                 ' Without a grid row, each matched line is posted exactly the
@@ -548,7 +551,9 @@ Partial Public Class Common
                             End If
                             _WRow = _WRow + 1
                         Next
+                        If _pDt.Rows.Count > 0 Then lastDt = _pDt
                     Next
+                    If lastDt IsNot Nothing Then _pDt = lastDt
                 End If
             End If
 
@@ -566,7 +571,7 @@ Partial Public Class Common
                         _WRow = _WRow + 1
                     Next
                 Else
-                    ' For _Type = 0, _pDt holds only the result of the last source row's query, so
+                    ' For _Type = 0, _pDt holds only the result of the last source row's query that returned a line, so
                     ' one history row is written for that line.
                     _Result = insDepositHist(command, _pDt.Rows(0), _NyukinDate, _createDate, _strTimeout, _Seq, _WRow)
                 End If
@@ -665,10 +670,10 @@ Partial Public Class Common
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
             log.Error(ex.StackTrace.ToString)
+            Throw
         End Try
 
-        ' On error, including unparsable IDs, an empty table is returned and the caller's loop
-        ' posts nothing.
+        ' On error, including unparsable IDs, the exception is passed on to the caller.
         Return dt
 
     End Function

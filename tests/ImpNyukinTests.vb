@@ -84,6 +84,26 @@ Public Class ImpNyukinTests
     End Sub
 
     <Fact>
+    Public Sub J35_NyukinMaching_ShortDepositOverSeveralLines_PostsOnlyTheDeposit()
+        Dim menu = Session.LoginAsAdmin()
+        Dim first = NyukinData.Contracts(menu, 720, 10000, 0)
+        Dim file = ImpNyukinData.WriteFile("imp_short", {ImpNyukinData.Today("15000", "ﾌﾞﾝｶﾂ ｻﾌﾞﾛｳ")})
+        Dim imp = ImpNyukinData.Import(menu, file)
+        Ui.Answer()
+        Ui.Click(imp.btnMaching)
+        Dim m = Ui.WaitForm(Of frmNyukinMaching)()
+        ' one 15,000 deposit picked against three months of 10,000
+        PickInvoice(m, MatchingRow(m, "ﾌﾞﾝｶﾂ ｻﾌﾞﾛｳ"), 720, first, 3)
+        Ui.Click(m.btnNyukin)
+        Ui.Answer(DialogResult.Yes)
+        Assert.Contains("完了", Ui.Answer())
+        ' spread in order: 10,000, the 5,000 left, then nothing
+        Dim posted = {0, 1, 2}.Select(Function(n) CDec(Db.Scalar("SELECT NYUKIN_GAKU FROM T_SEIKYUM WHERE SEIKYU_ID = @S AND SEQ_NO = 1", "@S", NyukinData.SeikyuOf(720, first.AddMonths(n)))))
+        Assert.Equal({10000D, 5000D, 0D}, posted)
+        Ui.CloseAll()
+    End Sub
+
+    <Fact>
     Public Sub NyukinMaching_LearnedKana_MatchesTheNextDepositByItself()
         Dim kys = NyukinData.NewKys("学習　十郎", "ｶﾞｸｼﾕｳ ｼﾞﾕｳﾛｳ")
         NyukinData.NewSeikyu(kys, "2026/12/01", 64000, 0)
@@ -136,19 +156,19 @@ Public Class ImpNyukinTests
         Ui.CloseAll()
     End Sub
 
-    ''' <summary>🔍 of a deposit → 請求選択: the tenant's open invoice of the month, ticked and chosen.</summary>
-    Private Shared Sub PickInvoice(m As frmNyukinMaching, row As Integer, kys As Integer, month As Date)
+    ''' <summary>🔍 of a deposit → 請求選択: the tenant's open invoices of the month (and the months - 1 after it, one line each), 全選択 and chosen.</summary>
+    Private Shared Sub PickInvoice(m As frmNyukinMaching, row As Integer, kys As Integer, month As Date, Optional months As Integer = 1)
         ClickCellContent(m.dgvMatchingList, row, 9)
         Dim subFrm = Ui.WaitForm(Of frmNyukinMaching_Sub)()
         Ui.SetText(subFrm.txtKana, "")
         Ui.SetText(subFrm.txtSEIKYUSAKI_ID, CStr(kys))
         Ui.Do(Sub()
                   subFrm.txtSEIKYU_MONTH_From.Value = month
-                  subFrm.txtSEIKYU_MONTH_To.Value = month
+                  subFrm.txtSEIKYU_MONTH_To.Value = month.AddMonths(months - 1)
               End Sub)
         Ui.Click(subFrm.btnSearch)
-        Assert.Equal(1, Ui.Get(Function() subFrm.dgvMinyukin.Rows.Count))
-        Ui.Do(Sub() subFrm.dgvMinyukin.Rows(0).Cells("colChk").Value = True)
+        Assert.Equal(months, Ui.Get(Function() subFrm.dgvMinyukin.Rows.Count))
+        Ui.Click(subFrm.btnSentaku)
         Ui.Click(subFrm.btnSelect)
     End Sub
 
