@@ -281,10 +281,11 @@ Partial Public Class Common
             MessageBox.Show(ex.Message.ToString)
             log.Error(ex.Message)
             log.Error(ex.StackTrace)
+            Throw
         End Try
 
-        ' On a query error the empty table is returned as well, which a caller cannot tell apart
-        ' from "no other details".
+        ' On a query error the exception reaches the caller after the message box, so an empty
+        ' table always means "no other details".
         Return pDtRet
     End Function
 #End Region
