@@ -148,6 +148,7 @@ Partial Public Class Common
                 ' _wRow is passed ByRef through every call, so all entries written for this
                 ' invoice get consecutive row numbers.
                 wRet = doSousai(command, _seq, _wRow, _SEIKYU_ID, CInt(dtSousai.Rows(i)("SEQ_NO")), _NyukinDate, dtSousai.Rows(i)("MISHU"), _createDate, _strTimeout)
+                If wRet = False Then Exit For
 
             Next i
             ' 2016/01/11 №5549 修正 ED
@@ -206,8 +207,8 @@ Partial Public Class Common
 
             AddParamDataTable(sqlParams, "@SEIKYU_ID", SqlDbType.Decimal, _SEIKYU_ID)
 
-            ' If the query throws, the Catch leaves dt as the empty table created above. The
-            ' caller then finds nothing to offset.
+            ' If the query throws, the Catch logs it and rethrows it, so the caller reports
+            ' failure.
             dt = GetDataTable(command, sb.ToString, sqlParams)
 
             logger.Info(mdlCommandTextWithParameters)
@@ -218,6 +219,7 @@ Partial Public Class Common
 
             logger.Error(ex.Message)
             logger.Error(ex.StackTrace)
+            Throw
 
         Finally
 
@@ -595,6 +597,7 @@ Partial Public Class Common
                     '請求保守に反映
                     blnRet = upSeikyum(command, dtNyukinmIns)
                 End If
+                If blnRet = False Then Exit Do
                 _NyknSeq = _NyknSeq + 1
             Loop
 
