@@ -76,7 +76,7 @@ Partial Public Class Common
                         sqlWhere.Append("," & lstClass(index) & "")
                     End If
                 Next
-                If sqlWhere.Length > 0 Then
+                If lstClass.Count > 0 Then
                     sqlWhere.Append(")")
                 End If
             End If
