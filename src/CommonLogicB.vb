@@ -132,6 +132,9 @@ Partial Public Class Common
                 If _result Then
                     _result = upSeikyu(command, _dtNyukinm)
                 End If
+                If Not _result Then
+                    Exit While
+                End If
 
                 ' Advances once per posted line so each detail row gets its own sequence, counting
                 ' up from the caller's starting value.
