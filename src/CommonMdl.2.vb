@@ -30,21 +30,22 @@ Partial Module CommonMdl
             Exit Function
         End If
 
-        If Not IsNothing(_Con_Ope) Then Con = _Con_Ope
+        Dim wCon As SqlConnection = Con
+        If Not IsNothing(_Con_Ope) Then wCon = _Con_Ope
 
-        If Con.State = ConnectionState.Open Then
-            Con.Close()
+        If wCon.State = ConnectionState.Open Then
+            wCon.Close()
         End If
 
 
-        Con.ConnectionString = "Data Source=" + comDBIni.ConnectString.DBDataSourceName _
+        wCon.ConnectionString = "Data Source=" + comDBIni.ConnectString.DBDataSourceName _
                                + ";Initial Catalog=" + comDBIni.ConnectString.DBServiceName _
                                + ";User ID=" + comDBIni.ConnectString.DBUserName _
                                + ";Password=" + comDBIni.ConnectString.DBPassword _
                                + ";Persist Security Info=True"
 
         Try
-            Con.Open()
+            wCon.Open()
             Return True
         Catch ex As SqlException
             _CommonMsg.DispMsg("E0003", "不動産賃貸管理システムDB", "", "", "", "", "")
@@ -474,7 +475,7 @@ Partial Module CommonMdl
                 paramAllCount = 0
 
                 For Each col In dt.Columns
-                    If Not String.IsNullOrWhiteSpace(row(col)) Then
+                    If Not IsDBNull(row(col)) AndAlso Not String.IsNullOrWhiteSpace(row(col)) Then
                         aryPara(i) = row(col)
                         paramAllCount += 1
                     ElseIf i = 2 Then
