@@ -21,7 +21,7 @@ Public Class CustomDataGridView
         ByVal e As KeyEventArgs) As Boolean
         If e.KeyCode = Keys.Enter Then
             'Enterが押された時は、Tabキーが押された時と同じ動作をさせる
-            Return Me.ProcessTabKey(e.KeyCode)
+            Return Me.ProcessTabKey(e.KeyData)
         End If
 
         Return MyBase.ProcessDataGridViewKey(e)
