@@ -90,7 +90,7 @@ Public Class DataGridViewucTextBoxEditingControl
 
     ' 編集コントロールの準備をする
     Public Sub PrepareEditingControlForEdit(ByVal selectAll As Boolean) Implements IDataGridViewEditingControl.PrepareEditingControlForEdit
-        If selectAll = False Then
+        If selectAll Then
             MyBase.SelectAll()
         Else
             MyBase.SelectionStart = Me.TextLength
