@@ -17,7 +17,10 @@ Public Class EllipseButton
         gp.CloseFigure()
 
         ' The region limits both drawing and mouse clicks to the ellipse.
+        Dim oldRegion As Region = Me.Region
         Me.Region = New Region(gp)
+        gp.Dispose()
+        If oldRegion IsNot Nothing Then oldRegion.Dispose()
 
         MyBase.OnPaint(pevent)
     End Sub
