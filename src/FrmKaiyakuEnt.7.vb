@@ -21,8 +21,8 @@ Partial Public Class frmKaiyakuEnt
             Case 1, 4, 6
                 ' EditingControlShowing adds this KeyPress handler each time an edit starts, and
                 ' the grid reuses its editing control. Removing it here keeps one handler per
-                ' edit; without this, later edits would run the handler once more per key. Only
-                ' columns 1, 4 and 6 remove it.
+                ' edit. EditingControlShowing also removes it before adding it, so the other
+                ' text columns keep one handler too. Only columns 1, 4 and 6 remove it here.
                 RemoveHandler TextEditCtrl_dgvSeikyu.KeyPress, AddressOf TextEditCtrl_dgvSeikyu_KeyPress
                 If colNo = 1 Or colNo = 4 Then
                     '数値に変更があればカンマ編集
@@ -165,6 +165,7 @@ Partial Public Class frmKaiyakuEnt
         If TypeOf e.Control Is DataGridViewTextBoxEditingControl Then
             TextEditCtrl_dgvSeikyu = CType(e.Control, DataGridViewTextBoxEditingControl)
             'セルに独自のイベントハンドラを付加する  GotFocus
+            RemoveHandler TextEditCtrl_dgvSeikyu.KeyPress, AddressOf TextEditCtrl_dgvSeikyu_KeyPress
             AddHandler TextEditCtrl_dgvSeikyu.KeyPress, AddressOf TextEditCtrl_dgvSeikyu_KeyPress
         End If
     End Sub
@@ -248,6 +249,7 @@ Partial Public Class frmKaiyakuEnt
         If TypeOf e.Control Is DataGridViewTextBoxEditingControl Then
             TextEditCtrl_dgvYanushi = CType(e.Control, DataGridViewTextBoxEditingControl)
             'セルに独自のイベントハンドラを付加する  GotFocus
+            RemoveHandler TextEditCtrl_dgvYanushi.KeyPress, AddressOf TextEditCtrl_dgvYanushi_KeyPress
             AddHandler TextEditCtrl_dgvYanushi.KeyPress, AddressOf TextEditCtrl_dgvYanushi_KeyPress
         End If
     End Sub
