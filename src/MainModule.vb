@@ -59,6 +59,8 @@ Module MainModule
                     End Using
                 End If
             Catch ex As Exception
+                MessageBox.Show(ex.Message)
+                log4net.LogManager.GetLogger(System.Reflection.MethodInfo.GetCurrentMethod().Name).Error(ex.StackTrace)
             End Try
         End If
     End Sub
