@@ -46,7 +46,10 @@ Public Class RoundLabel
         'グラフィックスパスの終了
         gp.CloseFigure()
 
+        Dim oldRegion As Region = Me.Region
         Me.Region = New Region(gp)
+        gp.Dispose()
+        If oldRegion IsNot Nothing Then oldRegion.Dispose()
         MyBase.OnPaint(pevent)
     End Sub
 
