@@ -28,7 +28,10 @@ Public Class SideRoundButton
         'グラフィックスパスの終了
         gp.CloseFigure()
 
+        Dim oldRegion As Region = Me.Region
         Me.Region = New Region(gp)
+        If oldRegion IsNot Nothing Then oldRegion.Dispose()
+        gp.Dispose()
         MyBase.OnPaint(pevent)
     End Sub
 
