@@ -333,6 +333,8 @@ Public Class clsExcelOutPut
             ' is shown, and the cell is left unchanged.
             objCell.Value = value.ToString
 
+            SetCellValue = True
+
         Catch ex As Exception
             MsgBox(ex.Message)
             Exit Function
