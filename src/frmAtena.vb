@@ -549,7 +549,7 @@ Public Class frmAtena
             strSql.Append("  M_OWNER.DFG = 0 ")
 
             If Not String.IsNullOrWhiteSpace(Me.txtSEARCH_ID.Text) Then
-                strSql.Append("AND M_OWNER.OWNER_ID >= @OWNER_ID ")
+                strSql.Append("AND M_OWNER.OWNER_ID = @OWNER_ID ")
             End If
 
             If Not String.IsNullOrWhiteSpace(Me.txtSEARCH_NAME.Text) Then
