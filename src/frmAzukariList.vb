@@ -154,9 +154,9 @@ Public Class frmAzukariList
             strSql.Append("M_KYS b ")
             strSql.Append("WHERE a.DFG = 0 ")
             strSql.Append("AND b.DFG = 0 ")
-            ' c.DFG is tested in WHERE, so a deposit with no matching M_OWNER row is not listed
-            ' despite the LEFT JOIN.
-            strSql.Append("AND c.DFG = 0 ")
+            ' c.DFG is tested in WHERE only when an M_OWNER row matched, so a deposit with no
+            ' matching owner is still listed.
+            strSql.Append("AND (c.DFG = 0 OR c.OWNER_ID IS NULL) ")
             strSql.Append("AND a.KYS_ID = b.KYS_ID ")
             ' A deposit whose DEPOSIT_TARGET or PROC_KBN code is missing from M_KBN is not listed.
             strSql.Append("AND a.DEPOSIT_TARGET = e.KBN_CD ")
