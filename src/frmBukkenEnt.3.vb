@@ -506,7 +506,7 @@ Partial Public Class frmBukkenEnt
             cmbNyukin_kouza1.SelectedValue = dr("NYUKIN_KOUZA1")
             ' When the blank row is selected its value is DBNull, whose ToString is empty. The
             ' account labels then keep the text Init cleared.
-            If Not String.IsNullOrWhiteSpace(cmbNyukin_kouza1.SelectedValue.ToString) Then
+            If Not String.IsNullOrWhiteSpace(Convert.ToString(cmbNyukin_kouza1.SelectedValue)) Then
                 ' The split starts after the first ":", and the sequence number has no colon. A
                 ' tab inside a bank, branch or holder name would shift the five fields.
                 Dim _kouza() As String = Split(cmbNyukin_kouza1.Text.Substring(cmbNyukin_kouza1.Text.IndexOf(":") + 1), vbTab)
@@ -518,7 +518,7 @@ Partial Public Class frmBukkenEnt
             End If
 
             cmbNyukin_kouza2.SelectedValue = dr("NYUKIN_KOUZA2")
-            If Not String.IsNullOrWhiteSpace(cmbNyukin_kouza2.SelectedValue.ToString) Then
+            If Not String.IsNullOrWhiteSpace(Convert.ToString(cmbNyukin_kouza2.SelectedValue)) Then
                 Dim _kouza() As String = Split(Me.cmbNyukin_kouza2.Text.Substring(cmbNyukin_kouza2.Text.IndexOf(":") + 1), vbTab)
                 lblKinyu2.Text = _kouza(0)
                 lblShien2.Text = _kouza(1)

@@ -36,8 +36,8 @@ Partial Public Class frmBukkenEnt
             AddParamDataTable(dt, "@BUILD_TYPE", SqlDbType.SmallInt, "")                '賃貸物件構造タイプ
             AddParamDataTable(dt, "@BIKO", SqlDbType.NVarChar, txtBIKO.Text)                '備考
             AddParamDataTable(dt, "@RENT_NYUKIN_KBN", SqlDbType.SmallInt, IIf(optKyoyu.Checked, 0, 1))     '入金区分 0:共有, 1:独立
-            AddParamDataTable(dt, "@NYUKIN_KOUZA1", SqlDbType.SmallInt, IIf(String.IsNullOrWhiteSpace(cmbNyukin_kouza1.SelectedValue.ToString), "", cmbNyukin_kouza1.SelectedValue)) '入金口座①
-            AddParamDataTable(dt, "@NYUKIN_KOUZA2", SqlDbType.SmallInt, IIf(String.IsNullOrWhiteSpace(cmbNyukin_kouza2.SelectedValue.ToString), "", cmbNyukin_kouza2.SelectedValue)) '入金口座②
+            AddParamDataTable(dt, "@NYUKIN_KOUZA1", SqlDbType.SmallInt, IIf(String.IsNullOrWhiteSpace(Convert.ToString(cmbNyukin_kouza1.SelectedValue)), "", cmbNyukin_kouza1.SelectedValue)) '入金口座①
+            AddParamDataTable(dt, "@NYUKIN_KOUZA2", SqlDbType.SmallInt, IIf(String.IsNullOrWhiteSpace(Convert.ToString(cmbNyukin_kouza2.SelectedValue)), "", cmbNyukin_kouza2.SelectedValue)) '入金口座②
             AddParamDataTable(dt, "@SEIKYU_MONTH_KBN_DEF", SqlDbType.SmallInt, IIf(String.IsNullOrWhiteSpace(cmbSeikyuMonthKbnDef.SelectedValue.ToString), "", cmbSeikyuMonthKbnDef.SelectedValue)) '請求書発行月
             AddParamDataTable(dt, "@KASHINUSHI_ID", SqlDbType.Int, txtKASHINUSHI_ID.Text)               '貸主ID
             AddParamDataTable(dt, "@OWNER_ID", SqlDbType.Int, txtOWNER_ID.Text)               '所有者ID
