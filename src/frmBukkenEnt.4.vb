@@ -66,6 +66,7 @@ Partial Public Class frmBukkenEnt
                 dgvRoomList.Enabled = True
             Else
                 dgvRoomList.Rows.Clear()
+                LabelRoomCnt.Text = "合計：0件"
                 btnUpdRoom.Enabled = False
                 btnDelRoom.Enabled = False
                 dgvRoomList.Enabled = False
@@ -148,6 +149,7 @@ Partial Public Class frmBukkenEnt
                 dgvParkingList.Enabled = True
             Else
                 dgvParkingList.Rows.Clear()
+                LabelParkingCnt.Text = "合計：0件"
                 btnUpdParking.Enabled = False
                 btnDelParking.Enabled = False
                 dgvParkingList.Enabled = False
@@ -295,10 +297,10 @@ Partial Public Class frmBukkenEnt
             sql.Append(" , FORMAT(b.OWN_END_DATE, 'yyyy/MM/dd') AS OWN_KIKAN_TO")
             sql.Append(" , d.KBN_MEI AS KANRI_KEITAI_MEI")
             sql.Append(" , FORMAT(a.GYOMU_KIKAN_FROM, 'yyyy/MM/dd') AS GYOMU_KIKAN_FR")
-            ' CONCAT turns NULL names into '', so the WHEN NULL branch is never taken and '締め' is
-            ' appended even when both names are missing. The same holds for '送金' on the next line.
-            sql.Append(" , CASE CONCAT(e.KBN_MEI, f.KBN_MEI) WHEN NULL THEN '' ELSE CONCAT(CONCAT(e.KBN_MEI, f.KBN_MEI), '締め') END AS NYUKIN_DATE_MEI")
-            sql.Append(" , CASE CONCAT(g.KBN_MEI, h.KBN_MEI) WHEN NULL THEN '' ELSE CONCAT(CONCAT(g.KBN_MEI, h.KBN_MEI), '送金') END AS SOKIN_DATE_MEI")
+            ' CONCAT turns NULL names into '', so when both names are missing the WHEN '' branch
+            ' leaves the text empty. The same holds for '送金' on the next line.
+            sql.Append(" , CASE CONCAT(e.KBN_MEI, f.KBN_MEI) WHEN '' THEN '' ELSE CONCAT(CONCAT(e.KBN_MEI, f.KBN_MEI), '締め') END AS NYUKIN_DATE_MEI")
+            sql.Append(" , CASE CONCAT(g.KBN_MEI, h.KBN_MEI) WHEN '' THEN '' ELSE CONCAT(CONCAT(g.KBN_MEI, h.KBN_MEI), '送金') END AS SOKIN_DATE_MEI")
             ' For example, CALC_RULE_KBN 1, TEIGAKU 5000 and a taxable fee give name(5,000円)(課税).
             ' Other calculation rules show only the name.
             sql.Append(" , CONCAT(CONCAT(i.KBN_MEI, CASE a.CALC_RULE_KBN WHEN 1 THEN CONCAT('(', CONCAT(FORMAT(a.TEIGAKU, '#,##0'), '円)')) ELSE '' END), CASE a.KANRI_FEE_KAZEI_KBN WHEN 1 THEN '(課税)' ELSE '' END) AS KANRI_FEE")
@@ -381,9 +383,8 @@ Partial Public Class frmBukkenEnt
                     dgvSokinRoleList.Rows(i).Cells("colKANRI_KEITAI_MEI").Value = dt.Rows(i)("KANRI_KEITAI_MEI")
 
                     ' The date was formatted in SQL as yyyy/MM/dd, so the first 7 characters are
-                    ' yyyy/MM. A NULL start date gives "", Substring throws, and the whole load
-                    ' returns False.
-                    Dim str6 = dt.Rows(i)("GYOMU_KIKAN_FR").ToString.Substring(0, 7)
+                    ' yyyy/MM. A NULL start date gives "", and Left then returns "".
+                    Dim str6 = Microsoft.VisualBasic.Strings.Left(dt.Rows(i)("GYOMU_KIKAN_FR").ToString, 7)
                     Dim str7 = GetGyomuKikanTo(dt.Rows(i)("GYOMU_KIKAN_FR"))
                     If String.IsNullOrWhiteSpace(str6) And String.IsNullOrWhiteSpace(str7) Then
                         dgvSokinRoleList.Rows(i).Cells("colGYOMU_KIKAN").Value = ""
