@@ -363,8 +363,8 @@ Partial Public Class frmBukkenEnt
                             _msgHd.DispMsg("I0100", _strDefaultFormText, "物件の削除", "物件番号：" & txtBUKKEN_NO.Text)
                     End Select
 
-                ' On a 9 the abnormal-end log is written, and the flow then still writes the end
-                ' log, closes the form and refreshes the list. Return values other than 0 and 9
+                ' On a 9 the abnormal-end log is written and the flow stops there, leaving the
+                ' form open. Return values other than 0 and 9
                 ' show no message at all.
                 Case 9
                     _msgHd.DispMsg("E0028", _strDefaultFormText, _strDefaultFormText)
@@ -372,6 +372,7 @@ Partial Public Class frmBukkenEnt
                         _msgHd.DispMsg("E0001", _strDefaultFormText, "操作ログ")
                         Exit Sub
                     End If
+                    Exit Sub
 
             End Select
 
