@@ -205,7 +205,7 @@ Partial Public Class frmBukkenEnt
             ' Everything after the first ":" in the combo text is split on tabs. Fields are read
             ' in this order: bank, branch, account type, account number, account holder. The text
             ' must contain at least five tab-separated fields, or the index access throws.
-            Dim arr() As String = Split(cmbNyukin_kouza1.Text.Substring(cmbNyukin_kouza1.Text.IndexOf(":") + 1, cmbNyukin_kouza1.Text.Length - 2), vbTab)
+            Dim arr() As String = Split(cmbNyukin_kouza1.Text.Substring(cmbNyukin_kouza1.Text.IndexOf(":") + 1), vbTab)
             lblKinyu1.Text = arr(0)
             lblShien1.Text = arr(1)
             lblKozashubetsu1.Text = arr(2)
@@ -226,7 +226,7 @@ Partial Public Class frmBukkenEnt
         If Not IsNothing(cmbNyukin_kouza2.SelectedValue.ToString()) AndAlso Not String.IsNullOrWhiteSpace(cmbNyukin_kouza2.SelectedValue.ToString()) Then
             ' Same layout as account 1: after the first ":" come five tab-separated fields in the
             ' order bank, branch, account type, account number, account holder.
-            Dim arr() As String = Split(cmbNyukin_kouza2.Text.Substring(cmbNyukin_kouza2.Text.IndexOf(":") + 1, cmbNyukin_kouza2.Text.Length - 2), vbTab)
+            Dim arr() As String = Split(cmbNyukin_kouza2.Text.Substring(cmbNyukin_kouza2.Text.IndexOf(":") + 1), vbTab)
             lblKinyu2.Text = arr(0)
             lblShien2.Text = arr(1)
             lblKozashubetsu2.Text = arr(2)
