@@ -1,14 +1,17 @@
 Partial Public Class frmBukkenEnt
     Inherits System.Windows.Forms.Form
 
+    Private _isKashinushiIdFailed As Boolean
+    Private _isOwnerIdFailed As Boolean
+
 
     ''' <summary>
     ''' 入力された家主IDをlabelにおとす
     ''' </summary>
     Private Sub TxtKASHINUSHI_ID_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtKASHINUSHI_ID.Validating
 
-        ' A blank ID counts as valid: the name label is cleared, the form is marked dirty and the
-        ' failure flag is reset.
+        ' A blank ID counts as valid: the name label is cleared, the form is marked dirty and this
+        ' box's failure state is reset.
         If Not String.IsNullOrWhiteSpace(txtKASHINUSHI_ID.Text) Then
 
             'インスタンス生成
@@ -16,9 +19,16 @@ Partial Public Class frmBukkenEnt
             Dim m As New CommonMsg
 
             ' A null or whitespace name from the lookup is treated as "not found".
-            Dim strKashinushiMei As String = c.GetOwnerMei(
-                txtKASHINUSHI_ID.Text,
-                0)
+            Dim strKashinushiMei As String
+            Try
+                strKashinushiMei = c.GetOwnerMei(
+                    txtKASHINUSHI_ID.Text,
+                    0)
+            Catch ex As InvalidCastException
+                strKashinushiMei = ""
+            Catch ex As OverflowException
+                strKashinushiMei = ""
+            End Try
 
             '存在チェック
             If String.IsNullOrWhiteSpace(strKashinushiMei) Then
@@ -26,8 +36,9 @@ Partial Public Class frmBukkenEnt
                 m.DispMsg("E0100", _strDefaultFormText, txtKASHINUSHI_ID.Text, "家主マスタ", "", "", "")
                 txtKASHINUSHI_ID.SelectAll()
                 txtKASHINUSHI_ID.Focus()
-                ' Set instead of e.Cancel, so it stays True until a later validation passes or the
-                ' box is emptied.
+                ' Set instead of e.Cancel, so it stays True until this box validates or is
+                ' emptied and no other ID box has failed.
+                _isKashinushiIdFailed = True
                 Me._isValidationFailed = True
                 Return
             Else
@@ -37,13 +48,15 @@ Partial Public Class frmBukkenEnt
                 _flgDirty = True
             End If
 
-            Me._isValidationFailed = False
+            _isKashinushiIdFailed = False
+            Me._isValidationFailed = _isOwnerIdFailed
 
         Else
             '入力ステータスの判定
             lblKASHINUSHI_MEI.Text = ""
             _flgDirty = True
-            Me._isValidationFailed = False
+            _isKashinushiIdFailed = False
+            Me._isValidationFailed = _isOwnerIdFailed
 
         End If
 
@@ -62,9 +75,16 @@ Partial Public Class frmBukkenEnt
             Dim c As New CommonControl
             Dim m As New CommonMsg
 
-            Dim strOwnerMei As String = c.GetOwnerMei(
-                txtOWNER_ID.Text,
-                0)
+            Dim strOwnerMei As String
+            Try
+                strOwnerMei = c.GetOwnerMei(
+                    txtOWNER_ID.Text,
+                    0)
+            Catch ex As InvalidCastException
+                strOwnerMei = ""
+            Catch ex As OverflowException
+                strOwnerMei = ""
+            End Try
 
             '存在チェック
             If String.IsNullOrWhiteSpace(strOwnerMei) Then
@@ -72,6 +92,7 @@ Partial Public Class frmBukkenEnt
                 m.DispMsg("E0100", _strDefaultFormText, txtOWNER_ID.Text, "家主マスタ", "", "", "")
                 txtOWNER_ID.SelectAll()
                 txtOWNER_ID.Focus()
+                _isOwnerIdFailed = True
                 Me._isValidationFailed = True
                 Return
             Else
@@ -79,13 +100,15 @@ Partial Public Class frmBukkenEnt
                 _flgDirty = True
             End If
 
-            Me._isValidationFailed = False
+            _isOwnerIdFailed = False
+            Me._isValidationFailed = _isKashinushiIdFailed
 
         Else
             '入力ステータスの判定
             lblOWNER_MEI.Text = ""
             _flgDirty = True
-            Me._isValidationFailed = False
+            _isOwnerIdFailed = False
+            Me._isValidationFailed = _isKashinushiIdFailed
 
         End If
 
