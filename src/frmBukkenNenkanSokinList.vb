@@ -44,6 +44,14 @@ Public Class frmBukkenNenkanSokinList
     Private _col(2) As Integer
     Private blnSearch As Boolean = False
     Private blnFlg As Boolean = False
+    ''' <summary>
+    ''' The first-of-month date of the month that the shown property list was searched for.
+    ''' </summary>
+    Private _dtSearchSokinDate As DateTime
+    ''' <summary>
+    ''' The key of the last clicked row of dgvNenkanSokinList, used to restore it after a sort.
+    ''' </summary>
+    Private intNenkanRow As Integer
 
     ''' <summary>
     ''' Rebuilt on each print from every row of dgvBukkenSokinList.
@@ -215,12 +223,11 @@ Public Class frmBukkenNenkanSokinList
 
         'CONFIGファイル設定ファイル内の「log4net.csLogLVL key="ログレベル設定値"」を取得する
         CommonMdl.CreateCustomLog(_log4netLogName)
-        ' Set before any check so that SelectionChanged ignores the grid events while DataSource
-        ' is replaced. It is cleared only once rows are bound, so an early exit leaves the detail
-        ' grid unresponsive until a search returns rows.
-        blnSearch = True
         '操作ログ(開始)
         If Not CommonMdl.FuncOperationLog(CommonMdl.CreateOperationLog(0, _strDefaultFormText, "検索処理開始")) Then Exit Sub
+        ' Set before any check so that SelectionChanged ignores the grid events while DataSource
+        ' is replaced. It is cleared again when the search ends, whether or not rows are bound.
+        blnSearch = True
 
         Try
 
@@ -535,6 +542,7 @@ Public Class frmBukkenNenkanSokinList
             If sDataTable.Rows.Count > 0 Then
                 'データグリッドビューにデータセット
                 dgvBukkenSokinList.DataSource = sDataTable
+                _dtSearchSokinDate = dtSDate
 
             Else
                 '操作ログ(データ無し)
@@ -574,6 +582,7 @@ Public Class frmBukkenNenkanSokinList
             clsMsg.DispMsg("E0028", _strDefaultFormText, "物件情報の取得")
             MyLog.Error(ex.Message)
         Finally
+            blnSearch = False
 
             Cursor.Current = Cursors.Default
         End Try
@@ -708,9 +717,8 @@ Public Class frmBukkenNenkanSokinList
             strSql.Append("      (SELECT FORMAT(CONVERT(DATETIME, @KENSAKUBI_FROM_1),'yyyy年MM月') AS SOKIN_YM) A ")
             strSql.Append("       LEFT JOIN ")
             strSql.Append("        ( ")
-            ' MakeSQL picks rows by SOKIN_YOTEI_DATE inside this month's window, but the join
-            ' matches its SOKIN_TAISHO_DATE month label. A row counts here only when both dates
-            ' fall in the same month.
+            ' MakeSQL picks rows by SOKIN_YOTEI_DATE inside this month's window and labels them
+            ' with that same month, so every row in the window counts here.
             strSql.Append(MakeSQL("@KENSAKUBI_FROM_1", "@KENSAKUBI_TO_1"))
             strSql.Append("      ) B ON A.SOKIN_YM = B.SOKIN_YM ")
             strSql.Append("    UNION ALL ")
@@ -924,23 +932,23 @@ Public Class frmBukkenNenkanSokinList
             strSql.Append("LEFT JOIN ")
             strSql.Append("( ")
             strSql.Append(MakeFeeSQL("@KENSAKUBI_FROM_1", "@KENSAKUBI_TO1_2"))
-            ' This joins on ORD only. MakeFeeSQL numbers its fee rows 1, 2, … by
-            ' SOKIN_TAISHO_DATE, so the n-th fee row goes to month row n. Its 99 row, labelled
-            ' 'TOTAL', meets the '※※ 合計 ※※' row.
+            ' This joins on ORD only. MakeFeeSQL numbers each month's fee by its
+            ' SOKIN_TAISHO_DATE month counted from @KENSAKUBI_FROM_1, so it goes to that month's
+            ' row. Its 99 row, labelled 'TOTAL', meets the '※※ 合計 ※※' row.
             strSql.Append(") BB ON AA.ORD = BB.ORD ")
             strSql.Append("ORDER BY  ORD ")
 
-            ' The owner comes from the text box, so it must still be the owner the list was
-            ' searched for.
-            CommonMdl.AddParamDataTable(sDataTable, "@OWNER_ID", SqlDbType.Int, txtOWNER_ID.Text)
+            ' The owner comes from the selected row, so it is the owner the list was searched
+            ' for.
+            CommonMdl.AddParamDataTable(sDataTable, "@OWNER_ID", SqlDbType.Int, CType(dgvBukkenSokinList.CurrentRow.Cells("colOwner_ID").Value, Integer))
             intBukkenID = CType(dgvBukkenSokinList.CurrentRow.Cells("colBukken_ID").Value, Integer)
             CommonMdl.AddParamDataTable(sDataTable, "@BUKKEN_ID", SqlDbType.Int, intBukkenID)
             ' ROOM_ID is 0 on whole-property rows (OWN_CLASS_CD = 1), and 0 makes the SQL builders
             ' drop the ROOM_ID filter.
             intRoomID = CType(dgvBukkenSokinList.CurrentRow.Cells("colRoom_ID").Value, Integer)
             CommonMdl.AddParamDataTable(sDataTable, "@ROOM_ID", SqlDbType.Int, intRoomID)
-            ' txtSokinDate shows yyyy/MM, so appending "/01" makes it a first-of-month date.
-            dtSDate = CDate(txtSokinDate.Text + "/01")
+            ' The month the list was searched for, as a first-of-month date.
+            dtSDate = _dtSearchSokinDate
             ' Month n runs from the 1st of the chosen month minus (12 - n) to the day before the
             ' next month's 1st. Choosing March makes _1 the April of the year before, ending April
             ' 30, and 1_2 March itself, ending March 31.
@@ -1030,7 +1038,7 @@ Public Class frmBukkenNenkanSokinList
 
         Dim strSql As New Text.StringBuilder
         strSql.Append("SELECT ")
-        strSql.Append("    FORMAT(SOKIN_TAISHO_DATE,'yyyy年MM月') AS SOKIN_YM, ")
+        strSql.Append("    FORMAT(SOKIN_YOTEI_DATE,'yyyy年MM月') AS SOKIN_YM, ")
         For lngIdx = 1 To _col(0)
             ' Suffix n tests the n-th item of _nyukinItem, whose value is written into the SQL
             ' text.
@@ -1060,7 +1068,7 @@ Public Class frmBukkenNenkanSokinList
         End If
         strSql.Append("UNION ALL ")
         strSql.Append("SELECT ")
-        strSql.Append("    FORMAT(SOKIN_TAISHO_DATE,'yyyy年MM月') AS SOKIN_YM, ")
+        strSql.Append("    FORMAT(SOKIN_YOTEI_DATE,'yyyy年MM月') AS SOKIN_YM, ")
         For lngIdx = 1 To _col(0)
             strSql.Append("        0 AS RENT" & lngIdx & ", ")
         Next
@@ -1084,7 +1092,7 @@ Public Class frmBukkenNenkanSokinList
         End If
         strSql.Append("UNION ALL ")
         strSql.Append("SELECT ")
-        strSql.Append("    FORMAT(SOKIN_TAISHO_DATE,'yyyy年MM月') AS SOKIN_YM, ")
+        strSql.Append("    FORMAT(SOKIN_YOTEI_DATE,'yyyy年MM月') AS SOKIN_YM, ")
         For lngIdx = 1 To _col(0)
             strSql.Append("        0 AS RENT" & lngIdx & ", ")
         Next
@@ -1225,10 +1233,11 @@ Public Class frmBukkenNenkanSokinList
     Private Function MakeFeeSQL(ByVal strSokinDateFrom As String, ByVal strSokinDateTo As String)
         Dim strSql As New Text.StringBuilder
         strSql.Append("  SELECT ")
-        ' Numbers the fee rows 1, 2, … in date order; the caller joins these numbers to month ORD.
-        strSql.Append("    ROW_NUMBER  () OVER  (ORDER BY SUB.SOKIN_TAISHO_DATE ASC) ORD, ")
+        ' Numbers each fee row by its month, 1 for the month of strSokinDateFrom, and sums the
+        ' fees of one month so that UNION keeps one row per month; the caller joins on ORD.
+        strSql.Append("    DATEDIFF(MONTH, CONVERT(DATETIME, " & strSokinDateFrom & "), SUB.SOKIN_TAISHO_DATE) + 1 AS ORD, ")
         strSql.Append("    FORMAT  (SUB.SOKIN_TAISHO_DATE, 'yyyy年MM月') AS SOKIN_YM, ")
-        strSql.Append("    TSRs.FURIKOMI_FEE AS FEE ")
+        strSql.Append("    SUM(TSRs.FURIKOMI_FEE) OVER (PARTITION BY FORMAT(SUB.SOKIN_TAISHO_DATE, 'yyyy年MM月')) AS FEE ")
         strSql.Append("  FROM ")
         strSql.Append("    ( ")
         strSql.Append("    SELECT ")
@@ -1361,7 +1370,7 @@ Public Class frmBukkenNenkanSokinList
             sql.Append(" GROUP BY a.NYUKIN_ITEM, NYUKIN_ITEM_MEI, SAKUSEI_MOTO_KBN ")
             sql.Append(" ORDER BY SAKUSEI_MOTO_KBN, a.NYUKIN_ITEM ")
             Data = CommonMdl.GetDataTable(sql.ToString)
-            MyLog.Info(CommonMdl.mdlCommandTextWithParameters)
+            MyLog.Info(sql.ToString)
             If Data.Rows.Count > 0 Then
                 _nyukinItem.clear()
                 _nyukinItemMei.clear()
@@ -1401,16 +1410,21 @@ Public Class frmBukkenNenkanSokinList
             sql.Append("  GROUP BY NYUKIN_ITEM, SAKUSEI_MOTO_KBN ) a ")
             sql.Append("GROUP BY SAKUSEI_MOTO_KBN ")
             Data = CommonMdl.GetDataTable(sql.ToString)
-            MyLog.Info(CommonMdl.mdlCommandTextWithParameters)
+            MyLog.Info(sql.ToString)
             If Data.Rows.Count > 0 Then
-                ' Counts are taken by row position: the first row goes to _col(0), the third to
-                ' _col(1) and the second to _col(2). The suffix scheme needs _col(2) to count the
-                ' second block of _nyukinItem and _col(1) the third. With fewer than three rows
-                ' this throws inside the Try, so the method shows E0028, returns False and leaves
-                ' _flgFirst False, and the next selection retries.
-                _col(0) = CInt(Data.Rows(0)("SPAN"))
-                _col(1) = CInt(Data.Rows(2)("SPAN"))
-                _col(2) = CInt(Data.Rows(1)("SPAN"))
+                ' Counts are taken by SAKUSEI_MOTO_KBN: kbn 1 goes to _col(0), kbn 3 to _col(1)
+                ' and kbn 2 to _col(2). The suffix scheme needs _col(2) to count the second block
+                ' of _nyukinItem and _col(1) the third. A kbn without rows keeps a count of 0.
+                For Each row As DataRow In Data.Rows
+                    Select Case CInt(row("SAKUSEI_MOTO_KBN"))
+                        Case 1
+                            _col(0) = CInt(row("SPAN"))
+                        Case 3
+                            _col(1) = CInt(row("SPAN"))
+                        Case 2
+                            _col(2) = CInt(row("SPAN"))
+                    End Select
+                Next
                 Dim i As Integer = 5
                 For colSpanCount As Integer = 0 To _col(0) - 1 Step 1
                     ' This checks Columns(5), not Columns(i). Only the first pass finds colTsujo
@@ -1750,14 +1764,17 @@ Public Class frmBukkenNenkanSokinList
     End Function
     Private Sub dgvBukkenSokinList_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvBukkenSokinList.CellClick
         If dgvBukkenSokinList.CurrentRow Is Nothing Then Exit Sub
-        ' Cells(5) is taken by index, and column 5 of dgvBukkenSokinList is colKeiyaku_ID, so
-        ' reordering the designer columns changes what is remembered. intRow is shared with
-        ' dgvNenkanSokinList_CellClick, so the last click in either grid wins.
-        intRow = CInt(dgvBukkenSokinList.CurrentRow.Cells(5).Value)
+        ' The key is the row's position in the bound table, which a sort does not change.
+        intRow = GetBukkenRowKey(dgvBukkenSokinList.CurrentRow)
     End Sub
+    Private Function GetBukkenRowKey(row As DataGridViewRow) As Integer
+        Dim drv As DataRowView = TryCast(row.DataBoundItem, DataRowView)
+        If drv Is Nothing Then Return -1
+        Return drv.Row.Table.Rows.IndexOf(drv.Row)
+    End Function
     Private Sub dgvBukkenSokinList_Sorted(sender As Object, e As EventArgs) Handles dgvBukkenSokinList.Sorted
         For rowNo As Integer = 0 To dgvBukkenSokinList.Rows.Count - 1 Step 1
-            If intRow = dgvBukkenSokinList.Rows(rowNo).Cells(5).Value Then
+            If intRow = GetBukkenRowKey(dgvBukkenSokinList.Rows(rowNo)) Then
                 ' Re-selects the remembered row after a sort so the detail grid is reloaded for
                 ' it.
                 dgvBukkenSokinList.CurrentCell = dgvBukkenSokinList.Item(1, rowNo)
@@ -1770,12 +1787,12 @@ Public Class frmBukkenNenkanSokinList
     End Sub
     Private Sub dgvNenkanSokinList_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvNenkanSokinList.CellClick
         If dgvNenkanSokinList.CurrentRow Is Nothing Then Exit Sub
-        intRow = CInt(dgvNenkanSokinList.CurrentRow.Cells(0).Value)
+        intNenkanRow = CInt(dgvNenkanSokinList.CurrentRow.Cells(0).Value)
     End Sub
     Private Sub dgvNenkanSokinList_Sorted(sender As Object, e As EventArgs) Handles dgvNenkanSokinList.Sorted
         For rowNo As Integer = 0 To dgvNenkanSokinList.Rows.Count - 1 Step 1
             ' Cells(0) is ORD (1-12 or 99), unique per row.
-            If intRow = dgvNenkanSokinList.Rows(rowNo).Cells(0).Value Then
+            If intNenkanRow = dgvNenkanSokinList.Rows(rowNo).Cells(0).Value Then
                 ' Column 4 is the first visible column (0-3 are hidden), and CurrentCell cannot be
                 ' set to a hidden cell.
                 dgvNenkanSokinList.CurrentCell = dgvNenkanSokinList.Item(4, rowNo)
@@ -1825,7 +1842,13 @@ Public Class frmBukkenNenkanSokinList
             Dim clsMsg As New CommonMsg
             Dim strOwnerMei As String
 
-            strOwnerMei = clsCtrl.GetOwnerMei(CInt(txtOWNER_ID.Text), 0)
+            Try
+                strOwnerMei = clsCtrl.GetOwnerMei(CInt(txtOWNER_ID.Text), 0)
+            Catch ex As InvalidCastException
+                strOwnerMei = ""
+            Catch ex As OverflowException
+                strOwnerMei = ""
+            End Try
 
             '対象データが存在しない場合、エラーメッセージを表示する
             If String.IsNullOrWhiteSpace(strOwnerMei) Then
@@ -1861,7 +1884,7 @@ Public Class frmBukkenNenkanSokinList
             Next
             ' Owner ID is read from row 0, since every row came from one owner's search. On an
             ' empty grid Rows(0) throws, and the Catch shows E0028.
-            rep = New repBukkenNenkanSokinList(_arrBukkenIdList, _arrRoomIdList, txtSokinDate.Value, dgvBukkenSokinList.Rows(0).Cells("colOwner_ID").Value)
+            rep = New repBukkenNenkanSokinList(_arrBukkenIdList, _arrRoomIdList, _dtSearchSokinDate, dgvBukkenSokinList.Rows(0).Cells("colOwner_ID").Value)
 
 
             ' Disabled while the report runs so it cannot be started twice; the Finally re-enables

@@ -115,9 +115,9 @@ Public Class SokinNenkanTests
         Dim rows = Ui.Get(Function() f.dgvBukkenSokinList.Rows.Cast(Of DataGridViewRow).
                               Select(Function(r) CStr(r.Cells("colRoom_ID").Value) & ":" & CDec(r.Cells("colSokin_gaku").Value)).ToArray())
         Assert.Equal({"1:58000", "2:70000"}, rows)
-        ' the first row's year by month: the month's rent, deduction and refund, and the year's total with the fee
+        ' the first row's year by month: the month's rent, deduction and refund, and the month's and the year's total with the month's fee
         Dim ym = first.ToString("yyyy年MM月")
-        Assert.Equal({ym & ",60000,-5000,3000,58000", "※※ 合計 ※※,60000,-5000,3000,58440"},
+        Assert.Equal({ym & ",60000,-5000,3000,58440", "※※ 合計 ※※,60000,-5000,3000,58440"},
                      SokinListData.Rows(f.dgvNenkanSokinList, "colSokin_tsuki", "colNYUKIN_ITEM1", "colNYUKIN_ITEM2", "colNYUKIN_ITEM3", "colFurikomi_gaku2").
                          Where(Function(r) r.StartsWith(ym) OrElse r.StartsWith("※")).ToArray())
         Dim csv = Path.Combine(Path.GetTempPath(), "nenkan_" & Guid.NewGuid().ToString("N") & ".csv")
@@ -126,7 +126,7 @@ Public Class SokinNenkanTests
         Ui.Answer()
         Dim lines = File.ReadAllLines(csv, System.Text.Encoding.GetEncoding(932))
         Assert.Equal(14, lines.Length)
-        Assert.StartsWith(ym & ",""60,000"",""3,000"",""-5,000"",0,""58,000""", lines(12))
+        Assert.StartsWith(ym & ",""60,000"",""3,000"",""-5,000"",440,""58,440""", lines(12))
 
         ' 印刷: the report is written as .xlsx (Excel stand-in) into ExcelSaveSokinPath
         Dim dir = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Output", "Sokin")
