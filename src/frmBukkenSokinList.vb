@@ -524,33 +524,36 @@ Public Class frmBukkenSokinList
             sSQL.Append("                        MSBR.GYOMU_KIKAN_FROM, ")
             sSQL.Append("                        MSBR.MANGAKU_SOKIN_KBN, ")
             sSQL.Append("                        MSBR.SOKINSAKI_ID, ")
-            sSQL.Append("                        MSBR.SOKINSAKI_KOUZA_SEQ ")
+            sSQL.Append("                        MSBR.SOKINSAKI_KOUZA_SEQ, ")
+            sSQL.Append("                        SUB_C.SOKIN_TAISHO_DATE ")
             sSQL.Append("                    FROM ")
             sSQL.Append("                        M_SKRULE_BUKKEN_ROOM MSBR ")
             sSQL.Append("                        INNER JOIN ( ")
             sSQL.Append("                            SELECT ")
             sSQL.Append("                                MSBR.BUKKEN_ID, ")
             sSQL.Append("                                MSBR.SOKINSAKI_ID, ")
+            sSQL.Append("                                TSA.SOKIN_TAISHO_DATE, ")
             sSQL.Append("                                MAX(MSBR.GYOMU_KIKAN_FROM) AS GYOMU_KIKAN_FROM ")
             sSQL.Append("                            FROM ")
             sSQL.Append("                                M_SKRULE_BUKKEN_ROOM MSBR ")
             sSQL.Append("                                INNER JOIN T_SOKIN_AMOUNT TSA ON MSBR.BUKKEN_ID = TSA.BUKKEN_ID ")
             sSQL.Append("                                                             AND MSBR.SOKINSAKI_ID = TSA.OWNER_ID ")
             ' Only rules starting strictly before a target date count. SUB_C keeps the latest such
-            ' start per property and recipient, and DISTINCT collapses duplicate rows of that
-            ' rule.
+            ' start per property, recipient and target date, and DISTINCT collapses duplicate rows
+            ' of that rule.
             sSQL.Append("                                                             AND GYOMU_KIKAN_FROM < TSA.SOKIN_TAISHO_DATE ")
             sSQL.Append("                                INNER JOIN  T_BUKKEN TB ON TSA.BUKKEN_ID=TB.BUKKEN_ID ")
             sSQL.Append("                            WHERE ")
             sSQL.Append("                                0 = 0 ")
             sSQL.Append(sSQLAmount.ToString)
             sSQL.Append("                            GROUP BY ")
-            sSQL.Append("                                MSBR.BUKKEN_ID, MSBR.SOKINSAKI_ID ")
+            sSQL.Append("                                MSBR.BUKKEN_ID, MSBR.SOKINSAKI_ID, TSA.SOKIN_TAISHO_DATE ")
             sSQL.Append("                            ) SUB_C ON MSBR.BUKKEN_ID = SUB_C.BUKKEN_ID  ")
             sSQL.Append("                                   AND MSBR.SOKINSAKI_ID = SUB_C.SOKINSAKI_ID  ")
             sSQL.Append("                                   AND MSBR.GYOMU_KIKAN_FROM = SUB_C.GYOMU_KIKAN_FROM ")
             sSQL.Append("                     ) SUB_B2 ON SUB_B1.BUKKEN_ID = SUB_B2.BUKKEN_ID  ")
             sSQL.Append("                             AND SUB_B1.OWNER_ID = SUB_B2.SOKINSAKI_ID ")
+            sSQL.Append("                             AND SUB_B1.SOKIN_TAISHO_DATE = SUB_B2.SOKIN_TAISHO_DATE ")
             sSQL.Append("            GROUP BY ")
             sSQL.Append("              SUB_B1.BUKKEN_ID,  ")
             sSQL.Append("              SUB_B1.BUKKEN_MEI,  ")
@@ -682,7 +685,7 @@ Public Class frmBukkenSokinList
 
 
             'SQL文をlog4netを使用し出力する
-            cLogger.Info(mdlCommandTextWithParameters)
+            cLogger.Info(strSQLLog)
 
             If dtNyukin.Rows.Count > 0 Then
 
@@ -739,15 +742,21 @@ Public Class frmBukkenSokinList
 
 
             'SQL文をlog4netを使用し出力する
-            cLogger.Info(mdlCommandTextWithParameters)
+            cLogger.Info(strSQLLog)
 
             If dtNyukin.Rows.Count > 0 Then
-                ' Row 0 feeds _col(0), row 2 feeds _col(1) and row 1 feeds _col(2). The loops
-                ' treat these as the SOUKIN, HENKIN and KOUJO counts. With fewer than three rows,
-                ' Rows(2) throws, the Catch shows E0028 and the function returns False.
-                _col(0) = dtNyukin.Rows(0)("SPAN")
-                _col(1) = dtNyukin.Rows(2)("SPAN")
-                _col(2) = dtNyukin.Rows(1)("SPAN")
+                ' Counts are taken by SAKUSEI_MOTO_KBN: kind 1 feeds _col(0), kind 3 _col(1) and
+                ' kind 2 _col(2), the SOUKIN, HENKIN and KOUJO counts. A kind without rows keeps 0.
+                For Each row As DataRow In dtNyukin.Rows
+                    Select Case CInt(row("SAKUSEI_MOTO_KBN"))
+                        Case 1
+                            _col(0) = CInt(row("SPAN"))
+                        Case 3
+                            _col(1) = CInt(row("SPAN"))
+                        Case 2
+                            _col(2) = CInt(row("SPAN"))
+                    End Select
+                Next
 
                 iRow = 10
                 For i = 0 To _col(0) - 1
@@ -1016,9 +1025,9 @@ Public Class frmBukkenSokinList
         For i As Integer = 0 To dgvBukkenSokinList.Rows.Count - 1
             If arrRow(0) = dgvBukkenSokinList.Rows(i).Cells(0).Value Then
                 For n As Integer = i To dgvBukkenSokinList.Rows.Count - 1
-                    If arrRow(1) = dgvBukkenSokinList.Rows(n).Cells(1).Value Then
+                    If arrRow(0) = dgvBukkenSokinList.Rows(n).Cells(0).Value AndAlso arrRow(1) = dgvBukkenSokinList.Rows(n).Cells(1).Value Then
                         For m As Integer = n To dgvBukkenSokinList.Rows.Count - 1
-                            If arrRow(2) = dgvBukkenSokinList.Rows(m).Cells(2).Value Then
+                            If arrRow(0) = dgvBukkenSokinList.Rows(m).Cells(0).Value AndAlso arrRow(1) = dgvBukkenSokinList.Rows(m).Cells(1).Value AndAlso arrRow(2) = dgvBukkenSokinList.Rows(m).Cells(2).Value Then
                                 dgvBukkenSokinList.CurrentCell = dgvBukkenSokinList.Item(dgvBukkenSokinList.CurrentCell.ColumnIndex, m)
                                 Exit For
                             End If
@@ -1064,7 +1073,13 @@ Public Class frmBukkenSokinList
             Dim csMsg As New CommonMsg
             Dim strOwner As String = ""
 
-            strOwner = csCon.GetOwnerMei(CInt(Me.txtOWNER_ID.Text), 0)
+            Try
+                strOwner = csCon.GetOwnerMei(CInt(Me.txtOWNER_ID.Text), 0)
+            Catch ex As InvalidCastException
+                strOwner = ""
+            Catch ex As OverflowException
+                strOwner = ""
+            End Try
             If String.IsNullOrWhiteSpace(strOwner) Then
                 'ownerID無し
                 Me.lblOWNER_MEI.Text = ""
