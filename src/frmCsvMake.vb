@@ -1000,7 +1000,7 @@ Public Class frmCsvMake
 
     ' ログ出力
     Dim Log As ILog = LogManager.GetLogger(System.Reflection.MethodBase.GetCurrentMethod().Name)
-    CreateCustomLog(Me.Text)
+    CreateCustomLog(_strDefaultFormText.Replace("/", "_"))
 
     Try
       sql.Append("SELECT")
