@@ -25,7 +25,7 @@ Partial Public Class frmEquipmentCtrl
             oEquipItem.Initialize(FormMode)
 
         Catch ex As Exception
-
+            MyMsgBox("Set Form Mode Failed: " + ex.Message)
         End Try
 
     End Sub
