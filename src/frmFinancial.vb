@@ -361,7 +361,7 @@ Public Class frmFinancial
                 '第1ソートキーが一致した行から、行数を加算しながら
                 For ii As Integer = i To dgvBankList.Rows.Count - 1 Step 1
                     '第2ソートキーを判定
-                    If intBranch = dgvBankList.Rows(ii).Cells(5).Value Then
+                    If intBank = dgvBankList.Rows(ii).Cells(4).Value AndAlso intBranch = dgvBankList.Rows(ii).Cells(5).Value Then
                         '計算を打ち切り、第2ソートキーが一致した行にフォーカスを当てる
                         dgvBankList.CurrentCell = dgvBankList(0, ii)
                         Exit Sub
