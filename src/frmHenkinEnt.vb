@@ -1216,13 +1216,13 @@ Public Class frmHenkinEnt
         lblBUKKEN_MEI.Text = sBukkenList.BukkenMei        '物件名
         lblBUKKEN_ID.Text = sBukkenList.BukkenID          '物件ID
 
-        ' The snapshot is updated before ctlRoomNo runs, so ctlRoomNo sees equal numbers and
-        ' leaves the room number as it is. Only its enabled state is set.
+        ' ctlRoomNo runs before the snapshot is updated, so it sees the changed number and
+        ' clears the room number and room ID.
         If _beforeBukkenNo <> txtBUKKEN_NO.Text Then
-            _beforeBukkenNo = txtBUKKEN_NO.Text
-
             '部屋番号制御
             Call ctlRoomNo()
+
+            _beforeBukkenNo = txtBUKKEN_NO.Text
         End If
 
     End Sub
@@ -1896,7 +1896,7 @@ Public Class frmHenkinEnt
             AddParamDataTable(dt, "@TAX_RATE", SqlDbType.Decimal, IIf(Not (cmbTAX_KBN.SelectedIndex = 2) Or IsNothing(cmbTAX_RATE.SelectedValue), "", cmbTAX_RATE.SelectedValue))
             AddParamDataTable(dt, "@TAX_GAKU", SqlDbType.Decimal, Me.txtTAX_GAKU.Text)
             '契約者、契約ID入力、相殺可能な入金がある場合区分が契約者の場合
-            If optKys.Checked AndAlso Not String.IsNullOrEmpty(_keiyakuID) Then
+            If _beforeSousaiFlg OrElse (optKys.Checked AndAlso Not String.IsNullOrEmpty(txtKEIYAKU_ID.Text)) Then
                 _intSousaiFlg = 1
             Else
                 _intSousaiFlg = 0
@@ -1993,13 +1993,14 @@ Public Class frmHenkinEnt
             MessageBox.Show(ex.Message)
             oLog.Error(ex.Message)
             oLog.Error(ex.StackTrace)
-            Return blnResult
+            Return False
         End Try
     End Function
     Private Function GetSeikyuM(ByVal command As SqlCommand) As DataRow
         Dim _oLog As log4net.ILog = LogManager.GetLogger(MethodBase.GetCurrentMethod().Name)
         Dim sbSelect As New StringBuilder
         Dim returnValue As DataRow
+        Dim cCmn As New Common
         'T_SEIKYUMのデータを取得
         Try
             sbSelect.Append("SELECT a.SEIKYU_ID, b.SEQ_NO, ")
@@ -2013,8 +2014,8 @@ Public Class frmHenkinEnt
             sbSelect.Append("   AND c.KEIYAKU_ID    = @KEIYAKU_ID ")
             ' A line qualifies when amount plus tax (NULL tax counts as 0) minus the amount
             ' already received is at least @PAY_GAKU. Example: 50,000 + 5,000 - 40,000 = 15,000
-            ' remaining, so a refund of 12,000 qualifies. @PAY_GAKU is the refund amount alone,
-            ' without tax.
+            ' remaining, so a refund of 12,000 with no tax qualifies. @PAY_GAKU is the refund
+            ' amount plus tax, the amount MakeSousai pays.
             sbSelect.Append("   AND b.SEIKYU_GAKU + ISNULL(b.TAX_GAKU,0) - b.NYUKIN_GAKU >= @PAY_GAKU ")
 
 
@@ -2024,7 +2025,8 @@ Public Class frmHenkinEnt
             ' which the billing month is compared.
             AddParamDataTable(paramData, "@SEIKYU_MONTH", SqlDbType.DateTime, DateTime.Parse(Format(txtREPAY_YOTEI_DATE.Value, "yyyy/MM/01")))
             AddParamDataTable(paramData, "@KEIYAKU_ID", SqlDbType.Int, txtKEIYAKU_ID.Text)
-            AddParamDataTable(paramData, "@PAY_GAKU", SqlDbType.Decimal, Decimal.Parse(txtREPAY_GAKU.Text))
+            Dim decPayGaku As Decimal = cCmn.FncConvZeno(txtREPAY_GAKU.Text) + cCmn.FncConvZeno(txtTAX_GAKU.Text)
+            AddParamDataTable(paramData, "@PAY_GAKU", SqlDbType.Decimal, decPayGaku)
 
 
             ' This runs on the transaction's command, so it sees rows written earlier in the same
@@ -2305,8 +2307,9 @@ Public Class frmHenkinEnt
         If Not String.IsNullOrWhiteSpace(txtREPAY_GAKU.Text) Then
             ' Numeric input is reformatted with separators and anything else is cleared. The tax
             ' is then recomputed from the new amount.
-            If IsNumeric(txtREPAY_GAKU.Text) Then
-                txtREPAY_GAKU.Text = Format(Decimal.Parse(txtREPAY_GAKU.Text), "#,0")
+            Dim decRepayGaku As Decimal
+            If Decimal.TryParse(txtREPAY_GAKU.Text, decRepayGaku) Then
+                txtREPAY_GAKU.Text = Format(decRepayGaku, "#,0")
             Else
                 txtREPAY_GAKU.Text = ""
             End If
@@ -2316,9 +2319,10 @@ Public Class frmHenkinEnt
 
     Private Sub txtTAX_GAKU_Validated(sender As Object, e As EventArgs) Handles txtTAX_GAKU.Validated
         If Not String.IsNullOrWhiteSpace(txtTAX_GAKU.Text) Then
-            If IsNumeric(txtTAX_GAKU.Text) Then
+            Dim decTaxGaku As Decimal
+            If Decimal.TryParse(txtTAX_GAKU.Text, decTaxGaku) Then
                 ' This reformats only; a hand-entered tax amount is not recomputed.
-                txtTAX_GAKU.Text = Format(Decimal.Parse(txtTAX_GAKU.Text), "#,0")
+                txtTAX_GAKU.Text = Format(decTaxGaku, "#,0")
             Else
                 txtTAX_GAKU.Text = ""
             End If

@@ -637,7 +637,8 @@ Partial Public Class frmJishashiharaiEnt
             If _intKbn = 1 Then
                 AddParamDataTable(sqlParam, "@SEIKYU_MONTH", System.Data.SqlDbType.DateTime, Format(txtPAY_MONTH.Value, "yyyy/MM/01"))
                 AddParamDataTable(sqlParam, "@SEIKYU_MONTH_TO", System.Data.SqlDbType.DateTime, (DateTime.Parse(Format(txtPAY_MONTH.Value, "yyyy/MM/01")).AddMonths(Int32.Parse(txtRepeat.Text) - 1)))
-                AddParamDataTable(sqlParam, "@PAY_GAKU", System.Data.SqlDbType.Decimal, Decimal.Parse(txtPAY_GAKU.Text))
+                ' The payment counts with its tax, as MakeSousai settles it.
+                AddParamDataTable(sqlParam, "@PAY_GAKU", System.Data.SqlDbType.Decimal, New Common().FncConvZeno(txtPAY_GAKU.Text) + New Common().FncConvZeno(txtTAX_GAKU.Text))
             End If
 
             dt = CommonMdl.GetDataTable(SQL.ToString, sqlParam)
