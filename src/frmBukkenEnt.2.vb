@@ -224,6 +224,9 @@ Partial Public Class frmBukkenEnt
             If TypeOf targetControl Is CheckBox Then
                 AddHandler DirectCast(targetControl, CheckBox).CheckedChanged, AddressOf ControlsChanged
             End If
+            If TypeOf targetControl Is MaskedTextBox Then
+                AddHandler DirectCast(targetControl, MaskedTextBox).TextChanged, AddressOf ControlsChanged
+            End If
         Next
     End Sub
 

@@ -27,9 +27,8 @@ Public Class frmHoshoGYSEnt
 
     ''' <summary>
     ''' Every TextBox TextChanged sets this, including text filled in by code, so it must be cleared
-    ''' after the screen is loaded from the database. txtPOST_CD is a MaskedTextBox, not a TextBox,
-    ''' so typing there alone does not set it. It is set only if its Validating changes the address
-    ''' boxes.
+    ''' after the screen is loaded from the database. txtPOST_CD is a MaskedTextBox, not a TextBox;
+    ''' its TextChanged sets it as well.
     ''' </summary>
     Private _flgDirty As Boolean = False                                'フォーム内でデータに変更が行われたことを示す
     ''' <summary>
@@ -140,6 +139,7 @@ Public Class frmHoshoGYSEnt
 
         'テキストボックスイベント設定
         SetEvent(Me.Controls)
+        AddHandler txtPOST_CD.TextChanged, AddressOf ControlsChanged
 
     End Sub
 
@@ -152,7 +152,7 @@ Public Class frmHoshoGYSEnt
 
         ' Only direct children of the form are visited; every box here sits on the form itself.
         ' TypeOf ... Is TextBox excludes the MaskedTextBox txtPOST_CD, so it gets no key filter
-        ' and no dirty handler.
+        ' here; SetCtrlEvent adds its dirty handler.
         For Each ctrl As Control In Controls
             'テキストボックスのイベントを設定
             If TypeOf ctrl Is TextBox Then

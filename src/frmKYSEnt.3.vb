@@ -43,6 +43,7 @@ Partial Public Class frmKYSEnt
                 AddHandler CType(ctl, NullableDateTimePicker2).KeyDown, AddressOf ControlsChanged
             End If
             If TypeOf ctl Is RadioButton Then AddHandler CType(ctl, RadioButton).CheckedChanged, AddressOf ControlsChanged
+            If TypeOf ctl Is MaskedTextBox Then AddHandler CType(ctl, MaskedTextBox).TextChanged, AddressOf ControlsChanged
         Next
     End Sub
 

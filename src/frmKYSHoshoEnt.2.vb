@@ -123,6 +123,9 @@ Partial Public Class frmKYSHoshoEnt
             If TypeOf ctl Is RadioButton Then
                 AddHandler DirectCast(ctl, RadioButton).CheckedChanged, AddressOf ControlsChanged
             End If
+            If TypeOf ctl Is MaskedTextBox Then
+                AddHandler DirectCast(ctl, MaskedTextBox).TextChanged, AddressOf ControlsChanged
+            End If
         Next
     End Sub
     Private Sub FrmKYSHoshoEnt_KeyDown(sender As Object, e As KeyEventArgs)
