@@ -344,9 +344,9 @@ Public Class frmImpNyukin
                 For i As Integer = 0 To dgvResult.Rows.Count - 1
                     If arrRow(0) = dgvResult.Rows(i).Cells("colIMP_ID").Value Then
                         For j As Integer = i To dgvResult.Rows.Count - 1
-                            If arrRow(1) = dgvResult.Rows(j).Cells("colNYUKIN_DATE").Value Then
+                            If arrRow(0) = dgvResult.Rows(j).Cells("colIMP_ID").Value AndAlso arrRow(1) = dgvResult.Rows(j).Cells("colNYUKIN_DATE").Value Then
                                 For j2 As Integer = j To dgvResult.Rows.Count - 1
-                                    If arrRow(2) = dgvResult.Rows(j2).Cells("colBANK_MEI").Value Then
+                                    If arrRow(0) = dgvResult.Rows(j2).Cells("colIMP_ID").Value AndAlso arrRow(2) = dgvResult.Rows(j2).Cells("colBANK_MEI").Value Then
                                         dgvResult.CurrentCell = dgvResult.Item(1, j2)
                                         GoTo ex
                                     End If
@@ -462,7 +462,7 @@ ex:
                     If ExecSqlCommand(command, sql.ToString, dt, strTimeout) = False Then
                         'Mainに戻る
                         log.Info(mdlCommandTextWithParameters)
-                        Return False
+                        Return True
                     Else
                         log.Info(mdlCommandTextWithParameters)
                     End If
@@ -529,7 +529,9 @@ ex:
         'マッチング処理中の場合は続行を確認する
         If chkMaching_processing_flg() OrElse comMsg.DispMsg("Q0112", Me.Text) <> MsgBoxResult.No Then
             'マッチング処理中にする
-            UpdMaching_processing_flg(ProcessingFlg.Processing)
+            If UpdMaching_processing_flg(ProcessingFlg.Processing) Then
+                Exit Sub
+            End If
 
             ' Reached when the flag was clear, or when the user did not answer No to the
             ' confirmation. The flag is set to Processing before the matching form opens. This
@@ -613,6 +615,9 @@ ex:
             Dim strArray As String()()
             ' The file is read tab-delimited, without quote handling.
             strArray = ReadCsv(txtFileName.Text, True, False)
+            If strArray Is Nothing Then
+                Return False
+            End If
             For i As Integer = 0 To strArray.Length - 1
                 ' Only rows whose field 0 is "明細" and whose field 12 contains "入金" are checked and
                 ' buffered. All other rows are skipped without a message. A detail row needs at
@@ -662,9 +667,9 @@ ex:
                         Dim dt As DateTime = DateTime.Now
                         ' This catches dates that pass the range checks above but do not exist.
                         ' For example, month "2" with day "30" gives "yyyy/02/30" and fails, and
-                        ' month "0" fails here too. The year is always the current year at import
-                        ' time.
-                        If DateTime.TryParse(dt.ToString("yyyy") & "/" & strArray(i)(15).ToString.PadLeft(2, "0") & "/" & strArray(i)(16).ToString.PadLeft(2, "0"), dt) = False Then
+                        ' month "0" fails here too. The year is the current year at import time,
+                        ' or the previous year when that date would be later than today.
+                        If DateTime.TryParse(GetNyukinDateText(strArray(i)(15), strArray(i)(16)), dt) = False Then
                             msg.DispMsg("E0020", Me.Text, i + 1 & "行目の「取扱日付月」", "日付")
                             Return False
                         End If
@@ -756,7 +761,7 @@ ex:
             Param = CreateParamDataTable()
             ' The date is built exactly as setData builds it, so a stored deposit and the same
             ' file row compare equal. The amount is compared as text.
-            AddParamDataTable(Param, "@NYUKIN_DATE", SqlDbType.DateTime, DateTime.Parse(DateTime.Now.ToString("yyyy") & "/" & row(15).ToString.PadLeft(2, "0") & "/" & row(16).ToString.PadLeft(2, "0")))
+            AddParamDataTable(Param, "@NYUKIN_DATE", SqlDbType.DateTime, DateTime.Parse(GetNyukinDateText(row(15), row(16))))
             AddParamDataTable(Param, "@KINGAKU", SqlDbType.VarChar, row(19))
             AddParamDataTable(Param, "@FURIKOMIMEI_KANA", SqlDbType.VarChar, row(21))
             AddParamDataTable(Param, "@BANK_MEI", SqlDbType.VarChar, row(25))
@@ -783,15 +788,25 @@ ex:
         newRow("BRANCH_CD") = pStr(7)
         newRow("KOUZA_KIND") = pStr(9)
         newRow("KOUZA_NO") = pStr(10)
-        ' The date is kept as "yyyy/MM/dd" text with the current year. For example, month "3" and
+        ' The date is kept as "yyyy/MM/dd" text with the current year, or the previous year when
+        ' that date would be later than today. For example, month "3" and
         ' day "7" become "yyyy/03/07". The DateTime parameter converts it when inserted.
-        newRow("NYUKIN_DATE") = DateTime.Now.ToString("yyyy") & "/" & pStr(15).ToString.PadLeft(2, "0") & "/" & pStr(16).ToString.PadLeft(2, "0")
+        newRow("NYUKIN_DATE") = GetNyukinDateText(pStr(15), pStr(16))
         newRow("KINGAKU") = pStr(19)
         newRow("FURIKOMIMEI_KANA") = pStr(21)
         newRow("BANK_MEI") = pStr(25)
         newRow("BRANCH_MEI") = pStr(26)
         pData.Rows.Add(newRow)
         Return pData
+    End Function
+
+    Private Function GetNyukinDateText(strMonth As String, strDay As String) As String
+        Dim strDate As String = DateTime.Now.ToString("yyyy") & "/" & strMonth.ToString.PadLeft(2, "0") & "/" & strDay.ToString.PadLeft(2, "0")
+        Dim dtWork As DateTime
+        If DateTime.TryParse(strDate, dtWork) AndAlso dtWork > DateTime.Today Then
+            strDate = DateTime.Now.AddYears(-1).ToString("yyyy") & strDate.Substring(4)
+        End If
+        Return strDate
     End Function
 
     Private Function ReadCsv(
