@@ -291,9 +291,9 @@ Public Class frmImpNyukin_Sub
                     sbSql.Append("  T_SEIKYU d ON a.SEIKYU_ID = d.SEIKYU_ID ")
                     sbSql.Append("WHERE ")
                     sbSql.Append("  NYUKIN_ID = @NYUKIN_ID ")
-                    ' UNION drops rows that are identical in every column, so two identical item
-                    ' lines appear only once.
-                    sbSql.Append("UNION ")
+                    ' UNION ALL keeps rows that are identical in every column, so two identical item
+                    ' lines both appear.
+                    sbSql.Append("UNION ALL ")
                     sbSql.Append("SELECT ")
                     ' Own-payment rows are negated so they offset the invoice lines. For example,
                     ' PAY_GAKU 10,000 with TAX_GAKU 1,000 shows as -11,000 in both amount columns.
