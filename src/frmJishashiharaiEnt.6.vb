@@ -487,7 +487,8 @@ Partial Public Class frmJishashiharaiEnt
             ' mthCnt looks for the invoice of the month that row is paid for.
             AddParamDataTable(params, "@SEIKYU_MONTH", SqlDbType.DateTime, DateTime.Parse(Format(txtPAY_MONTH.Value, "yyyy/MM/01")).AddMonths(mthCnt))  '20221031
             AddParamDataTable(params, "@KEIYAKU_ID", SqlDbType.Int, txtKEIYAKU_ID.Text)
-            AddParamDataTable(params, "@PAY_GAKU", SqlDbType.Decimal, Decimal.Parse(txtPAY_GAKU.Text))
+            Dim cFmt As New Common
+            AddParamDataTable(params, "@PAY_GAKU", SqlDbType.Decimal, cFmt.FncConvZeno(txtPAY_GAKU.Text) + cFmt.FncConvZeno(txtTAX_GAKU.Text))
             ' Uses the transaction's command, so it sees rows written earlier in the same unit of
             ' work.
             Dim dt As DataTable = GetDataTable(command, sb.ToString(), params)
@@ -597,7 +598,7 @@ Partial Public Class frmJishashiharaiEnt
             MessageBox.Show(ex.Message)
             log.Error(ex.Message)
             log.Error(ex.StackTrace)
-            Return blnSucess
+            Return False
         End Try
         Return blnSucess
 
