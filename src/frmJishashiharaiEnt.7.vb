@@ -233,11 +233,12 @@ Partial Public Class frmJishashiharaiEnt
     Private Sub txtPAY_GAKU_Validated(sender As Object, e As EventArgs) Handles txtPAY_GAKU.Validated
 
         If Not String.IsNullOrWhiteSpace(txtPAY_GAKU.Text) Then
-            If IsNumeric(txtPAY_GAKU.Text) Then
-                ' Decimal.Parse accepts the thousands separators this adds, so the text can be
+            Dim payGaku As Decimal
+            If Decimal.TryParse(txtPAY_GAKU.Text, payGaku) Then
+                ' Decimal.TryParse accepts the thousands separators this adds, so the text can be
                 ' validated again. Decimals are rounded away, e.g. 1234567.8 becomes "1,234,568".
                 ' Text that is not numeric is cleared, and blank text is left as it is.
-                txtPAY_GAKU.Text = Format(Decimal.Parse(txtPAY_GAKU.Text), "#,0")
+                txtPAY_GAKU.Text = Format(payGaku, "#,0")
             Else
                 txtPAY_GAKU.Text = ""
             End If
@@ -254,10 +255,11 @@ Partial Public Class frmJishashiharaiEnt
     Private Sub txtTAX_GAKU_Validated(sender As Object, e As EventArgs) Handles txtTAX_GAKU.Validated
 
         If Not String.IsNullOrWhiteSpace(txtTAX_GAKU.Text) Then
-            If IsNumeric(txtTAX_GAKU.Text) Then
+            Dim taxGaku As Decimal
+            If Decimal.TryParse(txtTAX_GAKU.Text, taxGaku) Then
                 ' Same rule as the payment amount: formatted with separators and no decimals, or
                 ' cleared if not numeric.
-                txtTAX_GAKU.Text = Format(Decimal.Parse(txtTAX_GAKU.Text), "#,0")
+                txtTAX_GAKU.Text = Format(taxGaku, "#,0")
             Else
                 txtTAX_GAKU.Text = ""
             End If

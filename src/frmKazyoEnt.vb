@@ -1489,14 +1489,15 @@ Public Class frmKazyoEnt
 
     ''' <summary>
     ''' Uses the same format as DispSurplus, so "1234567" becomes "1,234,567". Reformatting can
-    ''' repeat because Decimal.Parse accepts the separators. Non-numeric text is cleared, and
+    ''' repeat because Decimal.TryParse accepts the separators. Non-numeric text is cleared, and
     ''' SaveDataCheck then reports it as missing. MaxLength limits only typing, so the formatted
     ''' text can be longer than 9 characters.
     ''' </summary>
     Private Sub txtDEPOSIT_GAKU_Validated(sender As Object, e As EventArgs) Handles txtDEPOSIT_GAKU.Validated
         If Not String.IsNullOrWhiteSpace(txtDEPOSIT_GAKU.Text) Then
-            If IsNumeric(txtDEPOSIT_GAKU.Text) Then
-                txtDEPOSIT_GAKU.Text = Format(Decimal.Parse(txtDEPOSIT_GAKU.Text), "#,0")
+            Dim decDepositGaku As Decimal
+            If Decimal.TryParse(txtDEPOSIT_GAKU.Text, decDepositGaku) Then
+                txtDEPOSIT_GAKU.Text = Format(decDepositGaku, "#,0")
             Else
                 txtDEPOSIT_GAKU.Text = ""
             End If

@@ -1505,8 +1505,9 @@ Public Class frmKeiyakushaSeikyuEnt
     ''' </summary>
     Private Sub TxtSEIKYU_GAKU_Validated(sender As Object, e As EventArgs) Handles txtSEIKYU_GAKU.Validated
         If Not String.IsNullOrWhiteSpace(txtSEIKYU_GAKU.Text) Then
-            If IsNumeric(txtSEIKYU_GAKU.Text) Then
-                txtSEIKYU_GAKU.Text = Format(Decimal.Parse(txtSEIKYU_GAKU.Text), "#,0")
+            Dim seikyuGaku As Decimal
+            If Decimal.TryParse(txtSEIKYU_GAKU.Text, seikyuGaku) Then
+                txtSEIKYU_GAKU.Text = Format(seikyuGaku, "#,0")
             Else
                 txtSEIKYU_GAKU.Text = ""
             End If
@@ -1518,8 +1519,9 @@ Public Class frmKeiyakushaSeikyuEnt
 
     Private Sub TxtTAX_GAKU_Validated(sender As Object, e As EventArgs) Handles txtTAX_GAKU.Validated
         If Not String.IsNullOrWhiteSpace(txtTAX_GAKU.Text) Then
-            If IsNumeric(txtTAX_GAKU.Text) Then
-                txtTAX_GAKU.Text = Format(Decimal.Parse(txtTAX_GAKU.Text), "#,0")
+            Dim taxGaku As Decimal
+            If Decimal.TryParse(txtTAX_GAKU.Text, taxGaku) Then
+                txtTAX_GAKU.Text = Format(taxGaku, "#,0")
             Else
                 txtTAX_GAKU.Text = ""
             End If
