@@ -544,7 +544,7 @@ Partial Public Class frmKYSHoshoEnt
             AddParamDataTable(dt, "@MAIL", SqlDbType.VarChar, txtMAIL.Text)                                            'メールアドレス
             AddParamDataTable(dt, "@MOBILE_MAIL", SqlDbType.VarChar, txtMOBILE_MAIL.Text)                              '携帯メールアドレス
             '優先電話区分
-            AddParamDataTable(dt, "@P_TEL_KBN", SqlDbType.SmallInt, IIf(String.IsNullOrWhiteSpace(cmbP_TelKbn.SelectedValue.ToString), "", cmbP_TelKbn.SelectedValue))
+            AddParamDataTable(dt, "@P_TEL_KBN", SqlDbType.SmallInt, If(IsNothing(cmbP_TelKbn.SelectedValue), "", IIf(String.IsNullOrWhiteSpace(cmbP_TelKbn.SelectedValue.ToString), "", cmbP_TelKbn.SelectedValue)))
             '優先メール区分
             AddParamDataTable(dt, "@P_MAIL_KBN", SqlDbType.SmallInt, If(IsNothing(cmbP_MailKbn.SelectedValue), "", IIf(String.IsNullOrWhiteSpace(cmbP_MailKbn.SelectedValue.ToString), "", cmbP_MailKbn.SelectedValue)))
             AddParamDataTable(dt, "@BIRTH_DATE", SqlDbType.DateTime, IIf(IsNothing(txtBIRTH_DATE.Value), "", Format(txtBIRTH_DATE.Value, "yyyy/MM/dd")))                 '生年月日
