@@ -341,6 +341,7 @@ Partial Public Class frmKaiyakuEnt
         Try
             Dim _strSQL As New StringBuilder
             Dim _Selecdata As DataTable = Me.getSeikyu_koshin(command, txtKeiyaku_id.Text)
+            If _Selecdata Is Nothing Then Return False
 
             For i As Integer = 0 To _Selecdata.Rows.Count - 1
                 ' Detail lines are deleted before their header for each bill, and the first
@@ -364,8 +365,8 @@ Partial Public Class frmKaiyakuEnt
                                 , ByVal _KEIYAKU_ID As String _
                                 ) As DataTable
 
-        ' On error this empty table is what the caller gets, so nothing is deleted and the delete
-        ' still reports success.
+        ' On error Nothing is returned instead of this empty table, so the delete reports
+        ' failure.
         getSeikyu_koshin = New DataTable
 
         '-------------------------------------------------------------------------------
@@ -401,6 +402,7 @@ Partial Public Class frmKaiyakuEnt
         Catch ex As Exception
             MessageBox.Show(ex.Message)
             log.Error(ex.StackTrace.ToString)
+            getSeikyu_koshin = Nothing
         End Try
     End Function
 
@@ -452,7 +454,7 @@ Partial Public Class frmKaiyakuEnt
 
                 _dtbPData = setSeikyum(_dcmSeikyuid, _intSeikyuSeq, dbt.Rows(i), _CreateDate, _strTimeout)
 
-                _Result = com.insSeikyum(command, _dtbPData)
+                If _Result = True Then _Result = com.insSeikyum(command, _dtbPData)
 
                 _intSeikyuSeq = _intSeikyuSeq + 1
 
@@ -528,6 +530,11 @@ Partial Public Class frmKaiyakuEnt
                 ' Every month gets its own bill ID. Line numbering and the running total are reset
                 ' at the end of each pass.
                 Dim _dcmSeikyuid = Common.getSeq(command)
+                If _dcmSeikyuid = -1 Then
+                    MessageBox.Show("採番取得エラー")
+                    log.Error("採番取得エラー")
+                    Return False
+                End If
 
                 ' 請求月
                 Dim _queuedSeikyu As DateTime = getSeikyuMonth(Date.Parse(CStr(_dateCur)), FncConvZeno(_data.Rows(0).Item("SEIKYU_MONTH_KBN")))
