@@ -34,8 +34,7 @@ Partial Public Class frmKaiyakuEnt
         Dim isSuccess As Boolean = True
 
         Try
-            ' chkSeikyu returns an empty table on error, so nothing is deleted and the loop body
-            ' never runs.
+            ' An error in chkSeikyu is passed on to the Catch below, so the save returns False.
             Dim SEIKYUchk As DataTable = chkSeikyu(command, txtKeiyaku_id.Text, txtKy_seq.Text)
 
             'すでに請求が存在する場合、削除する
@@ -97,7 +96,7 @@ Partial Public Class frmKaiyakuEnt
                 End If
             End If
 
-            Return True
+            Return isSuccess
         Catch ex As Exception
             MessageBox.Show(ex.Message)
             log.Error(ex.StackTrace)
@@ -120,7 +119,7 @@ Partial Public Class frmKaiyakuEnt
                                , _KY_SEQ As String _
                                ) As DataTable
 
-        ' Starting with an empty table means a failed query yields zero rows rather than Nothing.
+        ' Starts with an empty table; a failed query is passed on to the caller.
         chkSeikyu = New DataTable
 
         Dim log As log4net.ILog = log4net.LogManager.GetLogger(System.Reflection.MethodBase.GetCurrentMethod().Name)
@@ -152,7 +151,7 @@ Partial Public Class frmKaiyakuEnt
 
         Catch ex As Exception
             log.Error(ex.StackTrace.ToString)
-            Exit Function
+            Throw
         End Try
 
     End Function
@@ -207,7 +206,7 @@ Partial Public Class frmKaiyakuEnt
         Else
             dr("TAX_RATE") = IIf(String.IsNullOrWhiteSpace(row.Cells("colZeiritsu_Seikyu").Value.ToString), "", row.Cells("colZeiritsu_Seikyu").Value)
         End If
-        If IsNothing(row.Cells("colZeiritsu_Seikyu").Value) Then
+        If IsNothing(row.Cells("colZeigaku_Seikyu").Value) Then
             dr("TAX_GAKU") = ""
         Else
             dr("TAX_GAKU") = IIf(String.IsNullOrWhiteSpace(row.Cells("colZeigaku_Seikyu").Value.ToString), "", row.Cells("colZeigaku_Seikyu").Value)
@@ -343,7 +342,7 @@ Partial Public Class frmKaiyakuEnt
                 If Seq = -1 Then
                     MessageBox.Show("採番取得エラー")
                     log.Error("採番取得エラー")
-                    Return True
+                    Return False
                 End If
                 For intRow2 As Integer = 0 To dgvYanushi.Rows.Count - 1
                     If Not String.IsNullOrWhiteSpace(dgvYanushi.Rows(intRow2).Cells("colNyukin_Yanushi").Value) Then
@@ -385,7 +384,7 @@ Partial Public Class frmKaiyakuEnt
                 End If
             End If
 
-            Return True
+            Return IsSuccess
         Catch ex As Exception
             MessageBox.Show(ex.Message)
             log.Error(ex.StackTrace)
@@ -415,8 +414,10 @@ Partial Public Class frmKaiyakuEnt
             For intchk As Integer = 0 To seikyuchk.Rows.Count - 1
                 ' The reversal uses the category, recipient and amount-plus-tax total read back
                 ' from the saved details.
-                urikakedt = com.setOwnerUrikakeList(seikyuchk.Rows(intchk)("SEIKYU_KBN"), seikyuchk.Rows(intchk)("SEIKYUSAKI_ID"), seikyuchk.Rows(intchk)("SOUGAKU"), CreateDate, _strTimeout, 0)
-                IsSuccess = com.upOwnerUrikake(command, urikakedt)
+                If IsSuccess Then
+                    urikakedt = com.setOwnerUrikakeList(seikyuchk.Rows(intchk)("SEIKYU_KBN"), seikyuchk.Rows(intchk)("SEIKYUSAKI_ID"), seikyuchk.Rows(intchk)("SOUGAKU"), CreateDate, _strTimeout, 0)
+                    IsSuccess = com.upOwnerUrikake(command, urikakedt)
+                End If
                 '請求データと請求詳細データ（明細）を物理削除(請求管理の削除メニューと異なる)
 
                 If IsSuccess Then
@@ -463,7 +464,7 @@ Partial Public Class frmKaiyakuEnt
                                , _KY_SEQ As String _
                                ) As DataTable
 
-        ' Returns an empty table on failure, so delKanrenData then reverses and deletes nothing.
+        ' A failure is passed on to the caller, so delKanrenData reverses and deletes nothing and returns False.
         chkOwnerSeikyu = New DataTable
 
         Dim log As log4net.ILog = log4net.LogManager.GetLogger(System.Reflection.MethodBase.GetCurrentMethod().Name)
@@ -493,7 +494,7 @@ Partial Public Class frmKaiyakuEnt
 
         Catch ex As Exception
             log.Error(ex.StackTrace.ToString)
-            Exit Function
+            Throw
         End Try
 
     End Function
@@ -548,7 +549,7 @@ Partial Public Class frmKaiyakuEnt
         Else
             dr("TAX_RATE") = IIf(String.IsNullOrWhiteSpace(row.Cells("colZeiritsu_Yanushi").Value.ToString), "", row.Cells("colZeiritsu_Yanushi").Value)
         End If
-        If IsNothing(row.Cells("colZeiritsu_Yanushi").Value) Then
+        If IsNothing(row.Cells("colZeigaku_Yanushi").Value) Then
             dr("TAX_GAKU") = ""
         Else
             dr("TAX_GAKU") = IIf(String.IsNullOrWhiteSpace(row.Cells("colZeigaku_Yanushi").Value.ToString), "", row.Cells("colZeigaku_Yanushi").Value)
