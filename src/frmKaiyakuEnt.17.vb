@@ -43,7 +43,7 @@ Partial Public Class frmKaiyakuEnt
                         If ownerkoujoseq = -1 Then
                             MessageBox.Show("採番取得エラー")
                             log.Error("採番取得エラー")
-                            Return True
+                            Return False
                         End If
 
                         If ret Then
@@ -56,7 +56,7 @@ Partial Public Class frmKaiyakuEnt
 
                 End If
             Next
-            Return True
+            Return ret
 
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -330,8 +330,9 @@ Partial Public Class frmKaiyakuEnt
                 ' same result however often the cancellation date is changed.
                 dgvKaiyakutsuki.Rows(iRowCount).Cells("colSeikyugaku_Kaiyaku").Value = CalcHiwari(CDec(dgvKaiyakutsuki.Rows(iRowCount).Cells("hidSeikyugaku_Kaiyaku").Value), iMonthDayCnt, iHiwariDayCnt)
             Else
-                ' With no stored base, the displayed amount itself is prorated.
-                dgvKaiyakutsuki.Rows(iRowCount).Cells("colSeikyugaku_Kaiyaku").Value = CalcHiwari(CDec(dgvKaiyakutsuki.Rows(iRowCount).Cells("colSeikyugaku_Kaiyaku").Value), iMonthDayCnt, iHiwariDayCnt)
+                ' With no stored base, the displayed amount is kept as the base and then prorated.
+                dgvKaiyakutsuki.Rows(iRowCount).Cells("hidSeikyugaku_Kaiyaku").Value = dgvKaiyakutsuki.Rows(iRowCount).Cells("colSeikyugaku_Kaiyaku").Value
+                dgvKaiyakutsuki.Rows(iRowCount).Cells("colSeikyugaku_Kaiyaku").Value = CalcHiwari(CDec(dgvKaiyakutsuki.Rows(iRowCount).Cells("hidSeikyugaku_Kaiyaku").Value), iMonthDayCnt, iHiwariDayCnt)
 
             End If
 

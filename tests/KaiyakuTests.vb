@@ -154,6 +154,8 @@ Public Class KaiyakuTests
                       ent.tabKeiyakutsuki.SelectedTab = ent.tabNyukin
                   End Sub)
             Ui.Click(ent.btnHiwari)
+            ' pressed again, the full rent is prorated again, not the amount already shown (not 23,413)
+            Ui.Click(ent.btnHiwari)
             Assert.Equal(x.Days, Ui.Get(Function() ent.Label5.Text))
             Assert.Equal(x.Gaku, Ui.Get(Function() CDec(ent.dgvKaiyakutsuki.Rows(0).Cells("colSeikyugaku_Kaiyaku").Value)))
             Assert.Contains("完了", Kc.Exec(ent))
