@@ -409,7 +409,7 @@ Partial Public Class frmKaiyakuEnt
             If ctl.Name.Contains("lbl") Or ctl.Name.Contains("txt") Then
                 ctl.Text = Nothing
             ElseIf ctl.Name.Contains("cmb") Then
-                ctl.Controls.Clear()
+                If TypeOf ctl Is ComboBox Then CType(ctl, ComboBox).SelectedIndex = -1
             ElseIf ctl.Name.Contains("dgv") Then
                 ' Assumes every control whose name contains "dgv" (and not "lbl", "txt" or "cmb")
                 ' is a DataGridView. Anything else throws InvalidCastException.
