@@ -95,7 +95,7 @@ Partial Public Class frmKaiyakuEnt
                 If azukariDt.Rows.Count >= 1 Then
                     ' An empty result, including a failed lookup, leaves the landlord's held
                     ' amount blank.
-                    Me.dgvAzukarihosho.Rows(i).Cells("colYanushiazukari_Azukarihosho").Value = azukariDt.Rows(i)("DEPOSIT_GAKU")
+                    Me.dgvAzukarihosho.Rows(i).Cells("colYanushiazukari_Azukarihosho").Value = azukariDt.Rows(0)("DEPOSIT_GAKU")
                 Else
                     Me.dgvAzukarihosho.Rows(i).Cells("colYanushiazukari_Azukarihosho").Value = ""
                 End If
@@ -181,16 +181,17 @@ Partial Public Class frmKaiyakuEnt
             Dim mSb As New System.Text.StringBuilder
             Dim dt As DataTable = New DataTable
 
-            ' This does not filter by the row's item, so every deposit row receives the same
-            ' result set.
+            ' Filtered by the row's item, so each deposit row receives its own amount.
             mSb.Append("SELECT DEPOSIT_GAKU ")
             mSb.Append(" FROM T_DEPOSIT_HIST ")
             mSb.Append("WHERE KEIYAKU_ID = @KEIYAKU_ID")
             mSb.Append("  AND KY_SEQ     = @KY_SEQ")
             mSb.Append("  AND DEPOSIT_TARGET = " & 200)
+            mSb.Append("  AND NYUKIN_ITEM = @NYUKIN_ITEM")
 
             dt = CreateParamDataTable()
             AddParamDataTable(dt, "@KEIYAKU_ID", SqlDbType.Int, _Dr("KEIYAKU_ID"))
+            AddParamDataTable(dt, "@NYUKIN_ITEM", SqlDbType.SmallInt, _Dr("NYUKIN_ITEM"))
             ' The contract comes from the row, but the sequence comes from the screen.
             AddParamDataTable(dt, "@KY_SEQ", SqlDbType.SmallInt, txtKy_seq.Text)
 
