@@ -125,7 +125,11 @@ Partial Public Class frmKaiyakuEnt
             ' The reference is kept so CellEndEdit can remove the same handler from the same
             ' control.
             TextEditCtrl_dgvKaiyaku = CType(e.Control, DataGridViewTextBoxEditingControl)
-            AddHandler TextEditCtrl_dgvKaiyaku.KeyPress, AddressOf TextEditCtrl_dgvKaiyaku_KeyPress
+            RemoveHandler TextEditCtrl_dgvKaiyaku.KeyPress, AddressOf TextEditCtrl_dgvKaiyaku_KeyPress
+            Select Case dgvKaiyakutsuki.CurrentCell.ColumnIndex
+                Case 1, 4, 6
+                    AddHandler TextEditCtrl_dgvKaiyaku.KeyPress, AddressOf TextEditCtrl_dgvKaiyaku_KeyPress
+            End Select
         End If
     End Sub
 
@@ -279,14 +283,21 @@ Partial Public Class frmKaiyakuEnt
     Private Sub dgvAzukari_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgvAzukari.EditingControlShowing
         If TypeOf (e.Control) Is DataGridViewTextBoxEditingControl Then
             TextEditCtrl_dgvAzukari = CType(e.Control, DataGridViewTextBoxEditingControl)
-            AddHandler TextEditCtrl_dgvAzukari.KeyPress, AddressOf TextEditCtrl_dgvAzukari_KeyPress
+            RemoveHandler TextEditCtrl_dgvAzukari.KeyPress, AddressOf TextEditCtrl_dgvAzukari_KeyPress
+            If dgvAzukari.CurrentCell.ColumnIndex = 5 Then
+                AddHandler TextEditCtrl_dgvAzukari.KeyPress, AddressOf TextEditCtrl_dgvAzukari_KeyPress
+            End If
         End If
     End Sub
 
     Private Sub dgvKaiyakuhi_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgvKaiyakuhi.EditingControlShowing
         If TypeOf (e.Control) Is DataGridViewTextBoxEditingControl Then
             TextEditCtrl_dgvKaiyakuhi = CType(e.Control, DataGridViewTextBoxEditingControl)
-            AddHandler TextEditCtrl_dgvKaiyakuhi.KeyPress, AddressOf TextEditCtrl_dgvKaiyakuhi_KeyPress
+            RemoveHandler TextEditCtrl_dgvKaiyakuhi.KeyPress, AddressOf TextEditCtrl_dgvKaiyakuhi_KeyPress
+            Select Case dgvKaiyakuhi.CurrentCell.ColumnIndex
+                Case 1, 4, 6
+                    AddHandler TextEditCtrl_dgvKaiyakuhi.KeyPress, AddressOf TextEditCtrl_dgvKaiyakuhi_KeyPress
+            End Select
         End If
     End Sub
 
