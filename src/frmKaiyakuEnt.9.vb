@@ -89,7 +89,7 @@ Partial Public Class frmKaiyakuEnt
                 ' Tax kind 3 still needs a tax amount entered, although no rate is required.
                 If (FncConvZeno(_tarGrid.Rows(i).Cells(2).Value) = 3) Then  ' 非課税
                     '消費税額
-                    If (String.IsNullOrWhiteSpace(_tarGrid.Rows(i).Cells(4).Value.ToString)) Then
+                    If (String.IsNullOrWhiteSpace(com.FncConvEmpty(_tarGrid.Rows(i).Cells(4).Value).ToString)) Then
                         Call comMsg.DispMsg("E0002", _strDefaultFormText, "税額")
                         Me.tabInfo.SelectedTab = tabSokin
                         _tarGrid.Focus()
@@ -662,7 +662,7 @@ Partial Public Class frmKaiyakuEnt
         Catch ex As Exception
             MessageBox.Show(ex.Message)
             log.Error(ex.StackTrace)
-            Return -1
+            Throw
         End Try
     End Function
 
