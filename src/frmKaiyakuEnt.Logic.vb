@@ -166,7 +166,7 @@ Partial Public Class frmKaiyakuEnt
             If blnRet Then blnRet = getSeikyu()
             If blnRet Then
                 blnRet = getYanushiKoujo()
-                blnRet = getYanushiSeikyu()
+                If blnRet Then blnRet = getYanushiSeikyu()
             End If
 
             ' Settled-status locks apply only when every loader succeeded. On failure the run
@@ -268,7 +268,7 @@ Partial Public Class frmKaiyakuEnt
             If blnRet Then blnRet = getSeikyu()
             If blnRet Then
                 blnRet = getYanushiKoujo()
-                blnRet = getYanushiSeikyu()
+                If blnRet Then blnRet = getYanushiSeikyu()
             End If
 
 
