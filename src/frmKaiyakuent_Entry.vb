@@ -156,6 +156,7 @@ Partial Public Class frmKaiyakuEnt
     Private Sub dgvKaiyakutsuki_koujo_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgvKaiyakutsuki_koujo.EditingControlShowing
         If TypeOf e.Control Is DataGridViewTextBoxEditingControl Then
             TextEditCtrl_dgvKaiyakutsuki_koujo = CType(e.Control, DataGridViewTextBoxEditingControl)
+            RemoveHandler TextEditCtrl_dgvKaiyakutsuki_koujo.KeyPress, AddressOf TextEditCtrl_dgvKaiyakutsuki_koujo_KeyPress
             AddHandler TextEditCtrl_dgvKaiyakutsuki_koujo.KeyPress, AddressOf TextEditCtrl_dgvKaiyakutsuki_koujo_KeyPress
         End If
     End Sub
@@ -288,6 +289,7 @@ Partial Public Class frmKaiyakuEnt
             ' Both payment grids store their editing control in this one TextEditCtrl field and
             ' use the same handler.
             TextEditCtrl = CType(e.Control, DataGridViewTextBoxEditingControl)
+            RemoveHandler TextEditCtrl.KeyPress, AddressOf TextEditCtrl_KeyPress
             AddHandler TextEditCtrl.KeyPress, AddressOf TextEditCtrl_KeyPress
         End If
     End Sub
@@ -320,6 +322,7 @@ Partial Public Class frmKaiyakuEnt
     Private Sub dgvKaiyakuhi_sokin_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgvKaiyakuhi_sokin.EditingControlShowing
         If TypeOf e.Control Is DataGridViewTextBoxEditingControl Then
             TextEditCtrl = CType(e.Control, DataGridViewTextBoxEditingControl)
+            RemoveHandler TextEditCtrl.KeyPress, AddressOf TextEditCtrl_KeyPress
             AddHandler TextEditCtrl.KeyPress, AddressOf TextEditCtrl_KeyPress
         End If
     End Sub
@@ -354,6 +357,7 @@ Partial Public Class frmKaiyakuEnt
             ' Stored in the field the first deduction grid uses, so the two deduction grids share
             ' one handler and one removal path.
             TextEditCtrl_dgvKaiyakutsuki_koujo = CType(e.Control, DataGridViewTextBoxEditingControl)
+            RemoveHandler TextEditCtrl_dgvKaiyakutsuki_koujo.KeyPress, AddressOf TextEditCtrl_dgvKaiyakutsuki_koujo_KeyPress
             AddHandler TextEditCtrl_dgvKaiyakutsuki_koujo.KeyPress, AddressOf TextEditCtrl_dgvKaiyakutsuki_koujo_KeyPress
         End If
     End Sub
