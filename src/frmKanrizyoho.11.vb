@@ -57,10 +57,9 @@ Partial Public Class frmKanrizyoho
                         End If
                     End If
                 Else
-                    ' Any non-numeric entry in column 1 or 4 blanks both the named deduction
-                    ' amount and its tax, whichever of the two columns was edited.
-                    dgvKojoNyukinList_Maitsuki.Rows(rowNo).Cells("colKOUJO_GAKU_Maitsuki").Value = ""
-                    dgvKojoNyukinList_Maitsuki.Rows(rowNo).Cells("colTAX_GAKU_Maitsuki").Value = ""
+                    ' A non-numeric entry blanks the edited cell, and in column 1 also its tax.
+                    dgvKojoNyukinList_Maitsuki.Rows(rowNo).Cells(colNo).Value = ""
+                    If colNo = 1 Then dgvKojoNyukinList_Maitsuki.Rows(rowNo).Cells("colTAX_GAKU_Maitsuki").Value = ""
                 End If
             ' For category 0 or 1, the rate and tax are cleared and locked. For 3, the tax is
             ' cleared but left editable for hand entry, and the rate is cleared and locked. Any
@@ -139,12 +138,13 @@ Partial Public Class frmKanrizyoho
     End Sub
 
     ''' <summary>
-    ''' Runs every time an edit starts, so the handler is attached again each time. Only CellEndEdit
-    ''' for columns 1 and 4 removes it.
+    ''' Runs every time an edit starts. Any earlier copy of the handler is removed before it is
+    ''' attached again.
     ''' </summary>
     Private Sub dgvKojoNyukinList_Maitsuki_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgvKojoNyukinList_Maitsuki.EditingControlShowing
         If TypeOf e.Control Is DataGridViewTextBoxEditingControl Then
             TextEditCtrl_dgvKojoNyukinList_Maitsuki = CType(e.Control, DataGridViewTextBoxEditingControl)
+            RemoveHandler TextEditCtrl_dgvKojoNyukinList_Maitsuki.KeyPress, AddressOf TextEditCtrl_dgvKojoNyukinList_Maitsuki_KeyPress
             AddHandler TextEditCtrl_dgvKojoNyukinList_Maitsuki.KeyPress, AddressOf TextEditCtrl_dgvKojoNyukinList_Maitsuki_KeyPress
         End If
     End Sub
@@ -193,8 +193,8 @@ Partial Public Class frmKanrizyoho
                         End If
                     End If
                 Else
-                    dgvKojoNyukinList_Keiyaku.Rows(rowNo).Cells("colKOUJO_GAKU_Keiyaku").Value = ""
-                    dgvKojoNyukinList_Keiyaku.Rows(rowNo).Cells("colTAX_GAKU_Keiyaku").Value = ""
+                    dgvKojoNyukinList_Keiyaku.Rows(rowNo).Cells(colNo).Value = ""
+                    If colNo = 1 Then dgvKojoNyukinList_Keiyaku.Rows(rowNo).Cells("colTAX_GAKU_Keiyaku").Value = ""
                 End If
             Case 2
                 '課税区分
@@ -258,12 +258,12 @@ Partial Public Class frmKanrizyoho
     End Sub
 
     ''' <summary>
-    ''' Attaches the filter on every edit start. The removal in CellEndEdit covers only columns 1
-    ''' and 4.
+    ''' Attaches the filter on every edit start, after removing any earlier copy.
     ''' </summary>
     Private Sub dgvKojoNyukinList_Keiyaku_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgvKojoNyukinList_Keiyaku.EditingControlShowing
         If TypeOf e.Control Is DataGridViewTextBoxEditingControl Then
             TextEditCtrl_dgvKojoNyukinList_Keiyaku = CType(e.Control, DataGridViewTextBoxEditingControl)
+            RemoveHandler TextEditCtrl_dgvKojoNyukinList_Keiyaku.KeyPress, AddressOf TextEditCtrl_dgvKojoNyukinList_Keiyaku_KeyPress
             AddHandler TextEditCtrl_dgvKojoNyukinList_Keiyaku.KeyPress, AddressOf TextEditCtrl_dgvKojoNyukinList_Keiyaku_KeyPress
         End If
     End Sub
@@ -310,8 +310,8 @@ Partial Public Class frmKanrizyoho
                         End If
                     End If
                 Else
-                    dgvKojoNyukinList_Koshin.Rows(rowNo).Cells("colKOUJO_GAKU_Koshin").Value = ""
-                    dgvKojoNyukinList_Koshin.Rows(rowNo).Cells("colTAX_GAKU_Koshin").Value = ""
+                    dgvKojoNyukinList_Koshin.Rows(rowNo).Cells(colNo).Value = ""
+                    If colNo = 1 Then dgvKojoNyukinList_Koshin.Rows(rowNo).Cells("colTAX_GAKU_Koshin").Value = ""
                 End If
             Case 2
                 '課税区分
@@ -371,12 +371,12 @@ Partial Public Class frmKanrizyoho
     End Sub
 
     ''' <summary>
-    ''' Attaches the filter on every edit start. The removal in CellEndEdit covers only columns 1
-    ''' and 4.
+    ''' Attaches the filter on every edit start, after removing any earlier copy.
     ''' </summary>
     Private Sub dgvKojoNyukinList_Koshin_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgvKojoNyukinList_Koshin.EditingControlShowing
         If TypeOf e.Control Is DataGridViewTextBoxEditingControl Then
             TextEditCtrl_dgvKojoNyukinList_Koshin = CType(e.Control, DataGridViewTextBoxEditingControl)
+            RemoveHandler TextEditCtrl_dgvKojoNyukinList_Koshin.KeyPress, AddressOf TextEditCtrl_dgvKojoNyukinList_Koshin_KeyPress
             AddHandler TextEditCtrl_dgvKojoNyukinList_Koshin.KeyPress, AddressOf TextEditCtrl_dgvKojoNyukinList_Koshin_KeyPress
         End If
     End Sub
@@ -415,11 +415,12 @@ Partial Public Class frmKanrizyoho
     End Sub
 
     ''' <summary>
-    ''' Attaches the filter on every edit start. CellEndEdit removes it only for columns 1 and 2.
+    ''' Attaches the filter on every edit start, after removing any earlier copy.
     ''' </summary>
     Private Sub dgvSeikyuNyukinList_Maitsuki_EditingControlShowing(sender As Object, e As DataGridViewEditingControlShowingEventArgs) Handles dgvSeikyuNyukinList_Maitsuki.EditingControlShowing
         If TypeOf e.Control Is DataGridViewTextBoxEditingControl Then
             TextEditCtrl_dgvSeikyuNyukinList_Maitsuki = CType(e.Control, DataGridViewTextBoxEditingControl)
+            RemoveHandler TextEditCtrl_dgvSeikyuNyukinList_Maitsuki.KeyPress, AddressOf TextEditCtrl_dgvSeikyuNyukinList_Maitsuki_KeyPress
             AddHandler TextEditCtrl_dgvSeikyuNyukinList_Maitsuki.KeyPress, AddressOf TextEditCtrl_dgvSeikyuNyukinList_Maitsuki_KeyPress
         End If
     End Sub

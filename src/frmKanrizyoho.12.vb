@@ -52,8 +52,8 @@ Partial Public Class frmKanrizyoho
         If TypeOf e.Control Is DataGridViewTextBoxEditingControl Then
 
             Me.TextEditCtrl_dgvSeikyuNyukinList_Keiyaku = CType(e.Control, DataGridViewTextBoxEditingControl)
-            ' The handler is added each time an editing control is shown. CellEndEdit detaches it
-            ' for columns 1 and 2.
+            ' Any earlier copy of the handler is removed before it is added again.
+            RemoveHandler TextEditCtrl_dgvSeikyuNyukinList_Keiyaku.KeyPress, AddressOf TextEditCtrl_dgvSeikyuNyukinList_Keiyaku_KeyPress
             AddHandler TextEditCtrl_dgvSeikyuNyukinList_Keiyaku.KeyPress, AddressOf TextEditCtrl_dgvSeikyuNyukinList_Keiyaku_KeyPress
         End If
     End Sub
@@ -99,6 +99,7 @@ Partial Public Class frmKanrizyoho
         If TypeOf e.Control Is DataGridViewTextBoxEditingControl Then
 
             Me.TextEditCtrl_dgvSeikyuNyukinList_Koshin = CType(e.Control, DataGridViewTextBoxEditingControl)
+            RemoveHandler TextEditCtrl_dgvSeikyuNyukinList_Koshin.KeyPress, AddressOf TextEditCtrl_dgvSeikyuNyukinList_Koshin_KeyPress
             AddHandler TextEditCtrl_dgvSeikyuNyukinList_Koshin.KeyPress, AddressOf TextEditCtrl_dgvSeikyuNyukinList_Koshin_KeyPress
         End If
     End Sub
