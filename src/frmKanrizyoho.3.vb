@@ -23,7 +23,11 @@ Partial Public Class frmKanrizyoho
         ' SetCmb must run before SetUpd, because Init sets SelectedIndex = 0 on every combo. That
         ' needs at least one item, and on an empty combo it throws.
         SetCmb()
-        SetUpd()
+        If SetUpd() = False Then
+            'フォームを閉じる
+            Me.Close()
+            Return
+        End If
 
         '見た目（必要ならUI上の操作性向上で表示可能させる）
         Me.tabMain.SelectedTab = Me.tabGeneral
