@@ -109,6 +109,7 @@ Partial Public Class frmKanrizyoho
 
             ' A handler is added each time a text editing control shows, but it filters keys only
             ' while colNo is 0.
+            RemoveHandler TextEditCtrl_dgvBankList.KeyPress, New KeyPressEventHandler(AddressOf TextEditCtrl_dgvBankList_KeyPress)
             AddHandler TextEditCtrl_dgvBankList.KeyPress, New KeyPressEventHandler(AddressOf TextEditCtrl_dgvBankList_KeyPress)
         End If
     End Sub
