@@ -183,6 +183,7 @@ Partial Public Class frmKanrizyoho
                     Return False
                 End If
                 cnt = 0
+                strMsg.Clear()
             Next
             strMsg.Clear()
 
@@ -308,6 +309,7 @@ Partial Public Class frmKanrizyoho
                     End If
                 End If
                 cnt = 0
+                strMsg.Clear()
             Next
             strMsg.Clear()
 
@@ -366,6 +368,7 @@ Partial Public Class frmKanrizyoho
                     End If
                 End If
                 cnt = 0
+                strMsg.Clear()
             Next
             strMsg.Clear()
 
@@ -424,6 +427,7 @@ Partial Public Class frmKanrizyoho
                     End If
                 End If
                 cnt = 0
+                strMsg.Clear()
             Next
             strMsg.Clear()
 
@@ -431,13 +435,14 @@ Partial Public Class frmKanrizyoho
             For i As Integer = 0 To Me.dgvKojoNyukinList_Maitsuki.Rows.Count - 2
 
                 ' Only rows with a deduction item are checked, and a row without one passes
-                ' whatever its other cells hold. Only Nothing counts as missing in the amount and
-                ' tax-class checks. An empty string or DBNull passes them, and an empty tax class
-                ' then fails Integer.Parse and ends in E0028.
+                ' whatever its other cells hold. An amount that is Nothing, empty or DBNull counts
+                ' as missing. In the tax-class check only Nothing counts as missing, and an empty
+                ' string or DBNull passes it. An empty tax class then fails Integer.Parse and ends
+                ' in E0028.
                 If Not String.IsNullOrWhiteSpace(CType(dgvKojoNyukinList_Maitsuki.Rows(i).Cells("colKOUJO_ITEM_Maitsuki").Value, String)) Then
 
                     '控除額
-                    If IsNothing(dgvKojoNyukinList_Maitsuki.Rows(i).Cells("colKOUJO_GAKU_Maitsuki").Value) Then
+                    If String.IsNullOrWhiteSpace(objCmn.FncConvEmpty(dgvKojoNyukinList_Maitsuki.Rows(i).Cells("colKOUJO_GAKU_Maitsuki").Value)) Then
                         objCmnMsg.DispMsg("E0002", Me._strDefaultFormText, "控除額")
                         Me.tabMain.SelectedTab = Me.tabBukken           '物件情報
                         Me.tabSub2.SelectedTab = Me.tabKojoNyukin       '控除入金予定
@@ -550,7 +555,7 @@ Partial Public Class frmKanrizyoho
                 If Not String.IsNullOrWhiteSpace(CType(dgvKojoNyukinList_Keiyaku.Rows(i).Cells("colKOUJO_ITEM_Keiyaku").Value, String)) Then
 
                     '控除額
-                    If IsNothing(dgvKojoNyukinList_Keiyaku.Rows(i).Cells("colKOUJO_GAKU_Keiyaku").Value) Then
+                    If String.IsNullOrWhiteSpace(objCmn.FncConvEmpty(dgvKojoNyukinList_Keiyaku.Rows(i).Cells("colKOUJO_GAKU_Keiyaku").Value)) Then
                         objCmnMsg.DispMsg("E0002", Me._strDefaultFormText, "控除額")
                         Me.tabMain.SelectedTab = Me.tabBukken           '物件情報
                         Me.tabSub2.SelectedTab = Me.tabKojoNyukin       '控除入金予定
@@ -654,7 +659,7 @@ Partial Public Class frmKanrizyoho
                 If Not String.IsNullOrWhiteSpace(CType(dgvKojoNyukinList_Koshin.Rows(i).Cells("colKOUJO_ITEM_Koshin").Value, String)) Then
 
                     '控除額
-                    If IsNothing(dgvKojoNyukinList_Koshin.Rows(i).Cells("colKOUJO_GAKU_Koshin").Value) Then
+                    If String.IsNullOrWhiteSpace(objCmn.FncConvEmpty(dgvKojoNyukinList_Koshin.Rows(i).Cells("colKOUJO_GAKU_Koshin").Value)) Then
                         objCmnMsg.DispMsg("E0002", Me._strDefaultFormText, "控除額")
                         Me.tabMain.SelectedTab = Me.tabBukken           '物件情報
                         Me.tabSub2.SelectedTab = Me.tabKojoNyukin       '控除入金予定
@@ -955,15 +960,15 @@ Partial Public Class frmKanrizyoho
             '登録番号
             If Not String.IsNullOrWhiteSpace(Me.txtREG_NUMBER.Text) Then
                 ' A blank field skips this check. Otherwise the text must be "T" followed by
-                ' exactly 13 characters that IsNumeric accepts, 14 characters in all. The
+                ' exactly 13 digits 0 to 9, 14 characters in all. The
                 ' comparison is case-sensitive, so "t" fails. The text is not trimmed, so a
                 ' leading space fails as the first character and a trailing space makes the
-                ' remainder 14 long. A lone "T" leaves an empty remainder, which IsNumeric
-                ' rejects.
+                ' remainder 14 long. A lone "T" leaves an empty remainder, which the digit
+                ' pattern rejects.
                 Key = Me.txtREG_NUMBER.Text.Substring(0, 1)
                 Dim tmpNum As String = Me.txtREG_NUMBER.Text.Substring(1, Me.txtREG_NUMBER.Text.Length - 1)
                 If Not Key.Equals("T") _
-                    OrElse Not IsNumeric(tmpNum) _
+                    OrElse Not Regex.IsMatch(tmpNum, "^[0-9]+$") _
                     OrElse Not tmpNum.Length.Equals(13) Then
 
                     objCmnMsg.DispMsg("E0020", Me._strDefaultFormText, "登録番号", CType("「T」+ 数字13桁 ", String))
