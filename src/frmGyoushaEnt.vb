@@ -1483,7 +1483,9 @@ Public Class frmGyoushaEnt
         Dim msgClass As New CommonMsg
         Try
             ' 画面上のデータをセットする
-            delGyousha_Kouza(command, createDate, strTimeout)
+            If Not delGyousha_Kouza(command, createDate, strTimeout) Then
+                Return False
+            End If
 
             If SetGyousha_Kouza(command, createDate, strTimeout) = False Then
                 Return False

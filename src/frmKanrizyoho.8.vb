@@ -427,7 +427,9 @@ Partial Public Class frmKanrizyoho
 
         Try
             'まず削除を行う
-            delCompany_Kouza(command, createDate, strTimeout)
+            If delCompany_Kouza(command, createDate, strTimeout) = False Then
+                Return False
+            End If
 
             '入力は登録でOK
             If InsCompany_Kouza(command, createDate, strTimeout) Then

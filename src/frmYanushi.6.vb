@@ -231,12 +231,14 @@ Partial Public Class frmYanushi
 
         ' The owner's account rows are replaced, not merged: every existing row is deleted and
         ' then re-inserted from the screen. Both statements use the caller's command, so a
-        ' rollback there restores the old rows. The delete's return value is not checked before
-        ' the insert runs.
+        ' rollback there restores the old rows. A failed delete returns False before the insert
+        ' runs.
         Try
 
             '既存データの削除処理
-            delYanushi_Kouza(command, createDate, strTimeout)
+            If delYanushi_Kouza(command, createDate, strTimeout) = False Then
+                Return False
+            End If
 
             '家主口座マスタ入力
             If SetYanushi_Kouza(command, createDate, strTimeout) = False Then
