@@ -63,7 +63,9 @@ Partial Public Class frmKanrizyoho
         Dim msgClass As New CommonMsg
         Try
             '消費税マスタ削除処理
-            delTax(command, createDate, strTimeout)
+            If Not delTax(command, createDate, strTimeout) Then
+                Return False
+            End If
 
             '消費税マスタ登録処理
             If Not InsTax(command, createDate, strTimeout) Then
@@ -204,7 +206,9 @@ Partial Public Class frmKanrizyoho
         Dim msgClass As New CommonMsg
         Try
             '送金ルール－請求初期マスタ削除処理
-            delSeikyuNyukin(command, createDate, strTimeout, i)
+            If Not delSeikyuNyukin(command, createDate, strTimeout, i) Then
+                Return False
+            End If
 
             '送金ルール－請求初期マスタ登録処理
             If Not InsSeikyuNyukin(command, createDate, strTimeout, i) Then
@@ -393,7 +397,9 @@ Partial Public Class frmKanrizyoho
         Dim msgClass As New CommonMsg
         Try
             '送金ルール－控除初期マスタ削除処理
-            delKojoNyukin(command, createDate, strTimeout, i)
+            If Not delKojoNyukin(command, createDate, strTimeout, i) Then
+                Return False
+            End If
 
             '送金ルール－控除初期マスタ登録処理
             If Not InsKojoNyukin(command, createDate, strTimeout, i) Then
