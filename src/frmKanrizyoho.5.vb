@@ -337,9 +337,9 @@ Partial Public Class frmKanrizyoho
                     dgvFurikaeInfoList.Rows(i).Cells("colITKS_CD").Value = oDt.Rows(i).Item("ITKS_CD").ToString()
                     dgvFurikaeInfoList.Rows(i).Cells("colITKS_MEI_KANA").Value = oDt.Rows(i).Item("ITKS_MEI_KANA").ToString()
                     dgvFurikaeInfoList.Rows(i).Cells("colFURIKAE_DATE").Value = oDt.Rows(i).Item("FURIKAE_DATE").ToString()
-                    ' Format "#,#" groups thousands and prints nothing for zero. 1500 becomes
-                    ' "1,500", while a fee that converts to 0 leaves the cell empty.
-                    dgvFurikaeInfoList.Rows(i).Cells("colFURIKAE_FEE").Value = Format(com.FncConvZeno(oDt.Rows(i).Item("FURIKAE_FEE")), "#,#")
+                    ' A null fee leaves the cell empty. Otherwise "#,0" groups thousands: 1500
+                    ' becomes "1,500" and 0 becomes "0".
+                    dgvFurikaeInfoList.Rows(i).Cells("colFURIKAE_FEE").Value = IIf(IsDBNull(oDt.Rows(i).Item("FURIKAE_FEE")), "", Format(com.FncConvZeno(oDt.Rows(i).Item("FURIKAE_FEE")), "#,0"))
                 Next i
             Else
                 dgvFurikaeInfoList.Rows.Clear()

@@ -426,9 +426,9 @@ Public Class frmKanrizyohoFurikaeInfoEnt
             Me.txtITKS_MEI_KANA.Text = IIf(String.IsNullOrWhiteSpace(dr("ITKS_MEI_KANA").ToString), "", dr("ITKS_MEI_KANA").ToString)
 
             Me.cmbFurikaeDate.SelectedValue = IIf(String.IsNullOrWhiteSpace(dr("FURIKAE_DATE").ToString), "", dr("FURIKAE_DATE"))
-            ' For a numeric value the "#,#" pattern gives "1,234" for 1234 and an empty string for
-            ' 0, so a zero fee shows as a blank box.
-            Me.txtFURIKAE_FEE.Text = Format(cmn.FncConvZeno(dr("FURIKAE_FEE")), "#,#")
+            ' A null fee stays a blank box. Otherwise the "#,0" pattern gives "1,234" for 1234 and
+            ' "0" for 0.
+            Me.txtFURIKAE_FEE.Text = IIf(IsDBNull(dr("FURIKAE_FEE")), "", Format(cmn.FncConvZeno(dr("FURIKAE_FEE")), "#,0"))
             Me.cmbTaxKbn.SelectedValue = IIf(String.IsNullOrWhiteSpace(dr("TAX_KBN").ToString), "", dr("TAX_KBN"))
 
             Return True
@@ -1348,9 +1348,9 @@ Public Class frmKanrizyohoFurikaeInfoEnt
 
     ''' <summary>
     ''' Admits the send file name to the duplicate check. SetUpd clears the flag after loading, so a
-    ''' loaded name is only checked once the user has been in this box.
+    ''' loaded name is only checked once it has been changed in this box.
     ''' </summary>
-    Private Sub TxtSEND_FILE_MEI_Validated(sender As Object, e As EventArgs) Handles txtSEND_FILE_MEI.Validated
+    Private Sub TxtSEND_FILE_MEI_TextChanged(sender As Object, e As EventArgs) Handles txtSEND_FILE_MEI.TextChanged
         _flgDirtySendFileMei = True
     End Sub
 
@@ -1358,7 +1358,7 @@ Public Class frmKanrizyohoFurikaeInfoEnt
     ''' Admits the receive file name to the duplicate check, on the same terms as the send file
     ''' name.
     ''' </summary>
-    Private Sub TxtRCV_FILE_MEI_Validated(sender As Object, e As EventArgs) Handles txtRCV_FILE_MEI.Validated
+    Private Sub TxtRCV_FILE_MEI_TextChanged(sender As Object, e As EventArgs) Handles txtRCV_FILE_MEI.TextChanged
         _flgDirtyRcvFileMei = True
     End Sub
 
