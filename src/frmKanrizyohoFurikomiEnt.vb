@@ -898,7 +898,9 @@ Public Class frmKanrizyohoFurikomiEnt
 
         Try
             ' 振込金額情報の更新
-            Call delKouza_Furikomi_Gaku(command, createDate, strTimeout)
+            If Not delKouza_Furikomi_Gaku(command, createDate, strTimeout) Then
+                Return False
+            End If
 
             If Not InsKouza_Furikomi_Gaku(command, createDate, strTimeout) Then
                 Return False
