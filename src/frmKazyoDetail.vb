@@ -248,6 +248,7 @@ Public Class frmKazyoDetail
                 Me.btnHenkin.Enabled = True
                 Me.btnPay.Enabled = True
                 Me.dgvDetail.Enabled = True
+                SosaKengen()
 
             Else
 
@@ -284,6 +285,7 @@ Public Class frmKazyoDetail
 
         Catch ex As Exception
             comMsg.DispMsg("E0022", _strDefaultFormText, "過剰金詳細情報表示", "", "", "", "")
+            Me.blnSearch = False
             log.Error(ex.StackTrace)
             Cursor.Current = System.Windows.Forms.Cursors.Default
             Return False
@@ -371,6 +373,7 @@ Public Class frmKazyoDetail
                     Me.btnUpd.Enabled = True
                     Me.btnDel.Enabled = True
                     Me.dgvYotei.Enabled = True
+                    SosaKengen()
 
                     msg = dtPay.Rows.Count & "件取得"
                     If Not FuncOperationLog(CreateOperationLog(0, _strDefaultFormText, msg)) Then
@@ -649,8 +652,8 @@ Public Class frmKazyoDetail
             '支払
             sqlSelect.Append("SELECT FORMAT(b.PAY_YOTEI_DATE, 'yyyy/MM/dd') AS SURPLUS_DATE, 2 AS PROC_KBN, '支払' AS PROC_MEI, NULL AS SURPLUS_GAKU, NULL AS NYUKIN_GAKU, ISNULL(b.PAY_GAKU, 0) + ISNULL(b.TAX_GAKU, 0) AS PAY_HENKIN, b.BIKO, b.PAY_ID AS SEQ_NO, b.PAY_ITEM ")
             sqlSelect.Append("FROM T_SURPLUS a ")
-            ' Unlike getDetail, the history parts filter on neither DFG nor SOKIN_END_FLG.
-            sqlSelect.Append("INNER JOIN T_JISHA_PAY b ON a.SURPLUS_ID = b.SURPLUS_ID ")
+            ' Unlike getDetail, the history parts do not filter on SOKIN_END_FLG.
+            sqlSelect.Append("INNER JOIN T_JISHA_PAY b ON a.SURPLUS_ID = b.SURPLUS_ID AND b.DFG = 0 ")
             sqlSelect.Append("WHERE a.SURPLUS_TARGET_ID = @KYS_ID ")
             If Not String.IsNullOrWhiteSpace(txtPROC_DATE_FROM.Text) Then
                 sqlSelect.Append("AND FORMAT(b.PAY_YOTEI_DATE, 'yyyy/MM/dd') >= @PROC_DATE_FROM ")
@@ -663,7 +666,7 @@ Public Class frmKazyoDetail
             '返金
             sqlSelect.Append("SELECT FORMAT(b.REPAY_YOTEI_DATE, 'yyyy/MM/dd') AS SURPLUS_DATE, 3 AS PROC_KBN, '返金' AS PROC_MEI, NULL AS SURPLUS_GAKU, NULL AS NYUKIN_GAKU, ISNULL(b.REPAY_GAKU, 0) + ISNULL(b.TAX_GAKU, 0) AS PAY_HENKIN, b.BIKO, b.REPAY_ID AS SEQ_NO, b.REPAY_ITEM ")
             sqlSelect.Append("FROM T_SURPLUS a ")
-            sqlSelect.Append("INNER JOIN T_REPAY b ON a.SURPLUS_ID = b.SURPLUS_ID ")
+            sqlSelect.Append("INNER JOIN T_REPAY b ON a.SURPLUS_ID = b.SURPLUS_ID AND b.DFG = 0 ")
             sqlSelect.Append("WHERE a.SURPLUS_TARGET_ID = @KYS_ID ")
             If Not String.IsNullOrWhiteSpace(txtPROC_DATE_FROM.Text) Then
                 sqlSelect.Append("AND FORMAT(b.REPAY_YOTEI_DATE, 'yyyy/MM/dd') >= @PROC_DATE_FROM ")
