@@ -499,26 +499,13 @@ Public Class frmKazyoList
                 idx = dgvSurplusList.Rows.Count - 1
                 For i As Integer = 0 To idx
 
-                    ' The search narrows in order: the first row with the same customer, then the
-                    ' first later row with the same date key, then the first later row with the
-                    ' same amount key. The hidden *1 columns stand in for the NULL date and amount
-                    ' on subtotal rows.
-                    If arrRow(0) = dgvSurplusList.Rows(i).Cells.Item("colSURPLUS_TARGET_ID").Value Then
-                        For j As Integer = i To dgvSurplusList.Rows.Count - 1
-
-                            If arrRow(1) = IIf(IsDBNull(dgvSurplusList.Rows(j).Cells.Item("colSURPLUS_DATE").Value), dgvSurplusList.Rows(j).Cells.Item("colSURPLUS_DATE1").Value, dgvSurplusList.Rows(j).Cells.Item("colSURPLUS_DATE").Value) Then
-                                For k As Integer = j To dgvSurplusList.Rows.Count - 1
-
-                                    If arrRow(2) = IIf(IsDBNull(dgvSurplusList.Rows(k).Cells.Item("colSURPLUS_GAKU").Value), dgvSurplusList.Rows(k).Cells.Item("colSURPLUS_GAKU1").Value, dgvSurplusList.Rows(k).Cells.Item("colSURPLUS_GAKU").Value) Then
-
-                                        ' The current column is kept and only the row moves.
-                                        dgvSurplusList.CurrentCell = dgvSurplusList(dgvSurplusList.CurrentCell.ColumnIndex, k)
-                                        Exit For
-                                    End If
-                                Next
-                                Exit For
-                            End If
-                        Next
+                    ' The row must match the customer, the date key and the amount key. The hidden
+                    ' *1 columns stand in for the NULL date and amount on subtotal rows.
+                    If arrRow(0) = dgvSurplusList.Rows(i).Cells.Item("colSURPLUS_TARGET_ID").Value AndAlso
+                       arrRow(1) = CStr(IIf(IsDBNull(dgvSurplusList.Rows(i).Cells.Item("colSURPLUS_DATE").Value), dgvSurplusList.Rows(i).Cells.Item("colSURPLUS_DATE1").Value, dgvSurplusList.Rows(i).Cells.Item("colSURPLUS_DATE").Value)) AndAlso
+                       arrRow(2) = IIf(IsDBNull(dgvSurplusList.Rows(i).Cells.Item("colSURPLUS_GAKU").Value), dgvSurplusList.Rows(i).Cells.Item("colSURPLUS_GAKU1").Value, dgvSurplusList.Rows(i).Cells.Item("colSURPLUS_GAKU").Value) Then
+                        ' The current column is kept and only the row moves.
+                        dgvSurplusList.CurrentCell = dgvSurplusList(dgvSurplusList.CurrentCell.ColumnIndex, i)
                         Exit For
                     End If
                 Next
