@@ -532,7 +532,7 @@ Partial Public Class frmKeiyakuEnt
                         Return False
                     End If
                     '1行の税額が空の場合 ★税区分=2の場合
-                    If String.IsNullOrWhiteSpace(_tarGrid.Rows(i).Cells(4).Value.ToString) Then
+                    If String.IsNullOrWhiteSpace(com.FncConvEmpty(_tarGrid.Rows(i).Cells(4).Value)) Then
 
                         comMsg.DispMsg("E0002", _strDefaultFormText, "税額")
 
@@ -547,7 +547,7 @@ Partial Public Class frmKeiyakuEnt
 
                 '1行の税額が空の場合
                 If FncConvZeno(_tarGrid.Rows(i).Cells(2).Value).Equals(3) Then
-                    If String.IsNullOrWhiteSpace(_tarGrid.Rows(i).Cells(4).Value.ToString) Then
+                    If String.IsNullOrWhiteSpace(com.FncConvEmpty(_tarGrid.Rows(i).Cells(4).Value)) Then
 
                         comMsg.DispMsg("E0002", _strDefaultFormText, "税額")
 

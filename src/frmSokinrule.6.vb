@@ -269,7 +269,7 @@ Partial Public Class frmSokinrule
                 End If
                 '外税・非課税
                 If _tarGrid.Rows(rowIndex).Cells(2).Value.Equals(2) Or _tarGrid.Rows(rowIndex).Cells(2).Value.Equals(3) Then
-                    If String.IsNullOrWhiteSpace(_tarGrid.Rows(rowIndex).Cells(4).Value.ToString) Then
+                    If String.IsNullOrWhiteSpace(com.FncConvEmpty(_tarGrid.Rows(rowIndex).Cells(4).Value)) Then
                         comMsg.DispMsg("E0002", Me.Text, "税額")
                         tabSokin1.SelectedTab = tabRule
                         _tarGrid.Focus()
@@ -311,7 +311,7 @@ Partial Public Class frmSokinrule
                 work = com.FncConvZeno(_tarGrid.Rows(rowIndex).Cells(2).Value)
                 If work.Equals(3) Then
                     '非課税の時
-                    If String.IsNullOrWhiteSpace(_tarGrid.Rows(rowIndex).Cells(4).Value.ToString) Then
+                    If String.IsNullOrWhiteSpace(com.FncConvEmpty(_tarGrid.Rows(rowIndex).Cells(4).Value)) Then
                         comMsg.DispMsg("E0002", _strDefaultFormText, "税額")
                         tabSokin1.SelectedTab = tabRule
                         _tarGrid.Focus()
