@@ -55,9 +55,9 @@ Partial Public Class frmKeiyakuEnt
                     'データは既に他のユーザーにより更新されています。
                     comMsg.DispMsg("E0030", Me.Text)
                     btnExc.Focus()
-                    ' The return value here is 0, as on a commit. The conflict is reported only
-                    ' through the E0030 message.
-                    Return 0
+                    ' Nothing was written, so the conflict returns 9 like any other failure.
+                    tran.Rollback()
+                    Return 9
                 End If
 
                 ' With lblCancel visible only upKeiyaku runs. No new revision, remittance rules or
@@ -837,14 +837,14 @@ Partial Public Class frmKeiyakuEnt
                                        ByVal _strTimeout As String) As Boolean
 
         Dim log As ILog = LogManager.GetLogger(System.Reflection.MethodBase.GetCurrentMethod().Name)
-        Dim _flgResult As Boolean = False
+        Dim _flgResult As Boolean = True
         Dim _tblResult As DataTable
 
         Try
             _tblResult = getSeikyuKeiyaku(command)
 
             For i As Integer = 0 To _tblResult.Rows.Count - 1
-                ' _flgResult starts False, so the i = 0 test lets the first ID through. After any
+                ' The i = 0 test lets the first ID through. After any
                 ' failure every later ID is skipped and False is returned.
                 If i = 0 OrElse _flgResult Then
                     ' For each ID the delSeikyum call comes before delSeikyu, and delSeikyu runs

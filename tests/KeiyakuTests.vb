@@ -207,6 +207,14 @@ Public Class KeiyakuTests
         Assert.Equal(1, CInt(Db.Scalar("SELECT COUNT(*) FROM T_KEIYAKU WHERE KYS_ID = 60 AND DFG = 0")))
         Assert.Equal(0, Ky.Invoices(60, 61).Rows.Count)
         Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM T_KEIYAKU WHERE KYS_ID = 61 AND DFG = 0")))
+
+        ' a contract with no invoices (saved with empty billing grids) is deleted too
+        Assert.Contains("完了", Ky.Register(list, 60, 1, 61))
+        ent = Ky.Open(list, 60, "102", list.btnKeiyakuDel)
+        Ui.Click(ent.btnExc)
+        Ui.Answer(DialogResult.Yes)
+        Assert.Contains("完了", Ui.Answer())
+        Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM T_KEIYAKU WHERE KYS_ID = 61")))
         Ui.CloseAll()
     End Sub
 
