@@ -92,6 +92,11 @@ Partial Public Class frmKeiyakuEnt
 
         _blnFirst = True
 
+        '日割計算
+        If Not String.IsNullOrWhiteSpace(txtKeiyaku_kikan_from.Text) AndAlso sCompanyInfo.Autohiwaricalc = 1 Then
+            btnHiwari_Click(sender, e)
+        End If
+
     End Sub
 
     ''' <summary>
@@ -148,6 +153,7 @@ Partial Public Class frmKeiyakuEnt
                 txtRoom_no.Focus()
                 txtRoom_no.SelectAll()
                 _isValidationFailed = True
+                _blnFirst = True
                 Exit Sub
             End If
 
@@ -189,6 +195,7 @@ Partial Public Class frmKeiyakuEnt
             dgvKoshin_koujo.Rows.Clear()
             _isValidationFailed = False
         End If
+        _blnFirst = True
     End Sub
 
     Private Function getRoomNo() As DataTable
@@ -252,7 +259,7 @@ Partial Public Class frmKeiyakuEnt
             If Not String.IsNullOrWhiteSpace(cmbNyukin_kouza1.SelectedValue.ToString) Then
                 ' Takes the text after the first ":" and splits it on tabs. It needs at least five
                 ' fields, filled into the five labels in order, or the indexing below throws.
-                str = Split(cmbNyukin_kouza1.Text.Substring(cmbNyukin_kouza1.Text.IndexOf(":") + 1, cmbNyukin_kouza1.Text.Length - 2), vbTab)
+                str = Split(cmbNyukin_kouza1.Text.Substring(cmbNyukin_kouza1.Text.IndexOf(":") + 1), vbTab)
                 lblKinyu1.Text = str(0)
                 lblShien1.Text = str(1)
                 lblKozashubetsu1.Text = str(2)
@@ -262,7 +269,7 @@ Partial Public Class frmKeiyakuEnt
 
             cmbNyukin_kouza2.SelectedValue = dtbResult.Rows(0)("NYUKIN_KOUZA2")
             If Not String.IsNullOrWhiteSpace(cmbNyukin_kouza2.SelectedValue.ToString) Then
-                str = Split(cmbNyukin_kouza2.Text.Substring(cmbNyukin_kouza2.Text.IndexOf(":") + 1, cmbNyukin_kouza2.Text.Length - 2), vbTab)
+                str = Split(cmbNyukin_kouza2.Text.Substring(cmbNyukin_kouza2.Text.IndexOf(":") + 1), vbTab)
                 lblKinyu2.Text = str(0)
                 lblShien2.Text = str(1)
                 lblKozashubetsu2.Text = str(2)

@@ -488,7 +488,7 @@ Partial Public Class frmKeiyakuEnt
                 Dim arrKozaSplit As String()
 
                 'チェックされている場合はテキストフィールドに名前を出力する
-                arrKozaSplit = Split(cmbNyukin_kouza1.Text.Substring(cmbNyukin_kouza1.Text.IndexOf(":") + 1, cmbNyukin_kouza1.Text.Length - 2), vbTab)
+                arrKozaSplit = Split(cmbNyukin_kouza1.Text.Substring(cmbNyukin_kouza1.Text.IndexOf(":") + 1), vbTab)
                 lblKinyu1.Text = arrKozaSplit(0)                                'MSTから銀行名を出力
                 lblShien1.Text = arrKozaSplit(1)                                'MSTから支店名を出力
                 lblKozashubetsu1.Text = arrKozaSplit(2)                         'MSTから預金種別を出力
@@ -524,7 +524,7 @@ Partial Public Class frmKeiyakuEnt
                 Dim arrKozaSplit As String()
 
                 'チェックされている場合はテキストフィールドに名前を出力する
-                arrKozaSplit = Split(cmbNyukin_kouza2.Text.Substring(cmbNyukin_kouza2.Text.IndexOf(":") + 1, cmbNyukin_kouza2.Text.Length - 2), vbTab)
+                arrKozaSplit = Split(cmbNyukin_kouza2.Text.Substring(cmbNyukin_kouza2.Text.IndexOf(":") + 1), vbTab)
                 lblKinyu2.Text = arrKozaSplit(0)                                'MSTから銀行名を出力
                 lblShien2.Text = arrKozaSplit(1)                                'MSTから支店名を出力
                 lblKozashubetsu2.Text = arrKozaSplit(2)                         'MSTから預金種別を出力
