@@ -24,8 +24,8 @@ Partial Public Class frmKeiyakuEnt
 
             Dim dtM_Owner As DataTable = CommonMdl.GetDataTable(strSql.ToString(), dsParam)
             logger.Info(CommonMdl.mdlCommandTextWithParameters)
-            ' When no owner row is found, the message is shown and only the main account combo is
-            ' unbound. The other account combos keep what they held.
+            ' When no owner row is found, the message is shown and every account combo is
+            ' unbound, so no combo keeps the previous owner's accounts.
             If dtM_Owner.Rows.Count = 0 Then
 
                 comMsg.DispMsg("E0100", _strDefaultFormText, txtSokinsaki.Text, "家主マスタ", "", "", "")
@@ -33,6 +33,10 @@ Partial Public Class frmKeiyakuEnt
                 lblYanushi.Text = ""
                 lblKoza.Text = ""
                 cmbSokinsaki_kouza_seq.DataSource = Nothing
+                cmbKoteiSokin.DataSource = Nothing
+                cmbSokin1.DataSource = Nothing
+                cmbSokin2.DataSource = Nothing
+                cmbFraction_recording.DataSource = Nothing
             Else
                 lblYanushi.Text = CStr(dtM_Owner.Rows.Item(0).Item("OWNER_MEI"))
                 lblKoza.Text = ""
@@ -97,6 +101,7 @@ Partial Public Class frmKeiyakuEnt
             ' A failure in either query lands here and shows E0028. Only the stack trace is
             ' logged, without the exception message.
             comMsg.DispMsg("E0028", _strDefaultFormText, "家主口座情報の取得", "", "", "", "")
+            _beforeSokinsaki = ""
             logger.Error(ex.StackTrace)
         End Try
     End Sub
@@ -113,10 +118,10 @@ Partial Public Class frmKeiyakuEnt
                 ' up. Leaving the box again without a change keeps the chosen accounts and
                 ' amounts.
                 If Not _beforeSokinsaki = txtSokinsaki.Text Then
-                    getSokinsakikouza()
                     ' The id is recorded even when the owner was not found, so re-entering the
                     ' same unknown id does not query again.
                     _beforeSokinsaki = txtSokinsaki.Text
+                    getSokinsakikouza()
                     lblKoza.Text = ""
                     lblKoteiKoza.Text = ""
                     txtSokin.Text = ""
@@ -446,6 +451,7 @@ Partial Public Class frmKeiyakuEnt
         If TypeOf e.Control Is DataGridViewTextBoxEditingControl Then
             'ソースをキャスト
             TextEditCtrl = CType(e.Control, DataGridViewTextBoxEditingControl)
+            RemoveHandler TextEditCtrl.KeyPress, AddressOf TextEditCtrl_KeyPress
             'イベント追加
             AddHandler TextEditCtrl.KeyPress, AddressOf TextEditCtrl_KeyPress
         End If
@@ -456,6 +462,7 @@ Partial Public Class frmKeiyakuEnt
         If TypeOf e.Control Is DataGridViewTextBoxEditingControl Then
             'ソースをキャスト
             TextEditCtrl = CType(e.Control, DataGridViewTextBoxEditingControl)
+            RemoveHandler TextEditCtrl.KeyPress, AddressOf TextEditCtrl_KeyPress
             'イベント追加
             AddHandler TextEditCtrl.KeyPress, AddressOf TextEditCtrl_KeyPress
         End If
@@ -466,6 +473,7 @@ Partial Public Class frmKeiyakuEnt
         If TypeOf e.Control Is DataGridViewTextBoxEditingControl Then
             'ソースをキャスト
             TextEditCtrl = CType(e.Control, DataGridViewTextBoxEditingControl)
+            RemoveHandler TextEditCtrl.KeyPress, AddressOf TextEditCtrl_KeyPress
             'イベント追加
             AddHandler TextEditCtrl.KeyPress, AddressOf TextEditCtrl_KeyPress
         End If
