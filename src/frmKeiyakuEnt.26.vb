@@ -32,7 +32,7 @@ Partial Public Class frmKeiyakuEnt
                     If dgvYokutsuki.Rows.Count > 1 Then
 
                         'ш╪└╦кы╕бйсяб▓╩гч╩гтоИ╬╓к╘
-                        If String.IsNullOrWhiteSpace(dgvTougetsu.Rows(dgvTougetsu.Rows.Count - 2).Cells("cmbTougetsu_Nyukin").Value) = True Then
+                        If dgvTougetsu.Rows.Count > 1 AndAlso String.IsNullOrWhiteSpace(dgvTougetsu.Rows(dgvTougetsu.Rows.Count - 2).Cells("cmbTougetsu_Nyukin").Value) = True Then
 
                             'qе╔еж ~ qе╔е╫е╟е╞дл╔╘д╖
                             dgvTougetsu.Rows(dgvTougetsu.Rows.Count - 2).Cells("cmbTougetsu_Nyukin").Value = dgvYokutsuki.Rows(dgvYokutsuki.CurrentRow.Index).Cells("cmbYokutsuki_Nyukin").Value
@@ -42,7 +42,7 @@ Partial Public Class frmKeiyakuEnt
                         End If
 
                         'че╟еж ~ дл╔╘д╖
-                        If String.IsNullOrWhiteSpace(dgvJikaiMaitsuki.Rows(dgvJikaiMaitsuki.Rows.Count - 2).Cells("cmbJikaiMaitsuki_Nyukin").Value) = True Then
+                        If dgvJikaiMaitsuki.Rows.Count > 1 AndAlso String.IsNullOrWhiteSpace(dgvJikaiMaitsuki.Rows(dgvJikaiMaitsuki.Rows.Count - 2).Cells("cmbJikaiMaitsuki_Nyukin").Value) = True Then
 
                             ' Rows.Count - 2 is the last row before the trailing row. The payment
                             ' type picked here is copied only into a blank cell, so a choice
@@ -58,7 +58,7 @@ Partial Public Class frmKeiyakuEnt
 
                             ' dgvMaitsuki is filled only when chkNyukin returns True for this
                             ' payment type. Like the other grids, only a blank cell is filled.
-                            If String.IsNullOrWhiteSpace(dgvMaitsuki.Rows(dgvMaitsuki.Rows.Count - 2).Cells("cmbMaitsuki_Nyukin").Value) = True Then
+                            If dgvMaitsuki.Rows.Count > 1 AndAlso String.IsNullOrWhiteSpace(dgvMaitsuki.Rows(dgvMaitsuki.Rows.Count - 2).Cells("cmbMaitsuki_Nyukin").Value) = True Then
 
                                 dgvMaitsuki.Rows(dgvMaitsuki.Rows.Count - 2).Cells("cmbMaitsuki_Nyukin").Value = dgvYokutsuki.Rows(e.RowIndex).Cells("cmbYokutsuki_Nyukin").Value
                                 '╢с╕бй╘
