@@ -73,10 +73,13 @@ Partial Public Class frmKeiyakuEnt
                     End If
                 Else
                     ' Any non-numeric entry in columns 1, 4, 7 or 8, including a cleared cell,
-                    ' blanks the row's amount and tax; this path leaves the grand total label as
-                    ' it was.
+                    ' blanks the row's amount and tax, and the grand total label is then
+                    ' recalculated.
                     dgvKeiyakusha.Rows(rowNo).Cells("txtKeiyakusha_Seikyugaku").Value = ""
                     dgvKeiyakusha.Rows(rowNo).Cells("txtKeiyakusha_Zeigaku").Value = ""
+
+                    ' 列の集計計算を実行
+                    calc_dgvKeiyakusha()
                 End If
             Case 2, 3
                 If colNo = 2 Then
@@ -197,9 +200,12 @@ Partial Public Class frmKeiyakuEnt
                         calc_dgvGyosha()
                     End If
                 Else
-                    ' A non-numeric entry blanks the amount and tax without refreshing the total.
+                    ' A non-numeric entry blanks the amount and tax, and the total is refreshed.
                     dgvGyosha.Rows(rowNo).Cells("txtGyosha_Kingaku").Value = ""
                     dgvGyosha.Rows(rowNo).Cells("txtGyosha_Zeigaku").Value = ""
+
+                    ' 列の集計計算を実行
+                    calc_dgvGyosha()
                 End If
             Case 2, 3
                 If colNo = 2 Then
@@ -325,10 +331,13 @@ Partial Public Class frmKeiyakuEnt
                         End If
                     End If
                 Else
-                    ' A non-numeric entry in columns 1, 4, 7 or 8 blanks the amount and tax; the
-                    ' total is not refreshed on this path.
+                    ' A non-numeric entry in columns 1, 4, 7 or 8 blanks the amount and tax, and
+                    ' the total is then refreshed.
                     dgvJikai.Rows(rowNo).Cells("txtJikai_Seikyugaku").Value = ""
                     dgvJikai.Rows(rowNo).Cells("txtJikai_Zeigaku").Value = ""
+
+                    ' 列の集計計算を実行
+                    calc_dgvJikai()
                 End If
             Case 2, 3
                 If colNo = 2 Then

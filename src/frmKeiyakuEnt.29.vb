@@ -99,6 +99,7 @@ Partial Public Class frmKeiyakuEnt
                 Else
                     dgvJikaiMaitsuki.Rows(rowNo).Cells("txtJikaiMaitsuki_Seikyugaku").Value = ""
                     dgvJikaiMaitsuki.Rows(rowNo).Cells("txtJikaiMaitsuki_Zeigaku").Value = ""
+                    calc_dgvJikaiMaitsuki()
                 End If
 
             ' A change in column 2 is handled as a change of tax category, a change in column 3 as
