@@ -376,8 +376,8 @@ Partial Public Class frmKeiyakuEnt
 
             txtHosho_gys_id.Text = _hoshoGysID
 
-            ' The Text values set on the contract class and renewal combos are overwritten further
-            ' down by SelectedValue = 1.
+            ' The contract class and renewal combos fall back to SelectedValue = 1 further down
+            ' only when no value was passed in.
             cmbKeiyaku_renew_flg.Text = _keiyakuRenewKbn
 
             ' The remittance account controls stay disabled until a remittance destination is
@@ -395,10 +395,14 @@ Partial Public Class frmKeiyakuEnt
             txtKeiyaku_kakutei_date.Value = Format(DateTime.Now, "yyyy/MM/dd")
 
             '契約分類は初期値契約
-            cmbKeiyaku_class_cd.SelectedValue = 1
+            If String.IsNullOrEmpty(_keiyakuClass) Then
+                cmbKeiyaku_class_cd.SelectedValue = 1
+            End If
 
             '更新区分は初期値、更新なし
-            cmbKeiyaku_renew_flg.SelectedValue = 1
+            If String.IsNullOrEmpty(_keiyakuRenewKbn) Then
+                cmbKeiyaku_renew_flg.SelectedValue = 1
+            End If
 
             ' Taken after the initial values are set, so they hold the starting state of these two
             ' fields.
