@@ -232,7 +232,7 @@ Partial Public Class frmKeiyakuEnt
         '契約終了日
         If _strBeforetxtKeiyaku_kikan_to.Equals(Me.txtKeiyaku_kikan_to.Value) Then
             _msg.DispMsg("E0105", _strDefaultFormText, "", "", "", "", "") '契約期間Toに変更がありません。更新対象データで改定情報を変更後、契約期間Toをこの画面上で変更してください。
-            txtKeiyaku_kikan_from.Focus()
+            txtKeiyaku_kikan_to.Focus()
             Exit Function
         Else
             ' To must be later than the previous To plus one day, which means at least the
@@ -296,7 +296,7 @@ Partial Public Class frmKeiyakuEnt
                     'エラー
                     _msg.DispMsg("E0030", Me.Text, "", "", "", "", "")
                     btnExc.Focus()
-                    Return 0
+                    _blnResult = False
                 Else
                     ' The new version always starts the day after the previous period's end,
                     ' whatever the user typed. This value is written to the screen before any
@@ -417,6 +417,7 @@ Partial Public Class frmKeiyakuEnt
             Dim dtResult As DataTable
 
             dtResult = getSeikyu_koshin(command, txtKeiyaku_id.Text)
+            If dtResult Is Nothing Then Return False
 
             ' If the query returns no rows, nothing is deleted and the result stays True.
             For intLp As Integer = 0 To dtResult.Rows.Count - 1
@@ -492,8 +493,9 @@ Partial Public Class frmKeiyakuEnt
             'エラー
             MessageBox.Show(ex.Message)
             _Log.Error(ex.StackTrace.ToString)
+            Return Nothing
         End Try
-        ' On an exception the empty table is returned, so the caller deletes nothing.
+        ' On an exception Nothing is returned, so the caller stops the renewal.
         Return dt
     End Function
     ''' <summary>
@@ -547,7 +549,7 @@ Partial Public Class frmKeiyakuEnt
 
                             'T_SEIKYUM_JIKAIの作成
                             _ParamD = setSeikyum_Jikai(_miseq, _Detno, dgvJikai.Rows(intLp), _CreateDate, _strTimeout)
-                            _RetB = com.insSeikyum(command, _ParamD)
+                            If _RetB = True Then _RetB = com.insSeikyum(command, _ParamD)
 
                             'INC START 2021.04.07
                             _Detno = _Detno + 1
