@@ -41,6 +41,8 @@ Partial Public Class frmKeiyakuEnt
             Case 0
                 ' Column 0 takes direct key input only, with the IME turned off.
                 dgvKys.ImeMode = ImeMode.Disable
+            Case Else
+                dgvKys.ImeMode = ImeMode.NoControl
         End Select
 
     End Sub
@@ -54,9 +56,11 @@ Partial Public Class frmKeiyakuEnt
     Private Sub dgvKys_EditingControlShowing(sender As Object, e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles dgvKys.EditingControlShowing
         If TypeOf e.Control Is DataGridViewTextBoxEditingControl Then
             Me.TextEditCtrl_dgvKys = CType(e.Control, DataGridViewTextBoxEditingControl)
-            ' The handler is attached for every text column but removed only when column 0 ends
-            ' editing.
-            AddHandler TextEditCtrl_dgvKys.KeyPress, AddressOf TextEditCtrl_dgvKys_KeyPress
+            ' The handler is attached only for column 0; any earlier one is removed first.
+            RemoveHandler TextEditCtrl_dgvKys.KeyPress, AddressOf TextEditCtrl_dgvKys_KeyPress
+            If dgvKys.CurrentCell.ColumnIndex = 0 Then
+                AddHandler TextEditCtrl_dgvKys.KeyPress, AddressOf TextEditCtrl_dgvKys_KeyPress
+            End If
         End If
 
     End Sub
