@@ -449,7 +449,7 @@ Partial Public Class frmKeiyakuEnt
                                                  _CreateDate,
                                                 _strTimeout)
 
-                            ret = com.insSeikyu(command, ds)
+                            If (ret) Then ret = com.insSeikyu(command, ds)
                         Next
                     End If
 
