@@ -444,6 +444,7 @@ Partial Public Class frmKeiyakuEnt
         Catch oExcept As Exception
             MessageBox.Show(oExcept.Message)
             log1.Error(oExcept.StackTrace.ToString)
+            Throw
         End Try
 
         Return dtResult
@@ -500,6 +501,7 @@ Partial Public Class frmKeiyakuEnt
         Catch oExcept As Exception
             MessageBox.Show(oExcept.Message)
             log1.Error(oExcept.StackTrace.ToString)
+            Throw
         End Try
 
         Return dtResult
@@ -538,7 +540,7 @@ Partial Public Class frmKeiyakuEnt
 
             If sCompanyInfo.Seikyudate = 31 Then
                 '処理月度末日で請求の場合
-                tmpDate = _date.AddMonths(len)
+                tmpDate = New DateTime(_date.Year, _date.Month, 1).AddMonths(len)
                 tmpDate = tmpDate.AddMonths(1)
                 rtnDate = tmpDate.AddDays(-1)
             Else
@@ -551,7 +553,7 @@ Partial Public Class frmKeiyakuEnt
                     rtnDate = DateTime.Parse(strSeikyu)
                 Else
                     '存在しない場合は月度末を返す
-                    tmpDate = _date.AddMonths(len)
+                    tmpDate = New DateTime(_date.Year, _date.Month, 1).AddMonths(len)
                     tmpDate = tmpDate.AddMonths(1)
                     rtnDate = tmpDate.AddDays(-1)
                 End If
@@ -610,6 +612,7 @@ Partial Public Class frmKeiyakuEnt
         Catch oExcept As Exception
             MessageBox.Show(oExcept.Message)
             log1.Error(oExcept.StackTrace.ToString)
+            Throw
         End Try
 
         Return dtResult
@@ -656,7 +659,7 @@ Partial Public Class frmKeiyakuEnt
                 ' ORDER BY, so which one that is stays unfixed.
                 Return dtResult.Rows(0)("OWNER_ID")
             Else
-                ' -1 stands for no owner found and is also returned after an error.
+                ' -1 stands for no owner found. An error is passed on to the caller.
                 ' makeSeikyu_Cycle_Renew passes it on to the header rows as it is.
                 Return -1
             End If
@@ -664,7 +667,7 @@ Partial Public Class frmKeiyakuEnt
         Catch oExcept As Exception
             MessageBox.Show(oExcept.Message)
             log1.Error(oExcept.StackTrace)
-            Return -1
+            Throw
         End Try
 
     End Function
