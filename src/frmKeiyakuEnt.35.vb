@@ -248,13 +248,17 @@ Partial Public Class frmKeiyakuEnt
                 newRow.Item("TAX_GAKU") = ""
             Else
                 ' The Nothing test above checks txtTougetsu_Zeigaku in both cases. In case 2 the
-                ' value is read from hidTougetsu_Freerent_Zei instead, and that cell is not tested
-                ' for Nothing before ToString. Any _kbn other than 1 or 2 leaves TAX_GAKU unset.
+                ' value is read from hidTougetsu_Freerent_Zei instead, and that cell is tested
+                ' for Nothing separately before ToString. Any _kbn other than 1 or 2 leaves TAX_GAKU unset.
                 Select Case _kbn
                     Case 1
                         newRow.Item("TAX_GAKU") = IIf(String.IsNullOrWhiteSpace(row.Cells("txtTougetsu_Zeigaku").Value.ToString), "", row.Cells("txtTougetsu_Zeigaku").Value)    '消費税額
                     Case 2
-                        newRow.Item("TAX_GAKU") = IIf(String.IsNullOrWhiteSpace(row.Cells("hidTougetsu_Freerent_Zei").Value.ToString), "", row.Cells("hidTougetsu_Freerent_Zei").Value)    '消費税額
+                        If IsNothing(row.Cells("hidTougetsu_Freerent_Zei").Value) Then
+                            newRow.Item("TAX_GAKU") = ""
+                        Else
+                            newRow.Item("TAX_GAKU") = IIf(String.IsNullOrWhiteSpace(row.Cells("hidTougetsu_Freerent_Zei").Value.ToString), "", row.Cells("hidTougetsu_Freerent_Zei").Value)    '消費税額
+                        End If
                 End Select
             End If
 
