@@ -70,7 +70,7 @@ Partial Public Class frmKeiyakuEnt
                                 If dgvJikaiMaitsuki.Rows(ii).Cells("cmbJikaiMaitsuki_Nyukin").Value = dgvYokutsuki.Rows(e.RowIndex).Cells("cmbYokutsuki_Nyukin").Value Then
                                     blnCheck = False
                                     rowIndex(1) = ii
-                                    Call SetAutoDgvJikaiMaitsuki(rowIndex(1))
+                                    Call SetAutoDgvJikaiMaitsuki(e.RowIndex)
                                     Exit For
                                 Else
                                     blnCheck = True
@@ -86,7 +86,7 @@ Partial Public Class frmKeiyakuEnt
                                 Call SetDefaultValueDgvJikaiMaitsuki(rowIndex(1))
                             Else
                                 dgvJikaiMaitsuki.Rows(rowIndex(1)).Cells("cmbJikaiMaitsuki_Nyukin").Value = dgvYokutsuki.Rows(e.RowIndex).Cells("cmbYokutsuki_Nyukin").Value
-                                Call SetAutoDgvJikaiMaitsuki(rowIndex(1))
+                                Call SetAutoDgvJikaiMaitsuki(e.RowIndex)
                             End If
                         End If
 
@@ -115,7 +115,6 @@ Partial Public Class frmKeiyakuEnt
                                 dgvMaitsuki.Rows(dgvMaitsuki.Rows.Count - 2).Cells("cmbMaitsuki_Nyukin").Value = dgvYokutsuki.Rows(dgvYokutsuki.CurrentRow.Index).Cells("cmbYokutsuki_Nyukin").Value
                                 rowIndex(2) = dgvMaitsuki.Rows.Count - 2
                             Else
-                                dgvMaitsuki.Rows.Add()
                                 dgvMaitsuki.Rows(rowIndex(2)).Cells("cmbMaitsuki_Nyukin").Value = dgvYokutsuki.Rows(dgvYokutsuki.CurrentRow.Index).Cells("cmbYokutsuki_Nyukin").Value
                             End If
                         End If
