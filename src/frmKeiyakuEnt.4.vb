@@ -143,7 +143,7 @@ Partial Public Class frmKeiyakuEnt
             cmbNyukin_kouza1.SelectedValue = Dt.Rows(0)("NYUKIN_KOUZA1")
             If Not String.IsNullOrWhiteSpace(cmbNyukin_kouza1.SelectedValue.ToString) Then
                 'コンボボックス選択文字列を分割
-                Dim strSpl As String() = Split(Me.cmbNyukin_kouza1.Text.Substring(Me.cmbNyukin_kouza1.Text.IndexOf(":") + 1, Me.cmbNyukin_kouza1.Text.Length - 2), vbTab)
+                Dim strSpl As String() = Split(Me.cmbNyukin_kouza1.Text.Substring(Me.cmbNyukin_kouza1.Text.IndexOf(":") + 1), vbTab)
                 lblKinyu1.Text = strSpl(0)
                 lblShien1.Text = strSpl(1)
                 lblKozashubetsu1.Text = strSpl(2)
@@ -154,7 +154,7 @@ Partial Public Class frmKeiyakuEnt
             cmbNyukin_kouza2.SelectedValue = Dt.Rows(0)("NYUKIN_KOUZA2")
             If Not String.IsNullOrWhiteSpace(cmbNyukin_kouza2.SelectedValue.ToString) Then
                 'コンボボックス選択文字列を分割
-                Dim strSpl As String() = Split(Me.cmbNyukin_kouza2.Text.Substring(Me.cmbNyukin_kouza2.Text.IndexOf(":") + 1, Me.cmbNyukin_kouza2.Text.Length - 2), vbTab)
+                Dim strSpl As String() = Split(Me.cmbNyukin_kouza2.Text.Substring(Me.cmbNyukin_kouza2.Text.IndexOf(":") + 1), vbTab)
                 lblKinyu2.Text = strSpl(0)
                 lblShien2.Text = strSpl(1)
                 lblKozashubetsu2.Text = strSpl(2)
@@ -259,6 +259,7 @@ Partial Public Class frmKeiyakuEnt
             Cursor.Current = Cursors.WaitCursor
 
             Dt = GetDataTable(stbSQL.ToString(), Tentant_Dt)
+            dgvKys.Rows.Clear()
 
             log.Info(mdlCommandTextWithParameters)
 
