@@ -189,7 +189,7 @@ Partial Public Class frmKeiyakuEnt
             ' lblKoza keeps its earlier text.
             If Not IsNothing(cmbSokinsaki_kouza_seq.SelectedValue) Then
                 If Not String.IsNullOrWhiteSpace(cmbSokinsaki_kouza_seq.SelectedValue.ToString) Then
-                    lblKoza.Text = cmbSokinsaki_kouza_seq.Text.Substring(cmbSokinsaki_kouza_seq.Text.IndexOf(":") + 1, cmbSokinsaki_kouza_seq.Text.Length - 2)
+                    lblKoza.Text = cmbSokinsaki_kouza_seq.Text.Substring(cmbSokinsaki_kouza_seq.Text.IndexOf(":") + 1)
                 End If
             End If
 

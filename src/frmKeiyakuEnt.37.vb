@@ -243,7 +243,7 @@ Partial Public Class frmKeiyakuEnt
             If Not String.IsNullOrWhiteSpace(cmbKoteiSokin.SelectedValue.ToString) Then
                 ' The label shows the combo text starting just after the first colon. With no
                 ' colon, IndexOf gives -1, so the text is taken from its start.
-                lblKoteiKoza.Text = cmbKoteiSokin.Text.Substring(cmbKoteiSokin.Text.IndexOf(":") + 1, cmbKoteiSokin.Text.Length - 2)
+                lblKoteiKoza.Text = cmbKoteiSokin.Text.Substring(cmbKoteiSokin.Text.IndexOf(":") + 1)
             Else
                 ' A blank selected value clears the label instead of keeping the previous account.
                 lblKoteiKoza.Text = ""
@@ -258,7 +258,7 @@ Partial Public Class frmKeiyakuEnt
 
         If Not IsNothing(cmbSokin1.SelectedValue.ToString) Then
             If Not String.IsNullOrWhiteSpace(cmbSokin1.SelectedValue.ToString) Then
-                lblKoza1.Text = cmbSokin1.Text.Substring(cmbSokin1.Text.IndexOf(":") + 1, cmbSokin1.Text.Length - 2)
+                lblKoza1.Text = cmbSokin1.Text.Substring(cmbSokin1.Text.IndexOf(":") + 1)
             Else
                 lblKoza1.Text = ""
             End If
@@ -271,7 +271,7 @@ Partial Public Class frmKeiyakuEnt
 
         If Not IsNothing(cmbSokin2.SelectedValue.ToString) Then
             If Not String.IsNullOrWhiteSpace(cmbSokin2.SelectedValue.ToString) Then
-                lblKoza2.Text = cmbSokin2.Text.Substring(cmbSokin2.Text.IndexOf(":") + 1, cmbSokin2.Text.Length - 2)
+                lblKoza2.Text = cmbSokin2.Text.Substring(cmbSokin2.Text.IndexOf(":") + 1)
             Else
                 lblKoza2.Text = ""
             End If

@@ -169,11 +169,9 @@ Partial Public Class frmKeiyakuEnt
 				If Not IsNothing(cmbSokinsaki_kouza_seq.SelectedValue) AndAlso
 					Not String.IsNullOrWhiteSpace(cmbSokinsaki_kouza_seq.SelectedValue.ToString) Then
 
-					' Takes the text after the first colon for Text.Length - 2 characters, which
-					' fits only when the colon is at index 0 or 1. For example, "1:ABC" gives
-					' start 2, length 3, "ABC". A later colon throws, and the outer Catch returns
-					' False.
-					Me.lblKoza.Text = Me.cmbSokinsaki_kouza_seq.Text.Substring(Me.cmbSokinsaki_kouza_seq.Text.IndexOf(":") + 1, Me.cmbSokinsaki_kouza_seq.Text.Length - 2)
+					' Takes all of the text after the first colon. For example, "1:ABC" gives
+					' "ABC".
+					Me.lblKoza.Text = Me.cmbSokinsaki_kouza_seq.Text.Substring(Me.cmbSokinsaki_kouza_seq.Text.IndexOf(":") + 1)
 
 				End If
 
@@ -200,7 +198,7 @@ Partial Public Class frmKeiyakuEnt
 								cmbKoteiSokin.SelectedValue = dtSaki.Rows(intCnt).Item("OWN_SEQ_NO")
 								If Not IsNothing(cmbKoteiSokin.SelectedValue) Then
 									If Not String.IsNullOrWhiteSpace(cmbKoteiSokin.SelectedValue.ToString) Then
-										Me.lblKoteiKoza.Text = Me.cmbKoteiSokin.Text.Substring(Me.cmbKoteiSokin.Text.IndexOf(":") + 1, Me.cmbKoteiSokin.Text.Length - 2)
+										Me.lblKoteiKoza.Text = Me.cmbKoteiSokin.Text.Substring(Me.cmbKoteiSokin.Text.IndexOf(":") + 1)
 									Else
 										Me.lblKoteiKoza.Text = ""
 									End If
@@ -214,7 +212,7 @@ Partial Public Class frmKeiyakuEnt
 								cmbSokin1.SelectedValue = dtSaki.Rows(intCnt).Item("OWN_SEQ_NO")
 								If Not IsNothing(cmbSokin1.SelectedValue) Then
 									If Not String.IsNullOrWhiteSpace(cmbSokin1.SelectedValue.ToString) Then
-										Me.lblKoza1.Text = Me.cmbSokin1.Text.Substring(Me.cmbSokin1.Text.IndexOf(":") + 1, Me.cmbSokin1.Text.Length - 2)
+										Me.lblKoza1.Text = Me.cmbSokin1.Text.Substring(Me.cmbSokin1.Text.IndexOf(":") + 1)
 									Else
 										Me.lblKoza1.Text = ""
 									End If
@@ -228,7 +226,7 @@ Partial Public Class frmKeiyakuEnt
 								cmbSokin2.SelectedValue = dtSaki.Rows(intCnt).Item("OWN_SEQ_NO")
 								If Not IsNothing(cmbSokin2.SelectedValue) Then
 									If Not String.IsNullOrWhiteSpace(cmbSokin2.SelectedValue.ToString) Then
-										Me.lblKoza2.Text = Me.cmbSokin2.Text.Substring(Me.cmbSokin2.Text.IndexOf(":") + 1, Me.cmbSokin2.Text.Length - 2)
+										Me.lblKoza2.Text = Me.cmbSokin2.Text.Substring(Me.cmbSokin2.Text.IndexOf(":") + 1)
 									Else
 										Me.lblKoza2.Text = ""
 									End If
@@ -286,10 +284,9 @@ Partial Public Class frmKeiyakuEnt
 				' Forces the handle as above so that clearing Text applies to the created control.
 				Dim hwnd As IntPtr = dtpShuryoDate.Handle
 				dtpShuryoDate.Text = ""
+				getSokin = True
 
 			End If
-
-			getSokin = True
 
 		Catch ex As Exception
 			MessageBox.Show(ex.Message)

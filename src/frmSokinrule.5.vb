@@ -120,7 +120,7 @@ Partial Public Class frmSokinrule
             cmbSokin.SelectedValue = dt.Rows(0)("SOKINSAKI_KOUZA_SEQ")
             If Not IsNothing(cmbSokin.SelectedValue) AndAlso Not String.IsNullOrWhiteSpace(cmbSokin.SelectedValue.ToString()) Then
                 ' With the colon as the second character, as in "1:ABC", this gives "ABC".
-                lblKoza.Text = cmbSokin.Text.Substring(cmbSokin.Text.IndexOf(":") + 1, cmbSokin.Text.Length - 2)
+                lblKoza.Text = cmbSokin.Text.Substring(cmbSokin.Text.IndexOf(":") + 1)
             End If
 
             txtUpdateTime.Text = com.CNGStringDateTime(dt.Rows(0)("UPDATETIME"))

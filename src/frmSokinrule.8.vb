@@ -77,7 +77,7 @@ Partial Public Class frmSokinrule
     Private Sub cmbSokin_SelectionChangeCommitted(sender As Object, e As System.EventArgs) Handles cmbSokin.SelectionChangeCommitted
         If Not IsNothing(cmbSokin.SelectedValue.ToString) Then
             If Not String.IsNullOrWhiteSpace(cmbSokin.SelectedValue.ToString) Then
-                lblKoza.Text = cmbSokin.Text.Substring(cmbSokin.Text.IndexOf(":") + 1, cmbSokin.Text.Length - 2)
+                lblKoza.Text = cmbSokin.Text.Substring(cmbSokin.Text.IndexOf(":") + 1)
             Else
                 ' A blank selection clears the shown account.
                 lblKoza.Text = ""
