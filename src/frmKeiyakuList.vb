@@ -16,6 +16,7 @@ Public Class frmKeiyakuList
     Private _ShowUserKensaku As Boolean = False             '利用者検索画面呼出フラグ
     Private _ShowKYSKensaku As Boolean = False              '契約者検索画面呼出フラグ
     Private _beforeBukkenNo As String = ""                  '検索物件番号
+    Private _kaiyakuChkError As Boolean = False             '解約情報確認エラーフラグ
     Dim sKeiyakuList As CommonStruct.KeiyakuList = New CommonStruct.KeiyakuList
     Public Property sUserMst As CommonStruct.UserMst = New CommonStruct.UserMst
     Public Property sKYSMst As CommonStruct.KYSMst = New CommonStruct.KYSMst
@@ -683,7 +684,9 @@ Public Class frmKeiyakuList
         End If
 
         ' A contract can have only one cancellation, so adding a second one is refused.
-        If chkKaiyakuExist(dgvKeiyakuList.Rows(dgvKeiyakuList.CurrentRow.Index).Cells("colKeiyaku_id").Value, dgvKeiyakuList.Rows(dgvKeiyakuList.CurrentRow.Index).Cells("colKy_seq").Value) = True Then
+        Dim blnExist As Boolean = chkKaiyakuExist(dgvKeiyakuList.Rows(dgvKeiyakuList.CurrentRow.Index).Cells("colKeiyaku_id").Value, dgvKeiyakuList.Rows(dgvKeiyakuList.CurrentRow.Index).Cells("colKy_seq").Value)
+        If _kaiyakuChkError Then Exit Sub
+        If blnExist = True Then
             msg.DispMsg("E0116", _strDefaultFormText, "解約情報", dgvKeiyakuList.Rows(dgvKeiyakuList.CurrentRow.Index).Cells("colKeiyaku_id").Value)
             Exit Sub
         Else
@@ -848,6 +851,7 @@ Public Class frmKeiyakuList
         Dim sLogName As String   ' ログ出力名
 
         '例外が発生する可能性がある処理を記述
+        _kaiyakuChkError = False
         Try
             Dim sbSql As New StringBuilder
             Dim dtResults As DataTable = New DataTable
@@ -879,6 +883,7 @@ Public Class frmKeiyakuList
 
         Catch ex As Exception
             msg.DispMsg("E0028", _strDefaultFormText, "解約情報表示")
+            _kaiyakuChkError = True
 
             'SQL例外ログ出力
             logger.Error(ex.StackTrace)
@@ -920,6 +925,7 @@ Public Class frmKeiyakuList
         '初期状態ではボタンは非活性とする
         Me.btnCsv.Enabled = False
         Me.btnKeiyakuUpd.Enabled = False
+        Me.btnKeiyakuDel.Enabled = False
         Me.btnCancelIns.Enabled = False
         Me.btnCancelUpd.Enabled = False
         Me.btnCancelDel.Enabled = False
