@@ -452,7 +452,7 @@ Public Class frmKeiyakuNyukin
     ''' Posts the entered date and payment type to every checked invoice inside one transaction.
     ''' Returns 0 when all were posted. Returns 1 when it committed but some checked invoices had no
     ''' outstanding lines, with the count in _intKeshikomiNonCnt. Returns 9 when the connection
-    ''' could not be opened, fncNyukin returned False, or an exception was caught.
+    ''' could not be opened, chkSeikyu failed, fncNyukin returned False, or an exception was caught.
     ''' </summary>
     Private Function IkkatsuNyukinSQL() As Integer
         Dim timeout As String
@@ -488,7 +488,9 @@ Public Class frmKeiyakuNyukin
                             dt = chkSeikyu(SqlCmd, dgvMinyukin.Rows(i).Cells("colSeikyuID").Value)
                             ' An invoice with no outstanding lines is counted, not treated as an
                             ' error, and ret keeps its previous value.
-                            If dt.Rows.Count > 0 Then
+                            If dt Is Nothing Then
+                                ret = False
+                            ElseIf dt.Rows.Count > 0 Then
                                 ' The date is passed as a 'yyyy/MM/dd' string, and currentDate as
                                 ' the timestamp.
                                 ret = com.fncNyukin(SqlCmd, dt, Format(txtNyukin.Value, "yyyy/MM/dd"), cmbNyukin_KBN.SelectedValue, 1, currentDate, timeout, "", Nothing).retBool
@@ -718,11 +720,11 @@ Public Class frmKeiyakuNyukin
 
 
             Catch ex As Exception
-                ' On an error the message is shown and logged and an empty table is returned.
-                ' IkkatsuNyukinSQL counts that as an invoice with nothing to clear, not as a
-                ' failure.
+                ' On an error the message is shown and logged and Nothing is returned.
+                ' IkkatsuNyukinSQL treats that as a failure and rolls back.
                 MessageBox.Show(ex.Message.ToString)
                 .Error(ex.StackTrace.ToString)
+                rtnTable = Nothing
             End Try
             Return rtnTable
         End With
