@@ -96,7 +96,7 @@ Partial Public Class frmKeiyakuNyukinDetail
         End If
 
         '相殺行選択理
-        If dgvSeikyu.Rows(dgvSeikyu.CurrentRow.Index).Cells("colKBN").Value = 2 Then
+        If dgvSeikyu.SelectedRows(0).Cells("colKBN").Value = 2 Then
 
             ' Lines with colKBN = 2 are offset lines, and payments cannot be entered against them.
             comMsg.DispMsg("E0034", _strDefaultFormText, "相殺", btnIns.Text)
@@ -107,7 +107,7 @@ Partial Public Class frmKeiyakuNyukinDetail
 
         ' Records the chosen line's hidden sequence number, read from the same row that is passed
         ' to the entry screen.
-        lblRow.Text = dgvSeikyu.Rows(dgvSeikyu.CurrentRow.Index).Cells("colSeikyuSeq_hid").Value
+        lblRow.Text = dgvSeikyu.SelectedRows(0).Cells("colSeikyuSeq_hid").Value
 
         ' A blank or whitespace-only _mode is passed on as "", so the entry screen never sees
         ' whitespace.
@@ -117,8 +117,8 @@ Partial Public Class frmKeiyakuNyukinDetail
             _frmKeiyakuNyukinEnt = New frmKeiyakuNyukinEnt(
                 Me,
                 1,
-                dgvSeikyu.Rows(dgvSeikyu.CurrentRow.Index).Cells("colSeikyu_hid").Value,
-                dgvSeikyu.Rows(dgvSeikyu.CurrentRow.Index).Cells("colSeikyuSeq_hid").Value,
+                dgvSeikyu.SelectedRows(0).Cells("colSeikyu_hid").Value,
+                dgvSeikyu.SelectedRows(0).Cells("colSeikyuSeq_hid").Value,
                 "", "", Nothing, _mode
                 ) With {
                 .Owner = Me
@@ -128,8 +128,8 @@ Partial Public Class frmKeiyakuNyukinDetail
             _frmKeiyakuNyukinEnt = New frmKeiyakuNyukinEnt(
             Me,
             1,
-            dgvSeikyu.Rows(dgvSeikyu.CurrentRow.Index).Cells("colSeikyu_hid").Value,
-            dgvSeikyu.Rows(dgvSeikyu.CurrentRow.Index).Cells("colSeikyuSeq_hid").Value,
+            dgvSeikyu.SelectedRows(0).Cells("colSeikyu_hid").Value,
+            dgvSeikyu.SelectedRows(0).Cells("colSeikyuSeq_hid").Value,
             "", "", Nothing, ""
             ) With {
             .Owner = Me

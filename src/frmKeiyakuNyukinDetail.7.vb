@@ -223,15 +223,15 @@ Partial Public Class frmKeiyakuNyukinDetail
             Exit Sub
         End If
         ' A line whose colKBN is 2 is already of the offset type, so it is refused here.
-        If dgvSeikyu.Rows(dgvSeikyu.CurrentRow.Index).Cells("colKBN").Value = 2 Then
+        If dgvSeikyu.SelectedRows(0).Cells("colKBN").Value = 2 Then
             comMsg.DispMsg("E0034", _strDefaultFormText, "相殺", btnSeikyuSokin.Text, "", "", "")
             Exit Sub
         End If
         ' The selected line's sequence number is stored in lblRow before the offset window opens.
-        lblRow.Text = dgvSeikyu.Rows(dgvSeikyu.CurrentRow.Index).Cells("colSeikyuSeq_hid").Value
+        lblRow.Text = dgvSeikyu.SelectedRows(0).Cells("colSeikyuSeq_hid").Value
 
         '画面起動
-        _frmSeikyuSokin = New frmSeikyuSokin(Me, dgvSeikyu.Rows(dgvSeikyu.CurrentRow.Index).Cells("colSeikyu_hid").Value, dgvSeikyu.Rows(dgvSeikyu.CurrentRow.Index).Cells("colSeikyuSeq_hid").Value) With {.Owner = Me}
+        _frmSeikyuSokin = New frmSeikyuSokin(Me, dgvSeikyu.SelectedRows(0).Cells("colSeikyu_hid").Value, dgvSeikyu.SelectedRows(0).Cells("colSeikyuSeq_hid").Value) With {.Owner = Me}
         _frmSeikyuSokin.Show()
         '画面を非活性化
         Me.Enabled = False
