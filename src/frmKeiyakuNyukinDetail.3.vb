@@ -13,37 +13,37 @@ Partial Public Class frmKeiyakuNyukinDetail
             Exit Sub
         End If
         '相殺の請求の場合（エラー）
-        If dgvSeikyu.Rows(dgvSeikyu.CurrentRow.Index).Cells("colKBN").Value = Enums.NyukinKBN.Sousai Then
+        If dgvSeikyu.SelectedRows(0).Cells("colKBN").Value = Enums.NyukinKBN.Sousai Then
             Call comMsg.DispMsg("E0034", _strDefaultFormText, "相殺", btnUpd.Text)
             Exit Sub
         End If
         '入金ID、SEQが存在しなかった場合（エラー）
-        If String.IsNullOrWhiteSpace(com.FncConvEmpty(dgvSeikyu.Rows(dgvSeikyu.CurrentRow.Index).Cells("colNyukinid").Value)) = True And
-            String.IsNullOrWhiteSpace(com.FncConvEmpty(dgvSeikyu.Rows(dgvSeikyu.CurrentRow.Index).Cells("colNyukinSeq").Value)) = True Then
+        If String.IsNullOrWhiteSpace(com.FncConvEmpty(dgvSeikyu.SelectedRows(0).Cells("colNyukinid").Value)) = True And
+            String.IsNullOrWhiteSpace(com.FncConvEmpty(dgvSeikyu.SelectedRows(0).Cells("colNyukinSeq").Value)) = True Then
             Call comMsg.DispMsg("E0122", _strDefaultFormText)
             Exit Sub
         End If
 
         ' The billing SEQ is kept in lblRow so that setData can select the same row again when the
         ' grid is reloaded.
-        lblRow.Text = dgvSeikyu.Rows(dgvSeikyu.CurrentRow.Index).Cells("colSeikyuSeq_hid").Value
+        lblRow.Text = dgvSeikyu.SelectedRows(0).Cells("colSeikyuSeq_hid").Value
         ' A non-empty _mode is passed on to the entry form. Otherwise an empty string is sent.
         If Not String.IsNullOrWhiteSpace(_mode) Then
             _frmKeiyakuNyukinEnt = New frmKeiyakuNyukinEnt(Me,
                                                    Enums.editMode.Upd,
-                                                   dgvSeikyu.Rows(dgvSeikyu.CurrentRow.Index).Cells("colSeikyu_hid").Value,
-                                                   dgvSeikyu.Rows(dgvSeikyu.CurrentRow.Index).Cells("colSeikyuSeq_hid").Value,
-                                                   dgvSeikyu.Rows(dgvSeikyu.CurrentRow.Index).Cells("colNyukinid").Value,
-                                                   dgvSeikyu.Rows(dgvSeikyu.CurrentRow.Index).Cells("colNyukinSeq").Value,
+                                                   dgvSeikyu.SelectedRows(0).Cells("colSeikyu_hid").Value,
+                                                   dgvSeikyu.SelectedRows(0).Cells("colSeikyuSeq_hid").Value,
+                                                   dgvSeikyu.SelectedRows(0).Cells("colNyukinid").Value,
+                                                   dgvSeikyu.SelectedRows(0).Cells("colNyukinSeq").Value,
                                                    Nothing,
                                                    _mode) With {.Owner = Me}
         Else
             _frmKeiyakuNyukinEnt = New frmKeiyakuNyukinEnt(Me,
                                                    Enums.editMode.Upd,
-                                                   dgvSeikyu.Rows(dgvSeikyu.CurrentRow.Index).Cells("colSeikyu_hid").Value,
-                                                   dgvSeikyu.Rows(dgvSeikyu.CurrentRow.Index).Cells("colSeikyuSeq_hid").Value,
-                                                   dgvSeikyu.Rows(dgvSeikyu.CurrentRow.Index).Cells("colNyukinid").Value,
-                                                   dgvSeikyu.Rows(dgvSeikyu.CurrentRow.Index).Cells("colNyukinSeq").Value,
+                                                   dgvSeikyu.SelectedRows(0).Cells("colSeikyu_hid").Value,
+                                                   dgvSeikyu.SelectedRows(0).Cells("colSeikyuSeq_hid").Value,
+                                                   dgvSeikyu.SelectedRows(0).Cells("colNyukinid").Value,
+                                                   dgvSeikyu.SelectedRows(0).Cells("colNyukinSeq").Value,
                                                    Nothing,
                                                    "") With {.Owner = Me}
         End If
@@ -62,13 +62,13 @@ Partial Public Class frmKeiyakuNyukinDetail
             Exit Sub
         End If
         '相殺の請求の場合（エラー）
-        If dgvSeikyu.Rows(dgvSeikyu.CurrentRow.Index).Cells("colKBN").Value = Enums.NyukinKBN.Sousai Then
+        If dgvSeikyu.SelectedRows(0).Cells("colKBN").Value = Enums.NyukinKBN.Sousai Then
             Call comMsg.DispMsg("E0034", _strDefaultFormText, "相殺", btnDel.Text)
             Exit Sub
         End If
         '入金ID、SEQが存在しなかった場合（エラー）
-        If String.IsNullOrWhiteSpace(com.FncConvEmpty(dgvSeikyu.Rows(dgvSeikyu.CurrentRow.Index).Cells("colNyukinid").Value)) = True And
-            String.IsNullOrWhiteSpace(com.FncConvEmpty(dgvSeikyu.Rows(dgvSeikyu.CurrentRow.Index).Cells("colNyukinSeq").Value)) = True Then
+        If String.IsNullOrWhiteSpace(com.FncConvEmpty(dgvSeikyu.SelectedRows(0).Cells("colNyukinid").Value)) = True And
+            String.IsNullOrWhiteSpace(com.FncConvEmpty(dgvSeikyu.SelectedRows(0).Cells("colNyukinSeq").Value)) = True Then
             Call comMsg.DispMsg("E0122", _strDefaultFormText)
             Exit Sub
         End If
@@ -76,19 +76,19 @@ Partial Public Class frmKeiyakuNyukinDetail
         If Not String.IsNullOrWhiteSpace(_mode) Then
             _frmKeiyakuNyukinEnt = New frmKeiyakuNyukinEnt(Me,
                                                    Enums.editMode.Del,
-                                                   dgvSeikyu.Rows(dgvSeikyu.CurrentRow.Index).Cells("colSeikyu_hid").Value,
-                                                   dgvSeikyu.Rows(dgvSeikyu.CurrentRow.Index).Cells("colSeikyuSeq_hid").Value,
-                                                   dgvSeikyu.Rows(dgvSeikyu.CurrentRow.Index).Cells("colNyukinid").Value,
-                                                   dgvSeikyu.Rows(dgvSeikyu.CurrentRow.Index).Cells("colNyukinSeq").Value,
+                                                   dgvSeikyu.SelectedRows(0).Cells("colSeikyu_hid").Value,
+                                                   dgvSeikyu.SelectedRows(0).Cells("colSeikyuSeq_hid").Value,
+                                                   dgvSeikyu.SelectedRows(0).Cells("colNyukinid").Value,
+                                                   dgvSeikyu.SelectedRows(0).Cells("colNyukinSeq").Value,
                                                    Nothing,
                                                    _mode) With {.Owner = Me}
         Else
             _frmKeiyakuNyukinEnt = New frmKeiyakuNyukinEnt(Me,
                                                    Enums.editMode.Del,
-                                                   dgvSeikyu.Rows(dgvSeikyu.CurrentRow.Index).Cells("colSeikyu_hid").Value,
-                                                   dgvSeikyu.Rows(dgvSeikyu.CurrentRow.Index).Cells("colSeikyuSeq_hid").Value,
-                                                   dgvSeikyu.Rows(dgvSeikyu.CurrentRow.Index).Cells("colNyukinid").Value,
-                                                   dgvSeikyu.Rows(dgvSeikyu.CurrentRow.Index).Cells("colNyukinSeq").Value,
+                                                   dgvSeikyu.SelectedRows(0).Cells("colSeikyu_hid").Value,
+                                                   dgvSeikyu.SelectedRows(0).Cells("colSeikyuSeq_hid").Value,
+                                                   dgvSeikyu.SelectedRows(0).Cells("colNyukinid").Value,
+                                                   dgvSeikyu.SelectedRows(0).Cells("colNyukinSeq").Value,
                                                    Nothing,
                                                    "") With {.Owner = Me}
         End If
@@ -408,7 +408,7 @@ Partial Public Class frmKeiyakuNyukinDetail
             lblBukkenmei.Text = dt2.Rows(0)("BUKKEN_MEI").ToString
             lblHeyabangou.Text = dt2.Rows(0)("ROOM_NO").ToString
             lblKeiyakusha.Text = dt2.Rows(0)("KYS_MEI").ToString
-            lblSeikyusaki.Text = dt2.Rows(0)("SKY_MEI")
+            lblSeikyusaki.Text = dt2.Rows(0)("SKY_MEI").ToString
             ' "0" is the no-date marker produced by ISNULL in the query.
             lblKeiyakubi.Text = IIf(dt2.Rows(0)("KEIYAKU_DATE") = "0", "", dt2.Rows(0)("KEIYAKU_DATE"))
             lblKeiyakukikanFrom.Text = IIf(dt2.Rows(0)("KEIYAKU_KIKAN_FROM") = "0", "", dt2.Rows(0)("KEIYAKU_KIKAN_FROM"))
