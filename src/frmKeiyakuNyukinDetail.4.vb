@@ -189,7 +189,7 @@ Partial Public Class frmKeiyakuNyukinDetail
             lblBukkenmei.Text = dt.Rows(0)("BUKKEN_MEI").ToString
             lblHeyabangou.Text = dt.Rows(0)("ROOM_NO").ToString
             lblKeiyakusha.Text = dt.Rows(0)("KYS_MEI").ToString
-            lblSeikyusaki.Text = dt.Rows(0)("SKY_MEI")
+            lblSeikyusaki.Text = dt.Rows(0)("SKY_MEI").ToString
             lblKeiyakubi.Text = IIf(dt.Rows(0)("KEIYAKU_DATE") = "0", "", dt.Rows(0)("KEIYAKU_DATE"))
             lblKeiyakukikanFrom.Text = IIf(dt.Rows(0)("KEIYAKU_KIKAN_FROM") = "0", "", dt.Rows(0)("KEIYAKU_KIKAN_FROM"))
             lblKeiyakukikanTo.Text = IIf(dt.Rows(0)("KEIYAKU_KIKAN_TO") = "0", "", dt.Rows(0)("KEIYAKU_KIKAN_TO"))
