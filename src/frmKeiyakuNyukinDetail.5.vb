@@ -94,6 +94,7 @@ Partial Public Class frmKeiyakuNyukinDetail
             _sql.Append("  AND KBN.KBN_CD =T_JISHA_PAY.TAX_KBN ")
             _sql.Append("  AND T_JISHA_PAY.PAY_KBN = " & 100)
             _sql.Append("  AND T_JISHA_PAY.SOUSAI_FLG = 0 ")
+            _sql.Append(" ORDER BY KBN, SEIKYU_ID, SEIKYU_SEQ_NO, NYUKIN_ID, NYUKIN_SEQ ")
             dt = CreateParamDataTable()
             AddParamDataTable(dt, "@KEIYAKU_ID", SqlDbType.Int, _keiyakuid)
             ' _seikyumonth must be in the same yyyy/MM text form that FORMAT produces, or no row
