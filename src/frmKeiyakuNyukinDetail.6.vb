@@ -83,6 +83,7 @@ Partial Public Class frmKeiyakuNyukinDetail
             stSQL.Append("  AND KBN.KBN_CD = T_JISHA_PAY.TAX_KBN ")
             stSQL.Append("  AND T_JISHA_PAY.PAY_KBN = " & 100)
             stSQL.Append("  AND T_JISHA_PAY.SOUSAI_FLG = 0 ")
+            stSQL.Append(" ORDER BY KBN, SEIKYU_ID, SEIKYU_SEQ_NO, NYUKIN_SEQ ")
 
             dtW0 = CommonMdl.CreateParamDataTable()
             Call CommonMdl.AddParamDataTable(dtW0, "@SEIKYU_ID", SqlDbType.Int, Me.txtSeikyu_id.Text)
