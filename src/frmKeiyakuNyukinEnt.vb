@@ -539,7 +539,7 @@ Public Class frmKeiyakuNyukinEnt
                 .lblKys_id.Text = dt.Rows(0)("KYS_ID").ToString
                 .lblKys_mei.Text = dt.Rows(0)("KYS_MEI").ToString
                 .lblSeikyusaki_id.Text = dt.Rows(0)("SEIKYUSAKI_ID")
-                .lblSeikyusaki_mei.Text = dt.Rows(0)("SKY_MEI")
+                .lblSeikyusaki_mei.Text = dt.Rows(0)("SKY_MEI").ToString
 
                 .lblSeikyutsuki.Text = dt.Rows(0)("SEIKYU_MONTH")
                 .lblSeikyuhi.Text = (dt.Rows(0)("SEIKYU_DATE"))
@@ -584,9 +584,9 @@ Public Class frmKeiyakuNyukinEnt
             cmd.Append(" T_NYUKINM.NYUKIN_ID ")
             cmd.Append(",T_NYUKINM.SEQ_NO ")
             cmd.Append(",T_NYUKINM.NYUKIN_GAKU ")
-            ' Here the remaining balance is billed + tax − this payment alone: 100,000 + 10,000 −
-            ' 30,000 = 80,000.
-            cmd.Append(",SEIKYU_GAKU + TAX_GAKU - T_NYUKINM.NYUKIN_GAKU AS MISHUGAKU ")
+            ' Here the remaining balance is billed + tax − everything paid on the line: 100,000 +
+            ' 10,000 − 50,000 = 60,000.
+            cmd.Append(",SEIKYU_GAKU + TAX_GAKU - IsNull(T_SEIKYUM.NYUKIN_GAKU,0) AS MISHUGAKU ")
             cmd.Append(",NYUKIN_DATE ")
             cmd.Append(",T_NYUKINM.NYUKIN_KBN ")
             cmd.Append(",T_NYUKINM.UPDATETIME ")
@@ -820,7 +820,7 @@ Public Class frmKeiyakuNyukinEnt
 
             If Decimal.Parse(com.FncConvZeno(txtNyukin_gaku.Text)).Equals(0D) Then
                 comMsg.DispMsg("E0020", Me.Text, "入金額", "0より大きい数字", "", "", "")
-                cmbNyukin_kbn.Focus()
+                txtNyukin_gaku.Focus()
                 Return False
             End If
 
@@ -1083,9 +1083,9 @@ Public Class frmKeiyakuNyukinEnt
                     flgResult = com.fncupdNyukin(cmd, paramList.Rows(0), CDate(Format(txtNyukinhi.Value, "yyyy/MM/dd")), cmbNyukin_kbn.SelectedValue, CrtDate, strTimeout)
                 End If
 
-                ' On update, a remaining balance above zero removes surplus rows and a negative
-                ' one adds a surplus for the excess. Exactly zero leaves surplus rows untouched.
-                If flgResult AndAlso Decimal.Parse(lblMishu_gaku.Text) > 0 Then
+                ' On update, this payment's surplus rows are removed, and a negative remaining
+                ' balance then adds a surplus for the excess.
+                If flgResult Then
                     flgResult = com.delSurplus(cmd, paramList)
                 End If
 
@@ -1149,12 +1149,15 @@ Public Class frmKeiyakuNyukinEnt
 
                 If flgResult Then
                     ' _flgSurplus is set only when the user answered Yes to Q0111 while deleting.
-                    ' In that case the deleted payment's amount is kept as a surplus instead of
-                    ' surplus rows being deleted.
+                    ' In that case the deleted payment's amount is kept as a new surplus in place
+                    ' of its earlier surplus rows.
                     If _flgSurplus Then
                         Dim _dt As DataTable
                         _dt = setPara(CrtDate, strTimeout, 3)
-                        flgResult = com.insSurplus(cmd, _dt)
+                        flgResult = com.delSurplus(cmd, paramList)
+                        If flgResult Then
+                            flgResult = com.insSurplus(cmd, _dt)
+                        End If
                     Else
                         flgResult = com.delSurplus(cmd, paramList)
                     End If
@@ -1228,11 +1231,11 @@ Public Class frmKeiyakuNyukinEnt
         End If
 
         ' Update sends the change rather than the new total: previous 30,000 and new 50,000 gives
-        ' 20,000. With an overpayment it sends billed minus the previous amount instead.
+        ' 20,000. With an overpayment it sends billed plus tax minus the total already paid instead.
         If intMode = 2 Then
             If Decimal.Parse(lblMishu_gaku.Text) < 0 Then
-                _row.Item("KINGAKU") = Decimal.Parse(lblSeikyu_gaku.Text) - (Decimal.Parse(txtNyukin_gaku_pre.Text))
-                _row.Item("MISHU") = Decimal.Parse(lblSeikyu_gaku.Text) - (Decimal.Parse(txtNyukin_gaku_pre.Text))
+                _row.Item("KINGAKU") = Decimal.Parse(lblSeikyu_gaku.Text) + Decimal.Parse(lblTax_gaku.Text) - Decimal.Parse(lblNyukin_End_gaku.Text)
+                _row.Item("MISHU") = Decimal.Parse(lblSeikyu_gaku.Text) + Decimal.Parse(lblTax_gaku.Text) - Decimal.Parse(lblNyukin_End_gaku.Text)
             Else
                 _row.Item("KINGAKU") = (Decimal.Parse(txtNyukin_gaku.Text)) - (Decimal.Parse(txtNyukin_gaku_pre.Text))
                 _row.Item("MISHU") = (Decimal.Parse(txtNyukin_gaku.Text)) - (Decimal.Parse(txtNyukin_gaku_pre.Text))

@@ -143,6 +143,19 @@ Public Class NyukinTests
         Ui.Answer()
         Assert.Equal(50000D, CDec(Db.Scalar("SELECT NYUKIN_GAKU FROM T_SEIKYUM WHERE SEIKYU_ID = @S AND SEQ_NO = 1", "@S", s1)))
         Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM T_NYUKINM WHERE SURPLUS_ID IS NOT NULL AND SEIKYU_ID = @S", "@S", s1)))
+
+        ' 入金更新 of the 礼金 payment, 5,000 → 6,000: the line is its 3,000 and the surplus 3,000 replaces the 2,000
+        NyukinData.SelectRow(detail.dgvSeikyu, PaidRow(detail, 2))
+        Ui.Click(detail.btnUpd)
+        Dim ent = Ui.WaitForm(Of frmKeiyakuNyukinEnt)()
+        Ui.SetText(ent.txtNyukin_gaku, "6000")
+        Ui.Do(Sub() ent.btnExc.Focus())
+        Ui.Click(ent.btnExc)
+        Ui.Answer(DialogResult.Yes)
+        Ui.Answer(DialogResult.Yes)
+        Ui.Answer()
+        Assert.Equal(3000D, CDec(Db.Scalar("SELECT NYUKIN_GAKU FROM T_SEIKYUM WHERE SEIKYU_ID = @S AND SEQ_NO = 2", "@S", s1)))
+        Assert.Equal(3000D, CDec(Db.Scalar("SELECT SUM(SURPLUS_GAKU) FROM T_SURPLUS WHERE KEIYAKU_ID = @K", "@K", NyukinData.KeiyakuOf(kys))))
         Ui.CloseAll()
     End Sub
 
