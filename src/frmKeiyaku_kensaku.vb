@@ -656,7 +656,10 @@ Public Class frmKeiyaku_kensaku
         Dim strKysMei As String = ""
         If Not String.IsNullOrWhiteSpace(txtKYS_ID.Text) Then
             'lookup呼出し
-            strKysMei = clsCtl.GetKYSMei(CInt(txtKYS_ID.Text), 0)
+            Dim intKysId As Integer
+            If Integer.TryParse(txtKYS_ID.Text, intKysId) Then
+                strKysMei = clsCtl.GetKYSMei(intKysId, 0)
+            End If
             If String.IsNullOrWhiteSpace(strKysMei) Then '取得できない場合
                 outComon.DispMsg("E0100", _strDefaultFormText, txtKYS_ID.Text, "契約者マスタ", "", "", "")
                 txtKYS_ID.SelectAll()
@@ -783,7 +786,10 @@ Public Class frmKeiyaku_kensaku
         Dim outComon As New CommonMsg
         Dim strBukkeniNo As String = ""
         If Not String.IsNullOrWhiteSpace(txtBUKKEN_NO.Text) Then
-            strBukkeniNo = clsCtl.GetBukkenNo(CInt(txtBUKKEN_NO.Text))
+            Dim intBukkenNo As Integer
+            If Integer.TryParse(txtBUKKEN_NO.Text, intBukkenNo) Then
+                strBukkeniNo = clsCtl.GetBukkenNo(intBukkenNo)
+            End If
             If String.IsNullOrWhiteSpace(strBukkeniNo) Then '取得できない場合
                 outComon.DispMsg("E0100", _strDefaultFormText, txtBUKKEN_NO.Text, "物件情報", "", "", "")
                 txtBUKKEN_NO.SelectAll()
