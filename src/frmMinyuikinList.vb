@@ -625,9 +625,9 @@ Public Class frmMinyuikinList
         sqlsb.Append("  AND d.DFG = " & 0)
         sqlsb.Append("  AND e.DFG = " & 0)
         sqlsb.Append("  AND f.DFG = " & 0)
-        ' This test leaves out TAX_GAKU. A detail row whose SEIKYU_GAKU is fully matched by
-        ' NYUKIN_GAKU is excluded even when TAX_GAKU is nonzero.
-        sqlsb.Append("  AND a.SEIKYU_GAKU > a.NYUKIN_GAKU ")
+        ' This test includes TAX_GAKU. A detail row is kept while SEIKYU_GAKU plus TAX_GAKU
+        ' exceeds NYUKIN_GAKU.
+        sqlsb.Append("  AND a.SEIKYU_GAKU + ISNULL(TAX_GAKU,0) > a.NYUKIN_GAKU ")
         sqlsb.Append("  AND a.NYUKIN_KBN = g.KBN_CD ")
         sqlsb.Append("GROUP BY c.SEIKYU_TANTO_ID, d.BUKKEN_MEI, d.BUKKEN_NO, d.BUKKEN_ID, e.ROOM_NO, b.OWNER_ID, a.SEIKYUSAKI_ID, a.NYUKIN_ITEM, f.NYUKIN_ITEM_MEI, g.KBN_MEI, b.SEIKYU_DATE, c.FURIKAE_START_MONTH ")
 
