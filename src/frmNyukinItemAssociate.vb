@@ -627,10 +627,11 @@ Public Class frmNyukinItemAssociate
             '敷金・保証金関連付け情報の重複をチェックする
             Dim intNyukinItemKeiyaku As Object
             Dim strTextChangeErrMsg As String = "対象の「"
-            ' Only combos changed since load are checked for an existing link. Labels of every
-            ' changed combo reached so far are added to the message text. Example: with 更新時 and
-            ' 解約時(戻し) both changed, a hit on the second reads 対象の「更新時解約時(戻し)」.
+            ' Only combos changed since load are checked for an existing link. The message text
+            ' names only the combo being checked. Example: with 更新時 and 解約時(戻し) both
+            ' changed, a hit on the second reads 対象の「解約時(戻し)」.
             For i As Integer = 1 To 4 Step 1
+                strTextChangeErrMsg = "対象の「"
                 'Select Case文整備できなかったためIf文使用
                 If i = 1 Then
                     If _blnUpdKeiyakuItem = False Then
@@ -662,7 +663,8 @@ Public Class frmNyukinItemAssociate
                 If Not IsNothing(intNyukinItemKeiyaku) Then
                     Dim intNyukinItemKeiyakuResult As Integer = Integer.Parse(intNyukinItemKeiyaku.SelectedValue)
                     '(対象項目は既に別の入金項目と関連付けされているかのチェック)
-                    If CheckNyukinItemKeiyakuExist(intNyukinItemKeiyakuResult) Then
+                    Dim beforeLink As Tuple(Of Integer, String) = Nothing
+                    If CheckNyukinItemKeiyakuExist(intNyukinItemKeiyakuResult) AndAlso Not (_dicBeforeUpdateTime.TryGetValue(_lstAssociateClassKbn.Item(i), beforeLink) AndAlso beforeLink.Item1 = intNyukinItemKeiyakuResult) Then
                         msg.DispMsg("E0034", _strDefaultFormText, strTextChangeErrMsg & "」の関連付け", "既に別の入金項目と関連付けされているため、更新", "", "", "")
                         intNyukinItemKeiyaku.SelectAll()
                         intNyukinItemKeiyaku.Focus()
