@@ -735,7 +735,7 @@ Public Class frmNyukinItemEnt
         Catch ex As Exception
             MessageBox.Show(ex.Message)
             log.Error(ex.Message)
-            Return False
+            Return True
         End Try
     End Function
 #End Region
