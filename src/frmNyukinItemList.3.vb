@@ -31,7 +31,7 @@ Partial Public Class frmNyukinItemList
 
         Try
             ' Reads the current row, not a selected one. With no current row this throws, the
-            ' catch shows E0028, and sNyukinItemMst keeps its earlier values.
+            ' catch shows E0028 and rethrows, so the caller opens no form.
             Dim dataToLoad As DataGridViewRow = pTargetDgv.Rows(pTargetDgv.CurrentRow.Index)
             ' Column names carry the grid name as a suffix: "dgvNormal" becomes "_Normal", giving
             ' "colNYUKIN_ITEM_Normal".
@@ -47,6 +47,7 @@ Partial Public Class frmNyukinItemList
         Catch ex As Exception
             comMsg.DispMsg("E0028", _strDefaultFormText, "セルクリック")
             logger.Error(ex.StackTrace)
+            Throw
 
         End Try
 
