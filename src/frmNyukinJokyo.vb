@@ -282,7 +282,7 @@ Public Class frmNyukinJokyo
             ' billing target joined to M_KYS above.
             strSQL.Append("  ) SP ON SP.SURPLUS_TARGET_ID = SUB.KYS_ID ")
 
-            ' True means no WHERE has been written yet; the owner and lower-bound filters clear
+            ' True means no WHERE has been written yet; the owner and both bound filters clear
             ' it. The filters act on the unioned rows, so every month is narrowed the same way.
             SrchFLG = True
 
@@ -309,6 +309,7 @@ Public Class frmNyukinJokyo
                     strSQL.Append(" AND ")
                 End If
                 strSQL.Append(" BUKKEN_NO <= @BUKKEN_NO_TO ")
+                SrchFLG = False
             End If
 
             If Not String.IsNullOrWhiteSpace(txtKysId.Text) Then
@@ -900,7 +901,7 @@ Public Class frmNyukinJokyo
         ' The union takes its column names from this first SELECT. TJ.PAYEE_ID below is therefore
         ' read as SEIKYUSAKI_ID, and the outer query joins it to M_KYS and groups it like a
         ' billing target.
-        strSQL.Append("UNION ")
+        strSQL.Append("UNION ALL ")
 
         '支払SQL
         strSQL.Append("SELECT ")
