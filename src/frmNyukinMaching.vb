@@ -47,6 +47,7 @@ Public Class frmNyukinMaching
         Me.Left = 1
 
         Me.KeyPreview = True
+        RemoveHandler Me.KeyDown, AddressOf frmNyukinMaching_KeyDown
         AddHandler Me.KeyDown, AddressOf frmNyukinMaching_KeyDown
 
         _strDefaultFormText = Me.Text
@@ -540,10 +541,10 @@ Public Class frmNyukinMaching
                 dgvMatchingList.Rows(c).Cells("colBANK_MEI").Value = dt.Rows(c)("BANK_MEI") & " " & dt.Rows(c)("BRANCH_MEI")
                 dgvMatchingList.Rows(c).Cells("colSUMMARY").Value = dt.Rows(c)("FURIKOMIMEI_KANA")
 
-                ' Only month and day are kept. NyukinSQL and setKazyoPara rebuild the date with
-                ' the current year using Mid on this MM/dd text, so the layout must stay two
-                ' digits, slash, two digits.
+                ' Only month and day are shown. NyukinSQL and setKazyoPara read the full deposit
+                ' date kept in the cell's Tag.
                 dgvMatchingList.Rows(c).Cells("colHIKIOTOSHI_DATE").Value = Format(DateTime.Parse(dt.Rows(c)("NYUKIN_DATE")), "MM/dd")
+                dgvMatchingList.Rows(c).Cells("colHIKIOTOSHI_DATE").Tag = DateTime.Parse(dt.Rows(c)("NYUKIN_DATE")).Date
                 hikiotoshiGaku = Decimal.Parse(dt.Rows(c)("KINGAKU"))
                 ' The amount is stored as text with separators, e.g. "45,000", and parsed back
                 ' with Decimal.Parse in setMeisaiData and NyukinSQL.
@@ -872,7 +873,7 @@ Public Class frmNyukinMaching
     Private Sub setdgvSeikyuList()
 
         ' Fills the detail pane for the current row. A row without colSEIKYU_ID empties the pane
-        ' and disables it. Exceptions are caught here without a message.
+        ' and disables it. On an exception the pane is emptied and the message is shown.
         Try
             If Not String.IsNullOrEmpty(com.FncConvEmpty(dgvMatchingList.Rows(dgvMatchingList.CurrentRow.Index).Cells("colSEIKYU_ID").Value)) Then
                 Dim strLstSeiid As New List(Of String)
@@ -954,10 +955,22 @@ Public Class frmNyukinMaching
                 txtBUKKEN_MEI.Text = ""
                 txtROOM_NO.Text = ""
 
+                _strSeikyuId = Nothing
+                _strSeqNo = Nothing
+
                 dgvSeikyuList.Enabled = False
 
             End If
         Catch ex As Exception
+            _strSeikyuId = Nothing
+            _strSeqNo = Nothing
+            Dim dtErr As DataTable = dgvSeikyuList.DataSource
+            CommonMdl.ClearDataGridList(dtErr)
+            dgvSeikyuList.DataSource = dtErr
+            txtBUKKEN_MEI.Text = ""
+            txtROOM_NO.Text = ""
+            dgvSeikyuList.Enabled = False
+            MessageBox.Show(ex.Message)
         End Try
 
     End Sub
@@ -1355,9 +1368,8 @@ Public Class frmNyukinMaching
         rw = dt.NewRow
 
         rw("SURPLUS_ID") = ""
-        ' The year comes from the clock and month and day from the MM/dd text, so the date does
-        ' not carry the deposit's own year.
-        rw("SURPLUS_DATE") = DateTime.Parse(Format(DateTime.Now, "yyyy") & "/" & Mid(_dr.Cells("colHIKIOTOSHI_DATE").Value, 1, 2) & "/" & Mid(_dr.Cells("colHIKIOTOSHI_DATE").Value, 4, 2))
+        ' The deposit's own date, kept in the cell's Tag.
+        rw("SURPLUS_DATE") = CDate(_dr.Cells("colHIKIOTOSHI_DATE").Tag)
         rw("NYUKIN_ITEM") = (6920).ToString
         rw("NYUKIN_KBN") = _dr.Cells("colKBN_MEI").Value
         ' Math.Abs makes the amount positive: 50,000 deposited against 45,000 gives 5,000.
@@ -1440,8 +1452,8 @@ Public Class frmNyukinMaching
 
                                 If bCheck Then
                                     '入金データ生成
-                                    '入金日(当年と入金日の月日をセット)
-                                    Dim strNyukinDt As Date = DateTime.Parse(Format(DateTime.Now, "yyyy") & "/" & Mid(dgvMatchingList.Rows(i).Cells("colHIKIOTOSHI_DATE").Value, 1, 2) & "/" & Mid(dgvMatchingList.Rows(i).Cells("colHIKIOTOSHI_DATE").Value, 4, 2))
+                                    '入金日(取込データの入金日をセット)
+                                    Dim strNyukinDt As Date = CDate(dgvMatchingList.Rows(i).Cells("colHIKIOTOSHI_DATE").Tag)
                                     returnResult = com.fncNyukin(command, dtNyukin, strNyukinDt, dgvMatchingList.Rows(i).Cells("colKBN_MEI").Value, 1, createDate, strTimeout, "", dgvMatchingList.Rows(i))
                                     bCheck = returnResult.retBool
                                 End If
@@ -1465,13 +1477,14 @@ Public Class frmNyukinMaching
                                     For addId As Integer = 0 To dtNyukin.Rows.Count - 1
                                         '請求項目追加
                                         dtSumSeikyu = setPara(dtSumSeikyu, dtNyukin)
+                                        Exit For
                                     Next
                                 Next
 
                                 If bCheck Then
                                     '入金データ生成
-                                    '入金日(当年と入金日の月日をセット)
-                                    Dim strNyukinDt As Date = DateTime.Parse(Format(DateTime.Now, "yyyy") & "/" & Mid(dgvMatchingList.Rows(i).Cells("colHIKIOTOSHI_DATE").Value, 1, 2) & "/" & Mid(dgvMatchingList.Rows(i).Cells("colHIKIOTOSHI_DATE").Value, 4, 2))
+                                    '入金日(取込データの入金日をセット)
+                                    Dim strNyukinDt As Date = CDate(dgvMatchingList.Rows(i).Cells("colHIKIOTOSHI_DATE").Tag)
                                     returnResult = com.fncNyukin(command, dtSumSeikyu, strNyukinDt, dgvMatchingList.Rows(i).Cells("colKBN_MEI").Value, 0, createDate, strTimeout, "", dgvMatchingList.Rows(i))
                                     bCheck = returnResult.retBool
 
@@ -1805,7 +1818,7 @@ Public Class frmNyukinMaching
     ''' </returns>
     Private Function chkSeikyu(command As SqlClient.SqlCommand, _seikyuid As String, Optional _seikyuseq As String = "") As DataTable
         ' Returns the effective lines of one invoice, or of one line when _seikyuseq is given. On
-        ' an exception it shows the message and returns an empty table.
+        ' an exception it shows the message and throws it on to the caller.
         Dim dt As DataTable
         dt = New DataTable
         Dim log As log4net.ILog = log4net.LogManager.GetLogger(System.Reflection.MethodBase.GetCurrentMethod().Name)
@@ -1851,6 +1864,7 @@ Public Class frmNyukinMaching
         Catch ex As Exception
             MessageBox.Show(ex.Message.ToString)
             log.Error(ex.StackTrace.ToString)
+            Throw
         End Try
 
         Return dt
