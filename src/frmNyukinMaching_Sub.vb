@@ -60,6 +60,8 @@ Public Class frmNyukinMaching_Sub
         'コントロールの初期化
         init()
 
+        SosaKengen()
+
         ' A passed party ID takes priority, and the kana is filled only when no ID is given. CInt
         ' throws if the ID is not numeric.
         If Not String.IsNullOrWhiteSpace(_intSeikyusakiId) Then
