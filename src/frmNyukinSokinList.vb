@@ -724,28 +724,28 @@ Public Class frmNyukinSokinList
         'Sorted(ソート完了時に発生するイベント)対応
         For j As Integer = 0 To dgvNyukinSokinList.Rows.Count - 1
 
-            ' Each nested loop starts at the row the outer loop matched, and every level returns
-            ' after its first match. If a deeper value is not found, the current cell stays where
-            ' the sort left it.
+            ' Each nested check looks only at the row the outer loop matched, and the scan moves
+            ' on to the next row unless all four values match there. If no row matches, the
+            ' current cell stays where the sort left it.
             If arrRow(0) = dgvNyukinSokinList.Rows(j).Cells(1).Value Then
-                For k As Integer = j To dgvNyukinSokinList.Rows.Count - 1
+                For k As Integer = j To j
                     If arrRow(1) = dgvNyukinSokinList.Rows(k).Cells(2).Value Then
-                        For l As Integer = k To dgvNyukinSokinList.Rows.Count - 1
+                        For l As Integer = k To k
                             If arrRow(2) = dgvNyukinSokinList.Rows(l).Cells(3).Value Then
-                                For m As Integer = l To dgvNyukinSokinList.Rows.Count - 1
+                                For m As Integer = l To l
                                     If arrRow(3) = dgvNyukinSokinList.Rows(m).Cells(5).Value Then
                                         ' The column index is kept, so only the row changes.
                                         dgvNyukinSokinList.CurrentCell = dgvNyukinSokinList(dgvNyukinSokinList.CurrentCell.ColumnIndex, m)
                                         Return
                                     End If
                                 Next
-                                Return
+                                Exit For
                             End If
                         Next
-                        Return
+                        Exit For
                     End If
                 Next
-                Return
+                Continue For
             End If
         Next
 
