@@ -100,9 +100,9 @@ Partial Public Class frmOshiraseList
             If dt1.Rows.Count = 0 Then
                 getEmptyRoom_Kikan = 0
             Else
-                ' The backslash divides as integers, so the average is truncated before Math.Round
-                ' sees it: 25 months over 3 rows gives 8, not 8.3.
-                getEmptyRoom_Kikan = Math.Round(dt1.Compute("Sum(EMPTY)", Nothing) \ dt1.Rows.Count, 1, MidpointRounding.AwayFromZero)
+                ' The slash divides as floating point, so Math.Round sees the fraction and rounds
+                ' to whole months: 26 months over 3 rows gives 9, and 17 over 2 gives 9, not 8.
+                getEmptyRoom_Kikan = Math.Round(dt1.Compute("Sum(EMPTY)", Nothing) / dt1.Rows.Count, 0, MidpointRounding.AwayFromZero)
             End If
 
             operationText = dt1.Rows.Count & "件取得"
