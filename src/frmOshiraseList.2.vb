@@ -18,8 +18,8 @@ Partial Public Class frmOshiraseList
     Private valuesD As Double() = New Double(11) {}
     Private positions As Double() = New Double(11) {0, 1, 2, 3, 4, 5, 6, 7, 8, 9, 10, 11}
     Private labels As String() = New String(11) {}
-    Private valuesB2 As Double() = New Double(valuesB.Length) {}
-    Private valuesD2 As Double() = New Double(valuesD.Length) {}
+    Private valuesB2 As Double() = New Double(valuesB.Length - 1) {}
+    Private valuesD2 As Double() = New Double(valuesD.Length - 1) {}
     Private blnFirst As Boolean = False
     Public Sub New(ByVal frmOya As Form)
 
@@ -234,9 +234,13 @@ Partial Public Class frmOshiraseList
             ' The relative file name resolves against the process working directory, and the file
             ' is overwritten on every redraw.
             plt.SaveFig("bar_stacked.png")
-            Dim str As New System.IO.FileStream("bar_stacked.png", System.IO.FileMode.Open, System.IO.FileAccess.Read)
-            pictureBox1.Image = System.Drawing.Bitmap.FromStream(str)
-            str.Close()
+            Using str As New System.IO.FileStream("bar_stacked.png", System.IO.FileMode.Open, System.IO.FileAccess.Read)
+                Dim oldImage As System.Drawing.Image = pictureBox1.Image
+                Using img As System.Drawing.Image = System.Drawing.Image.FromStream(str)
+                    pictureBox1.Image = New System.Drawing.Bitmap(img)
+                End Using
+                If oldImage IsNot Nothing Then oldImage.Dispose()
+            End Using
 
 
         Catch ex As Exception
