@@ -80,9 +80,13 @@ Partial Public Class frmOshiraseList
             ' The file name is fixed and relative, so every redraw overwrites the same file in the
             ' current directory.
             plt.SaveFig("bar_stacked2.png")
-            Dim fs As New FileStream("bar_stacked2.png", FileMode.Open, FileAccess.Read)
-            PictureBox2.Image = Image.FromStream(fs)
-            fs.Close()
+            Using fs As New FileStream("bar_stacked2.png", FileMode.Open, FileAccess.Read)
+                Dim oldImage As Image = PictureBox2.Image
+                Using img As Image = Image.FromStream(fs)
+                    PictureBox2.Image = New Bitmap(img)
+                End Using
+                If oldImage IsNot Nothing Then oldImage.Dispose()
+            End Using
         Catch ex As Exception
             ' Errors are only logged. The picture box keeps whatever image it had.
             classLogger.Error(ex.StackTrace)
