@@ -80,7 +80,7 @@ Partial Public Class frmOshiraseList
                 strSelect.Append("LEFT JOIN (")
                 strSelect.Append(MakeSQL_Chintai("@TAISHO_DATE13", 1))
                 strSelect.Append(") m ON a.KBN = m.KBN ")
-                strSelect.Append("GROUP BY a.KBN")
+                strSelect.Append("GROUP BY a.KBN ORDER BY CASE WHEN a.KBN = 2 THEN 1 ELSE 0 END")
             ElseIf cmbTAISHO_KBN.Text = "家主別" Then
                 '家主別のSQL作成
                 strSelect.Append("SELECT a.KBN, SUM(ISNULL(m.SHUNYU, 0)) AS m, SUM(ISNULL(a.SHUNYU, 0)) AS a, SUM(ISNULL(b.SHUNYU, 0)) AS b,")
@@ -126,7 +126,7 @@ Partial Public Class frmOshiraseList
                 strSelect.Append("LEFT JOIN (")
                 strSelect.Append(MakeSQL_Chintai("@TAISHO_DATE13", 2))
                 strSelect.Append(") m ON a.KBN = m.KBN ")
-                strSelect.Append("GROUP BY a.KBN")
+                strSelect.Append("GROUP BY a.KBN ORDER BY CASE WHEN a.KBN = 2 THEN 1 ELSE 0 END")
             End If
 
             'パラメータ設定
@@ -185,10 +185,10 @@ Partial Public Class frmOshiraseList
                     Next
                 Else
                     ' valuesA takes the first row and valuesB the second. A second row is read
-                    ' here, so a single non-2 row raises an exception that ends in the Catch.
+                    ' only when present; otherwise valuesB stays zero.
                     For i As Integer = 2 To dtData.Columns.Count - 1
                         valuesA(i - 2) = dtData.Rows(0).Item(i) / 10000
-                        valuesB(i - 2) = dtData.Rows(1).Item(i) / 10000
+                        If dtData.Rows.Count > 1 Then valuesB(i - 2) = dtData.Rows(1).Item(i) / 10000
                     Next
                 End If
 
