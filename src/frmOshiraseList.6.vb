@@ -170,7 +170,7 @@ Partial Public Class frmOshiraseList
             valuesC = New Double(11) {}
             valuesD = New Double(11) {}
 
-            If table.Rows.Count = 0 Or
+            If table.Rows.Count = 0 OrElse
                table.Compute("Sum(ROOM)", Nothing) +
                table.Compute("Sum(PARK)", Nothing) = 0 Then
 
@@ -188,8 +188,8 @@ Partial Public Class frmOshiraseList
                     ElseIf cmbDATE_KBN.Text = "年別" Then
                         '時系列分析のときで期間区分で年別の場合は、当年を月割計算で表示する。
                         If txtTAISHO_DATE.Text = Date.Now.Year.ToString And i = 12 Then
-                            valuesC(i - 1) = Math.Ceiling(table.Rows(i).Item("ROOM") / (Date.Now.Month + 1 - Date.Parse(txtTAISHO_DATE.Value).AddMonths(-11).Month))
-                            valuesD(i - 1) = Math.Ceiling(table.Rows(i).Item("PARK") / (Date.Now.Month + 1 - Date.Parse(txtTAISHO_DATE.Value).AddMonths(-11).Month))
+                            valuesC(i - 1) = Math.Ceiling(table.Rows(i).Item("ROOM") / Date.Now.Month)
+                            valuesD(i - 1) = Math.Ceiling(table.Rows(i).Item("PARK") / Date.Now.Month)
                         Else
                             ' Past years are averaged over twelve months and rounded up. A total
                             ' of 125 shows as 11, and any nonzero total shows at least 1.
