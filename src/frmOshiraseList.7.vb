@@ -258,6 +258,10 @@ Partial Public Class frmOshiraseList
                 ElseIf Tdate = "年別" Then
                     sql.Append("    WHERE FORMAT(CANCEL_DATE,'yyyy') <= @TAISHO_DATE)")
                 End If
+                sql.Append("        AND NOT EXISTS(")
+                sql.Append("            SELECT 1 FROM T_KEIYAKU AS SUB")
+                sql.Append("             WHERE T_KEIYAKU.KEIYAKU_ID = SUB.KEIYAKU_ID")
+                sql.Append("               AND T_KEIYAKU.KY_SEQ < SUB.KY_SEQ)")
                 sql.Append("      ) a")
                 sql.Append("      LEFT JOIN T_KEIYAKU_SEIKYU b ON a.KEIYAKU_ID = b.KEIYAKU_ID AND a.KY_SEQ = b.KY_SEQ AND NYUKIN_CLASS = 2 AND NYUKIN_ITEM IN (" & strNyukinItemT & ")")
                 sql.Append("      INNER JOIN T_ROOM c ON a.BUKKEN_ID = c.BUKKEN_ID AND a.ROOM_ID = c.ROOM_ID")
