@@ -206,9 +206,8 @@ Partial Public Class frmOshiraseList
             End If
 
 
-            ' This compares the amounts before tax. A bill whose untaxed part is fully paid drops
-            ' out even if tax is still owed.
-            sql.Append("   AND SEIKYU_GAKU > NYUKIN_GAKU")
+            ' This compares the amounts with tax. A bill stays while its tax is still owed.
+            sql.Append("   AND ISNULL(SEIKYU_GAKU,0) + ISNULL(TAX_GAKU,0) > ISNULL(NYUKIN_GAKU,0)")
             If kbn = "物件別" And String.IsNullOrWhiteSpace(txtTAISHO_NO.Text) = False Then
                 sql.Append("   AND BUKKEN_ID = @TAISHO_ID")
             ElseIf kbn = "家主別" And String.IsNullOrWhiteSpace(txtTAISHO_NO.Text) = False Then
@@ -374,10 +373,9 @@ Partial Public Class frmOshiraseList
             ElseIf dtOyako_List.Rows(0).Item("ROOM") = 0 Then
                 KaiyakuRitsu = 0
             Else
-                ' For example, 3 cancellations over 8 rooms gives 37.5, kept at one decimal.
-                ' Storing it in Integer then rounds half to even, so 37.5 becomes 38, while 1 over
-                ' 8 (12.5) becomes 12.
-                KaiyakuRitsu = Math.Round((dtOyako_List.Rows(0).Item("CANCEL") / dtOyako_List.Rows(0).Item("ROOM")) * 100, 1, MidpointRounding.AwayFromZero)
+                ' For example, 3 cancellations over 8 rooms gives 37.5, rounded away from zero to
+                ' a whole number, so 37.5 becomes 38, and 1 over 8 (12.5) becomes 13.
+                KaiyakuRitsu = Math.Round((dtOyako_List.Rows(0).Item("CANCEL") / dtOyako_List.Rows(0).Item("ROOM")) * 100, 0, MidpointRounding.AwayFromZero)
             End If
 
             strMsg = dtOyako_List.Rows.Count & "件取得"
