@@ -183,10 +183,11 @@ Partial Public Class frmOshiraseList
             log.Info(mdlCommandTextWithParameters)
 
             If Me.cmbDATE_KBN.Text = "月別" Then
-                ' The monthly denominator is the days from the first of the same month a year
-                ' earlier to the first of the selected month, so 365 or 366, times the number of
+                ' The monthly denominator is the days from @TAISHO_FROM (the first of the month
+                ' eleven months earlier) to @TAISHO_TO (the first of the month after the selected
+                ' one), so 365 or 366, times the number of
                 ' result rows. For example, 365 days and 10 rows give 3650.
-                EmptyDay = (DateTime.Parse(Format(Me.txtTAISHO_DATE.Value, "yyyy/MM/01")) - DateTime.Parse(Format(DateTime.Parse(Me.txtTAISHO_DATE.Value).AddYears(-1), "yyyy/MM/01"))).Days * _dt.Rows.Count
+                EmptyDay = (DateTime.Parse(Format(DateTime.Parse(Me.txtTAISHO_DATE.Value).AddMonths(1), "yyyy/MM/01")) - DateTime.Parse(Format(DateTime.Parse(Me.txtTAISHO_DATE.Value).AddMonths(-11), "yyyy/MM/01"))).Days * _dt.Rows.Count
             ElseIf Me.cmbDATE_KBN.Text = "年別" Then
                 If Me.txtTAISHO_DATE.Text = DateTime.Now.Year.ToString() Then
                     ' Counts from January 1 of the selected year to the first of next month, times
