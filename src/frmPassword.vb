@@ -93,11 +93,11 @@ Public Class frmPassword
         Dim activeCtrl As Control = Me.ActiveControl
         Dim activeCtrlName As String = ""
         If activeCtrl IsNot Nothing Then
-            activeCtrlName = activeCtrl.ToString
+            activeCtrlName = activeCtrl.GetType().FullName & " " & activeCtrl.Name
         End If
 
-        ' Enter moves focus forward and Shift+Enter moves it back. Controls whose text contains
-        ' "DataGridView" or "dgv" keep their own Enter handling.
+        ' Enter moves focus forward and Shift+Enter moves it back. Controls whose type or name
+        ' contains "DataGridView" or "dgv" keep their own Enter handling.
         If Not (activeCtrlName.Contains("DataGridView") Or activeCtrlName.Contains("dgv")) AndAlso
             e.KeyCode = Keys.Enter Then
             Me.ProcessTabKey(Not e.Shift)
