@@ -1,3 +1,4 @@
+Imports System.Collections.Generic
 Imports System.ComponentModel
 
 ''' <summary>
@@ -85,6 +86,7 @@ Partial Public Class frmRoomEnt
             '検証成功
             _isValidationFailed = False
         End If
+        _isValidationFailed = TrackIdValidation(txtTANTO_ID, _isValidationFailed)
     End Sub
 
 #Disable Warning IDE1006 ' 命名スタイル
@@ -122,6 +124,7 @@ Partial Public Class frmRoomEnt
             lblHOSHO_GYS_MEI.Text = String.Empty
             _isValidationFailed = False
         End If
+        _isValidationFailed = TrackIdValidation(txtHOSHO_GYS_ID, _isValidationFailed)
     End Sub
 
 #Disable Warning IDE1006 ' 命名スタイル
@@ -134,9 +137,15 @@ Partial Public Class frmRoomEnt
             Dim clsCmnCtl As New CommonControl
             Dim msg As New CommonMsg
 
-            ' CInt raises an exception if the text is not a whole number within Integer range, so
-            ' this box must hold digits only.
-            strOMei = clsCmnCtl.GetOwnerMei(CInt(txtKASHINUSHI_ID.Text), 0)
+            ' CInt raises an exception if the text is not a whole number within Integer range. Such
+            ' text is handled as an ID that is not found.
+            Try
+                strOMei = clsCmnCtl.GetOwnerMei(CInt(txtKASHINUSHI_ID.Text), 0)
+            Catch ex As InvalidCastException
+                strOMei = String.Empty
+            Catch ex As OverflowException
+                strOMei = String.Empty
+            End Try
 
             'nullと同形
             If String.IsNullOrWhiteSpace(strOMei) Then
@@ -164,6 +173,7 @@ Partial Public Class frmRoomEnt
             '検証成功
             _isValidationFailed = False
         End If
+        _isValidationFailed = TrackIdValidation(txtKASHINUSHI_ID, _isValidationFailed)
     End Sub
 
 #Disable Warning IDE1006 ' 命名スタイル
@@ -176,8 +186,15 @@ Partial Public Class frmRoomEnt
             Dim clsCmnCtl As New CommonControl
             Dim msg As New CommonMsg
 
-            ' Same lookup and dirty rule as the landlord field. The text must convert with CInt.
-            strOMei = clsCmnCtl.GetOwnerMei(CInt(txtOWNER_ID.Text), 0)
+            ' Same lookup and dirty rule as the landlord field. Text that CInt cannot convert is
+            ' handled as an ID that is not found.
+            Try
+                strOMei = clsCmnCtl.GetOwnerMei(CInt(txtOWNER_ID.Text), 0)
+            Catch ex As InvalidCastException
+                strOMei = String.Empty
+            Catch ex As OverflowException
+                strOMei = String.Empty
+            End Try
 
             'nullと同形
             If String.IsNullOrWhiteSpace(strOMei) Then
@@ -203,6 +220,7 @@ Partial Public Class frmRoomEnt
             '検証成功
             _isValidationFailed = False
         End If
+        _isValidationFailed = TrackIdValidation(txtOWNER_ID, _isValidationFailed)
     End Sub
 
     ''' <summary>
@@ -266,6 +284,7 @@ Partial Public Class frmRoomEnt
         If TypeOf e.Control Is DataGridViewTextBoxEditingControl Then
             TextEditCtrl_dgvKeiyaku = CType(e.Control, DataGridViewTextBoxEditingControl)
             'キー入力イベントを追加
+            RemoveHandler TextEditCtrl_dgvKeiyaku.KeyPress, AddressOf TextEditCtrl_dgvKeiyaku_KeyPress
             AddHandler TextEditCtrl_dgvKeiyaku.KeyPress, AddressOf TextEditCtrl_dgvKeiyaku_KeyPress
         End If
     End Sub
@@ -308,6 +327,7 @@ Partial Public Class frmRoomEnt
         If TypeOf e.Control Is DataGridViewTextBoxEditingControl Then
             TextEditCtrl_dgvKoshin = CType(e.Control, DataGridViewTextBoxEditingControl)
             'キー入力イベントを追加
+            RemoveHandler TextEditCtrl_dgvKoshin.KeyPress, AddressOf TextEditCtrl_dgvKoshin_KeyPress
             AddHandler TextEditCtrl_dgvKoshin.KeyPress, AddressOf TextEditCtrl_dgvKoshin_KeyPress
         End If
     End Sub
@@ -348,7 +368,7 @@ Partial Public Class frmRoomEnt
                 '毎月料の時
                 RemoveHandler TextEditCtrl_dgvMaitsuki.KeyPress, AddressOf TextEditCtrl_dgvMaitsuki_KeyPress
                 '数値以外入力値として認めない
-                If Not (String.IsNullOrWhiteSpace(CStr(dgvMaitsuki.Rows(rowNo).Cells(colNo).Value))) Then
+                If Not (String.IsNullOrWhiteSpace(Convert.ToString(dgvMaitsuki.Rows(rowNo).Cells(colNo).Value))) Then
                     If IsNumeric(dgvMaitsuki.Rows(rowNo).Cells(colNo).Value) Then
                         ' For example, 1234567 becomes "1,234,567". The "#,0" format keeps no
                         ' fraction, so 1500.4 becomes "1,500". Non-numeric text is cleared, and a
@@ -399,7 +419,7 @@ Partial Public Class frmRoomEnt
                 '契約料の時
                 RemoveHandler TextEditCtrl_dgvKeiyaku.KeyPress, AddressOf TextEditCtrl_dgvKeiyaku_KeyPress
                 '数値以外入力値として認めない
-                If Not (String.IsNullOrWhiteSpace(CStr(dgvKeiyaku.Rows(rowNo).Cells(colNo).Value))) Then
+                If Not (String.IsNullOrWhiteSpace(Convert.ToString(dgvKeiyaku.Rows(rowNo).Cells(colNo).Value))) Then
                     If IsNumeric(dgvKeiyaku.Rows(rowNo).Cells(colNo).Value) Then
                         ' Same formatting as the monthly amount: a whole number with thousands
                         ' separators.
@@ -460,7 +480,7 @@ Partial Public Class frmRoomEnt
                 '更新料の時
                 RemoveHandler TextEditCtrl_dgvKoshin.KeyPress, AddressOf TextEditCtrl_dgvKoshin_KeyPress
                 '数値以外入力値として認めない
-                If Not (String.IsNullOrWhiteSpace(CStr(dgvKoshin.Rows(rowNo).Cells(colNo).Value))) Then
+                If Not (String.IsNullOrWhiteSpace(Convert.ToString(dgvKoshin.Rows(rowNo).Cells(colNo).Value))) Then
                     If IsNumeric(dgvKoshin.Rows(rowNo).Cells(colNo).Value) Then
                         ' Same formatting as the monthly amount: a whole number with thousands
                         ' separators.
@@ -632,8 +652,8 @@ Partial Public Class frmRoomEnt
 
 #Disable Warning IDE1006 ' 命名スタイル
     ''' <summary>
-    ''' A single flag is shared by all four ID validators, so it reflects only the one that ran
-    ''' last. While it is True, neither tab control lets the user leave the current page. The
+    ''' A single flag is shared by all four ID validators, and it stays True while any of them
+    ''' last failed. While it is True, neither tab control lets the user leave the current page. The
     ''' Validating handlers never set e.Cancel, so this is where a failed lookup blocks navigation.
     ''' </summary>
     Private Sub tabMain_Deselecting(sender As Object, e As CancelEventArgs) Handles tabMain.Deselecting
@@ -651,6 +671,20 @@ Partial Public Class frmRoomEnt
         '検証失敗の場合はタブ移動中止
         If _isValidationFailed Then e.Cancel = True
     End Sub
+
+    Private ReadOnly _failedIdBoxes As New HashSet(Of Control)
+
+    ''' <summary>
+    ''' Records whether the given ID box failed its last check and returns True while any box has.
+    ''' </summary>
+    Private Function TrackIdValidation(box As Control, failed As Boolean) As Boolean
+        If failed Then
+            _failedIdBoxes.Add(box)
+        Else
+            _failedIdBoxes.Remove(box)
+        End If
+        Return _failedIdBoxes.Count > 0
+    End Function
 
 #End Region
 
