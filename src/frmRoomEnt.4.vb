@@ -572,7 +572,8 @@ Partial Public Class frmRoomEnt
 
         ' Returns True when a valid room under _bukkenID matches key. With flgNo True, key is
         ' matched against ROOM_NO as text. Otherwise it is sent as an Int ROOM_ID parameter. On
-        ' error it shows E0028 and returns False, the same result as no match.
+        ' error with flgNo True the exception is passed to the caller. With flgNo False it shows
+        ' E0028 and returns False, the same result as no match.
         Dim msgLogic As New CommonMsg()
         Dim fmtLogic As New CommonFormat()
         Dim log As log4net.ILog = log4net.LogManager.GetLogger(System.Reflection.MethodBase.GetCurrentMethod.Name)
@@ -622,6 +623,7 @@ Partial Public Class frmRoomEnt
 
 
         Catch ex As Exception
+            If flgNo Then Throw
             'mymsg）対象データが存在するかどうかの確認時にエラーが発生。:部屋番号存在チェック
             msgLogic.DispMsg("E0028", _strDefaultFormText, "部屋番号存在チェック")
             log.Error(ex.StackTrace)
