@@ -38,7 +38,7 @@ Partial Public Class frmRoomEnt
             log.Info(mdlCommandTextWithParameters)
             ' Only exactly one row counts. No row, or more than one row, returns 0, which also
             ' stands for a read error.
-            If dtOwnEndDate.Rows.Count = 1 Then
+            If dtOwnEndDate.Rows.Count = 1 AndAlso Not IsDBNull(dtOwnEndDate.Rows(0)("OWN_END_DATE")) Then
                 ' 所有終了日を取得値に設定
                 ret = Long.Parse(dtOwnEndDate.Rows(0)("OWN_END_DATE").ToString)
             Else
