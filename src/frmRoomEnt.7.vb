@@ -174,7 +174,7 @@ Partial Public Class frmRoomEnt
 
             AddParamDataTable(dtParam, "@BUKKEN_ID", SqlDbType.Int, _bukkenID)
             AddParamDataTable(dtParam, "@ROOM_ID", SqlDbType.Int, _roomID)
-            AddParamDataTable(dtParam, "@SEQ_NO", SqlDbType.SmallInt, IIf(String.IsNullOrWhiteSpace(dgvRoomOwnList.Rows(0).Cells("colSEQ_NO").Value.ToString),
+            AddParamDataTable(dtParam, "@SEQ_NO", SqlDbType.SmallInt, If(String.IsNullOrWhiteSpace(dgvRoomOwnList.Rows(0).Cells("colSEQ_NO").Value.ToString),
                                                                           0S, Short.Parse(dgvRoomOwnList.Rows(0).Cells("colSEQ_NO").Value.ToString)))
             AddParamDataTable(dtParam, "@KASHINUSHI_ID", SqlDbType.Int, txtKASHINUSHI_ID.Text)
             AddParamDataTable(dtParam, "@OWNER_ID", SqlDbType.Int, txtOWNER_ID.Text)
