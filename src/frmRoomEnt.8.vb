@@ -223,8 +223,8 @@ Partial Public Class frmRoomEnt
             sb.Append(" , FORMAT(j.OWN_END_DATE, 'yyyy/MM/dd') AS OWN_KIKAN_TO")
             sb.Append(" , d.KBN_MEI AS KANRI_KEITAI_MEI")
             sb.Append(" , FORMAT(a.GYOMU_KIKAN_FROM, 'yyyy/MM/dd') AS GYOMU_KIKAN_FR")
-            sb.Append(" , CASE CONCAT(e.KBN_MEI, f.KBN_MEI) WHEN NULL THEN '' ELSE CONCAT(CONCAT(e.KBN_MEI, f.KBN_MEI), '締め') END AS NYUKIN_DATE_MEI")
-            sb.Append(" , CASE CONCAT(g.KBN_MEI, h.KBN_MEI) WHEN NULL THEN '' ELSE CONCAT(CONCAT(g.KBN_MEI, h.KBN_MEI), '送金') END AS SOKIN_DATE_MEI")
+            sb.Append(" , CASE CONCAT(e.KBN_MEI, f.KBN_MEI) WHEN '' THEN '' ELSE CONCAT(CONCAT(e.KBN_MEI, f.KBN_MEI), '締め') END AS NYUKIN_DATE_MEI")
+            sb.Append(" , CASE CONCAT(g.KBN_MEI, h.KBN_MEI) WHEN '' THEN '' ELSE CONCAT(CONCAT(g.KBN_MEI, h.KBN_MEI), '送金') END AS SOKIN_DATE_MEI")
             ' With CALC_RULE_KBN 1, TEIGAKU 5000 and KANRI_FEE_KAZEI_KBN 1 this gives the rule
             ' name followed by "(5,000円)(課税)". Other rule kinds show only the name, plus "(課税)"
             ' when taxable.
@@ -321,11 +321,11 @@ Partial Public Class frmRoomEnt
                     Me.dgvSokinRoleList.Rows(index).Cells("colKANRI_KEITAI_MEI").Value = dt.Rows(index)("KANRI_KEITAI_MEI")
 
                     '条件式　：　契約開始月のみ入力する場合○　開始月・終了月を入力する場合◎　開始月の入力なしはCheck不要
-                    Dim gyomu_kikan_fr_1 As String = CStr(comFnc.FncConvEmpty(dt.Rows(index)("GYOMU_KIKAN_FR"))).ToString.Substring(0, 7)                                '業務対象期間From（年／月入力）
-                    ' The From text on the line above is cut to "yyyy/MM" by Substring(0, 7),
-                    ' which needs a start date of at least seven characters. Together with this To
+                    Dim gyomu_kikan_fr_1 As String = Strings.Left(CStr(comFnc.FncConvEmpty(dt.Rows(index)("GYOMU_KIKAN_FR"))).ToString, 7)                                '業務対象期間From（年／月入力）
+                    ' The From text on the line above is cut to "yyyy/MM" by its first seven
+                    ' characters; an empty start date leaves From and To blank. Together with this To
                     ' the cell reads, for example, "2023/04" & vbNewLine & "～ 2024/03".
-                    Dim gyomu_kikan_to_1 As String = GetGyomuKikanTo(dt.Rows(index)("GYOMU_KIKAN_FR"))                                                                     '業務対象期間To（年／月入力）
+                    Dim gyomu_kikan_to_1 As String = If(String.IsNullOrEmpty(gyomu_kikan_fr_1), "", GetGyomuKikanTo(dt.Rows(index)("GYOMU_KIKAN_FR")))                                                                     '業務対象期間To（年／月入力）
                     If String.IsNullOrWhiteSpace(gyomu_kikan_fr_1) And String.IsNullOrWhiteSpace(gyomu_kikan_to_1) Then                                             '業務対象期間From（年／月入力）：空白、業務対象期間To（年／月入力）：空白
                         Me.dgvSokinRoleList.Rows(index).Cells("colGYOMU_KIKAN").Value = ""
                     Else
