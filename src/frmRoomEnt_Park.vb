@@ -513,6 +513,7 @@ Public Class frmRoomEnt_Park
             End If
 
         Catch ex As Exception
+            If flgNo Then Throw
             _cmsg.DispMsg("E0028", Me._strDefaultFormText, "部屋番号存在チェック")
             _log.Error(ex.StackTrace)
             Return False
@@ -890,9 +891,8 @@ Public Class frmRoomEnt_Park
             AddParamDataTable(dtParam, "@BUKKEN_ID", SqlDbType.Int, Me._bukkenID)
             AddParamDataTable(dtParam, "@ROOM_ID", SqlDbType.Int, Me._roomID)
             AddParamDataTable(dtParam, "@ROOM_NO", SqlDbType.NVarChar, Me.txtROOM_NO.Text)
-            ' With nothing selected in cmbRoomClass this throws. The catch below shows E0028 and
-            ' UpdateSQL rolls back.
-            AddParamDataTable(dtParam, "@ROOM_CLASS_ID", SqlDbType.SmallInt, IIf(String.IsNullOrWhiteSpace(Me.cmbRoomClass.SelectedValue.ToString()), "", Me.cmbRoomClass.SelectedValue))
+            ' With nothing selected in cmbRoomClass an empty value is passed.
+            AddParamDataTable(dtParam, "@ROOM_CLASS_ID", SqlDbType.SmallInt, IIf(String.IsNullOrWhiteSpace(Convert.ToString(Me.cmbRoomClass.SelectedValue)), "", Me.cmbRoomClass.SelectedValue))
             AddParamDataTable(dtParam, "@UPDATEID", SqlDbType.VarChar, sLoginInfo.LoginUserID)
             AddParamDataTable(dtParam, "@UPDATETIME", SqlDbType.DateTime2, createDate)
             '更新実行
