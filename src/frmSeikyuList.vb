@@ -335,7 +335,8 @@ Public Class frmSeikyuList
             ' The text is not empty here, and its keys pass through NumericText_KeyPress. An ID
             ' not found in the master keeps focus in the box via e.Cancel. An empty or unknown ID
             ' clears the name label.
-            strMei = cControl.GetKYSMei(CInt(txtSeikyusaki.Text), 0)
+            Dim intKYSID As Integer
+            If Integer.TryParse(txtSeikyusaki.Text, intKYSID) Then strMei = cControl.GetKYSMei(intKYSID, 0)
             If String.IsNullOrWhiteSpace(strMei) Then
                 cMsg.DispMsg("E0100", _strDefaultFormText, txtSeikyusaki.Text, "契約者マスタ", "", "", "")
                 e.Cancel = True
@@ -442,7 +443,7 @@ Public Class frmSeikyuList
         For i As Integer = 0 To dgvSeikyuList.Rows.Count - 1
             If intRow = dgvSeikyuList.Rows(i).Cells(11).Value Then
                 For j As Integer = i To dgvSeikyuList.Rows.Count - 1
-                    If intSeq = dgvSeikyuList.Rows(j).Cells(13).Value Then
+                    If intRow = dgvSeikyuList.Rows(j).Cells(11).Value AndAlso intSeq = dgvSeikyuList.Rows(j).Cells(13).Value Then
                         ' Keeps the column that was current, so only the row changes.
                         dgvSeikyuList.CurrentCell = dgvSeikyuList(dgvSeikyuList.CurrentCell.ColumnIndex, j)
                         Exit Sub
