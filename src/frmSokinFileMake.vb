@@ -604,22 +604,11 @@ Public Class frmSokinFileMake
     ''' <remarks></remarks>
     Private Sub dgvSokinList_Sorted(sender As Object, e As EventArgs) Handles dgvSokinList.Sorted
 
-        ' Finds the first row with the stored date, then scans forward from it for the owner, then
-        ' forward again for the account sequence. The search stops after the first date match, and
-        ' the current cell stays where it is when no full match follows.
+        ' Finds the row whose date, owner and account sequence all match. If no row matches, the
+        ' current cell stays where the sort left it.
         For i As Integer = 0 To dgvSokinList.Rows.Count - 1
-            If arrRow(0) = dgvSokinList.Rows(i).Cells(1).Value Then
-                For j As Integer = i To dgvSokinList.Rows.Count - 1
-                    If arrRow(1) = dgvSokinList.Rows(j).Cells(11).Value Then
-                        For k As Integer = j To dgvSokinList.Rows.Count - 1
-                            If arrRow(2) = dgvSokinList.Rows(k).Cells(12).Value Then
-                                dgvSokinList.CurrentCell = dgvSokinList.Item(dgvSokinList.CurrentCell.ColumnIndex, k)
-                                Exit Sub
-                            End If
-                        Next
-                        Exit Sub
-                    End If
-                Next
+            If arrRow(0) = dgvSokinList.Rows(i).Cells(1).Value AndAlso arrRow(1) = dgvSokinList.Rows(i).Cells(11).Value AndAlso arrRow(2) = dgvSokinList.Rows(i).Cells(12).Value Then
+                dgvSokinList.CurrentCell = dgvSokinList.Item(dgvSokinList.CurrentCell.ColumnIndex, i)
                 Exit Sub
             End If
         Next
@@ -1087,7 +1076,7 @@ Public Class frmSokinFileMake
         Try
 
             If Not ConnectionSet(Nothing) Then
-                Return True
+                Return False
             End If
 
             Using command As New SqlClient.SqlCommand
