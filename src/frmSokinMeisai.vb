@@ -153,6 +153,7 @@ Public Class frmSokinMeisai
     blnSearch = True
 
     If Not FuncOperationLog(CreateOperationLog(OPERATION_KIND.VISIBLE, _strDefaultFormText, "検索処理開始")) Then
+      blnSearch = False
       Exit Sub
     End If
 
@@ -473,19 +474,21 @@ Public Class frmSokinMeisai
       SBsql.Append("                        MSBR.GYOMU_KIKAN_FROM, ")
       SBsql.Append("                        MSBR.MANGAKU_SOKIN_KBN, ")
       SBsql.Append("                        MSBR.SOKINSAKI_ID, ")
-      SBsql.Append("                        MSBR.SOKINSAKI_KOUZA_SEQ ")
+      SBsql.Append("                        MSBR.SOKINSAKI_KOUZA_SEQ, ")
+      SBsql.Append("                        SUB_C.SOKIN_TAISHO_DATE ")
       SBsql.Append("                    FROM ")
       SBsql.Append("                        M_SKRULE_BUKKEN_ROOM MSBR ")
       SBsql.Append("                        INNER JOIN ( ")
       SBsql.Append("                            SELECT ")
       SBsql.Append("                                MSBR.BUKKEN_ID, ")
       SBsql.Append("                                MSBR.SOKINSAKI_ID, ")
+      SBsql.Append("                                TSA.SOKIN_TAISHO_DATE, ")
       SBsql.Append("                                MAX(MSBR.GYOMU_KIKAN_FROM) AS GYOMU_KIKAN_FROM ")
       SBsql.Append("                            FROM ")
       SBsql.Append("                                M_SKRULE_BUKKEN_ROOM MSBR ")
       SBsql.Append("                                INNER JOIN T_SOKIN_AMOUNT TSA ON MSBR.BUKKEN_ID = TSA.BUKKEN_ID ")
       SBsql.Append("                                                             AND MSBR.SOKINSAKI_ID = TSA.OWNER_ID ")
-      ' Picks, per property and payee, the latest property-room rule that starts strictly before
+      ' Picks, per property, payee and target date, the latest property-room rule that starts strictly before
       ' the payout's target date.
       SBsql.Append("                                                             AND GYOMU_KIKAN_FROM < TSA.SOKIN_TAISHO_DATE ")
       SBsql.Append("                                INNER JOIN  T_BUKKEN TB ON TSA.BUKKEN_ID=TB.BUKKEN_ID ")
@@ -493,12 +496,13 @@ Public Class frmSokinMeisai
       SBsql.Append("                                0 = 0 ")
       SBsql.Append(SBSqlWhere3.ToString)
       SBsql.Append("                            GROUP BY ")
-      SBsql.Append("                                MSBR.BUKKEN_ID, MSBR.SOKINSAKI_ID ")
+      SBsql.Append("                                MSBR.BUKKEN_ID, MSBR.SOKINSAKI_ID, TSA.SOKIN_TAISHO_DATE ")
       SBsql.Append("                            ) SUB_C ON MSBR.BUKKEN_ID = SUB_C.BUKKEN_ID  ")
       SBsql.Append("                                   AND MSBR.SOKINSAKI_ID = SUB_C.SOKINSAKI_ID  ")
       SBsql.Append("                                   AND MSBR.GYOMU_KIKAN_FROM = SUB_C.GYOMU_KIKAN_FROM ")
       SBsql.Append("                     ) SUB_B2 ON SUB_B1.BUKKEN_ID = SUB_B2.BUKKEN_ID  ")
       SBsql.Append("                             AND SUB_B1.OWNER_ID = SUB_B2.SOKINSAKI_ID ")
+      SBsql.Append("                             AND SUB_B1.SOKIN_TAISHO_DATE = SUB_B2.SOKIN_TAISHO_DATE ")
       SBsql.Append("            GROUP BY ")
       SBsql.Append("              SUB_B1.BUKKEN_ID,  ")
       SBsql.Append("              SUB_B1.BUKKEN_MEI,  ")
@@ -597,6 +601,8 @@ Public Class frmSokinMeisai
       objMsg.DispMsg("E0028", _strDefaultFormText, "物件情報の取得")
       log.Error(ex.Message)
       Cursor.Current = Cursors.Default
+    Finally
+      blnSearch = False
     End Try
 
   End Sub
@@ -680,14 +686,19 @@ Public Class frmSokinMeisai
       log.Info(strSQL)
       If Data.Rows.Count > 0 Then
 
-        ' insCol's query returns one row per SAKUSEI_MOTO_KBN, and the rows are read by position.
-        ' The first row's count goes to _col(0) (SOUKIN items), the second to _col(2) (KOUJO
-        ' items) and the third to _col(1) (HENKIN items). The main query builds SOUKIN from kbn 1,
-        ' KOUJO from kbn 2 and HENKIN from kbn 3. Exactly three rows are needed: with fewer,
-        ' Rows(2) throws, the catch shows E0028 and the search stops.
-        _col(0) = CInt(Data.Rows(0)("SPAN"))
-        _col(1) = CInt(Data.Rows(2)("SPAN"))
-        _col(2) = CInt(Data.Rows(1)("SPAN"))
+        ' insCol's query returns one row per SAKUSEI_MOTO_KBN. The counts are taken by kbn: kbn 1
+        ' goes to _col(0) (SOUKIN items), kbn 3 to _col(1) (HENKIN items) and kbn 2 to _col(2)
+        ' (KOUJO items), as the main query builds them. A kbn without rows keeps a count of 0.
+        For Each row As DataRow In Data.Rows
+          Select Case CInt(row("SAKUSEI_MOTO_KBN"))
+            Case 1
+              _col(0) = CInt(row("SPAN"))
+            Case 3
+              _col(1) = CInt(row("SPAN"))
+            Case 2
+              _col(2) = CInt(row("SPAN"))
+          End Select
+        Next
 
         Dim cnt As Integer = 8
         ' On the first pass the designer column at index 8 is still named colTsujo1. It is reused
@@ -1383,14 +1394,9 @@ Public Class frmSokinMeisai
 
   Private Sub dgvBukkenInfo_Sorted(sender As Object, e As EventArgs) Handles dgvBukkenInfo.Sorted
     For i As Integer = 0 To dgvBukkenInfo.Rows.Count - 1
-      ' Same re-selection for the detail grid, keyed on property name and room number.
-      If strRow(0) = dgvBukkenInfo.Rows(i).Cells(2).Value Then
-        For j As Integer = i To dgvBukkenInfo.Rows.Count - 1
-          If strRow(1) = dgvBukkenInfo.Rows(j).Cells(3).Value Then
-            dgvBukkenInfo.CurrentCell = dgvBukkenInfo(dgvBukkenInfo.CurrentCell.ColumnIndex, j)
-            Exit Sub
-          End If
-        Next
+      ' Same re-selection for the detail grid: the row whose property name and room number both match.
+      If strRow(0) = dgvBukkenInfo.Rows(i).Cells(2).Value AndAlso strRow(1) = dgvBukkenInfo.Rows(i).Cells(3).Value Then
+        dgvBukkenInfo.CurrentCell = dgvBukkenInfo(dgvBukkenInfo.CurrentCell.ColumnIndex, i)
         Exit Sub
       End If
     Next
@@ -1411,23 +1417,12 @@ Public Class frmSokinMeisai
   Private Sub dgvSokinYoteiList_Sorted(sender As Object, e As EventArgs) Handles dgvSokinYoteiList.Sorted
     ' 行をループさせてソート後同じ行を探す
     For i As Integer = 0 To dgvSokinYoteiList.Rows.Count - 1
-      ' Searches from the first row with a matching date, then onward for the owner, then for the
-      ' property. If that chain finds no row, the selection is left as the sort put it.
-      If arrRow(0) = dgvSokinYoteiList.Rows(i).Cells(0).Value Then
-        For j As Integer = i To dgvSokinYoteiList.Rows.Count - 1
-          If arrRow(1) = dgvSokinYoteiList.Rows(j).Cells(1).Value Then
-            For k As Integer = j To dgvSokinYoteiList.Rows.Count - 1
-              ' 選択されている行があるかな？
-              If arrRow(2) = dgvSokinYoteiList.Rows(k).Cells(2).Value Then
-                dgvSokinYoteiList.CurrentCell = dgvSokinYoteiList(dgvSokinYoteiList.CurrentCell.ColumnIndex, k)
-                ' Called directly so the detail grid reloads for the row that is selected again.
-                dgvSokinYoteiList_SelectionChanged(sender, e)
-                Exit For
-              End If
-            Next
-            Exit For
-          End If
-        Next
+      ' Looks for the row whose date, owner and property all match. If no row matches, the
+      ' selection is left as the sort put it.
+      If arrRow(0) = dgvSokinYoteiList.Rows(i).Cells(0).Value AndAlso arrRow(1) = dgvSokinYoteiList.Rows(i).Cells(1).Value AndAlso arrRow(2) = dgvSokinYoteiList.Rows(i).Cells(2).Value Then
+        dgvSokinYoteiList.CurrentCell = dgvSokinYoteiList(dgvSokinYoteiList.CurrentCell.ColumnIndex, i)
+        ' Called directly so the detail grid reloads for the row that is selected again.
+        dgvSokinYoteiList_SelectionChanged(sender, e)
         Exit For
       End If
     Next
