@@ -33,9 +33,13 @@ Partial Public Class frmSokinShuturyoku
             'SQL
             SQL_Bukken_Room.Append("WITH SUB_MEISAI AS (")
             ' Lines are grouped per room. Lines with a NULL ROOM_ID are reported as room 0, which
-            ' is the value the detail query matches on. MAX picks a single contract and sequence
-            ' when several feed the same room.
-            SQL_Bukken_Room.Append(" SELECT SOKIN_YOTEI_DATE, SOKIN_TAISHO_DATE, MAX(KEIYAKU_ID) AS KEIYAKU_ID, MAX(KY_SEQ) AS KY_SEQ, OWNER_ID, BUKKEN_ID, ISNULL(ROOM_ID, 0) AS ROOM_ID, ")
+            ' is the value the detail query matches on. MAX picks a single contract, and the
+            ' highest sequence of that same contract, when several feed the same room.
+            SQL_Bukken_Room.Append(" SELECT SOKIN_YOTEI_DATE, SOKIN_TAISHO_DATE, MAX(KEIYAKU_ID) AS KEIYAKU_ID, ")
+            SQL_Bukken_Room.Append("  (SELECT MAX(s.KY_SEQ) FROM T_SOKINM s WHERE s.SOKIN_YOTEI_DATE = T_SOKINM.SOKIN_YOTEI_DATE AND s.SOKIN_TAISHO_DATE = T_SOKINM.SOKIN_TAISHO_DATE ")
+            SQL_Bukken_Room.Append("    AND s.OWNER_ID = T_SOKINM.OWNER_ID AND s.BUKKEN_ID = T_SOKINM.BUKKEN_ID AND ISNULL(s.ROOM_ID, 0) = ISNULL(T_SOKINM.ROOM_ID, 0) ")
+            SQL_Bukken_Room.Append("    AND s.KEIYAKU_ID = MAX(T_SOKINM.KEIYAKU_ID)) AS KY_SEQ, ")
+            SQL_Bukken_Room.Append("  OWNER_ID, BUKKEN_ID, ISNULL(ROOM_ID, 0) AS ROOM_ID, ")
             ' SOKIN_TOTAL counts only SAKUSEI_MOTO_KBN_1 lines and ELSE_TOTAL counts only
             ' SAKUSEI_MOTO_KBN_0 lines. The other kinds are summed separately in subquery i.
             SQL_Bukken_Room.Append("  SUM(CASE WHEN SAKUSEI_MOTO_KBN = " & SAKUSEI_MOTO_KBN_1 & " THEN SOKIN_GAKU ELSE 0 END) AS SOKIN_TOTAL, ")
