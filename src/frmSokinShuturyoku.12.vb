@@ -62,10 +62,9 @@ Partial Public Class frmSokinShuturyoku
         'データチェック処理
         errorFlg = CheckSokinFlg(dgvOwnerSokin, "colSOKIN_DATE", "colOWNER_ID_OWNER")
 
-        ' This throw happens before the transaction exists and outside the Try below. It therefore
-        ' reaches the event's caller without a rollback or an operation-log entry.
+        ' No transaction exists yet, and ConnectionSet has already reported the failure.
         If Not ConnectionSet(Nothing) Then
-            Throw New ApplicationException("DB接続エラー")
+            Return
         End If
 
         'タイムアウト秒数取得
@@ -134,7 +133,7 @@ Partial Public Class frmSokinShuturyoku
             End Try
         Catch ex As Exception
             'ロールバック
-            tran.Rollback()
+            If tran.Connection IsNot Nothing Then tran.Rollback()
             '処理結果(エラー)をセットし終了
             msgClass.DispMsg("E0028", _strDefaultFormText, errHandleText, "", "", "", "")
             Log.Error(ex.Message)
@@ -200,10 +199,9 @@ Partial Public Class frmSokinShuturyoku
         'データチェック処理
         errorFlg = CheckSokinFlg(dgvOwnerSokin, "colSOKIN_DATE", "colOWNER_ID_OWNER")
 
-        ' Thrown before BeginTransaction and outside the Try, so no rollback or operation log
-        ' follows it.
+        ' No transaction exists yet, and ConnectionSet has already reported the failure.
         If Not ConnectionSet(Nothing) Then
-            Throw New ApplicationException("DB接続エラー")
+            Return
         End If
 
         'タイムアウト秒数取得
@@ -269,7 +267,7 @@ Partial Public Class frmSokinShuturyoku
             End Try
         Catch ex As Exception
             'ロールバック
-            tran.Rollback()
+            If tran.Connection IsNot Nothing Then tran.Rollback()
             '処理結果(エラー)をセットし終了
             msgClass.DispMsg("E0028", _strDefaultFormText, errHandleText, "", "", "", "")
             Log.Error(ex.Message)
