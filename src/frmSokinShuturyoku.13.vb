@@ -114,12 +114,14 @@ Partial Public Class frmSokinShuturyoku
                             Trn.Rollback()
                             OpeCom.DispMsg("E0028", _strDefaultFormText, strLogTitle, "", "", "", "")
                             Logger.Error(OpeCom.GetMsg("E0028", strLogTitle, "", "", "", ""))
+                            dgvSokinDetail.Item(e.ColumnIndex, e.RowIndex).Value = Not CBool(dgvSokinDetail.Item(e.ColumnIndex, e.RowIndex).Value)
                             ' Exit Sub inside the Try still runs Finally. That logs strResult,
                             ' which still holds the abnormal-end text, and closes the connection.
                             Exit Sub
                         End If
                     Else
                         OpeCom.DispMsg("E0034", _strDefaultFormText, "選択された行", "送金実績情報に存在するため送金完了チェック", "", "", "")
+                        dgvSokinDetail.Item(e.ColumnIndex, e.RowIndex).Value = Not CBool(dgvSokinDetail.Item(e.ColumnIndex, e.RowIndex).Value)
                         Exit Sub
                     End If
                 End Using
@@ -293,10 +295,10 @@ Partial Public Class frmSokinShuturyoku
 
             flgResult = False
             For Each craRow As DataGridViewRow In dgvKouzaSokin.Rows
-                ' A row counts as changed only when its colCHANGE cell is selected in the grid;
-                ' the cell's value is not consulted. UpdFurikomiFee uses the same test, so the two
+                ' A row counts as changed only when its colCHANGE cell holds 1, as set by
+                ' dgvKouzaSokin_CellValueChanged. UpdFurikomiFee uses the same test, so the two
                 ' must stay the same or the check and the update will pick different rows.
-                If CBool(craRow.Cells("colCHANGE").Selected) Then
+                If CBool(craRow.Cells("colCHANGE").Value) Then
                     flgResult = True
                     Exit For
                 End If
@@ -362,7 +364,7 @@ Partial Public Class frmSokinShuturyoku
 
                         GetOwner()
                         dgvKouzaSokin.Focus()
-                        ' Every selected change has been committed, so the button is disabled
+                        ' Every flagged change has been committed, so the button is disabled
                         ' until another fee edit re-enables it.
                         btnFeeUpd.Enabled = False
                         OpeCom.DispMsg("I0002", _strDefaultFormText, strLogTitle, "", "", "", "")
@@ -387,7 +389,7 @@ Partial Public Class frmSokinShuturyoku
     End Sub
 
     ''' <summary>
-    ''' Writes the edited fee for every selected row in one transaction, keyed by target date, owner
+    ''' Writes the edited fee for every changed row in one transaction, keyed by target date, owner
     ''' and account sequence.
     ''' </summary>
     Private Function UpdFurikomiFee(ByVal command As SqlCommand, ByVal createdate As DateTime, ByVal timeoutstr As String) As Boolean
@@ -415,10 +417,10 @@ Partial Public Class frmSokinShuturyoku
             strSQL.Append("AND SOKINSAKI_KOUZA_SEQ = @SOKINSAKI_KOUZA_SEQ ")
 
             For intRow As Integer = 0 To dgvKouzaSokin.Rows.Count - 1
-                ' Only rows whose colCHANGE cell is selected are written. Any failure returns
+                ' Only rows whose colCHANGE cell holds 1 are written. Any failure returns
                 ' False at once, and the caller rolls back, so no fee change from this click is
                 ' kept.
-                If dgvKouzaSokin.Rows(intRow).Cells("colCHANGE").Selected Then
+                If CBool(dgvKouzaSokin.Rows(intRow).Cells("colCHANGE").Value) Then
                     'パラメータ作成
                     Param = CreateParamDataTable()
                     AddParamDataTable(Param, "@FURIKOMI_FEE", SqlDbType.Decimal, dgvKouzaSokin.Rows(intRow).Cells("colFURIKOMI_FEE_KOUZA").Value)
@@ -485,6 +487,7 @@ Partial Public Class frmSokinShuturyoku
             flgResult = CheckSokinStatus()
         End If
 
+        Try
         '-----------------------------------------------
         'DBコネクション設定
         '-----------------------------------------------
@@ -499,8 +502,7 @@ Partial Public Class frmSokinShuturyoku
         '各種DBトランザクション設定
         '-----------------------------------------------
         Trn = Con.BeginTransaction
-        ' The transaction is begun before the Try so that the Catch can roll it back.
-        Try
+        ' The transaction is begun inside the Try; the Catch rolls it back once it has begun.
             Using command As New SqlCommand
                 command.Connection = Con
                 command.Transaction = Trn
@@ -594,7 +596,7 @@ Partial Public Class frmSokinShuturyoku
             End Using
         Catch ex As Exception
             ' Any exception after the transaction began rolls back every step of this click.
-            Trn.Rollback()
+            If Trn IsNot Nothing AndAlso Trn.Connection IsNot Nothing Then Trn.Rollback()
             OpeCom.DispMsg("E0028", _strDefaultFormText, strLogTitle, "", "", "", "")
             Logger.Error(ex.Message)
         Finally

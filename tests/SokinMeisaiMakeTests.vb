@@ -71,17 +71,22 @@ Public Class SokinMeisaiMakeTests
         Dim menu = Session.LoginAsAdmin()
         Dim owner = 20
         SokinData.Contracts(menu, owner, 70000, 50000)
-        Dim result = "SELECT FURIKOMI_FEE, FURIKOMI_GAKU, SOKIN_END_FLG FROM T_SOKIN_RESULT WHERE OWNER_ID = @O"
+        ' room 102 remits to the owner's second account: two rows in the account grid
+        Db.Execute("INSERT INTO M_OWNER_KOUZA (OWNER_ID, SEQ_NO, BANK_CD, BRANCH_CD, KOUZA_KIND, KOUZA_MEIGI, KOUZA_MEIGI_KANA, KOUZA_NO, DFG, UPDATETIME) VALUES (@I, 2, 5, 1, 1, N'家主一郎', N'ﾔﾇｼ ｲﾁﾛｳ', 1234567, 0, SYSDATETIME())", "@I", owner)
+        Db.Execute("UPDATE T_SOKIN_RULE SET SOKINSAKI_KOUZA_SEQ = 2 WHERE BUKKEN_ID = @I AND ROOM_ID = 2", "@I", owner)
+        Dim result = "SELECT FURIKOMI_FEE, FURIKOMI_GAKU, SOKIN_END_FLG FROM T_SOKIN_RESULT WHERE OWNER_ID = @O ORDER BY SOKINSAKI_KOUZA_SEQ"
 
         Dim f = SokinData.Build(menu, owner)
-        ' 手数料修正 while unconfirmed: 114,000 (70,000 + 50,000 less 5%) less the corrected fee
+        ' 手数料修正 while unconfirmed, both accounts' fees typed: 66,500 and 47,500 (70,000 and 50,000 less 5%)
+        ' less the corrected fees
         SokinData.EditFee(f, "550")
+        SokinData.EditFee(f, "330", 1)
         Ui.Click(f.btnFeeUpd)
         Ui.Answer(DialogResult.Yes)
         Assert.Contains("完了", Ui.Answer())
-        Dim r = Db.Table(result, "@O", owner).Rows(0)
-        Assert.Equal(550D, CDec(r("FURIKOMI_FEE")))
-        Assert.Equal(114000D - 550D, CDec(r("FURIKOMI_GAKU")))
+        Dim rs = Db.Table(result, "@O", owner).Rows
+        Assert.Equal({550D, 330D}, {CDec(rs(0)("FURIKOMI_FEE")), CDec(rs(1)("FURIKOMI_FEE"))})
+        Assert.Equal({66500D - 550D, 47500D - 330D}, {CDec(rs(0)("FURIKOMI_GAKU")), CDec(rs(1)("FURIKOMI_GAKU"))})
 
         ' 送金を確定する is refused until every property/room of the owner is confirmed
         Assert.Equal("送金を確定する", Ui.Get(Function() f.btnSokinKakutei.Text))
@@ -270,14 +275,14 @@ Friend NotInheritable Class SokinData
         Return Ui.Get(Function() CStr(grid.Rows(0).Cells(col).FormattedValue))
     End Function
 
-    ''' <summary>Types a transfer fee into the account grid's first row and leaves its 変更 cell selected.</summary>
-    Shared Sub EditFee(f As frmSokinShuturyoku, fee As String)
+    ''' <summary>Clicks the fee cell of a row of the account grid (selecting that row only) and types a transfer fee.</summary>
+    Shared Sub EditFee(f As frmSokinShuturyoku, fee As String, Optional index As Integer = 0)
         Ui.Do(Sub()
-                  Dim row = f.dgvKouzaSokin.Rows(0)
+                  Dim row = f.dgvKouzaSokin.Rows(index)
                   f.dgvKouzaSokin.CurrentCell = row.Cells("colFURIKOMI_FEE_KOUZA")
-                  row.Cells("colFURIKOMI_FEE_KOUZA").Value = fee
                   f.dgvKouzaSokin.ClearSelection()
-                  row.Cells("colCHANGE").Selected = True
+                  row.Selected = True
+                  row.Cells("colFURIKOMI_FEE_KOUZA").Value = fee
               End Sub)
     End Sub
 
