@@ -124,6 +124,20 @@ Public Class CommonControl
     End Function
 
     ''' <summary>
+    ''' The owner name for an ID typed into a box. Text that CInt cannot convert (not a whole
+    ''' number, or out of Integer range) is an ID that is not found, and gives "".
+    ''' </summary>
+    Function GetOwnerMeiOfText(ByVal strOwnerID As String, intDfg As Int32) As String
+        Try
+            Return GetOwnerMei(CInt(strOwnerID), intDfg)
+        Catch ex As InvalidCastException
+            Return String.Empty
+        Catch ex As OverflowException
+            Return String.Empty
+        End Try
+    End Function
+
+    ''' <summary>
     ''' ユーザーID存在チェック
     ''' </summary>
     ''' <param name="strUSER_ID">ユーザーID</param>

@@ -994,4 +994,21 @@ Partial Module CommonMdl
         Return False
     End Function
 #End Region
+
+    ''' <summary>
+    ''' Takes the counts (SPAN) of a query's rows by SAKUSEI_MOTO_KBN: kbn 1 into col(0), kbn 3
+    ''' into col(1) and kbn 2 into col(2). A kbn without a row leaves its count as it is.
+    ''' </summary>
+    Public Sub SetSpanBySakuseiMotoKbn(ByVal data As DataTable, ByVal col() As Integer)
+        For Each row As DataRow In data.Rows
+            Select Case CInt(row("SAKUSEI_MOTO_KBN"))
+                Case 1
+                    col(0) = CInt(row("SPAN"))
+                Case 3
+                    col(1) = CInt(row("SPAN"))
+                Case 2
+                    col(2) = CInt(row("SPAN"))
+            End Select
+        Next
+    End Sub
 End Module

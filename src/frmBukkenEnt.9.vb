@@ -19,16 +19,7 @@ Partial Public Class frmBukkenEnt
             Dim m As New CommonMsg
 
             ' A null or whitespace name from the lookup is treated as "not found".
-            Dim strKashinushiMei As String
-            Try
-                strKashinushiMei = c.GetOwnerMei(
-                    txtKASHINUSHI_ID.Text,
-                    0)
-            Catch ex As InvalidCastException
-                strKashinushiMei = ""
-            Catch ex As OverflowException
-                strKashinushiMei = ""
-            End Try
+            Dim strKashinushiMei As String = c.GetOwnerMeiOfText(txtKASHINUSHI_ID.Text, 0)
 
             '存在チェック
             If String.IsNullOrWhiteSpace(strKashinushiMei) Then
@@ -75,16 +66,7 @@ Partial Public Class frmBukkenEnt
             Dim c As New CommonControl
             Dim m As New CommonMsg
 
-            Dim strOwnerMei As String
-            Try
-                strOwnerMei = c.GetOwnerMei(
-                    txtOWNER_ID.Text,
-                    0)
-            Catch ex As InvalidCastException
-                strOwnerMei = ""
-            Catch ex As OverflowException
-                strOwnerMei = ""
-            End Try
+            Dim strOwnerMei As String = c.GetOwnerMeiOfText(txtOWNER_ID.Text, 0)
 
             '存在チェック
             If String.IsNullOrWhiteSpace(strOwnerMei) Then

@@ -466,13 +466,7 @@ Public Class frmBukkenList
         '入力値がある場合
         If Not String.IsNullOrWhiteSpace(txtOWNER_ID.Text) Then
             '家主名取得
-            Try
-                ownerMei = cctrl.GetOwnerMei(CInt(txtOWNER_ID.Text), 0)
-            Catch ex As InvalidCastException
-                ownerMei = ""
-            Catch ex As OverflowException
-                ownerMei = ""
-            End Try
+            ownerMei = cctrl.GetOwnerMeiOfText(txtOWNER_ID.Text, 0)
             '存在チェック
             If String.IsNullOrWhiteSpace(ownerMei) Then
                 cmsg.DispMsg("E0100", _strDefaultFormText, txtOWNER_ID.Text, "家主マスタ", "", "", "")

@@ -1415,16 +1415,7 @@ Public Class frmBukkenNenkanSokinList
                 ' Counts are taken by SAKUSEI_MOTO_KBN: kbn 1 goes to _col(0), kbn 3 to _col(1)
                 ' and kbn 2 to _col(2). The suffix scheme needs _col(2) to count the second block
                 ' of _nyukinItem and _col(1) the third. A kbn without rows keeps a count of 0.
-                For Each row As DataRow In Data.Rows
-                    Select Case CInt(row("SAKUSEI_MOTO_KBN"))
-                        Case 1
-                            _col(0) = CInt(row("SPAN"))
-                        Case 3
-                            _col(1) = CInt(row("SPAN"))
-                        Case 2
-                            _col(2) = CInt(row("SPAN"))
-                    End Select
-                Next
+                SetSpanBySakuseiMotoKbn(Data, _col)
                 Dim i As Integer = 5
                 For colSpanCount As Integer = 0 To _col(0) - 1 Step 1
                     ' This checks Columns(5), not Columns(i). Only the first pass finds colTsujo
@@ -1842,13 +1833,7 @@ Public Class frmBukkenNenkanSokinList
             Dim clsMsg As New CommonMsg
             Dim strOwnerMei As String
 
-            Try
-                strOwnerMei = clsCtrl.GetOwnerMei(CInt(txtOWNER_ID.Text), 0)
-            Catch ex As InvalidCastException
-                strOwnerMei = ""
-            Catch ex As OverflowException
-                strOwnerMei = ""
-            End Try
+            strOwnerMei = clsCtrl.GetOwnerMeiOfText(txtOWNER_ID.Text, 0)
 
             '対象データが存在しない場合、エラーメッセージを表示する
             If String.IsNullOrWhiteSpace(strOwnerMei) Then

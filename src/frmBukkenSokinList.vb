@@ -747,16 +747,7 @@ Public Class frmBukkenSokinList
             If dtNyukin.Rows.Count > 0 Then
                 ' Counts are taken by SAKUSEI_MOTO_KBN: kind 1 feeds _col(0), kind 3 _col(1) and
                 ' kind 2 _col(2), the SOUKIN, HENKIN and KOUJO counts. A kind without rows keeps 0.
-                For Each row As DataRow In dtNyukin.Rows
-                    Select Case CInt(row("SAKUSEI_MOTO_KBN"))
-                        Case 1
-                            _col(0) = CInt(row("SPAN"))
-                        Case 3
-                            _col(1) = CInt(row("SPAN"))
-                        Case 2
-                            _col(2) = CInt(row("SPAN"))
-                    End Select
-                Next
+                SetSpanBySakuseiMotoKbn(dtNyukin, _col)
 
                 iRow = 10
                 For i = 0 To _col(0) - 1
@@ -1073,13 +1064,7 @@ Public Class frmBukkenSokinList
             Dim csMsg As New CommonMsg
             Dim strOwner As String = ""
 
-            Try
-                strOwner = csCon.GetOwnerMei(CInt(Me.txtOWNER_ID.Text), 0)
-            Catch ex As InvalidCastException
-                strOwner = ""
-            Catch ex As OverflowException
-                strOwner = ""
-            End Try
+            strOwner = csCon.GetOwnerMeiOfText(Me.txtOWNER_ID.Text, 0)
             If String.IsNullOrWhiteSpace(strOwner) Then
                 'ownerID無し
                 Me.lblOWNER_MEI.Text = ""

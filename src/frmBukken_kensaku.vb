@@ -469,13 +469,7 @@ Public Class frmBukken_kensaku
         ' An unknown owner ID cancels validation, so focus cannot leave the field until it is
         ' fixed or cleared. An empty field clears the name label.
         If Not String.IsNullOrWhiteSpace(Me.txtOWNER_ID.Text) Then
-            Try
-                strName = cControl.GetOwnerMei(Me.txtOWNER_ID.Text, 0)
-            Catch ex As InvalidCastException
-                strName = ""
-            Catch ex As OverflowException
-                strName = ""
-            End Try
+            strName = cControl.GetOwnerMeiOfText(Me.txtOWNER_ID.Text, 0)
             If String.IsNullOrWhiteSpace(strName) Then
                 cMsg.DispMsg("E0100", Me.Text, Me.txtOWNER_ID.Text, "家主マスタ")
                 Me.txtOWNER_ID.SelectAll()

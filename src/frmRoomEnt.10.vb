@@ -137,15 +137,9 @@ Partial Public Class frmRoomEnt
             Dim clsCmnCtl As New CommonControl
             Dim msg As New CommonMsg
 
-            ' CInt raises an exception if the text is not a whole number within Integer range. Such
-            ' text is handled as an ID that is not found.
-            Try
-                strOMei = clsCmnCtl.GetOwnerMei(CInt(txtKASHINUSHI_ID.Text), 0)
-            Catch ex As InvalidCastException
-                strOMei = String.Empty
-            Catch ex As OverflowException
-                strOMei = String.Empty
-            End Try
+            ' Text that is not a whole number within Integer range is handled as an ID that is not
+            ' found.
+            strOMei = clsCmnCtl.GetOwnerMeiOfText(txtKASHINUSHI_ID.Text, 0)
 
             'nullと同形
             If String.IsNullOrWhiteSpace(strOMei) Then
@@ -186,15 +180,8 @@ Partial Public Class frmRoomEnt
             Dim clsCmnCtl As New CommonControl
             Dim msg As New CommonMsg
 
-            ' Same lookup and dirty rule as the landlord field. Text that CInt cannot convert is
-            ' handled as an ID that is not found.
-            Try
-                strOMei = clsCmnCtl.GetOwnerMei(CInt(txtOWNER_ID.Text), 0)
-            Catch ex As InvalidCastException
-                strOMei = String.Empty
-            Catch ex As OverflowException
-                strOMei = String.Empty
-            End Try
+            ' Same lookup and dirty rule as the landlord field.
+            strOMei = clsCmnCtl.GetOwnerMeiOfText(txtOWNER_ID.Text, 0)
 
             'nullと同形
             If String.IsNullOrWhiteSpace(strOMei) Then

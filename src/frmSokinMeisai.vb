@@ -689,16 +689,7 @@ Public Class frmSokinMeisai
         ' insCol's query returns one row per SAKUSEI_MOTO_KBN. The counts are taken by kbn: kbn 1
         ' goes to _col(0) (SOUKIN items), kbn 3 to _col(1) (HENKIN items) and kbn 2 to _col(2)
         ' (KOUJO items), as the main query builds them. A kbn without rows keeps a count of 0.
-        For Each row As DataRow In Data.Rows
-          Select Case CInt(row("SAKUSEI_MOTO_KBN"))
-            Case 1
-              _col(0) = CInt(row("SPAN"))
-            Case 3
-              _col(1) = CInt(row("SPAN"))
-            Case 2
-              _col(2) = CInt(row("SPAN"))
-          End Select
-        Next
+        SetSpanBySakuseiMotoKbn(Data, _col)
 
         Dim cnt As Integer = 8
         ' On the first pass the designer column at index 8 is still named colTsujo1. It is reused
