@@ -509,12 +509,12 @@ Public Class frmNyukinJokyo
                 dgvNyukinJokyoList.ClearSelection()
             Else
                 For i = 0 To dgvNyukinJokyoList.Rows.Count - 1
-                    ' Cells(17) is colKEIYAKU_ID and Cells(3) is colKYS_MEI. The name is searched
-                    ' from the first row of the matching contract onward, and SelectedCol restores
-                    ' the month column.
+                    ' Cells(17) is colKEIYAKU_ID and Cells(3) is colKYS_MEI. From the first row of
+                    ' the matching contract onward, the row with both the contract and the name is
+                    ' taken, and SelectedCol restores the month column.
                     If arrRow(0) = dgvNyukinJokyoList.Rows(i).Cells(17).Value Then
                         For j = i To dgvNyukinJokyoList.Rows.Count - 1
-                            If arrRow(1) = dgvNyukinJokyoList.Rows(j).Cells(3).Value Then
+                            If arrRow(0) = dgvNyukinJokyoList.Rows(j).Cells(17).Value AndAlso arrRow(1) = dgvNyukinJokyoList.Rows(j).Cells(3).Value Then
                                 dgvNyukinJokyoList.CurrentCell = dgvNyukinJokyoList(SelectedCol, j)
                                 Exit For
                             End If

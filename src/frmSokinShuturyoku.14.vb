@@ -225,7 +225,10 @@ Partial Public Class frmSokinShuturyoku
                     sql.Append("AND SOKIN_END_FLG   <> " & 4 & " ")
                     sql.Append("AND SOKIN_END_FLG   <> " & 9 & " ")
                     sql.Append("AND BUNKATSU_FLG     = 1 ")
-                    ExecSqlCommand(command, sql.ToString(), params, timeoutstr)
+                    If ExecSqlCommand(command, sql.ToString(), params, timeoutstr) = False Then
+                        logger.Info(mdlCommandTextWithParameters)
+                        Return False
+                    End If
                     logger.Info(mdlCommandTextWithParameters)
                 End If
 
@@ -245,7 +248,10 @@ Partial Public Class frmSokinShuturyoku
                     ' Only rows whose flag is already 4 or higher are adjusted.
                     sql.Append("AND SOKIN_END_FLG    > " & 3 & " ")
                     sql.Append("AND BUNKATSU_FLG     = 1 ")
-                    ExecSqlCommand(command, sql.ToString(), params, timeoutstr)
+                    If ExecSqlCommand(command, sql.ToString(), params, timeoutstr) = False Then
+                        logger.Info(mdlCommandTextWithParameters)
+                        Return False
+                    End If
                     logger.Info(mdlCommandTextWithParameters)
 
                 End If
@@ -274,7 +280,10 @@ Partial Public Class frmSokinShuturyoku
                 If endflg = 2 Then
                     sql.Append("AND (BUNKATSU_ZAN_GAKU = 0 OR BUNKATSU_ZAN_GAKU = KOUJO_GAKU + TAX_GAKU)")
                 End If
-                ExecSqlCommand(command, sql.ToString(), params, timeoutstr)
+                If ExecSqlCommand(command, sql.ToString(), params, timeoutstr) = False Then
+                    logger.Info(mdlCommandTextWithParameters)
+                    Return False
+                End If
                 logger.Info(mdlCommandTextWithParameters)
 
             ElseIf dtFrom.Rows(0)("SAKUSEI_MOTO_KBN") = 3 Then
@@ -293,7 +302,10 @@ Partial Public Class frmSokinShuturyoku
                 sql.Append("WHERE ")
                 sql.Append("    PAY_ID = @ID ")
                 sql.Append("AND SOKIN_END_FLG   <> @SOKIN_END_FLG ")
-                ExecSqlCommand(command, sql.ToString(), params, timeoutstr)
+                If ExecSqlCommand(command, sql.ToString(), params, timeoutstr) = False Then
+                    logger.Info(mdlCommandTextWithParameters)
+                    Return False
+                End If
                 logger.Info(mdlCommandTextWithParameters)
 
             ElseIf dtFrom.Rows(0)("SAKUSEI_MOTO_KBN") = 1 Then
@@ -315,13 +327,15 @@ Partial Public Class frmSokinShuturyoku
                 sql.Append("    SEIKYU_ID = @ID ")
                 sql.Append("AND SEQ_NO    = @SEQ_NO ")
                 sql.Append("AND SOKIN_END_FLG   <> @SOKIN_END_FLG ")
-                ExecSqlCommand(command, sql.ToString(), params, timeoutstr)
+                If ExecSqlCommand(command, sql.ToString(), params, timeoutstr) = False Then
+                    logger.Info(mdlCommandTextWithParameters)
+                    Return False
+                End If
                 logger.Info(mdlCommandTextWithParameters)
             End If
 
-            ' flgSuccess never changes and the ExecSqlCommand results are not checked, so once the
-            ' source row is found this returns True. False comes only from a missing T_SOKINM row
-            ' or an exception.
+            ' flgSuccess never changes, so this returns True once every update has succeeded. False
+            ' comes from a missing T_SOKINM row, a failed update or an exception.
             Return flgSuccess
 
         Catch ex As Exception
@@ -340,7 +354,7 @@ Partial Public Class frmSokinShuturyoku
         ' Works out the flag a bill line should carry. It is 2 when nothing for the line is marked
         ' 9 in T_SOKINM, and 9 or 4 when the amount marked 9 is at most the payable share. It is 0
         ' when that amount exceeds the share, when the bill, its rule or the company row is
-        ' missing, or on error.
+        ' missing. An error is logged and passed on to the caller.
         Dim logger As ILog = LogManager.GetLogger(MethodBase.GetCurrentMethod().Name)
         Dim sql As New StringBuilder()
         Dim dt As DataTable
@@ -456,7 +470,7 @@ Partial Public Class frmSokinShuturyoku
 
         Catch ex As Exception
             logger.Error(ex.StackTrace)
-            Return 0
+            Throw
         End Try
 
     End Function
@@ -502,15 +516,15 @@ Partial Public Class frmSokinShuturyoku
     End Sub
 
     ''' <summary>
-    ''' Finds the first row with the saved date, then from there the first row with the saved owner
-    ''' ID. It moves the current cell to that row, keeping the same column. If nothing matches, the
+    ''' Finds the first row with the saved date, then from there the first row with both the saved
+    ''' date and owner ID. It moves the current cell to that row, keeping the same column. If nothing matches, the
     ''' selection left by the sort stays.
     ''' </summary>
     Private Sub dgvOwnerSokin_Sorted(sender As Object, e As EventArgs) Handles dgvOwnerSokin.Sorted
         For i = 0 To dgvOwnerSokin.Rows.Count - 1
             If arrOwner(0) = dgvOwnerSokin.Rows(i).Cells("colSOKIN_DATE").Value Then
                 For j = i To dgvOwnerSokin.Rows.Count - 1
-                    If arrOwner(1) = dgvOwnerSokin.Rows(j).Cells("colOWNER_ID_OWNER").Value Then
+                    If arrOwner(0) = dgvOwnerSokin.Rows(j).Cells("colSOKIN_DATE").Value AndAlso arrOwner(1) = dgvOwnerSokin.Rows(j).Cells("colOWNER_ID_OWNER").Value Then
                         dgvOwnerSokin.CurrentCell = dgvOwnerSokin(dgvOwnerSokin.CurrentCell.ColumnIndex, j)
                         Exit For
                     End If
@@ -529,7 +543,7 @@ Partial Public Class frmSokinShuturyoku
                 For j = i To dgvKeiyakuSokin.Rows.Count - 1
                     ' Integer.Equals(Object) is true only when the cell holds a boxed Integer. A
                     ' value of another numeric type never matches.
-                    If intKeiyaku.Equals(dgvKeiyakuSokin.Rows(j).Cells("colBUKKEN_ID_KY").Value) Then
+                    If strKeiyaku.Equals(dgvKeiyakuSokin.Rows(j).Cells("colKEIYAKU_ID_KY").Value.ToString) AndAlso intKeiyaku.Equals(dgvKeiyakuSokin.Rows(j).Cells("colBUKKEN_ID_KY").Value) Then
                         dgvKeiyakuSokin.CurrentCell = dgvKeiyakuSokin(dgvKeiyakuSokin.CurrentCell.ColumnIndex, j)
                         Exit For
                     End If
