@@ -153,7 +153,7 @@ Partial Public Class frmSokinShuturyoku
             '================================================================================
             'ログファイルにコネクション情報をセットする
             If ConnectionSet() = False Then
-                Return True
+                Return False
             End If
 
             'データベースコマンドタイムアウト値セット
