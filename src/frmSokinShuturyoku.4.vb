@@ -374,6 +374,9 @@ Partial Public Class frmSokinShuturyoku
 
                         '家主控除データ
                         current = DelOwnerKoujo(cm, dtNow, TimeOutTime, dr)
+                        If Not current Then
+                            Exit For
+                        End If
 
                         If OwnerId = 0 Then
                             ' Billing-sourced detail rows are built only in all-owner mode.
