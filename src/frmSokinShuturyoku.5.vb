@@ -247,9 +247,9 @@ Partial Public Class frmSokinShuturyoku
             If sCompanyInfo.Otherhasukbn = 0 Then
                 sql.Append("     FLOOR(COALESCE(a.TAX_GAKU, 0) * c.SOKIN_RATE / 100) ")
             ElseIf sCompanyInfo.Otherhasukbn = 1 Then
-                sql.Append("     ROUND(a.TAX_GAKU * c.SOKIN_RATE / 100, 0) ")
+                sql.Append("     ROUND(COALESCE(a.TAX_GAKU, 0) * c.SOKIN_RATE / 100, 0) ")
             Else
-                sql.Append("     CEILING(a.TAX_GAKU * c.SOKIN_RATE / 100) ")
+                sql.Append("     CEILING(COALESCE(a.TAX_GAKU, 0) * c.SOKIN_RATE / 100) ")
             End If
             sql.Append("     AS  W_ZEIGAKU  ")
 
@@ -289,6 +289,9 @@ Partial Public Class frmSokinShuturyoku
             sql.Append("      AND f.DFG = 0")
             '管理費処理未対応 Add End
 
+            ' No KY_SEQ filter: each invoice is joined to the rules of its own sequence (c, e, f on
+            ' b.KY_SEQ), so an invoice billed under an earlier sequence of the contract and paid
+            ' after a revision is still remitted. @KY_SEQ is the contract's latest sequence.
             sql.Append("     WHERE b.KEIYAKU_ID = @KEIYAKU_ID ")
             sql.Append("     AND FORMAT(b.SEIKYU_DATE,'yyyy/MM') <= @SEIKYU_HI ")
             sql.Append("     AND a.SOKIN_END_FLG < 9")

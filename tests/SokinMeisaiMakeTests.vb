@@ -30,6 +30,23 @@ Public Class SokinMeisaiMakeTests
         Ui.CloseAll()
     End Sub
 
+    ''' <summary>With the company's other rounding set to 四捨五入, the non-taxed rent is still remitted in full.</summary>
+    <Fact>
+    Public Sub J47_SokinMake_RoundedTaxShare_RemitsNonTaxedRent()
+        Db.Execute("UPDATE M_COMPANY SET OTHER_HASU_KBN = 1")
+        Try
+            Dim menu = Session.LoginAsAdmin()
+            Dim owner = 50
+            SokinData.Contracts(menu, owner, 80000, 60000)
+            SokinData.Build(menu, owner)
+            Assert.Equal({80000D, 60000D}, Db.Table("SELECT SOKIN_GAKU FROM T_SOKINM WHERE OWNER_ID = @O AND SAKUSEI_MOTO_KBN = 1 AND NYUKIN_ITEM = 1001 ORDER BY KEIYAKU_ID", "@O", owner).Rows.Cast(Of DataRow).Select(Function(x) If(IsDBNull(x(0)), 0D, CDec(x(0)))).ToArray())
+            Assert.Equal(133000D, CDec(Db.Scalar("SELECT SOKIN_GAKU FROM T_SOKIN_RESULT WHERE OWNER_ID = @O", "@O", owner)))
+        Finally
+            Db.Execute("UPDATE M_COMPANY SET OTHER_HASU_KBN = 0")
+            Ui.CloseAll()
+        End Try
+    End Sub
+
     ''' <summary>
     ''' What is remitted: the contracts' paid rent less the management fee, the owner's deduction of the remittance
     ''' date (家主控除, for the property: remitted through the property's rule) and the room's running fixed deduction
