@@ -254,7 +254,7 @@ Partial Public Class frmSokinrule
     End Function
     ''' <summary>
     ''' Lists the invoice IDs of the building's or room's contracts dated after the end month;
-    ''' returns an empty table when the query fails.
+    ''' rethrows the error when the query fails.
     ''' </summary>
     Private Function getSeikyu_SokinEnd(ByVal command As SqlClient.SqlCommand) As DataTable
         Dim dtResult As New DataTable
@@ -294,6 +294,7 @@ Partial Public Class frmSokinrule
         Catch ex As Exception
             MessageBox.Show(ex.Message)
             logger.Error(ex.StackTrace.ToString())
+            Throw
         End Try
 
         Return dtResult
@@ -545,18 +546,21 @@ Partial Public Class frmSokinrule
     Private Sub dgvMaitsuki_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles dgvMaitsuki.EditingControlShowing
         If TypeOf e.Control Is DataGridViewTextBoxEditingControl Then
             TextEditCtrl = e.Control
+            RemoveHandler TextEditCtrl.KeyPress, AddressOf TextEditCtrl_KeyPress
             AddHandler TextEditCtrl.KeyPress, AddressOf TextEditCtrl_KeyPress
         End If
     End Sub
     Private Sub dgvKeiyaku_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles dgvKeiyaku.EditingControlShowing
         If TypeOf e.Control Is DataGridViewTextBoxEditingControl Then
             TextEditCtrl = e.Control
+            RemoveHandler TextEditCtrl.KeyPress, AddressOf TextEditCtrl_KeyPress
             AddHandler TextEditCtrl.KeyPress, AddressOf TextEditCtrl_KeyPress
         End If
     End Sub
     Private Sub dgvKoshin_EditingControlShowing(ByVal sender As Object, ByVal e As DataGridViewEditingControlShowingEventArgs) Handles dgvKoshin.EditingControlShowing
         If TypeOf e.Control Is DataGridViewTextBoxEditingControl Then
             TextEditCtrl = e.Control
+            RemoveHandler TextEditCtrl.KeyPress, AddressOf TextEditCtrl_KeyPress
             AddHandler TextEditCtrl.KeyPress, AddressOf TextEditCtrl_KeyPress
         End If
     End Sub
