@@ -14,6 +14,7 @@ Partial Public Class frmKeiyakuNyukinDetail
 
     Dim comMsg As New CommonMsg
     Private com As New Common()
+    Dim _endDone As Boolean = False
 
     Public _log4netLogName As String = "請求詳細画面"
 
@@ -66,6 +67,8 @@ Partial Public Class frmKeiyakuNyukinDetail
     End Sub
 
     Private Sub BtnEnd_Click(sender As Object, e As EventArgs) Handles btnEnd.Click
+        If _endDone Then Exit Sub
+        _endDone = True
 
         ' The parent is re-enabled before its search runs, so it is usable again once this screen
         ' closes.

@@ -17,6 +17,7 @@ Public Class frmToiawaseList
     Dim _NO As Integer
 
     Dim _beforeBukkenNo As String = ""
+    Dim _endDone As Boolean = False
 
     Public Property sBukkenList As CommonStruct.BukkenList
         Get
@@ -737,6 +738,8 @@ Public Class frmToiawaseList
     End Sub
 
     Private Sub btnEnd_Click(sender As Object, e As EventArgs) Handles btnEnd.Click
+        If _endDone Then Exit Sub
+        _endDone = True
         ' In mode 1 the parent is neither re-enabled nor refreshed here.
         If intMode <> 1 Then
             _frm.Enabled = True
