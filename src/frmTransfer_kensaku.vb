@@ -223,16 +223,16 @@ Public Class frmTransfer_kensaku
             _frmKYSEnt.sFurikaeList = sFurikaeList
 
             _frmKYSEnt.txtFURIKAE_INFO_ID.Text = row.Cells(colFURIKAE_INFO_ID.Name).Value
-            _frmKYSEnt.lblFURIKAE_INFO_MEI.Text = row.Cells(colFURIKAE_INFO_MEI.Name).Value
+            _frmKYSEnt.lblFURIKAE_INFO_MEI.Text = row.Cells(colFURIKAE_INFO_MEI.Name).Value.ToString
         ElseIf _frm.Name = "frmCsvMake" Then
             _frmCsvMake.txtFURIKAE_INFO_ID.Text = row.Cells(colFURIKAE_INFO_ID.Name).Value
-            _frmCsvMake.lblFURIKAE_INFO_MEI.Text = row.Cells(colFURIKAE_INFO_MEI.Name).Value
+            _frmCsvMake.lblFURIKAE_INFO_MEI.Text = row.Cells(colFURIKAE_INFO_MEI.Name).Value.ToString
         ElseIf _frm.Name = "frmKeiyakuNyukin" Then
             _frmKeiyakuNyukin.txtFURIKAE_INFO_ID.Text = row.Cells(colFURIKAE_INFO_ID.Name).Value
-            _frmKeiyakuNyukin.lblFURIKAE_INFO_MEI.Text = row.Cells(colFURIKAE_INFO_MEI.Name).Value
+            _frmKeiyakuNyukin.lblFURIKAE_INFO_MEI.Text = row.Cells(colFURIKAE_INFO_MEI.Name).Value.ToString
         ElseIf _frm.Name = "frmKozaNyukin" Then
             _frmKozaNyukin.txtFURIKAE_INFO_ID.Text = row.Cells(colFURIKAE_INFO_ID.Name).Value
-            _frmKozaNyukin.lblFURIKAE_INFO_MEI.Text = row.Cells(colFURIKAE_INFO_MEI.Name).Value
+            _frmKozaNyukin.lblFURIKAE_INFO_MEI.Text = row.Cells(colFURIKAE_INFO_MEI.Name).Value.ToString
         End If
 
         _frm.Enabled = True
