@@ -101,7 +101,7 @@ Partial Public Class frmYanushi
     End Sub
 
     Private Sub DgvBankList_CellContentClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvBankList.CellContentClick
-        If CType(sender, DataGridView).Columns(e.ColumnIndex).Name = Me.colBank_Search.Name Then
+        If e.RowIndex >= 0 AndAlso CType(sender, DataGridView).Columns(e.ColumnIndex).Name = Me.colBank_Search.Name Then
             '金融機関検索ボタン
             If Me.dgvBankList.Rows.Count - 1 = Me.dgvBankList.CurrentRow.Index Then
                 Me.dgvBankList.Rows.Add()
