@@ -20,6 +20,7 @@ Partial Public Class frmYanushi
         Dim Ds As DataTable = Nothing
         Dim dr As DataRow
         Dim strSQL As New System.Text.StringBuilder
+        Dim blnRet As Boolean = False
 
         'コントロールに格納するデータを生成します
         Dim objTbl As DataTable
@@ -62,6 +63,7 @@ Partial Public Class frmYanushi
             For Each dr In Ds.Rows
                 dt.Rows.Add(dr("KBN_CD"), dr("KBN_MEI").ToString())
             Next
+            blnRet = True
         Catch ex As Exception
             log4net.LogManager.GetLogger(System.Reflection.MethodBase.GetCurrentMethod().Name).Error(ex.Message) 'log出力
         Finally
@@ -73,6 +75,7 @@ Partial Public Class frmYanushi
         objCmb.DataSource = dt
         objCmb.ValueMember = "id"
         objCmb.DisplayMember = "Name"
+        Return blnRet
     End Function
     ''' <summary>
     ''' コントロールを変更時にフラグを変更する
