@@ -24,7 +24,7 @@ Partial Public Class frmYanushi
             ' saved as half-width katakana.
             CommonMdl.AddParamDataTable(dt, "@OWNER_MEI_KANA", SqlDbType.NVarChar, StrConv(txtOWNER_MEI_KANA.Text, VbStrConv.Narrow)) 'オーナー名カナ
             ' The display text from the item's "Name" column is stored, not the selected value.
-            CommonMdl.AddParamDataTable(dt, "@OWNER_KEISHO", SqlDbType.NVarChar, IIf(IsNothing(cmbOWNER_KEISHO.SelectedValue), "", cmbOWNER_KEISHO.SelectedItem("Name").ToString)) 'オーナー敬称
+            CommonMdl.AddParamDataTable(dt, "@OWNER_KEISHO", SqlDbType.NVarChar, If(IsNothing(cmbOWNER_KEISHO.SelectedValue), "", cmbOWNER_KEISHO.SelectedItem("Name").ToString)) 'オーナー敬称
             ' Gender is left blank when optHojin is checked; otherwise it is 1 for optMan and 2
             ' for anything else.
             CommonMdl.AddParamDataTable(dt, "@GENDER", SqlDbType.SmallInt, IIf(optHojin.Checked, "", IIf(optMan.Checked, 1, 2))) '性別
@@ -40,7 +40,7 @@ Partial Public Class frmYanushi
             CommonMdl.AddParamDataTable(dt, "@MAIL", SqlDbType.VarChar, txtMAIL.Text) 'メールアドレス
             CommonMdl.AddParamDataTable(dt, "@MOBILE_MAIL", SqlDbType.VarChar, txtMOBILE_MAIL.Text) '携帯用メールアドレス
             CommonMdl.AddParamDataTable(dt, "@P_TEL_KBN", SqlDbType.SmallInt, IIf(String.IsNullOrWhiteSpace(cmbP_TEL_KBN.SelectedValue.ToString), "", cmbP_TEL_KBN.SelectedValue)) '優先度(TEL) ID
-            CommonMdl.AddParamDataTable(dt, "@P_MAIL_KBN", SqlDbType.SmallInt, IIf(IsNothing(cmbP_MAIL_KBN.SelectedValue), "", IIf(String.IsNullOrWhiteSpace(cmbP_MAIL_KBN.SelectedValue.ToString), "", cmbP_MAIL_KBN.SelectedValue))) '優先度(Mail)
+            CommonMdl.AddParamDataTable(dt, "@P_MAIL_KBN", SqlDbType.SmallInt, If(IsNothing(cmbP_MAIL_KBN.SelectedValue), "", IIf(String.IsNullOrWhiteSpace(cmbP_MAIL_KBN.SelectedValue.ToString), "", cmbP_MAIL_KBN.SelectedValue))) '優先度(Mail)
             ' The date is sent as a "yyyy/MM/dd" string, so any time part is dropped; for example,
             ' 1980-05-17 14:30 becomes "1980/05/17".
             CommonMdl.AddParamDataTable(dt, "@BIRTH_DATE", SqlDbType.DateTime, IIf(IsNothing(txtBIRTH_DATE.Value), "", Format(txtBIRTH_DATE.Value, "yyyy/MM/dd"))) '生年月日
@@ -64,7 +64,7 @@ Partial Public Class frmYanushi
             CommonMdl.AddParamDataTable(dt, "@RENRAKU_MEI_KANA", SqlDbType.NVarChar, txtRENRAKU_MEI_KANA.Text) '連絡先カナ
             ' The honorific is saved only when a contact name is entered, so an honorific is never
             ' stored without a name.
-            CommonMdl.AddParamDataTable(dt, "@RENRAKU_KEISHO", SqlDbType.NVarChar, IIf(String.IsNullOrWhiteSpace(txtRENRAKU_MEI.Text), "", IIf(IsNothing(cmbRENRAKU_KEISHO.SelectedValue), "", cmbRENRAKU_KEISHO.SelectedItem("Name").ToString))) '連絡先敬称
+            CommonMdl.AddParamDataTable(dt, "@RENRAKU_KEISHO", SqlDbType.NVarChar, IIf(String.IsNullOrWhiteSpace(txtRENRAKU_MEI.Text), "", If(IsNothing(cmbRENRAKU_KEISHO.SelectedValue), "", cmbRENRAKU_KEISHO.SelectedItem("Name").ToString))) '連絡先敬称
             CommonMdl.AddParamDataTable(dt, "@RENRAKU_POST_CD", SqlDbType.VarChar, ReplacePostCD(txtRENRAKU_POST_CD.Text)) '郵便番号
             CommonMdl.AddParamDataTable(dt, "@RENRAKU_ADDR1", SqlDbType.NVarChar, txtRENRAKU_ADDR1.Text) '住所(都道府県市区町村)
             CommonMdl.AddParamDataTable(dt, "@RENRAKU_ADDR2", SqlDbType.NVarChar, txtRENRAKU_ADDR2.Text) '住所(丁目番地号)
@@ -82,7 +82,7 @@ Partial Public Class frmYanushi
             CommonMdl.AddParamDataTable(dt, "@SOFU_MEI_KANA", SqlDbType.NVarChar, txtSOFU_MEI_KANA.Text) '送付先名カナ
             ' As with the contact, the mailing honorific is blank whenever the mailing name is
             ' blank.
-            CommonMdl.AddParamDataTable(dt, "@SOFU_KEISHO", SqlDbType.NVarChar, IIf(String.IsNullOrWhiteSpace(txtSOFU_MEI.Text), "", IIf(IsNothing(cmbSOFU_KEISHO.SelectedValue), "", cmbSOFU_KEISHO.SelectedItem("Name").ToString))) '送付先敬称
+            CommonMdl.AddParamDataTable(dt, "@SOFU_KEISHO", SqlDbType.NVarChar, IIf(String.IsNullOrWhiteSpace(txtSOFU_MEI.Text), "", If(IsNothing(cmbSOFU_KEISHO.SelectedValue), "", cmbSOFU_KEISHO.SelectedItem("Name").ToString))) '送付先敬称
             CommonMdl.AddParamDataTable(dt, "@SOFU_POST_CD", SqlDbType.VarChar, ReplacePostCD(txtSOFU_POST_CD.Text)) '郵便番号
             CommonMdl.AddParamDataTable(dt, "@SOFU_ADDR1", SqlDbType.NVarChar, txtSOFU_ADDR1.Text) '住所(都道府県市区町村)
             CommonMdl.AddParamDataTable(dt, "@SOFU_ADDR2", SqlDbType.NVarChar, txtSOFU_ADDR2.Text) '住所(丁目番地号)
