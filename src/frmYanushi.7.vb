@@ -198,6 +198,7 @@ Partial Public Class frmYanushi
             TextEditCtrl_dgvBankList = DirectCast(e.Control, DataGridViewTextBoxEditingControl)
             ' This runs each time an editing control is shown, for any text column. The handler
             ' checks colNo to decide whether to filter keys.
+            RemoveHandler TextEditCtrl_dgvBankList.KeyPress, AddressOf TextEditCtrl_dgvBankList_KeyPress
             AddHandler TextEditCtrl_dgvBankList.KeyPress, AddressOf TextEditCtrl_dgvBankList_KeyPress
 
         End If
@@ -232,8 +233,8 @@ Partial Public Class frmYanushi
 
         Dim cMsg As New CommonMsg
         If dgvBankList.SelectedRows.Count = 1 Then
-            ' Values are read from CurrentRow, not from SelectedRows.
-            Dim selectedIndex = dgvBankList.CurrentRow.Index
+            ' Values are read from SelectedRows, not from CurrentRow.
+            Dim selectedIndex = dgvBankList.SelectedRows(0).Index
             ' arrBank is overwritten before the check below, so a refused row still leaves its
             ' values in arrBank.
             arrBank(0) = CStr(dgvBankList.Rows(selectedIndex).Cells("colSEQ_NO").Value)
