@@ -325,7 +325,7 @@ Partial Public Class frmYanushiKozyoEnt
 
                 '取得できたフォームの項目に表示する
                 If String.IsNullOrWhiteSpace(retOwnerMei) Then
-                    msg.DispMsg("E0100", _strDefaultFormText, txtKOUJOSAKI_ID.Text, "家主マスタ")
+                    msg.DispMsg("E0100", _strDefaultFormText, _koujosakiID, "家主マスタ")
                 Else
                     txtKOUJOSAKI_ID.Text = _koujosakiID
                     lblKOUJOSAKI_MEI.Text = retOwnerMei
@@ -356,7 +356,7 @@ Partial Public Class frmYanushiKozyoEnt
             ' If the property is not found, the room fields are cleared and the room lookup is
             ' skipped.
             If dt.Rows.Count = 0 Then
-                msg.DispMsg("E0100", _strDefaultFormText, txtBUKKEN_NO.Text, "物件情報")
+                msg.DispMsg("E0100", _strDefaultFormText, _bukkenID, "物件情報")
                 '参照で取得された物件の値を画面上からクリア
                 txtBUKKEN_ID.Text = ""
                 lblBUKKEN_MEI.Text = ""
