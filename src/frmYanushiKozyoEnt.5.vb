@@ -37,7 +37,12 @@ Partial Public Class frmYanushiKozyoEnt
             Select Case cmbTaxKbn.SelectedValue.ToString()
                 Case 2, 3
                     '内税 or 外税時
-                    AddParamDataTable(dt, "@TAX_GAKU", SqlDbType.Decimal, Decimal.Parse(txtTAX_GAKU.Text))
+                    If chkBUNKATSU_FLG.Checked AndAlso cmbTaxKbn.SelectedValue.ToString().Equals((2).ToString()) Then
+                        ' Tax-inclusive split: tax follows the one installment stored on this row.
+                        AddParamDataTable(dt, "@TAX_GAKU", SqlDbType.Decimal, CalcTax(Decimal.Parse(IIf(String.IsNullOrWhiteSpace(txtBUNKATSU_GAKU.Text), 0, txtBUNKATSU_GAKU.Text)), Integer.Parse(cmbTaxRate.SelectedValue)))
+                    Else
+                        AddParamDataTable(dt, "@TAX_GAKU", SqlDbType.Decimal, Decimal.Parse(txtTAX_GAKU.Text))
+                    End If
                 Case Else
                     '非課税時
                     AddParamDataTable(dt, "@TAX_GAKU", SqlDbType.Decimal, "")
