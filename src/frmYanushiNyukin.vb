@@ -373,6 +373,9 @@ Public Class frmYanushiNyukin
             SQL.Append("  T_OWNER_SEIKYU.KEIYAKU_ID, ")
             SQL.Append("  T_OWNER_SEIKYU.KY_SEQ, ")
             SQL.Append("  T_OWNER_SEIKYU.NYUKIN_GAKU_TOTAL, ")
+            ' This line's paid total, summed from its payments. T_OWNER_SEIKYUM.NYUKIN_GAKU cannot be
+            ' used: 家主請求登録 stores it as NULL and upOwnSeikyum's NULL + amount stays NULL.
+            SQL.Append("  (SELECT SUM(NK.NYUKIN_GAKU) FROM T_OWNER_NYUKIN NK WHERE NK.OWNER_SEIKYU_ID = T_OWNER_SEIKYUM.OWNER_SEIKYU_ID AND NK.OWNER_SEIKYU_SEQ_NO = T_OWNER_SEIKYUM.SEQ_NO AND NK.DFG = 0) AS SEIKYUM_NYUKIN_GAKU, ")
             SQL.Append("  SEIKYUSAKI_ID, ")
             SQL.Append("  T_OWNER_NYUKIN.UPDATETIME ")
             SQL.Append("FROM ")
@@ -429,7 +432,7 @@ Public Class frmYanushiNyukin
             lblTax_kbn.Text = dt1.Rows(0)("TAX_KBN")
             lblTax_rate.Text = dt1.Rows(0)("TAX_RATE").ToString
             lblTax_gaku.Text = Format(com.FncConvZeno(dt1.Rows(0)("TAX_GAKU")), "#,0")
-            lblNyukin_End_gaku.Text = Format(com.FncConvZeno(dt1.Rows(0)("NYUKIN_GAKU_TOTAL")), "#,0")
+            lblNyukin_End_gaku.Text = Format(com.FncConvZeno(dt1.Rows(0)("SEIKYUM_NYUKIN_GAKU")), "#,0")
             txtKeiyaku_id.Text = com.FncConvEmpty(dt1.Rows(0)("KEIYAKU_ID"))
             txtKy_seq.Text = com.FncConvEmpty(dt1.Rows(0)("KY_SEQ"))
 
@@ -524,7 +527,7 @@ Public Class frmYanushiNyukin
         Dim com As New Common
 
         '値を設定しておく
-        Call setUpd()
+        Dim blnLoaded As Boolean = setUpd()
 
         '画面項目を使用不可にする
         Dim ctrlArray() As Control = com.GetAllControls(Me)
@@ -551,8 +554,8 @@ Public Class frmYanushiNyukin
         Me.Text = "家主入金入力(削除)"
         _strDefaultFormText = "家主入金入力(削除)"
 
-        '実行ボタンは使用可能にする
-        btnExc.Enabled = True
+        '入金情報を取得できた場合のみ実行ボタンは使用可能にする
+        btnExc.Enabled = blnLoaded
         btnEnd.Enabled = True
 
     End Function
@@ -574,8 +577,8 @@ Public Class frmYanushiNyukin
                 Decimal.TryParse(txtNyukin_Gaku.Text, irc)
                 txtNyukin_Gaku.Text = irc.ToString("#,0")
 
-                ' Unpaid = bill + tax + this payment's loaded amount - paid total - entered
-                ' amount. The loaded amount is added back because the paid total already contains
+                ' Unpaid = bill + tax + this payment's loaded amount - line's paid total - entered
+                ' amount. The loaded amount is added back because the line's paid total contains
                 ' it. Example: 100,000 + 10,000 + 30,000 - 30,000 - 50,000 = 60,000. In
                 ' registration mode the loaded amount field stays as init left it.
                 Dim mishu_gaku As Decimal = com.FncConvZeno(lblSeikyu_gaku.Text) + com.FncConvZeno(lblTax_gaku.Text) + com.FncConvZeno(txtNyukin_gaku_pre.Text) - com.FncConvZeno(lblNyukin_End_gaku.Text) - txtNyukin_Gaku.Text
