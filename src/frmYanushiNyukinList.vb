@@ -704,6 +704,8 @@ Public Class frmYanushiNyukinList
         ' Compared as strings. The first row never matches the empty start value.
         Dim prevOWNER_SEIKYU_ID As String = ""
         Dim prevSEQ_NO As String = ""
+        Dim seikyuKeys As New HashSet(Of String)
+        Dim seikyuGokei As Decimal = 0
 
         'DataGridViewにデータロード
         For i As Integer = 0 To dt.Rows.Count - 1
@@ -749,17 +751,18 @@ Public Class frmYanushiNyukinList
 
           prevOWNER_SEIKYU_ID = dt.Rows(i).Item("OWNER_SEIKYU_ID")
           prevSEQ_NO = dt.Rows(i).Item("SEQ_NO")
+          If seikyuKeys.Add(dt.Rows(i).Item("OWNER_SEIKYU_ID").ToString & "," & dt.Rows(i).Item("SEQ_NO").ToString) Then
+            seikyuGokei += CDec(dt.Rows(i).Item("SEIKYU_GAKU")) + If(IsDBNull(dt.Rows(i).Item("TAX_GAKU")), 0D, CDec(dt.Rows(i).Item("TAX_GAKU")))
+          End If
 
         Next
 
         '合計額をラベルに表示する
-        If IsDBNull(dt.Compute("Sum(TAX_GAKU)", Nothing)) Then
-          lblSeikyu_Gaku_Gokei.Text = Format(dt.Compute("Sum(SEIKYU_GAKU)", Nothing), "#,0")
-        Else
-          lblSeikyu_Gaku_Gokei.Text = Format(dt.Compute("Sum(SEIKYU_GAKU)", Nothing) + dt.Compute("Sum(TAX_GAKU)", Nothing), "#,0")
-        End If
+        lblSeikyu_Gaku_Gokei.Text = Format(seikyuGokei, "#,0")
         lblNyukin_Gaku_Gokei.Text = Format(dt.Compute("Sum(NYUKIN_GAKU)", Nothing), "#,0")
-        lblMishu_Gaku_Gokei.Text = Format(dt.Compute("Sum(MISHU)", Nothing), "#,0")
+        ' Per-row MISHU repeats the charge on every payment row, so the unpaid total is taken
+        ' from the deduplicated charge total instead.
+        lblMishu_Gaku_Gokei.Text = Format(seikyuGokei - dt.Compute("Sum(NYUKIN_GAKU)", Nothing), "#,0")
 
         '件数をラベルに表示する
         lblRowCount.Text = Format(dt.Rows.Count, "#,0")

@@ -23,27 +23,14 @@ Public Class YanushiNyukinTests
         Assert.Equal(2, Ui.Get(Function() list.dgvYanishiNyukinList.Rows.Count))
 
         ' 入金登録: 5,000 of 11,000
-        Dim row = RowOf(list, s1)
-        NyukinData.SelectRow(list.dgvYanishiNyukinList, row)
-        Ui.Click(list.btnIns)
-        Dim ent = Ui.WaitForm(Of frmYanushiNyukin)()
-        Ui.SetText(ent.txtNyukin_Gaku, "5000")
-        Ui.Do(Sub()
-                  ent.txtNyukinHi.Value = Date.Today
-                  ent.cmbNyukin_KBN.SelectedValue = 2
-                  ent.btnExc.Focus()
-              End Sub)
-        Ui.Click(ent.btnExc)
-        Ui.Answer(DialogResult.Yes)
-        Ui.Answer(DialogResult.Yes)
-        Assert.Contains("完了", Ui.Answer())
+        Pay(list, s1, "5000", True)
         Assert.Equal(5000D, CDec(Db.Scalar("SELECT SUM(NYUKIN_GAKU) FROM T_OWNER_NYUKIN WHERE OWNER_SEIKYU_ID = @S AND DFG = 0", "@S", s1)))
         Assert.Equal("6,000", Ui.Get(Function() CStr(list.dgvYanishiNyukinList.Rows(RowOf(list, s1)).Cells("colMISHU").FormattedValue)))
 
         ' 入金更新: 11,000
         NyukinData.SelectRow(list.dgvYanishiNyukinList, RowOf(list, s1))
         Ui.Click(list.btnUpd)
-        ent = Ui.WaitForm(Of frmYanushiNyukin)()
+        Dim ent = Ui.WaitForm(Of frmYanushiNyukin)()
         Ui.SetText(ent.txtNyukin_Gaku, "11000")
         Ui.Do(Sub() ent.btnExc.Focus())
         Ui.Click(ent.btnExc)
@@ -59,7 +46,30 @@ Public Class YanushiNyukinTests
         Ui.Answer(DialogResult.Yes)
         Ui.Answer()
         Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM T_OWNER_NYUKIN WHERE OWNER_SEIKYU_ID = @S AND DFG = 0", "@S", s1)))
+
+        ' Two receipts on one line (5,000, then the 6,000 left): the list's totals count the line once
+        Pay(list, s1, "5000", True)
+        Pay(list, s1, "6000", False)
+        Ui.Click(list.btnSearch)
+        Assert.Equal({"33,000", "22,000"}, Ui.Get(Function() {list.lblSeikyu_Gaku_Gokei.Text, list.lblMishu_Gaku_Gokei.Text}))
         Ui.CloseAll()
+    End Sub
+
+    ''' <summary>入金登録 of gaku on the invoice's row; Q0102 comes when the amount leaves some unpaid.</summary>
+    Private Shared Sub Pay(list As frmYanushiNyukinList, seikyu As Integer, gaku As String, leavesUnpaid As Boolean)
+        NyukinData.SelectRow(list.dgvYanishiNyukinList, RowOf(list, seikyu))
+        Ui.Click(list.btnIns)
+        Dim ent = Ui.WaitForm(Of frmYanushiNyukin)()
+        Ui.SetText(ent.txtNyukin_Gaku, gaku)
+        Ui.Do(Sub()
+                  ent.txtNyukinHi.Value = Date.Today
+                  ent.cmbNyukin_KBN.SelectedValue = 2
+                  ent.btnExc.Focus()
+              End Sub)
+        Ui.Click(ent.btnExc)
+        Ui.Answer(DialogResult.Yes)
+        If leavesUnpaid Then Ui.Answer(DialogResult.Yes)
+        Assert.Contains("完了", Ui.Answer())
     End Sub
 
     Private Shared Function RowOf(list As frmYanushiNyukinList, seikyu As Integer) As Integer
