@@ -201,7 +201,7 @@ Public Class frmYanushiSeikyu
 			strSql.Append("AND a.SEIKYUSHO_HAKKO_FLG = d.KBN_CD ")
             strSql.Append("AND a.NYUKIN_FLG = e.KBN_CD ")
             strSql.Append("AND a.DFG = 0 AND b.DFG = 0 ")
-            strSql.Append("AND h.DFG = 0 ")
+            strSql.Append("AND (h.DFG = 0 OR h.NYUKIN_ITEM IS NULL) ")
 			If txtSEIKYU_MONTH_FROM.Text <> "" Then
 				' The months are compared as zero-padded yyyy/MM strings, so text order equals
 				' date order, for example "2023/09" < "2023/10".
@@ -428,7 +428,7 @@ Public Class frmYanushiSeikyu
 			'データなしの場合NGを返却
 			If dt.Rows.Count = 0 Then
 				Call msg.DispMsg("E0022", Me._strDefaultFormText, "家主マスタ", "", "", "", "")
-				Return False
+				Return ""
 			End If
 
 			Return dt.Rows(0).Item("OWNER_MEI")
@@ -436,7 +436,7 @@ Public Class frmYanushiSeikyu
 		Catch ex As Exception
 			Call msg.DispMsg("E0028", Me._strDefaultFormText, "家主名の取得", "", "", "", "")
 			log.Error(ex.StackTrace)
-			Return False
+			Return ""
 		End Try
 
 	End Function
@@ -471,7 +471,7 @@ Public Class frmYanushiSeikyu
 			'データなしの場合NGを返却
 			If dt.Rows.Count = 0 Then
 				Call msg.DispMsg("E0022", Me._strDefaultFormText, "関連業者マスタ", "", "", "", "")
-				Return False
+				Return ""
 			End If
 
 			Return dt.Rows(0).Item("KANREN_GYS_MEI")
@@ -479,7 +479,7 @@ Public Class frmYanushiSeikyu
 		Catch ex As Exception
 			Call msg.DispMsg("E0028", Me._strDefaultFormText, "関連業者名の取得", "", "", "", "")
 			log.Error(ex.StackTrace)
-			Return False
+			Return ""
 		End Try
 
 	End Function
