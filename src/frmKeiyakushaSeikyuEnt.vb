@@ -773,10 +773,9 @@ Public Class frmKeiyakushaSeikyuEnt
             txtNYUKIN_FLG.Text = IIf(String.IsNullOrWhiteSpace(dr("NYUKIN_FLG").ToString), "", dr("NYUKIN_FLG").ToString)
             lblNYUKIN_FLG.Text = IIf(String.IsNullOrWhiteSpace(dr("NYUKIN_FLG_MEI").ToString), "", dr("NYUKIN_FLG_MEI"))
             lblNYUKIN_GAKU_TOTAL.Text = Format(dr("NYUKIN_GAKU_TOTAL"), "#,0")                          '入金合計額
-            ' Paid total minus billed total, so the value is negative while money is still owed.
-            ' For example, 5,000 paid on 11,000 billed shows -6,000, and a fully paid invoice
-            ' shows 0.
-            lblMisyu_gaku.Text = Format(Decimal.Parse(dr("NYUKIN_GAKU_TOTAL").ToString) - Decimal.Parse(dr("SEIKYU_GAKU_TOTAL").ToString), "#,0")  '未収額
+            ' Billed total minus paid total, as the payment screens show 未収. For example, 5,000
+            ' paid on 11,000 billed shows 6,000, and a fully paid invoice shows 0.
+            lblMisyu_gaku.Text = Format(Decimal.Parse(dr("SEIKYU_GAKU_TOTAL").ToString) - Decimal.Parse(dr("NYUKIN_GAKU_TOTAL").ToString), "#,0")  '未収額
             txtOWNER_ID.Text = dr("OWNER_ID").ToString
 
             Return True

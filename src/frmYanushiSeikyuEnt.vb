@@ -21,7 +21,7 @@ Public Class frmYanushiSeikyuEnt
     Private _flgDirty As Boolean = False
     Private ReadOnly _seikyuOwnerID As Integer
     ''' <summary>
-    ''' Holds SEIKYU_GAKU of the loaded bill. DispSeikyu is the only place that sets it, so it stays
+    ''' Holds SEIKYU_GAKU plus TAX_GAKU of the loaded bill. DispSeikyu is the only place that sets it, so it stays
     ''' 0 when registering.
     ''' </summary>
     Private _urikake As Integer
@@ -503,9 +503,9 @@ Public Class frmYanushiSeikyuEnt
             Me.cmbNYUKIN_ITEM.SelectedValue = IIf(String.IsNullOrWhiteSpace(dr.Item("NYUKIN_ITEM").ToString), "",
                 dr.Item("NYUKIN_ITEM").ToString)
             Me.txtSEIKYU_GAKU.Text = Format(dr.Item("SEIKYU_GAKU"), "#,0")
-            ' InsOwnerUrikake, UpdOwnerUrikake and DelOwnerUrikake compute URIKAKE_GAKU from this
-            ' loaded amount together with the on-screen 税額.
-            _urikake = Format(dr.Item("SEIKYU_GAKU"), "#,0")
+            ' UpdOwnerUrikake and DelOwnerUrikake adjust URIKAKE_GAKU by this loaded amount plus
+            ' the loaded 税額.
+            _urikake = Convert.ToInt32(dr.Item("SEIKYU_GAKU")) + If(IsDBNull(dr.Item("TAX_GAKU")), 0, Convert.ToInt32(dr.Item("TAX_GAKU")))
             Me.cmbTAX_KBN.SelectedValue = IIf(String.IsNullOrWhiteSpace(dr.Item("TAX_KBN").ToString), "",
                dr.Item("TAX_KBN"))
             Me.cmbTAX_RATE.SelectedValue = IIf(String.IsNullOrWhiteSpace(dr.Item("TAX_RATE").ToString), "",
@@ -522,7 +522,7 @@ Public Class frmYanushiSeikyuEnt
             Me.txtNYUKIN_FLG.Text = IIf(String.IsNullOrWhiteSpace(dr.Item("NYUKIN_FLG").ToString), "",
                    dr.Item("NYUKIN_FLG"))
             Me.txtNYUKIN_GAKU_TOTAL.Text = Format(dr.Item("NYUKIN_GAKU_TOTAL"), "#,0")
-            Me.txtMISYU_GAKU.Text = Format(Decimal.Parse(dr.Item("NYUKIN_GAKU_TOTAL").ToString) - Decimal.Parse(dr.Item("SEIKYU_GAKU_TOTAL").ToString), "#,0")
+            Me.txtMISYU_GAKU.Text = Format(Decimal.Parse(dr.Item("SEIKYU_GAKU_TOTAL").ToString) - Decimal.Parse(dr.Item("NYUKIN_GAKU_TOTAL").ToString), "#,0")
             Return True
         Catch ex As Exception
             LogManager.GetLogger(System.Reflection.MethodInfo.GetCurrentMethod.Name).Error(ex.StackTrace)
@@ -1089,7 +1089,9 @@ Public Class frmYanushiSeikyuEnt
             paramList = CreateParamDataTable()
             AddParamDataTable(paramList, "@URIKAKE_KBN", SqlDbType.SmallInt, IIf(optYANUSHI.Checked, 200, 310))
             AddParamDataTable(paramList, "@URIKAKESAKI_ID", SqlDbType.Int, txtSEIKYUSAKI_ID.Text)
-            Dim uriage As Integer = Convert.ToInt32((cmn.FncConvZeno(_urikake) - cmn.FncConvZeno(Me.txtTAX_GAKU.Text)) * -1)
+            ' A bill lowers the balance, as frmKaiyakuEnt books owner charges: 請求額 10,000 plus
+            ' 税額 1,000 gives -11,000. UpdOwnerUrikake and DelOwnerUrikake keep the same sign.
+            Dim uriage As Integer = Convert.ToInt32((cmn.FncConvZeno(Me.txtSEIKYU_GAKU.Text) + cmn.FncConvZeno(Me.txtTAX_GAKU.Text)) * -1)
             AddParamDataTable(paramList, "@URIKAKE_GAKU", SqlDbType.Decimal, Decimal.Parse(uriage))
             AddParamDataTable(paramList, "@DFG", SqlDbType.SmallInt, 0)
             AddParamDataTable(paramList, "@CREATEID", SqlDbType.VarChar, sLoginInfo.LoginUserID)
@@ -1367,7 +1369,7 @@ Public Class frmYanushiSeikyuEnt
 
             Dim sqlSentence As New StringBuilder
             sqlSentence.Append("UPDATE T_OWNER_URIKAKE SET ")
-            sqlSentence.Append("URIKAKE_GAKU = @URIKAKE_GAKU")
+            sqlSentence.Append("URIKAKE_GAKU = URIKAKE_GAKU + @URIKAKE_GAKU")
             sqlSentence.Append(",UPDATEID = @UPDATEID")
             sqlSentence.Append(",UPDATETIME = @UPDATETIME")
             sqlSentence.Append(" WHERE URIKAKE_KBN = @URIKAKE_KBN ")
@@ -1377,7 +1379,7 @@ Public Class frmYanushiSeikyuEnt
             ' As in ChkID, the row is chosen by the radio choice and the on-screen 請求先ID.
             AddParamDataTable(paramList, "@URIKAKE_KBN", SqlDbType.SmallInt, IIf(optYANUSHI.Checked, 200, 310))
             AddParamDataTable(paramList, "@URIKAKESAKI_ID", SqlDbType.Int, txtSEIKYUSAKI_ID.Text)
-            Dim uriage As Integer = Convert.ToInt32((cmn.FncConvZeno(_urikake) - cmn.FncConvZeno(Me.txtTAX_GAKU.Text)))
+            Dim uriage As Integer = Convert.ToInt32((cmn.FncConvZeno(_urikake) - cmn.FncConvZeno(Me.txtSEIKYU_GAKU.Text) - cmn.FncConvZeno(Me.txtTAX_GAKU.Text)))
 
             AddParamDataTable(paramList, "@URIKAKE_GAKU", SqlDbType.Decimal, Decimal.Parse(uriage))
             AddParamDataTable(paramList, "@UPDATEID", SqlDbType.VarChar, sLoginInfo.LoginUserID)
@@ -1426,7 +1428,8 @@ Public Class frmYanushiSeikyuEnt
             AddParamDataTable(paramList, "@OWNER_SEIKYU_ID", SqlDbType.Int, Me.txtOWNER_SEIKYU_ID.Text)
             AddParamDataTable(paramList, "@SEIKYU_MONTH", SqlDbType.Date, Me.txtSEIKYU_MONTH.Text)
             AddParamDataTable(paramList, "@SEIKYU_DATE", SqlDbType.DateTime, Format(Date.Parse(Me.txtSEIKYU_DATE.Text), "yyyy/MM/dd"))
-            AddParamDataTable(paramList, "@SEIKYU_GAKU_TOTAL", SqlDbType.Decimal, Me.txtSEIKYU_GAKU.Text)
+            Dim cmn As New Common
+            AddParamDataTable(paramList, "@SEIKYU_GAKU_TOTAL", SqlDbType.Decimal, Decimal.Add(Decimal.Parse(cmn.FncConvZeno((Me.txtSEIKYU_GAKU.Text))), Decimal.Parse(cmn.FncConvZeno((Me.txtTAX_GAKU.Text)))))
 
             Dim addnum As Integer
             ' Same month shift and day clamp as SetOwnerSeikyuPara, so an edited rent month moves
@@ -1613,7 +1616,7 @@ Public Class frmYanushiSeikyuEnt
             Dim sqlSentence As New StringBuilder
             'UPDATE TEXT
             sqlSentence.Append("UPDATE T_OWNER_URIKAKE SET ")
-            sqlSentence.Append("URIKAKE_GAKU = @URIKAKE_GAKU")
+            sqlSentence.Append("URIKAKE_GAKU = URIKAKE_GAKU + @URIKAKE_GAKU")
             sqlSentence.Append(",UPDATEID = @UPDATEID")
             sqlSentence.Append(",UPDATETIME = @UPDATETIME")
             sqlSentence.Append(" WHERE URIKAKE_KBN = @URIKAKE_KBN ")
@@ -1623,7 +1626,7 @@ Public Class frmYanushiSeikyuEnt
             AddParamDataTable(paramList, "@URIKAKE_KBN", SqlDbType.SmallInt, IIf(optYANUSHI.Checked, 200, 310))
             AddParamDataTable(paramList, "@URIKAKESAKI_ID", SqlDbType.Int, txtSEIKYUSAKI_ID.Text)
 
-            Dim uriage As Integer = Convert.ToInt32((cmn.FncConvZeno(_urikake) + cmn.FncConvZeno(Me.txtTAX_GAKU.Text)))
+            Dim uriage As Integer = Convert.ToInt32(cmn.FncConvZeno(_urikake))
 
             AddParamDataTable(paramList, "@URIKAKE_GAKU", SqlDbType.Decimal, Decimal.Parse(uriage))
             AddParamDataTable(paramList, "@UPDATEID", SqlDbType.VarChar, sLoginInfo.LoginUserID)

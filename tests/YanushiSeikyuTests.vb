@@ -32,6 +32,9 @@ Public Class YanushiSeikyuTests
             Sk.AnswerIfShown()
             Assert.Contains("登録", NewSeikyu(list, owners(0), "修繕費", "30000", New Date(2026, 5, 1)))
             Assert.Contains("登録", NewSeikyu(list, owners(0), "水道光熱費", "4500", New Date(2026, 5, 1)))
+            ' Each bill lowers the owner's balance (売掛) by its amount
+            Dim urikake = Function() CDec(Db.Scalar("SELECT URIKAKE_GAKU FROM T_OWNER_URIKAKE WHERE URIKAKE_KBN = 200 AND URIKAKESAKI_ID = @O", "@O", owners(0)))
+            Assert.Equal(-34500D, urikake())
 
             ' 請求先 (家主) で検索
             Ui.Do(Sub() list.optYANUSHI.Checked = True)
@@ -46,6 +49,7 @@ Public Class YanushiSeikyuTests
             Dim f = Ui.WaitForm(Of frmYanushiSeikyuEnt)()
             Bk.Type(f.txtSEIKYU_GAKU, "32000", f.txtTAX_GAKU)
             Assert.Contains("更新", Sk.Execute(f.btnExc))
+            Assert.Equal(-36500D, urikake())
             Assert.Equal(36500D, CDec(Db.Scalar("SELECT SUM(m.SEIKYU_GAKU) FROM T_OWNER_SEIKYUM m JOIN T_OWNER_SEIKYU s ON s.OWNER_SEIKYU_ID = m.OWNER_SEIKYU_ID WHERE s.DFG = 0 AND m.SEIKYUSAKI_ID = @O", "@O", owners(0))))
 
             ' 削除
@@ -54,6 +58,7 @@ Public Class YanushiSeikyuTests
             Ui.Click(list.btnDel)
             f = Ui.WaitForm(Of frmYanushiSeikyuEnt)()
             Assert.Contains("削除", Sk.Execute(f.btnExc))
+            Assert.Equal(-32000D, urikake())
             Ui.Click(list.btnSearch)
             Assert.Equal({"修繕費"}, Bk.Column(list.dgvSeikyuList, "colNYUKIN_ITEM_MEI").ToArray())
 
