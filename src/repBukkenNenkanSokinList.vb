@@ -52,6 +52,8 @@ Public Class repBukkenNenkanSokinList
     Private _arrRoomIDList As ArrayList = New ArrayList()
     Dim dtShunyu As DataTable
     Dim dtShishutsu As DataTable
+    Private _blnGetErr As Boolean = False
+    Private _excelIdList As ArrayList = New ArrayList()
 
     ''' <summary>
     ''' 帳票出力エラー物件ID(帳票で出力された物件以外のIDを保持するためにここだけが必要)
@@ -64,8 +66,8 @@ Public Class repBukkenNenkanSokinList
     Private _strTdate As String = ""
     Private _strOwner As String = ""
     ''' <summary>
-    ''' blnFirst stays False until the first EXCELOUT call; it decides between creating from the
-    ''' template and opening the saved file.
+    ''' blnFirst stays False until the first EXCELOUT call that saves the workbook; it decides
+    ''' between creating from the template and opening the saved file.
     ''' </summary>
     Dim intCnt As Integer = 0
     Dim blnFirst As Boolean = False
@@ -106,7 +108,7 @@ Public Class repBukkenNenkanSokinList
 
         Try
             ' This snapshot must come before any Excel is started here. ExcelProcessKill kills
-            ' every EXCEL process whose ID is not in it.
+            ' every EXCEL process started by EXCELOUT whose ID is not in it.
             _beforeProcess = Process.GetProcessesByName("EXCEL")
             'テンプレート格納パスを取得
             If Not ClsExcel.GetExcelTmpPath(strTMPPath) Then
@@ -257,13 +259,14 @@ Public Class repBukkenNenkanSokinList
             End If
 
             ' 処理
+            _blnGetErr = False
             dtShunyu = GetRepSokin(sbSelect.ToString, CInt(_arrBukkenIDList.Item(n)), CInt(_arrRoomIDList.Item(n)))
             dtShishutsu = GetRepSokin(sbSelect1.ToString, CInt(_arrBukkenIDList.Item(n)), CInt(_arrRoomIDList.Item(n)))
             Dim ret As Tuple(Of Boolean, String)
             ' Missing income data, or a failed query, leaves this property out and lists it.
             ' Missing expense data is not an error, because DataSet writes a zero expense block
             ' instead.
-            If IsNothing(dtShunyu) Then
+            If IsNothing(dtShunyu) OrElse _blnGetErr Then
                 ' Entries are always added in pairs, property ID then room ID, because
                 ' OutPutErrBukkenID reads them two at a time.
                 _arrErrBukkenIDList.Add(_arrBukkenIDList.Item(n))
@@ -279,16 +282,17 @@ Public Class repBukkenNenkanSokinList
                         _arrErrBukkenIDList.Add(_arrBukkenIDList.Item(n))
                         _arrErrBukkenIDList.Add(_arrRoomIDList.Item(n))
                     Else
-                        MessageBox.Show(ret.Item2)
-                        ' This ends without setting e.Cancel, and the remaining IDs are neither
-                        ' output nor listed.
-                        Exit Sub
+                        ' MakeSokin shows the message. This ends the run as an error, and the
+                        ' remaining IDs are neither output nor listed.
+                        Throw New Exception(ret.Item2)
                     End If
                 End If
                 intCnt += 1
-                ' This is set after every EXCELOUT call that did not stop the run. From then on
+                ' This is set after every EXCELOUT call that saved the workbook. From then on
                 ' EXCELOUT opens the saved workbook instead of the template.
-                blnFirst = True
+                If ret.Item1 Then
+                    blnFirst = True
+                End If
             End If
 
         Next
@@ -640,6 +644,7 @@ Public Class repBukkenNenkanSokinList
         Catch ex As Exception
             'エラーログ出力
             log.Error(ex.StackTrace)
+            _blnGetErr = True
             Return Nothing
         End Try
     End Function
@@ -657,6 +662,7 @@ Public Class repBukkenNenkanSokinList
         '********************************************
         'Excelオブジェクト定義
         '********************************************
+        Dim excelBefore As Integer() = Process.GetProcessesByName("EXCEL").Select(Function(x) x.Id).ToArray()
         Dim oeApp As New Microsoft.Office.Interop.Excel.Application     'アプリケーション
         Dim oeBook As Excel.Workbook = Nothing                          'ブック
         Dim oeSheet As Excel.Worksheet = Nothing                        'シート
@@ -670,6 +676,8 @@ Public Class repBukkenNenkanSokinList
             '初期化
             oeApp.DisplayAlerts = False 'アラートを非表示にする
             oeApp.Visible = False 'アプリケーションを表示しない
+            ' The EXCEL process that appeared with oeApp is this run's own.
+            _excelIdList.AddRange(Process.GetProcessesByName("EXCEL").Select(Function(x) x.Id).Except(excelBefore).ToArray())
             If blnFirst = False Then
                 'テンプレートファイルを開く
                 oeBook = oeApp.Workbooks.Add(strTMPPath & IO.Path.DirectorySeparatorChar & _repName & ".xltx")
@@ -1255,9 +1263,11 @@ Public Class repBukkenNenkanSokinList
 
             ' CSV書き込み
             sw = New IO.StreamWriter(strPath, False, System.Text.Encoding.GetEncoding(932))
-            sw.Write(strCsv.ToString)
-
-            sw.Dispose()
+            Try
+                sw.Write(strCsv.ToString)
+            Finally
+                sw.Dispose()
+            End Try
 
         Catch ex As Exception
             log.Error(ex.StackTrace)
@@ -1286,7 +1296,7 @@ Public Class repBukkenNenkanSokinList
             '帳票が終わってまだ残っているExcel.exeプロセスに対し…
             For Each prcs As Process In exlProcss
                 'アプリケーション開始時には存在していなかったExcelが今回のExcel生成の大元と判定
-                If Not BeforeIdList.Contains(prcs.Id) Then
+                If Not BeforeIdList.Contains(prcs.Id) AndAlso _excelIdList.Contains(prcs.Id) Then
                     'Excelメインプロセス（一番最初にkillすると残りは同時にKillされる模様）なのか確認
                     prcs = Process.GetProcessById(prcs.Id)
                     ' GetProcessById throws if the process has already exited. The Catch then ends
