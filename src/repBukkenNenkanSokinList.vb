@@ -114,6 +114,10 @@ Public Class repBukkenNenkanSokinList
             If Not ClsExcel.GetExcelTmpPath(strTMPPath) Then
                 Return 9
             End If
+            'テンプレート名称取得
+            If Not ClsExcel.GetExcelRepNameSokin(_repName) Then
+                Return 9
+            End If
             If Not (IO.Directory.Exists(strTMPPath)) Then
                 strErrItem = _repName & "テンプレート保存先"
                 c.DispMsg("E0123", "送金一覧出力", strErrItem, strTMPPath)
@@ -121,10 +125,6 @@ Public Class repBukkenNenkanSokinList
                 Return 9
             End If
 
-            'テンプレート名称取得
-            If Not ClsExcel.GetExcelRepNameSokin(_repName) Then
-                Return 9
-            End If
             Dim exstr As String = strTMPPath & IO.Path.DirectorySeparatorChar & _repName & ".xltx"
             'テンプレート存在チェック
             If Not IO.File.Exists(exstr) Then

@@ -33,9 +33,10 @@ Public Class repKeiyakuKoshin
     Private strSavePath As String = ""
     ''' <summary>
     ''' Snapshot of EXCEL processes taken before any Excel instance is created here;
-    ''' ExcelProcessKill ends every EXCEL process not in this list.
+    ''' ExcelProcessKill ends only EXCEL processes created by EXCELOUT that are not in this list.
     ''' </summary>
     Private _beforeProcess As Process()
+    Private _excelProcessIds As New List(Of Integer)
     Private _repName As String = ""
     ''' <summary>
     ''' Template row numbers. DataSet resets them for every contract because each contract gets a
@@ -95,15 +96,15 @@ Public Class repKeiyakuKoshin
                 Return MsgTypeEnum.ErrorEx
             End If
 
+            'レポート名取得
+            If clsExOut.GetExcelRepNameKoshin(_repName) = False Then
+                Return MsgTypeEnum.ErrorEx
+            End If
+
             If System.IO.Directory.Exists(strTMPPath) = False Then
                 strErrorInfo = Me._repName & "テンプレート保存先"
                 Msg.DispMsg("E0123", "契約更新案内出力", strErrorInfo, strTMPPath)
                 log.Error(Msg.GetMsg("E0123", strErrorInfo, strTMPPath))
-                Return MsgTypeEnum.ErrorEx
-            End If
-
-            'レポート名取得
-            If clsExOut.GetExcelRepNameKoshin(_repName) = False Then
                 Return MsgTypeEnum.ErrorEx
             End If
 
@@ -374,6 +375,7 @@ Public Class repKeiyakuKoshin
 
         Dim cls_ExOut As New clsExcelOutPut
 
+        Dim excelBefore As Integer() = Process.GetProcessesByName("EXCEL").Select(Function(x) x.Id).ToArray()
         Dim appExcel As New Microsoft.Office.Interop.Excel.Application
         Dim objBook As Microsoft.Office.Interop.Excel.Workbook = Nothing
         Dim oeSheet As Microsoft.Office.Interop.Excel.Worksheet = Nothing
@@ -387,6 +389,9 @@ Public Class repKeiyakuKoshin
             ' thread.
             appExcel.DisplayAlerts = False
             appExcel.Visible = False
+
+            ' The EXCEL process that appeared with appExcel is this run's own.
+            _excelProcessIds.AddRange(Process.GetProcessesByName("EXCEL").Select(Function(x) x.Id).Except(excelBefore))
 
             '新しいブックを追加する。
             objBook = appExcel.Workbooks.Add(strTMPPath & IO.Path.DirectorySeparatorChar & _repName & ".xltx")
@@ -787,9 +792,9 @@ Public Class repKeiyakuKoshin
             Next
 
             ' CSV出力
-            Dim sw As StreamWriter = New StreamWriter(strFullPath, False, System.Text.Encoding.GetEncoding(932))
-            sw.Write(stringBuilder.ToString)
-            sw.Dispose()
+            Using sw As StreamWriter = New StreamWriter(strFullPath, False, System.Text.Encoding.GetEncoding(932))
+                sw.Write(stringBuilder.ToString)
+            End Using
 
 
         Catch ex As Exception
@@ -817,9 +822,8 @@ Public Class repKeiyakuKoshin
 
             'Excel起動前に存在しなかったプロセスを終了
             For Each process As Process In objProcess
-                ' Any EXCEL process that started during the run is ended here, whatever started
-                ' it.
-                If Not arrProcessId.Contains(process.Id) Then
+                ' Only EXCEL processes that EXCELOUT started during the run are ended here.
+                If Not arrProcessId.Contains(process.Id) AndAlso _excelProcessIds.Contains(process.Id) Then
                     process = Process.GetProcessById(process.Id)
 
                     If Not process Is Nothing Then

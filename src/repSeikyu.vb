@@ -135,13 +135,6 @@ Public Class repSeikyu
                 Return 9
             End If
 
-            If Not (IO.Directory.Exists(strTMPPath)) Then
-                strMsg = _repName & "テンプレート保存先"
-                cMsg.DispMsg("E0123", "請求書出力", strMsg, strTMPPath)
-                log.Error(cMsg.GetMsg("E0123", strMsg, strTMPPath))
-                Return 9
-            End If
-
             ' RepKbn 1 takes the payment report name and any other value the transfer name. Both
             ' the template path and the saved file names are built from it.
             If _repKbn.Equals(1) Then
@@ -152,6 +145,13 @@ Public Class repSeikyu
                 If Not cExcelOp.GetExcelRepNameTransfer(_repName) Then
                     Return 9
                 End If
+            End If
+
+            If Not (IO.Directory.Exists(strTMPPath)) Then
+                strMsg = _repName & "テンプレート保存先"
+                cMsg.DispMsg("E0123", "請求書出力", strMsg, strTMPPath)
+                log.Error(cMsg.GetMsg("E0123", strMsg, strTMPPath))
+                Return 9
             End If
 
             'テンプレートファイルチェック
