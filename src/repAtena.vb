@@ -19,6 +19,7 @@ Public Class repAtena
     Private strSavePath As String = ""
     '出力対象リスト
     Private _beforeProcess() As Process
+    Private _ownProcessId As New ArrayList
     Private _repName As String = ""
     Private _arrTaishoIDList As New ArrayList
     ''' <summary>
@@ -384,7 +385,10 @@ Public Class repAtena
 
         ' A new Excel instance is opened and quit for every record, so each call must save its
         ' changes before returning.
+        Dim excelBefore As Integer() = Process.GetProcessesByName("EXCEL").Select(Function(x) x.Id).ToArray()
         Dim oeApp As New Excel.Application
+        ' The EXCEL process that appeared with oeApp is this run's own.
+        _ownProcessId.AddRange(Process.GetProcessesByName("EXCEL").Select(Function(x) x.Id).Except(excelBefore).ToArray())
         Dim oeBook As Excel.Workbook = Nothing
         Dim oeSheet As Excel.Worksheet = Nothing
         Dim objFormat As New CommonFormat
@@ -569,8 +573,8 @@ Public Class repAtena
 
             '処理後のプロセスLOOPﾁｪｯｸ処理を開始する
             For Each proc As Process In afterProcess
-                ' Only processes started after the snapshot in OutPut are killed.
-                If Not beforeProcessList.Contains(proc.Id) Then
+                ' Only processes that EXCELOUT started after the snapshot in OutPut are killed.
+                If Not beforeProcessList.Contains(proc.Id) AndAlso _ownProcessId.Contains(proc.Id) Then
                     '存在しない場合、プロセスを削除する処理
                     proc = Diagnostics.Process.GetProcessById(proc.Id)
                     If Not proc Is Nothing Then

@@ -694,7 +694,7 @@ Public Class repBukkenNenkanSokinList
                 Next
             Else
                 '保存済みファイルを開く
-                oeBook = oeApp.Workbooks.Open(strSavePath & IO.Path.DirectorySeparatorChar & _repName & "_(" & _strOwner & ")" & dr.Item("OWNER_MEI").ToString & "_" & f.CNGLongYM(Date.Parse(_strSdate)).ToString & "～" & f.CNGLongYM(Date.Parse(_strTdate)).ToString & ".xlsx")
+                oeBook = oeApp.Workbooks.Open(strSavePath & IO.Path.DirectorySeparatorChar & _repName & "_(" & _strOwner & ")" & String.Join("_", dr.Item("OWNER_MEI").ToString.Split(IO.Path.GetInvalidFileNameChars())) & "_" & f.CNGLongYM(Date.Parse(_strSdate)).ToString & "～" & f.CNGLongYM(Date.Parse(_strTdate)).ToString & ".xlsx")
                 oeSheet = CType(oeBook.ActiveSheet, Microsoft.Office.Interop.Excel.Worksheet)
             End If
             oeSheet.Name = _repName
@@ -725,7 +725,7 @@ Public Class repBukkenNenkanSokinList
 
             If Not blnFirst Then
                 '保存名
-                Dim Name As String = "_(" & _strOwner & ")" & dr.Item("OWNER_MEI").ToString & "_" & f.CNGLongYM(Date.Parse(_strSdate)).ToString & "～" & f.CNGLongYM(Date.Parse(_strTdate)).ToString
+                Dim Name As String = "_(" & _strOwner & ")" & String.Join("_", dr.Item("OWNER_MEI").ToString.Split(IO.Path.GetInvalidFileNameChars())) & "_" & f.CNGLongYM(Date.Parse(_strSdate)).ToString & "～" & f.CNGLongYM(Date.Parse(_strTdate)).ToString
                 Dim sdate As String = strSavePath & IO.Path.DirectorySeparatorChar & _repName & Name & ".xlsx"
                 ' A book created from a .xltx has no file path yet, so the first save is
                 ' SaveCopyAs to the computed name. Later calls opened that file and can Save in

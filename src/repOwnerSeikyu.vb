@@ -19,10 +19,11 @@ Public Class repOwnerSeikyu
     Private strTMPPath As String = ""                       '雛形フォルダパス
     Private strSavePath As String = ""                      '保存ファイルパス
     ''' <summary>
-    ''' Snapshot of EXCEL processes taken before output. ExcelProcessKill kills every EXCEL process
-    ''' whose Id is not in this snapshot, whatever started it.
+    ''' Snapshot of EXCEL processes taken before output. ExcelProcessKill kills an EXCEL process
+    ''' started by EXCELOUT whose Id is not in this snapshot.
     ''' </summary>
     Private _beforeProcess() As Process
+    Private _ownProcessId As New ArrayList
     '20240315 ADD END
 
     Private _repName As String = ""
@@ -340,6 +341,7 @@ Public Class repOwnerSeikyu
     Public Function EXCELOUT() As Tuple(Of Boolean, String)
         Dim logger As log4net.ILog = log4net.LogManager.GetLogger(System.Reflection.MethodBase.GetCurrentMethod().Name)
         Dim oeOutPut As New clsExcelOutPut
+        Dim excelBefore As Integer() = Process.GetProcessesByName("EXCEL").Select(Function(x) x.Id).ToArray()
         Dim oeApp As New Microsoft.Office.Interop.Excel.Application
         Dim oeBook As Microsoft.Office.Interop.Excel.Workbook = Nothing
         Dim oeSheet As Microsoft.Office.Interop.Excel.Worksheet = Nothing
@@ -351,6 +353,8 @@ Public Class repOwnerSeikyu
         Try
             oeApp.DisplayAlerts = False
             oeApp.Visible = False
+            ' The EXCEL process that appeared with oeApp is this run's own.
+            _ownProcessId.AddRange(Process.GetProcessesByName("EXCEL").Select(Function(x) x.Id).Except(excelBefore).ToArray())
 
             oeBook = oeApp.Workbooks.Add(strTMPPath & IO.Path.DirectorySeparatorChar & _repName & ".xltx")
             oeSheet = oeBook.ActiveSheet
@@ -413,10 +417,9 @@ Public Class repOwnerSeikyu
             Dim drFirst As DataRow = dtSeikyu.Rows.Item(0)
 
             ' The name pattern is "_(" payee ID ")" payee name "_" formatted month "_" invoice ID;
-            ' for payee 15 and invoice 120 it starts "_(15)" and ends "_120". A payee name
-            ' containing characters not allowed in file names makes the save throw, which ends the
-            ' whole run in MakeSeikyu.
-            Dim outFilename As String = "_(" & drFirst.Item("SEIKYUSAKI_ID").ToString & ")" & drFirst.Item("SEIKYUSAKI_MEI").ToString &
+            ' for payee 15 and invoice 120 it starts "_(15)" and ends "_120". Characters not
+            ' allowed in file names are replaced with "_" in the payee name.
+            Dim outFilename As String = "_(" & drFirst.Item("SEIKYUSAKI_ID").ToString & ")" & String.Join("_", drFirst.Item("SEIKYUSAKI_MEI").ToString.Split(Path.GetInvalidFileNameChars())) &
                                     "_" & fmt.CNGLongYM(DateTime.Parse(drFirst.Item("SEIKYU_MONTH").ToString)).ToString &
                                     "_" & drFirst.Item("OWNER_SEIKYU_ID").ToString
 
@@ -542,7 +545,7 @@ Public Class repOwnerSeikyu
                     ' Copying with After gives the new sheet a different name and makes it active.
                     ' The lookup above therefore keeps returning the first page, and the next line
                     ' picks up the copy through ActiveSheet.
-                    oeSheet.Copy(Type.Missing, oeBook.Worksheets.Item(_repName))
+                    oeSheet.Copy(Type.Missing, oeBook.ActiveSheet)
                     'アクティブシートの設定
                     oeSheet = oeBook.ActiveSheet
 
@@ -687,7 +690,7 @@ Public Class repOwnerSeikyu
             Next
 
             For Each _kill As Process In _afterProcess
-                If Not aryStartId.Contains(_kill.Id) Then
+                If Not aryStartId.Contains(_kill.Id) AndAlso _ownProcessId.Contains(_kill.Id) Then
 
                     ' If the process has exited since the list was taken, GetProcessById throws
                     ' and the Catch ends the loop, leaving later processes running.

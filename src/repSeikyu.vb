@@ -27,6 +27,7 @@ Public Class repSeikyu
     Dim strSavePath As String = ""
 
     Dim _beforeProcess() As System.Diagnostics.Process
+    Dim _ownProcessId As New ArrayList
 
     Dim _repKbn As Integer = 0
 
@@ -602,7 +603,10 @@ Public Class repSeikyu
         Dim cExcelOp As New clsExcelOutPut
 
         ' テンプレートファイルExcel操作用変数
+        Dim excelBefore As Integer() = Process.GetProcessesByName("EXCEL").Select(Function(x) x.Id).ToArray()
         Dim oeApp As Excel.Application = New Excel.Application
+        ' The EXCEL process that appeared with oeApp is this run's own.
+        _ownProcessId.AddRange(Process.GetProcessesByName("EXCEL").Select(Function(x) x.Id).Except(excelBefore).ToArray())
         Dim oeBook As Excel.Workbook = Nothing
         Dim oeSheet As Excel.Worksheet = Nothing
         Dim cFormat As New REMS.CommonFormat
@@ -990,8 +994,8 @@ Public Class repSeikyu
         Return True
     End Function
     ''' <summary>
-    ''' Kills every EXCEL process whose ID was not in the snapshot taken at the start of OutPut. It
-    ''' is called from OutPut's Finally, so it runs on every return path.
+    ''' Kills every EXCEL process that EXCELOUT started and whose ID was not in the snapshot taken at
+    ''' the start of OutPut. It is called from OutPut's Finally, so it runs on every return path.
     ''' </summary>
     Private Sub ExcelProcessKill()
         Try
@@ -1002,7 +1006,7 @@ Public Class repSeikyu
                 before.Add(Int32.Parse(p.Id))
             Next
             For Each p In NowProcess
-                If before.Contains(p.Id) Then
+                If before.Contains(p.Id) OrElse Not _ownProcessId.Contains(p.Id) Then
                 Else
                     Dim closeProcess As Process = Nothing
                     closeProcess = Process.GetProcessById(p.Id)

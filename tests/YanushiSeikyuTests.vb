@@ -74,7 +74,7 @@ Public Class YanushiSeikyuTests
     Public Sub J45_YanushiSeikyu_IssueInvoices_WritesWorkbook()
         Try
             Dim menu = Session.LoginAsAdmin()
-            Dim owners = Bk.RegisterOwners(menu, "発行家主一", "発行家主二")
+            Dim owners = Bk.RegisterOwners(menu, "発行家主一", "発行家主/二")
             ' a contract in テスト荘 room 101, whose property pays into the company's account 1
             NyukinData.Contracts(menu, 450, 80000, 0)
             Dim keiyaku = CInt(Db.Scalar("SELECT KEIYAKU_ID FROM T_KEIYAKU WHERE BUKKEN_ID = 450 AND DFG = 0"))
@@ -93,10 +93,10 @@ Public Class YanushiSeikyuTests
             Ui.Click(list.btnHakko)
             Dim text = Ui.Answer()
             Assert.Contains("出力", text)
-            ' one workbook an invoice, named by owner and rent month
+            ' one workbook an invoice, named by owner ("/" made "_") and rent month
             Dim files = IO.Directory.GetFiles(dir, "*.xlsx").Select(Function(x) IO.Path.GetFileName(x)).ToList()
             Assert.Contains(files, Function(x) x.StartsWith("口座振込請求書_(" & owners(0) & ")発行家主一_202605_"))
-            Assert.Contains(files, Function(x) x.StartsWith("口座振込請求書_(" & owners(1) & ")発行家主二_202605_"))
+            Assert.Contains(files, Function(x) x.StartsWith("口座振込請求書_(" & owners(1) & ")発行家主_二_202605_"))
             ' the contract's property and room as 件名, its account as the bank block
             Dim cells = SeikyuData.XlsxCells(IO.Path.Combine(dir, files.Single(Function(x) x.StartsWith("口座振込請求書_(" & owners(0) & ")"))))
             Assert.Equal({"テスト荘  101", "みずほ銀行  東京営業部", "普通", "1234567", "株式会社サンプル不動産", "ｶ)ｻﾝﾌﾟﾙﾌﾄﾞｳｻﾝ"},
