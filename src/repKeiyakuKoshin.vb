@@ -256,13 +256,13 @@ Public Class repKeiyakuKoshin
                 Dim result As Tuple(Of Boolean, String) = EXCELOUT()
                 ' An empty message means a fill step failed, was logged, and the contract is
                 ' listed before the loop moves on. A non-empty message comes from an exception in
-                ' EXCELOUT and stops all remaining contracts.
+                ' EXCELOUT; it is shown and the contract is also listed.
                 If result.Item1 = False Then
                     If result.Item2.Equals(String.Empty) Then
                         _arrErrKeiyakuIDList.Add(cellId)
                     Else
                         MessageBox.Show(result.Item2)
-                        Return
+                        _arrErrKeiyakuIDList.Add(cellId)
                     End If
                 End If
             Next
@@ -432,8 +432,8 @@ Public Class repKeiyakuKoshin
             ' Header data comes from the first row that carries the term (the next term's rows,
             ' NYUKIN_CLASS 99, carry none, and the query has no ORDER BY). Example name: report name +
             ' "_(123)NAME_20240331_45.xlsx". An exception here, for example from an unparsable end
-            ' date, fills message and stops the whole run.
-            Dim saveName As String = "_" & "(" & drw("KYS_ID").ToString & ")" & drw("KYS_MEI").ToString & "_" & Format(Date.Parse(drw("KEIYAKU_KIKAN_TO")), "yyyyMMdd").ToString & "_" & drw("KEIYAKU_ID").ToString
+            ' date, fills message and the contract is listed as not created.
+            Dim saveName As String = "_" & "(" & drw("KYS_ID").ToString & ")" & String.Join("_", drw("KYS_MEI").ToString.Split(IO.Path.GetInvalidFileNameChars())) & "_" & Format(Date.Parse(drw("KEIYAKU_KIKAN_TO")), "yyyyMMdd").ToString & "_" & drw("KEIYAKU_ID").ToString
             Dim msgFileName As String = strSavePath & IO.Path.DirectorySeparatorChar & _repName & saveName & ".xlsx"
 
             'ファイルを保存する。

@@ -304,15 +304,15 @@ Public Class repSeikyu
                 Dim ret As Tuple(Of Boolean, String)
                 ' EXCELOUT reads the dtSeikyu field assigned just above, so the fetch must come
                 ' first. An empty message means header or detail filling failed, and the ID is
-                ' listed as not created. A message means an exception: it is shown and stops the
-                ' loop, so later IDs are neither created nor listed.
+                ' listed as not created. A message means an exception: it is shown and the ID is
+                ' also listed as not created.
                 ret = EXCELOUT()
                 If Not ret.Item1 Then
                     If ret.Item2.Equals(String.Empty) Then
                         _arrErrSeikyuIDList.Add(objSeikyuID)
                     Else
                         MessageBox.Show((ret.Item2))
-                        Exit Sub
+                        _arrErrSeikyuIDList.Add(objSeikyuID)
                     End If
                 End If
             End If
@@ -524,7 +524,7 @@ Public Class repSeikyu
             sql.Append(" , REPLACE(TRIM(c.ADDR3), NCHAR(13) + NCHAR(10),'') AS ADDR3")
             sql.Append(" , REPLACE(TRIM(c.OWNER_MEI), NCHAR(13) + NCHAR(10),'') AS KYS_MEI, c.OWNER_KEISHO AS KYS_KEISHO")
             sql.Append(" , FORMAT(a.SEIKYU_DATE, 'yyyy/MM/dd') AS SEIKYU_DATE")
-            sql.Append(" , FORMAT(a.SEIKYU_DATE, 'yyyy/MM') AS SEIKYU_TAISHO_DATE")
+            sql.Append(" , FORMAT(a.SEIKYU_MONTH, 'yyyy/MM') AS SEIKYU_TAISHO_DATE")
             sql.Append(" , FORMAT(a.NYUKIN_YOTEI_DATE, 'yyyy/MM/dd') AS NYUKIN_YOTEI_DATE")
             sql.Append(" , FORMAT(a.SEIKYU_MONTH, 'yyyy/MM') AS SEIKYU_MONTH")
             sql.Append(" , CONCAT(CONVERT(INT,FORMAT(a.SEIKYU_MONTH, 'MM')), '月請求分') AS SEIKYU_MONTH_TARGET")
@@ -682,7 +682,7 @@ Public Class repSeikyu
             ' per-recipient output the other invoice IDs in the file do not appear in the name.
             Dim csvRecord As DataRow = dtSeikyu.Rows(0)
             Dim outFileName As String = "_(" & csvRecord("SEIKYUSAKI_ID").ToString & ")" &
-                    csvRecord("KYS_MEI").ToString & "_" &
+                    String.Join("_", csvRecord("KYS_MEI").ToString.Split(IO.Path.GetInvalidFileNameChars())) & "_" &
                     cFormat.CNGLongYM(DateTime.Parse(csvRecord("SEIKYU_MONTH").ToString)).ToString & "_" &
                     csvRecord("SEIKYU_ID").ToString
 
