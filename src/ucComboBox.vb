@@ -74,6 +74,7 @@ Public Class ucComboBox
         End Get
         Set(ByVal value As DataTable)
             pDataTable = value
+            Me.ValueMember = pValueMember
         End Set
     End Property
 
@@ -86,7 +87,7 @@ Public Class ucComboBox
             pValueMember = value
 
             '主キーの設定
-            If Not pValueMember Is Nothing Then
+            If Not pValueMember Is Nothing AndAlso Not pDataTable Is Nothing Then
                 Dim key As DataColumn()
                 key = New DataColumn(0) {}
                 With pDataTable
@@ -144,6 +145,10 @@ Public Class ucComboBox
 
         Try
 
+
+            If pDataTable Is Nothing Then
+                Return
+            End If
 
             '一覧表示するフォームの生成
             Dim flg As Boolean = False
@@ -251,6 +256,7 @@ Public Class ucComboBox
 
             'frmListを表示する
             frmList.ShowDialog()
+            frmList.Dispose()
 
             Label1.Select()
         Catch ex As System.OutOfMemoryException
