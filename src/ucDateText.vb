@@ -57,7 +57,7 @@ Public Class UCDateText
 
     Private Sub txtDate_KeyDown(sender As Object, e As KeyEventArgs) Handles txtDate.KeyDown
         If e.KeyCode = Keys.Enter Then
-            Finalize()
+            RaiseEvent DateTextLostFocus()
         End If
     End Sub
 
