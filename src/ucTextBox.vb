@@ -20,6 +20,7 @@ Public Class ucTextBox
     Protected Overrides Sub OnEnter(ByVal e As EventArgs)
         'テキストボックスに入ったときに全選択する
         Me.SelectAll()
+        MyBase.OnEnter(e)
     End Sub
 
     ''' <summary>
