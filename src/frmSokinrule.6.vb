@@ -252,7 +252,7 @@ Partial Public Class frmSokinrule
             ' allowed anywhere in the grid.
             If Not String.IsNullOrWhiteSpace(_tarGrid.Rows(rowIndex).Cells(0).Value) Then
 
-                If String.IsNullOrWhiteSpace(_tarGrid.Rows(rowIndex).Cells(1).Value.ToString) Then
+                If String.IsNullOrWhiteSpace(com.FncConvEmpty(_tarGrid.Rows(rowIndex).Cells(1).Value)) Then
                     comMsg.DispMsg("E0002", Me.Text, "控除額")
                     tabSokin1.SelectedTab = tabRule
                     _tarGrid.Focus()
