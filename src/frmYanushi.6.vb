@@ -602,7 +602,7 @@ Partial Public Class frmYanushi
         Dim cMsg As New CommonMsg
 
 
-        ' A blank ID clears the failure flag and skips the existence check.
+        ' A blank ID skips the existence check. A blank or valid ID clears the failure flag.
         If Not String.IsNullOrWhiteSpace(txtOWNER_ID.Text) Then
             '家主ID=ユニークチェック
             If cControl.CheckOwnerExist(CInt(txtOWNER_ID.Text), Me, -1) Then
@@ -627,9 +627,8 @@ Partial Public Class frmYanushi
                 Me._isValidationFailed = True
                 Return
             End If
-        Else
-            Me._isValidationFailed = False
         End If
+        Me._isValidationFailed = False
 
     End Sub
 
