@@ -20,6 +20,26 @@ Public Class clsExcelOutPut
     ' 作成日      ：2015/5/28
     '=========================================================
 
+    ''' <summary>
+    ''' Starts Excel and adds to ownIds the EXCEL processes that appeared with it, so that a report's
+    ''' ExcelProcessKill ends only the processes that the report started.
+    ''' </summary>
+    Public Shared Function NewApplication(ByVal ownIds As IList) As Excel.Application
+        Dim before As Integer() = Process.GetProcessesByName("EXCEL").Select(Function(x) x.Id).ToArray()
+        Dim app As New Excel.Application
+        For Each id As Integer In Process.GetProcessesByName("EXCEL").Select(Function(x) x.Id).Except(before)
+            ownIds.Add(id)
+        Next
+        Return app
+    End Function
+
+    ''' <summary>
+    ''' Returns name with each character not allowed in a file name replaced by "_".
+    ''' </summary>
+    Public Shared Function FileNamePart(ByVal name As String) As String
+        Return String.Join("_", name.Split(IO.Path.GetInvalidFileNameChars()))
+    End Function
+
     '=========================================================
     'Excelテンプレート保存パス取得
     '

@@ -1429,7 +1429,7 @@ Public Class frmYanushiSeikyuEnt
             AddParamDataTable(paramList, "@SEIKYU_MONTH", SqlDbType.Date, Me.txtSEIKYU_MONTH.Text)
             AddParamDataTable(paramList, "@SEIKYU_DATE", SqlDbType.DateTime, Format(Date.Parse(Me.txtSEIKYU_DATE.Text), "yyyy/MM/dd"))
             Dim cmn As New Common
-            AddParamDataTable(paramList, "@SEIKYU_GAKU_TOTAL", SqlDbType.Decimal, Decimal.Add(Decimal.Parse(cmn.FncConvZeno((Me.txtSEIKYU_GAKU.Text))), Decimal.Parse(cmn.FncConvZeno((Me.txtTAX_GAKU.Text)))))
+            AddParamDataTable(paramList, "@SEIKYU_GAKU_TOTAL", SqlDbType.Decimal, cmn.FncConvZeno(Me.txtSEIKYU_GAKU.Text) + cmn.FncConvZeno(Me.txtTAX_GAKU.Text))
 
             Dim addnum As Integer
             ' Same month shift and day clamp as SetOwnerSeikyuPara, so an edited rent month moves

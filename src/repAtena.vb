@@ -385,10 +385,7 @@ Public Class repAtena
 
         ' A new Excel instance is opened and quit for every record, so each call must save its
         ' changes before returning.
-        Dim excelBefore As Integer() = Process.GetProcessesByName("EXCEL").Select(Function(x) x.Id).ToArray()
-        Dim oeApp As New Excel.Application
-        ' The EXCEL process that appeared with oeApp is this run's own.
-        _ownProcessId.AddRange(Process.GetProcessesByName("EXCEL").Select(Function(x) x.Id).Except(excelBefore).ToArray())
+        Dim oeApp As Excel.Application = clsExcelOutPut.NewApplication(_ownProcessId)
         Dim oeBook As Excel.Workbook = Nothing
         Dim oeSheet As Excel.Worksheet = Nothing
         Dim objFormat As New CommonFormat

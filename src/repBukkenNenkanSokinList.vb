@@ -662,8 +662,7 @@ Public Class repBukkenNenkanSokinList
         '********************************************
         'Excelオブジェクト定義
         '********************************************
-        Dim excelBefore As Integer() = Process.GetProcessesByName("EXCEL").Select(Function(x) x.Id).ToArray()
-        Dim oeApp As New Microsoft.Office.Interop.Excel.Application     'アプリケーション
+        Dim oeApp As Microsoft.Office.Interop.Excel.Application = clsExcelOutPut.NewApplication(_excelIdList)     'アプリケーション
         Dim oeBook As Excel.Workbook = Nothing                          'ブック
         Dim oeSheet As Excel.Worksheet = Nothing                        'シート
         Dim f As New CommonFormat
@@ -676,8 +675,6 @@ Public Class repBukkenNenkanSokinList
             '初期化
             oeApp.DisplayAlerts = False 'アラートを非表示にする
             oeApp.Visible = False 'アプリケーションを表示しない
-            ' The EXCEL process that appeared with oeApp is this run's own.
-            _excelIdList.AddRange(Process.GetProcessesByName("EXCEL").Select(Function(x) x.Id).Except(excelBefore).ToArray())
             If blnFirst = False Then
                 'テンプレートファイルを開く
                 oeBook = oeApp.Workbooks.Add(strTMPPath & IO.Path.DirectorySeparatorChar & _repName & ".xltx")
@@ -694,7 +691,7 @@ Public Class repBukkenNenkanSokinList
                 Next
             Else
                 '保存済みファイルを開く
-                oeBook = oeApp.Workbooks.Open(strSavePath & IO.Path.DirectorySeparatorChar & _repName & "_(" & _strOwner & ")" & String.Join("_", dr.Item("OWNER_MEI").ToString.Split(IO.Path.GetInvalidFileNameChars())) & "_" & f.CNGLongYM(Date.Parse(_strSdate)).ToString & "～" & f.CNGLongYM(Date.Parse(_strTdate)).ToString & ".xlsx")
+                oeBook = oeApp.Workbooks.Open(strSavePath & IO.Path.DirectorySeparatorChar & _repName & "_(" & _strOwner & ")" & clsExcelOutPut.FileNamePart(dr.Item("OWNER_MEI").ToString) & "_" & f.CNGLongYM(Date.Parse(_strSdate)).ToString & "～" & f.CNGLongYM(Date.Parse(_strTdate)).ToString & ".xlsx")
                 oeSheet = CType(oeBook.ActiveSheet, Microsoft.Office.Interop.Excel.Worksheet)
             End If
             oeSheet.Name = _repName
@@ -725,7 +722,7 @@ Public Class repBukkenNenkanSokinList
 
             If Not blnFirst Then
                 '保存名
-                Dim Name As String = "_(" & _strOwner & ")" & String.Join("_", dr.Item("OWNER_MEI").ToString.Split(IO.Path.GetInvalidFileNameChars())) & "_" & f.CNGLongYM(Date.Parse(_strSdate)).ToString & "～" & f.CNGLongYM(Date.Parse(_strTdate)).ToString
+                Dim Name As String = "_(" & _strOwner & ")" & clsExcelOutPut.FileNamePart(dr.Item("OWNER_MEI").ToString) & "_" & f.CNGLongYM(Date.Parse(_strSdate)).ToString & "～" & f.CNGLongYM(Date.Parse(_strTdate)).ToString
                 Dim sdate As String = strSavePath & IO.Path.DirectorySeparatorChar & _repName & Name & ".xlsx"
                 ' A book created from a .xltx has no file path yet, so the first save is
                 ' SaveCopyAs to the computed name. Later calls opened that file and can Save in

@@ -375,8 +375,7 @@ Public Class repKeiyakuKoshin
 
         Dim cls_ExOut As New clsExcelOutPut
 
-        Dim excelBefore As Integer() = Process.GetProcessesByName("EXCEL").Select(Function(x) x.Id).ToArray()
-        Dim appExcel As New Microsoft.Office.Interop.Excel.Application
+        Dim appExcel As Microsoft.Office.Interop.Excel.Application = clsExcelOutPut.NewApplication(_excelProcessIds)
         Dim objBook As Microsoft.Office.Interop.Excel.Workbook = Nothing
         Dim oeSheet As Microsoft.Office.Interop.Excel.Worksheet = Nothing
 
@@ -389,9 +388,6 @@ Public Class repKeiyakuKoshin
             ' thread.
             appExcel.DisplayAlerts = False
             appExcel.Visible = False
-
-            ' The EXCEL process that appeared with appExcel is this run's own.
-            _excelProcessIds.AddRange(Process.GetProcessesByName("EXCEL").Select(Function(x) x.Id).Except(excelBefore))
 
             '新しいブックを追加する。
             objBook = appExcel.Workbooks.Add(strTMPPath & IO.Path.DirectorySeparatorChar & _repName & ".xltx")
@@ -433,7 +429,7 @@ Public Class repKeiyakuKoshin
             ' NYUKIN_CLASS 99, carry none, and the query has no ORDER BY). Example name: report name +
             ' "_(123)NAME_20240331_45.xlsx". An exception here, for example from an unparsable end
             ' date, fills message and the contract is listed as not created.
-            Dim saveName As String = "_" & "(" & drw("KYS_ID").ToString & ")" & String.Join("_", drw("KYS_MEI").ToString.Split(IO.Path.GetInvalidFileNameChars())) & "_" & Format(Date.Parse(drw("KEIYAKU_KIKAN_TO")), "yyyyMMdd").ToString & "_" & drw("KEIYAKU_ID").ToString
+            Dim saveName As String = "_" & "(" & drw("KYS_ID").ToString & ")" & clsExcelOutPut.FileNamePart(drw("KYS_MEI").ToString) & "_" & Format(Date.Parse(drw("KEIYAKU_KIKAN_TO")), "yyyyMMdd").ToString & "_" & drw("KEIYAKU_ID").ToString
             Dim msgFileName As String = strSavePath & IO.Path.DirectorySeparatorChar & _repName & saveName & ".xlsx"
 
             'ファイルを保存する。

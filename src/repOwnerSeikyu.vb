@@ -341,8 +341,7 @@ Public Class repOwnerSeikyu
     Public Function EXCELOUT() As Tuple(Of Boolean, String)
         Dim logger As log4net.ILog = log4net.LogManager.GetLogger(System.Reflection.MethodBase.GetCurrentMethod().Name)
         Dim oeOutPut As New clsExcelOutPut
-        Dim excelBefore As Integer() = Process.GetProcessesByName("EXCEL").Select(Function(x) x.Id).ToArray()
-        Dim oeApp As New Microsoft.Office.Interop.Excel.Application
+        Dim oeApp As Microsoft.Office.Interop.Excel.Application = clsExcelOutPut.NewApplication(_ownProcessId)
         Dim oeBook As Microsoft.Office.Interop.Excel.Workbook = Nothing
         Dim oeSheet As Microsoft.Office.Interop.Excel.Worksheet = Nothing
         Dim fmt As New CommonFormat
@@ -353,8 +352,6 @@ Public Class repOwnerSeikyu
         Try
             oeApp.DisplayAlerts = False
             oeApp.Visible = False
-            ' The EXCEL process that appeared with oeApp is this run's own.
-            _ownProcessId.AddRange(Process.GetProcessesByName("EXCEL").Select(Function(x) x.Id).Except(excelBefore).ToArray())
 
             oeBook = oeApp.Workbooks.Add(strTMPPath & IO.Path.DirectorySeparatorChar & _repName & ".xltx")
             oeSheet = oeBook.ActiveSheet
@@ -419,7 +416,7 @@ Public Class repOwnerSeikyu
             ' The name pattern is "_(" payee ID ")" payee name "_" formatted month "_" invoice ID;
             ' for payee 15 and invoice 120 it starts "_(15)" and ends "_120". Characters not
             ' allowed in file names are replaced with "_" in the payee name.
-            Dim outFilename As String = "_(" & drFirst.Item("SEIKYUSAKI_ID").ToString & ")" & String.Join("_", drFirst.Item("SEIKYUSAKI_MEI").ToString.Split(Path.GetInvalidFileNameChars())) &
+            Dim outFilename As String = "_(" & drFirst.Item("SEIKYUSAKI_ID").ToString & ")" & clsExcelOutPut.FileNamePart(drFirst.Item("SEIKYUSAKI_MEI").ToString) &
                                     "_" & fmt.CNGLongYM(DateTime.Parse(drFirst.Item("SEIKYU_MONTH").ToString)).ToString &
                                     "_" & drFirst.Item("OWNER_SEIKYU_ID").ToString
 

@@ -603,10 +603,7 @@ Public Class repSeikyu
         Dim cExcelOp As New clsExcelOutPut
 
         ' テンプレートファイルExcel操作用変数
-        Dim excelBefore As Integer() = Process.GetProcessesByName("EXCEL").Select(Function(x) x.Id).ToArray()
-        Dim oeApp As Excel.Application = New Excel.Application
-        ' The EXCEL process that appeared with oeApp is this run's own.
-        _ownProcessId.AddRange(Process.GetProcessesByName("EXCEL").Select(Function(x) x.Id).Except(excelBefore).ToArray())
+        Dim oeApp As Excel.Application = clsExcelOutPut.NewApplication(_ownProcessId)
         Dim oeBook As Excel.Workbook = Nothing
         Dim oeSheet As Excel.Worksheet = Nothing
         Dim cFormat As New REMS.CommonFormat
@@ -682,7 +679,7 @@ Public Class repSeikyu
             ' per-recipient output the other invoice IDs in the file do not appear in the name.
             Dim csvRecord As DataRow = dtSeikyu.Rows(0)
             Dim outFileName As String = "_(" & csvRecord("SEIKYUSAKI_ID").ToString & ")" &
-                    String.Join("_", csvRecord("KYS_MEI").ToString.Split(IO.Path.GetInvalidFileNameChars())) & "_" &
+                    clsExcelOutPut.FileNamePart(csvRecord("KYS_MEI").ToString) & "_" &
                     cFormat.CNGLongYM(DateTime.Parse(csvRecord("SEIKYU_MONTH").ToString)).ToString & "_" &
                     csvRecord("SEIKYU_ID").ToString
 
