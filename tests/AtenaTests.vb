@@ -2,7 +2,7 @@ Imports System.IO
 Imports System.IO.Compression
 Imports System.Xml.Linq
 
-''' <summary>J63: address labels (宛名印刷): the owner and tenant lookups; the reports (.xlsx through repAtena) sit in classes of their own below.</summary>
+''' <summary>Address labels (宛名印刷): the owner and tenant lookups; the reports (.xlsx through repAtena) sit in classes of their own below.</summary>
 <Collection("REMS")>
 Public Class AtenaTests
 
@@ -123,12 +123,12 @@ Public Class AtenaTests
 
 End Class
 
-''' <summary>J63 for owners: a report (its own class, see WAVE3.md).</summary>
+''' <summary>宛名印刷 for owners: a report (its own class, so its own process).</summary>
 <Collection("REMS")>
 Public Class AtenaOwnerLabelTests
 
     <Fact>
-    Public Sub J63_Labels_OwnersFromStartPosition_WrittenAsXlsx()
+    Public Sub Labels_OwnersFromStartPosition_WrittenAsXlsx()
         AtenaTests.TwoOwnersWithRooms()
         Dim outDir = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Output", "Atena")
         Dim before = If(Directory.Exists(outDir), Directory.GetFiles(outDir, "*.xlsx").ToList(), New List(Of String))
@@ -157,12 +157,12 @@ Public Class AtenaOwnerLabelTests
 
 End Class
 
-''' <summary>J63 for tenants: a report (its own class, see WAVE3.md).</summary>
+''' <summary>宛名印刷 for tenants: a report (its own class, so its own process).</summary>
 <Collection("REMS")>
 Public Class AtenaTenantLabelTests
 
     <Fact>
-    Public Sub J63_Labels_TenantsWithLiveContracts_WrittenAsXlsx()
+    Public Sub Labels_TenantsWithLiveContracts_WrittenAsXlsx()
         AtenaTests.TenantsWithContracts()
         Dim outDir = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Output", "Atena")
         Dim before = If(Directory.Exists(outDir), Directory.GetFiles(outDir, "*.xlsx").ToList(), New List(Of String))

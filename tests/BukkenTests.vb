@@ -142,12 +142,12 @@ Friend NotInheritable Class Bk
 
 End Class
 
-''' <summary>J10-J12: properties (物件): the list, registration with lessor and owner, owner changes.</summary>
+''' <summary>Properties (物件): the list, registration with lessor and owner, owner changes.</summary>
 <Collection("REMS")>
 Public Class BukkenTests
 
     <Fact>
-    Public Sub J10_BukkenList_SearchClearCsv()
+    Public Sub BukkenList_SearchClearCsv()
         Dim menu = Session.LoginAsAdmin()
         Dim owners = Bk.RegisterOwners(menu, "検索貸主", "検索所有甲", "検索所有乙")
         Dim list = Bk.OpenList(menu)
@@ -199,7 +199,7 @@ Public Class BukkenTests
     End Sub
 
     <Fact>
-    Public Sub J12_BukkenEnt_ChangeOwner_KeptInHistory()
+    Public Sub BukkenEnt_ChangeOwner_KeptInHistory()
         Dim menu = Session.LoginAsAdmin()
         Dim owners = Bk.RegisterOwners(menu, "変更貸主", "変更前所有", "変更後所有")
         Dim list = Bk.OpenList(menu)
@@ -233,7 +233,7 @@ Public Class BukkenTests
     End Sub
 
     <Fact>
-    Public Sub J11_BukkenEnt_RegisterWithLookups()
+    Public Sub BukkenEnt_RegisterWithLookups()
         Dim menu = Session.LoginAsAdmin()
         Dim owners = Bk.RegisterOwners(menu, "登録貸主", "登録所有")
         Dim list = Bk.OpenList(menu)
@@ -266,7 +266,7 @@ Public Class BukkenTests
     End Sub
 
     <Fact>
-    Public Sub J11_BukkenEnt_RequiredFieldEmpty_ShowsMessageAndWritesNothing()
+    Public Sub BukkenEnt_RequiredFieldEmpty_ShowsMessageAndWritesNothing()
         Dim menu = Session.LoginAsAdmin()
         Bk.RegisterOwners(menu, "必須貸主")
         Dim list = Bk.OpenList(menu)

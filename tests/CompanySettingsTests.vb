@@ -1,4 +1,4 @@
-''' <summary>J66-J68: company settings (frmKanrizyoho), direct-debit contracts (frmKanrizyohoFurikaeInfoEnt), transfer fees (frmKanrizyohoFurikomiEnt).</summary>
+''' <summary>Company settings (frmKanrizyoho), direct-debit contracts (frmKanrizyohoFurikaeInfoEnt), transfer fees (frmKanrizyohoFurikomiEnt).</summary>
 <Collection("REMS")>
 Public Class CompanySettingsTests
 
@@ -8,7 +8,7 @@ Public Class CompanySettingsTests
     End Function
 
     <Fact>
-    Public Sub J66_Settings_SavedAndShownAgain()
+    Public Sub Settings_SavedAndShownAgain()
         Dim menu = Session.LoginAsAdmin()
         Dim frm = OpenSettings(menu)
         Assert.Equal("株式会社サンプル不動産", Ui.Get(Function() frm.txtCOMPANY_MEI.Text))
@@ -82,7 +82,7 @@ Public Class CompanySettingsTests
     End Function
 
     <Fact>
-    Public Sub J67_DirectDebitContracts_RegisteredAndListed()
+    Public Sub DirectDebitContracts_RegisteredAndListed()
         Dim frm = OpenSettings(Session.LoginAsAdmin())
         Ui.Do(Sub() frm.tabMain.SelectedTab = frm.tabFurikae)
         Assert.Contains("口座振替ID：", RegisterFurikae(frm, "みずほ口座振替", "ﾐｽﾞﾎ", "SEND501.txt", "RCV501.txt"))
@@ -105,7 +105,7 @@ Public Class CompanySettingsTests
     End Sub
 
     <Fact>
-    Public Sub J68_TransferSettings_AndTheirFeeTable_SavedAndShownAgain()
+    Public Sub TransferSettings_AndTheirFeeTable_SavedAndShownAgain()
         Dim frm = OpenSettings(Session.LoginAsAdmin())
         Ui.Do(Sub() frm.tabMain.SelectedTab = frm.tabSokin)
         Ui.Do(Sub()

@@ -1,4 +1,4 @@
-''' <summary>J61: related vendors (関連業者) and their bank accounts.</summary>
+''' <summary>Related vendors (関連業者) and their bank accounts.</summary>
 <Collection("REMS")>
 Public Class GyoushaTests
 
@@ -7,7 +7,7 @@ Public Class GyoushaTests
     End Function
 
     <Fact>
-    Public Sub J61_Vendors_RegisterWithAccountUpdateDeleteCsv()
+    Public Sub Vendors_RegisterWithAccountUpdateDeleteCsv()
         Dim menu = Session.LoginAsAdmin()
         Ui.Click(menu.btnGyousha)
         If Db.Scalar("SELECT COUNT(*) FROM M_KANREN_GYS WHERE DFG = 0").Equals(0) Then Ui.Answer()

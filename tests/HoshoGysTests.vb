@@ -1,4 +1,4 @@
-''' <summary>J62: guarantee companies (保証会社).</summary>
+''' <summary>Guarantee companies (保証会社).</summary>
 <Collection("REMS")>
 Public Class HoshoGysTests
 
@@ -7,7 +7,7 @@ Public Class HoshoGysTests
     End Function
 
     <Fact>
-    Public Sub J62_GuaranteeCompanies_RegisterUpdateDeleteCsv()
+    Public Sub GuaranteeCompanies_RegisterUpdateDeleteCsv()
         Dim menu = Session.LoginAsAdmin()
         Ui.Click(menu.btnHoshoGYS)
         If Db.Scalar("SELECT COUNT(*) FROM M_HOSHO_GYS WHERE DFG = 0").Equals(0) Then Ui.Answer()

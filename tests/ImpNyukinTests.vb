@@ -1,9 +1,9 @@
-''' <summary>J34 bank deposit file import, J35 matching the deposits to invoices, J36 the clearing result.</summary>
+''' <summary>Bank deposit file import, matching the deposits to invoices, and the clearing result.</summary>
 <Collection("REMS")>
 Public Class ImpNyukinTests
 
     <Fact>
-    Public Sub J34_ImpNyukin_ImportsTheDepositLines()
+    Public Sub ImpNyukin_ImportsTheDepositLines()
         Dim file = ImpNyukinData.WriteFile("imp_ok", {ImpNyukinData.Today("50000", "ﾄﾘｺﾐ ｲﾁﾛｳ"), ImpNyukinData.Today("23000", "ﾄﾘｺﾐ ｼﾞﾛｳ")})
         Dim before = CInt(Db.Scalar("SELECT COUNT(*) FROM T_IMP_NYUKINM"))
 
@@ -42,7 +42,7 @@ Public Class ImpNyukinTests
 
 
     <Fact>
-    Public Sub J35_NyukinMaching_PostsPayment_KeepsSurplus_LearnsKana()
+    Public Sub NyukinMaching_PostsPayment_KeepsSurplus_LearnsKana()
         Dim menu = Session.LoginAsAdmin()
         Dim first = NyukinData.Contracts(menu, 700, 70000, 0)
         Dim kys = 700
@@ -84,7 +84,7 @@ Public Class ImpNyukinTests
     End Sub
 
     <Fact>
-    Public Sub J35_NyukinMaching_ShortDepositOverSeveralLines_PostsOnlyTheDeposit()
+    Public Sub NyukinMaching_ShortDepositOverSeveralLines_PostsOnlyTheDeposit()
         Dim menu = Session.LoginAsAdmin()
         Dim first = NyukinData.Contracts(menu, 720, 10000, 0)
         Dim file = ImpNyukinData.WriteFile("imp_short", {ImpNyukinData.Today("15000", "ﾌﾞﾝｶﾂ ｻﾌﾞﾛｳ")})
@@ -123,7 +123,7 @@ Public Class ImpNyukinTests
     End Sub
 
     <Fact>
-    Public Sub J36_ImpNyukinSub_ShowsWhatTheImportCleared()
+    Public Sub ImpNyukinSub_ShowsWhatTheImportCleared()
         Dim menu = Session.LoginAsAdmin()
         Dim first = NyukinData.Contracts(menu, 710, 33000, 0)
         Dim kys = 710

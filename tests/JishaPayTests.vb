@@ -1,4 +1,4 @@
-''' <summary>J46 自社支払: company-paid expenses to a vendor for a property.</summary>
+''' <summary>自社支払: company-paid expenses to a vendor for a property.</summary>
 <Collection("REMS")>
 Public Class JishaPayTests
 
@@ -36,7 +36,7 @@ Public Class JishaPayTests
     End Function
 
     <Fact>
-    Public Sub J46_Jishashiharai_RegisterUpdateDeleteCsv()
+    Public Sub Jishashiharai_RegisterUpdateDeleteCsv()
         Try
             Dim menu = Session.LoginAsAdmin()
             Dim no = Sk.RegisterProperty(menu, "支払荘", "支払家主")
@@ -79,7 +79,7 @@ Public Class JishaPayTests
     End Sub
 
     <Fact>
-    Public Sub J46_Jishashiharai_RepeatedMonths_OnePaymentEachMonth()
+    Public Sub Jishashiharai_RepeatedMonths_OnePaymentEachMonth()
         Try
             Dim menu = Session.LoginAsAdmin()
             Dim no = Sk.RegisterProperty(menu, "月割荘", "月割家主")

@@ -1,9 +1,9 @@
-''' <summary>J20-J21: the cancellation entry (解約登録) with its settlement, and the restoration repair cost.</summary>
+''' <summary>The cancellation entry (解約登録) with its settlement, and the restoration repair cost.</summary>
 <Collection("REMS")>
 Public Class KaiyakuTests
 
     <Fact>
-    Public Sub J20_Kaiyaku_RegisterTwo_SettleOne_DeleteOther()
+    Public Sub Kaiyaku_RegisterTwo_SettleOne_DeleteOther()
         Dim menu = Session.LoginAsAdmin()
         Dim list = Kc.TwoContracts(menu, 40)
         Dim a = Kc.KeiyakuOf(40, 1), b = Kc.KeiyakuOf(40, 2)
@@ -66,7 +66,7 @@ Public Class KaiyakuTests
         Assert.Equal(1, CInt(Db.Scalar("SELECT MAX(KY_SEQ) FROM T_KEIYAKU WHERE KEIYAKU_ID = @K", "@K", b)))
         Assert.Equal(1, CInt(Db.Scalar("SELECT COUNT(*) FROM T_KEIYAKU_CANCEL WHERE KEIYAKU_ID = @K AND DFG = 0", "@K", a)))
 
-        ' J17: the list's 検索対象 解約 finds the cancelled contract only
+        ' The list's 検索対象 解約 finds the cancelled contract only
         Bk.Choose(list.cmbKensakuTaisho, "解約")
         Ui.Click(list.btnSearch)
         Assert.Equal({a}, Ui.Get(Function() list.dgvKeiyakuList.Rows.Cast(Of DataGridViewRow).Select(Function(r) CInt(r.Cells("colKeiyaku_id").Value)).ToArray()))
@@ -74,7 +74,7 @@ Public Class KaiyakuTests
     End Sub
 
     <Fact>
-    Public Sub J21_GenjoKaifuku_TenantLines_OnOne_OwnerDeduction_OnOther()
+    Public Sub GenjoKaifuku_TenantLines_OnOne_OwnerDeduction_OnOther()
         Dim menu = Session.LoginAsAdmin()
         Dim list = Kc.TwoContracts(menu, 50)
         Dim a = Kc.KeiyakuOf(50, 1), b = Kc.KeiyakuOf(50, 2)
@@ -138,7 +138,7 @@ Public Class KaiyakuTests
     End Sub
 
     <Fact>
-    Public Sub J20_Kaiyaku_DailyProration_BillsTheDaysUsed()
+    Public Sub Kaiyaku_DailyProration_BillsTheDaysUsed()
         Dim menu = Session.LoginAsAdmin()
         Dim list = Kc.TwoContracts(menu, 60)
         Dim a = Kc.KeiyakuOf(60, 1), b = Kc.KeiyakuOf(60, 2)
@@ -189,7 +189,7 @@ Public Class KaiyakuTests
     End Sub
 
     <Fact>
-    Public Sub J20_Kaiyaku_Refusals_NoDate_SecondCancellation_SettledDelete()
+    Public Sub Kaiyaku_Refusals_NoDate_SecondCancellation_SettledDelete()
         Dim menu = Session.LoginAsAdmin()
         Dim list = Kc.TwoContracts(menu, 70)
         Dim a = Kc.KeiyakuOf(70, 1)

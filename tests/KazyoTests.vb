@@ -1,13 +1,13 @@
-''' <summary>J39 overpayment list, J40 overpayment entry and its planned disposals, J41 refunds.</summary>
+''' <summary>The overpayment list, the overpayment entry and its planned disposals, and refunds.</summary>
 <Collection("REMS")>
 Public Class KazyoTests
 
     <Fact>
-    Public Sub J39_KazyoList_ListsTheTenantsSurplusesWithTotal()
+    Public Sub KazyoList_ListsTheTenantsSurplusesWithTotal()
         Dim menu = Session.LoginAsAdmin()
         NyukinData.Contracts(menu, 800, 60000, 0)
         Dim kys = 800
-        ' overpayments, as receipts beyond the invoice (J30) leave them
+        ' overpayments, as receipts beyond the invoice leave them
         KazyoData.NewSurplus(kys, "2026/10/05", 3000)
         KazyoData.NewSurplus(kys, "2026/11/05", 4500)
 
@@ -27,7 +27,7 @@ Public Class KazyoTests
 
 
     <Fact>
-    Public Sub J40_KazyoEnt_RegisterUpdateDelete()
+    Public Sub KazyoEnt_RegisterUpdateDelete()
         Dim menu = Session.LoginAsAdmin()
         NyukinData.Contracts(menu, 810, 60000, 0)
         Dim kys = 810
@@ -81,7 +81,7 @@ Public Class KazyoTests
 
 
     <Fact>
-    Public Sub J41_HenkinEnt_RefundsToTheTenant_ByOffsetAgainstTheMonthsInvoice()
+    Public Sub HenkinEnt_RefundsToTheTenant_ByOffsetAgainstTheMonthsInvoice()
         Dim menu = Session.LoginAsAdmin()
         Dim first = NyukinData.Contracts(menu, 820, 50000, 0)
         Dim kys = 820

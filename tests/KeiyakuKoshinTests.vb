@@ -1,9 +1,9 @@
-''' <summary>J22: contracts due for a renewal notice (契約更新印刷) and the notices written as .xlsx.</summary>
+''' <summary>Contracts due for a renewal notice (契約更新印刷) and the notices written as .xlsx.</summary>
 <Collection("REMS")>
 Public Class KeiyakuKoshinTests
 
     <Fact>
-    Public Sub J22_Koshin_ListsDueContracts_WritesANoticeEach()
+    Public Sub Koshin_ListsDueContracts_WritesANoticeEach()
         Dim menu = Session.LoginAsAdmin()
         Dim s = Ky.SeedByScreens(menu, "更新通知荘", "ｺｳｼﾝﾂｳﾁｿｳ", "山田太郎", "鈴木花子", "佐藤次郎")
         Ui.Click(menu.btnKeiyakuList)

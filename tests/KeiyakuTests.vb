@@ -1,9 +1,9 @@
-''' <summary>J17-J19: the contract list (契約一覧) and the contract entry (契約登録, 契約更新).</summary>
+''' <summary>The contract list (契約一覧) and the contract entry (契約登録, 契約更新).</summary>
 <Collection("REMS")>
 Public Class KeiyakuTests
 
     <Fact>
-    Public Sub J18_Keiyaku_RegisterTwo_ListFindsThem()
+    Public Sub Keiyaku_RegisterTwo_ListFindsThem()
         Dim menu = Session.LoginAsAdmin()
         Dim s = Ky.SeedByScreens(menu, "一覧荘", "ｲﾁﾗﾝｿｳ", "山田太郎", "鈴木花子")
         Ui.Click(menu.btnKeiyakuList)
@@ -22,12 +22,12 @@ Public Class KeiyakuTests
         Ui.Click(list.btnSearch)
         Dim names = Ui.Get(Function() list.dgvKeiyakuList.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colKYS_mei").Value)).ToList())
         Assert.Equal({"山田太郎", "鈴木花子"}, names.OrderBy(Function(n) n).ToArray())
-        ' J17 CSV of the grid: a header and the two contracts
+        ' CSV of the grid: a header and the two contracts
         Dim lines = Sk.Csv(list.btnCsv)
         Assert.Equal(3, lines.Length)
         Assert.Single(lines.Skip(1), Function(l) l.Contains("山田太郎") AndAlso l.Contains("101"))
         Assert.Single(lines.Skip(1), Function(l) l.Contains("鈴木花子") AndAlso l.Contains("102"))
-        ' J17 search by tenant (契約者ID, through the contract's tenants)
+        ' Search by tenant (契約者ID, through the contract's tenants)
         Ui.SetText(list.txtKysId, CStr(s.Kys(1)))
         Ui.Click(list.btnSearch)
         Assert.Equal({"鈴木花子"}, Ui.Get(Function() list.dgvKeiyakuList.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colKYS_mei").Value)).ToArray()))
@@ -35,7 +35,7 @@ Public Class KeiyakuTests
     End Sub
 
     <Fact>
-    Public Sub J18_Keiyaku_RoomLeftEmpty_ShowsItsMessage_WritesNothing()
+    Public Sub Keiyaku_RoomLeftEmpty_ShowsItsMessage_WritesNothing()
         Dim menu = Session.LoginAsAdmin()
         Ky.Seed(20)
         Ui.Click(menu.btnKeiyakuList)
@@ -56,7 +56,7 @@ Public Class KeiyakuTests
     ''' a contract's key money is billed once, with its first month.
     ''' </summary>
     <Fact>
-    Public Sub J18_Keiyaku_RegisterWithRent_WritesInvoices_FirstMonthProrated()
+    Public Sub Keiyaku_RegisterWithRent_WritesInvoices_FirstMonthProrated()
         Dim menu = Session.LoginAsAdmin()
         Dim s = Ky.SeedByScreens(menu, "家賃荘", "ﾔﾁﾝｿｳ", "田中一郎", "佐藤花子")
         Ui.Click(menu.btnKeiyakuList)
@@ -94,7 +94,7 @@ Public Class KeiyakuTests
     ''' picked in the new row gets its defaults, and a deduction (控除) takes a tax class.
     ''' </summary>
     <Fact>
-    Public Sub J18_Keiyaku_FreeRentAndVendorCost()
+    Public Sub Keiyaku_FreeRentAndVendorCost()
         Dim menu = Session.LoginAsAdmin()
         Ky.Seed(70)
         Db.Table("INSERT INTO M_KANREN_GYS (KANREN_GYS_ID, KANREN_GYS_MEI, UPDATETIME) VALUES (700, N'関連工務店', GETDATE())")
@@ -155,12 +155,12 @@ Public Class KeiyakuTests
     End Sub
 
     <Fact>
-    Public Sub J18_Keiyaku_UpdateRent_RewritesItsInvoicesOnly()
+    Public Sub Keiyaku_UpdateRent_RewritesItsInvoicesOnly()
         Dim menu = Session.LoginAsAdmin()
         Dim first = New Date(Date.Today.Year, Date.Today.Month, 1).AddMonths(2)
         Dim list = Ky.TwoWithRent(menu, 50, first)
 
-        ' J17: a contract opens for revision by double-click
+        ' A contract opens for revision by double-click
         Dim ent = Ky.Open(list, 50, "101", Nothing)
         Assert.Equal("80000", Ui.Get(Function() CStr(ent.dgvYokutsuki.Rows(0).Cells("txtYokutsuki_Seikyugaku").Value)).Replace(",", ""))
         Ui.Do(Sub()
@@ -185,7 +185,7 @@ Public Class KeiyakuTests
     End Sub
 
     <Fact>
-    Public Sub J18_Keiyaku_Delete_RefusedWhileAnInvoiceIsPaid()
+    Public Sub Keiyaku_Delete_RefusedWhileAnInvoiceIsPaid()
         Dim menu = Session.LoginAsAdmin()
         Dim first = New Date(Date.Today.Year, Date.Today.Month, 1).AddMonths(2)
         Dim list = Ky.TwoWithRent(menu, 60, first)
@@ -219,7 +219,7 @@ Public Class KeiyakuTests
     End Sub
 
     <Fact>
-    Public Sub J19_Keiyaku_Renew_AddsKySeqWithTheLongerPeriod()
+    Public Sub Keiyaku_Renew_AddsKySeqWithTheLongerPeriod()
         Dim menu = Session.LoginAsAdmin()
         Dim s = Ky.SeedByScreens(menu, "更新荘", "ｺｳｼﾝｿｳ", "高橋三郎", "伊藤四郎")
         Ui.Click(menu.btnKeiyakuList)

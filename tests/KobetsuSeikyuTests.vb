@@ -1,8 +1,8 @@
-''' <summary>J26-J27: ad-hoc tenant invoices (個別請求), registered, updated, deleted and issued.</summary>
+''' <summary>Ad-hoc tenant invoices (個別請求), registered, updated, deleted and issued.</summary>
 <Collection("REMS")>
 Public Class KobetsuSeikyuTests
 
-    ''' <summary>J26: register two ad-hoc invoices on a contract registered through the contract screen, update one by double-click (a new SEIKYU_ID replaces it, 請求書発行 kept), delete the other.</summary>
+    ''' <summary>Register two ad-hoc invoices on a contract registered through the contract screen, update one by double-click (a new SEIKYU_ID replaces it, 請求書発行 kept), delete the other.</summary>
     <Fact>
     Public Sub RegisterUpdateDelete_AdHocInvoices()
         Dim menu = Session.LoginAsAdmin()
@@ -50,7 +50,7 @@ Public Class KobetsuSeikyuTests
         rows = SeikyuData.GridTexts(list.dgvSeikyuList, "colNYUKIN_ITEM_MEI", "colSEIKYU_GAKU", "colSeikyusaki")
         Assert.Equal({"水道代|4400|" & k.KysMei}, rows.ToArray())
 
-        ' CSV of the list (J27).
+        ' CSV of the list.
         Dim csv = IO.Path.Combine(IO.Path.GetTempPath(), "kobetsu_" & Guid.NewGuid().ToString("N") & ".csv")
         Ui.Click(list.btnCsv)
         Ui.ChooseFile(csv)
@@ -62,7 +62,7 @@ Public Class KobetsuSeikyuTests
         Ui.CloseAll()
     End Sub
 
-    ''' <summary>J26 rules: a zero amount and a tax not below the amount are refused, and nothing is written.</summary>
+    ''' <summary>個別請求 rules: a zero amount and a tax not below the amount are refused, and nothing is written.</summary>
     <Fact>
     Public Sub Register_ZeroAmountOrTaxNotBelowAmount_Refused()
         Dim menu = Session.LoginAsAdmin()
@@ -90,13 +90,13 @@ Public Class KobetsuSeikyuTests
 End Class
 
 ''' <summary>
-''' J27. Its own class (so its own process): Mono's WinForms posts the progress dialog's completion to the
+''' Issuing 個別請求. Its own class (so its own process): Mono's WinForms posts the progress dialog's completion to the
 ''' first UI thread of the process, and each test starts a new one.
 ''' </summary>
 <Collection("REMS")>
 Public Class KobetsuSeikyuHakkoTests
 
-    ''' <summary>J27: issue the listed ad-hoc invoices of a screen-registered contract as .xlsx through repSeikyu, one workbook per invoice.</summary>
+    ''' <summary>Issue the listed ad-hoc invoices of a screen-registered contract as .xlsx through repSeikyu, one workbook per invoice.</summary>
     <Fact>
     Public Sub Issue_TwoAdHocInvoices_WritesWorkbooks()
         Dim menu = Session.LoginAsAdmin()

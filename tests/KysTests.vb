@@ -1,4 +1,4 @@
-''' <summary>J59-J60: tenants (契約者) with their accounts, aliases and contacts, and their guarantors.</summary>
+''' <summary>Tenants (契約者) with their accounts, aliases and contacts, and their guarantors.</summary>
 <Collection("REMS")>
 Public Class KysTests
 
@@ -23,7 +23,7 @@ Public Class KysTests
     End Function
 
     <Fact>
-    Public Sub J59_Tenants_RegisterWithAccountsUpdateDeleteCsv()
+    Public Sub Tenants_RegisterWithAccountsUpdateDeleteCsv()
         Dim list = OpenList()
 
         Dim f = NewTenant(list, "鈴木一郎")
@@ -77,7 +77,7 @@ Public Class KysTests
     End Sub
 
     <Fact>
-    Public Sub J60_Guarantors_RegisterUpdateDelete()
+    Public Sub Guarantors_RegisterUpdateDelete()
         Dim list = OpenList()
         Dim f = NewTenant(list, "伊藤三郎")
         Execute(f.btnExc)

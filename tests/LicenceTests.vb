@@ -1,7 +1,7 @@
 Imports System.Reflection
 
 ''' <summary>
-''' J01-J03, J08, J09: the licence check and its screens. The licence-server stand-in refuses every
+''' The licence check and its screens. The licence-server stand-in refuses every
 ''' request, so no licence is ever granted here.
 ''' </summary>
 Public Class LicenceTests

@@ -1,4 +1,4 @@
-''' <summary>J04-J07: login, password change, the menu and its guide button.</summary>
+''' <summary>Login, password change, the menu and its guide button.</summary>
 <Collection("REMS")>
 Public Class LoginMenuTests
 
@@ -24,7 +24,7 @@ Public Class LoginMenuTests
     End Function
 
     <Fact>
-    Public Sub J04_Login_FirstLoginChangesInitialPassword_ThenOpensMenu()
+    Public Sub Login_FirstLoginChangesInitialPassword_ThenOpensMenu()
         AddUser("t04a", "利用者A", "init04a", Nothing)
         AddUser("t04b", "利用者B", "init04b", "pass04b")
         Dim logs0 = Logs()
@@ -58,7 +58,7 @@ Public Class LoginMenuTests
     End Sub
 
     <Fact>
-    Public Sub J04_Login_RefusesWrongPasswords_AndWritesNothing()
+    Public Sub Login_RefusesWrongPasswords_AndWritesNothing()
         AddUser("t04c", "利用者C", "init04c", "pass04c")
         AddUser("t04d", "利用者D", "init04d", Nothing)
         Dim logs0 = Logs()
@@ -91,7 +91,7 @@ Public Class LoginMenuTests
     End Sub
 
     <Fact>
-    Public Sub J05_Password_ChangedFromMenu_MismatchRefused()
+    Public Sub Password_ChangedFromMenu_MismatchRefused()
         AddUser("t05a", "利用者A", "init05a", "pass05a")
         AddUser("t05b", "利用者B", "init05b", "pass05b")
         StartLogin("t05a", "pass05a")
@@ -138,7 +138,7 @@ Public Class LoginMenuTests
     End Sub
 
     <Fact>
-    Public Sub J06_Menu_ButtonsFollowTheRole_AndLogoutIsLogged()
+    Public Sub Menu_ButtonsFollowTheRole_AndLogoutIsLogged()
         AddRole("R06", "閲覧のみ", "btnUser", "btnBukkenList")
         AddUser("t06a", "利用者A", "init06a", "pass06a", "R06")
         AddUser("t06b", "利用者B", "init06b", "pass06b", "1")
@@ -166,7 +166,7 @@ Public Class LoginMenuTests
     End Sub
 
     <Fact>
-    Public Sub J06_Menu_EachEnabledButtonOpensItsScreen()
+    Public Sub Menu_EachEnabledButtonOpensItsScreen()
         Dim menu = Session.LoginAsAdmin()
         Dim buttons = Ui.Get(Function() Ui.AllControls(menu).OfType(Of RoundButton).
                                  Where(Function(b) b.Enabled AndAlso b.Visible AndAlso b.Name <> "btnGuide").ToList())
@@ -189,7 +189,7 @@ Public Class LoginMenuTests
     End Sub
 
     <Fact>
-    Public Sub J06_Menu_AlertWhenVacantRoomsExceedTheTarget()
+    Public Sub Menu_AlertWhenVacantRoomsExceedTheTarget()
         For Each id In {961, 962}
             Db.Table("INSERT INTO T_BUKKEN (BUKKEN_ID, BUKKEN_NO, BUKKEN_MEI, DFG, UPDATEID, UPDATETIME) VALUES (@I, @I, N'空室ハイツ', 0, 'test', SYSDATETIME())", "@I", id)
             Db.Table("INSERT INTO T_ROOM (BUKKEN_ID, ROOM_ID, ROOM_NO, ROOM_CLASS_ID, DFG, UPDATEID, UPDATETIME) VALUES (@I, 1, '101', 1, 0, 'test', SYSDATETIME())", "@I", id)
@@ -233,7 +233,7 @@ Public Class LoginMenuTests
     End Sub
 
     <Fact>
-    Public Sub J07_Guide_OpensTheManualFolderBesideTheProgramFolder()
+    Public Sub Guide_OpensTheManualFolderBesideTheProgramFolder()
         Dim folder = IO.Path.Combine(IO.Directory.GetParent(Environment.CurrentDirectory).FullName, "REMSManual_pdf")
         Assert.True(IO.Directory.Exists(folder))
         Assert.NotEmpty(IO.Directory.GetFiles(folder))
@@ -251,7 +251,7 @@ Public Class LoginMenuTests
     End Sub
 
     <Fact>
-    Public Sub J07_Guide_WithoutTheManualFolder_SaysWhereItIsMissing()
+    Public Sub Guide_WithoutTheManualFolder_SaysWhereItIsMissing()
         Dim menu = Session.LoginAsAdmin()
         Dim cwd = Environment.CurrentDirectory
         Dim elsewhere = IO.Path.Combine(IO.Path.GetTempPath(), "rems-nomanual", "bin")

@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-''' <summary>J71: the lookups find records by their fields and write the pick back into the screen that opened them.</summary>
+''' <summary>The lookups find records by their fields and write the pick back into the screen that opened them.</summary>
 <Collection("REMS")>
 Public Class LookupTests
 
@@ -9,7 +9,7 @@ Public Class LookupTests
     End Function
 
     <Fact>
-    Public Sub J71_Postal_FindsByCityAndWritesTheAddressIntoTheSettings()
+    Public Sub Postal_FindsByCityAndWritesTheAddressIntoTheSettings()
         Dim menu = Session.LoginAsAdmin()
         Ui.Click(menu.btnKanrizyoho)
         Dim settings = Ui.WaitForm(Of frmKanrizyoho)()
@@ -31,7 +31,7 @@ Public Class LookupTests
     End Sub
 
     <Fact>
-    Public Sub J71_UserPicker_FindsByNameAndWritesThePickIntoTheUserList()
+    Public Sub UserPicker_FindsByNameAndWritesThePickIntoTheUserList()
         For Each u In {({"u71a", "佐藤 一郎", "ｻﾄｳ ｲﾁﾛｳ"}), ({"u71b", "佐藤 二郎", "ｻﾄｳ ｼﾞﾛｳ"}), ({"u71c", "田中 三郎", "ﾀﾅｶ ｻﾌﾞﾛｳ"})}
             Db.Table("INSERT INTO M_USER (USER_ID, USER_MEI, USER_MEI_KANA, INIT_PASSWD, ROLE_ID, DFG, UPDATEID, UPDATETIME) VALUES (@I, @M, @K, 'x', '1', 0, 'test', SYSDATETIME())",
                      "@I", u(0), "@M", u(1), "@K", u(2))
@@ -55,7 +55,7 @@ Public Class LookupTests
     End Sub
 
     <Fact>
-    Public Sub J71_Financial_FindsByBankNameAndWritesTheBranchIntoTheAccountRow()
+    Public Sub Financial_FindsByBankNameAndWritesTheBranchIntoTheAccountRow()
         Dim menu = Session.LoginAsAdmin()
         Ui.Click(menu.btnKanrizyoho)
         Dim settings = Ui.WaitForm(Of frmKanrizyoho)()
@@ -78,7 +78,7 @@ Public Class LookupTests
     End Sub
 
     <Fact>
-    Public Sub J71_Transfer_FindsByNameAndWritesTheContractIntoTheDebitFileScreen()
+    Public Sub Transfer_FindsByNameAndWritesTheContractIntoTheDebitFileScreen()
         For Each f In {({"771", "北洋口座振替", "7710000001"}), ({"772", "北陸口座振替", "7720000002"}), ({"773", "南都口座振替", "7730000003"})}
             Db.Table("INSERT INTO M_FURIKAE_INFO (FURIKAE_INFO_ID, FURIKAE_INFO_MEI, ITKS_CD, DFG, UPDATEID, UPDATETIME) VALUES (@I, @M, @C, 0, 'test', SYSDATETIME())",
                      "@I", CInt(f(0)), "@M", f(1), "@C", f(2))
@@ -101,7 +101,7 @@ Public Class LookupTests
     End Sub
 
     <Fact>
-    Public Sub J71_GuaranteeCompany_FindsByNameAndWritesThePickIntoTheContractList()
+    Public Sub GuaranteeCompany_FindsByNameAndWritesThePickIntoTheContractList()
         For Each g In {({"781", "全国保証サービス", "ｾﾞﾝｺｸﾎｼｮｳ"}), ({"782", "全日本家賃保証", "ｾﾞﾝﾆﾎﾝﾔﾁﾝﾎｼｮｳ"}), ({"783", "日本賃貸保証", "ﾆﾎﾝﾁﾝﾀｲﾎｼｮｳ"})}
             Db.Table("INSERT INTO M_HOSHO_GYS (HOSHO_GYS_ID, HOSHO_GYS_MEI, HOSHO_GYS_MEI_KANA, DFG, UPDATEID, UPDATETIME) VALUES (@I, @M, @K, 0, 'test', SYSDATETIME())",
                      "@I", CInt(g(0)), "@M", g(1), "@K", g(2))
@@ -161,7 +161,7 @@ Public Class LookupTests
     End Sub
 
     <Fact>
-    Public Sub J71_Property_FindsByNameAndWritesThePickIntoTheLabelScreen()
+    Public Sub Property_FindsByNameAndWritesThePickIntoTheLabelScreen()
         Seed(7101, "検索ハイツ北", "検索ハイツ南", "検索借主北", "検索借主南")
         Dim menu = Session.LoginAsAdmin()
         Ui.Click(menu.btnAtena)
@@ -189,7 +189,7 @@ Public Class LookupTests
     End Function
 
     <Fact>
-    Public Sub J71_Contract_FindsByPropertyAndWritesThePickIntoThePaymentEntry()
+    Public Sub Contract_FindsByPropertyAndWritesThePickIntoThePaymentEntry()
         Seed(7111, "契約検索荘東", "契約検索荘西", "契約借主東", "契約借主西")
         Dim menu = Session.LoginAsAdmin()
         Dim pay = OpenPayEntry(menu)
@@ -212,7 +212,7 @@ Public Class LookupTests
     End Sub
 
     <Fact>
-    Public Sub J71_Vendor_FindsByNameAndWritesThePickIntoThePaymentEntry()
+    Public Sub Vendor_FindsByNameAndWritesThePickIntoThePaymentEntry()
         For Each g In {({"7121", "検索設備工業"}), ({"7122", "検索清掃サービス"}), ({"7123", "別名工務店"})}
             Db.Table("INSERT INTO M_KANREN_GYS (KANREN_GYS_ID, KANREN_GYS_MEI, KANREN_GYS_MEI_KANA, DFG, UPDATETIME) VALUES (@I, @M, N'ｷﾞｮｳｼｬ', 0, GETDATE())",
                      "@I", CInt(g(0)), "@M", g(1))
@@ -235,7 +235,7 @@ Public Class LookupTests
     End Sub
 
     <Fact>
-    Public Sub J71_Tenant_FindsByNameAndWritesThePickIntoTheContractEntry()
+    Public Sub Tenant_FindsByNameAndWritesThePickIntoTheContractEntry()
         Seed(7131, "借主検索荘A", "借主検索荘B", "検索借主一郎", "検索借主二郎")
         Dim menu = Session.LoginAsAdmin()
         Ui.Click(menu.btnKeiyakuList)

@@ -1,4 +1,4 @@
-''' <summary>J69-J70: billing items (frmNyukinItemList, frmNyukinItemEnt) and the deposit links (frmNyukinItemAssociate).</summary>
+''' <summary>Billing items (frmNyukinItemList, frmNyukinItemEnt) and the deposit links (frmNyukinItemAssociate).</summary>
 <Collection("REMS")>
 Public Class NyukinItemTests
 
@@ -35,7 +35,7 @@ Public Class NyukinItemTests
     End Function
 
     <Fact>
-    Public Sub J69_Items_RegisterUpdateDeleteAndCsv()
+    Public Sub Items_RegisterUpdateDeleteAndCsv()
         Dim list = OpenItems(Session.LoginAsAdmin())
         Ui.Do(Sub() list.tabMain.SelectedTab = list.tabNormal)
         Assert.Contains("処理が完了しました。", Register(list, "1101", "町内会費"))
@@ -88,7 +88,7 @@ Public Class NyukinItemTests
     End Sub
 
     <Fact>
-    Public Sub J69_ItemEnt_RefusesAnItemInUseASystemItemAWrongNumberAndADuplicate()
+    Public Sub ItemEnt_RefusesAnItemInUseASystemItemAWrongNumberAndADuplicate()
         AddItem(1103, "使用中の項目", 1, 490)
         AddItem(1104, "未使用の項目", 1, 490)
         Db.Table("INSERT INTO T_ROOM_SEIKYU (BUKKEN_ID, ROOM_ID, NYUKIN_ITEM, DFG, UPDATEID, UPDATETIME) VALUES (969, 1, 1103, 0, 'test', SYSDATETIME())")
@@ -132,7 +132,7 @@ Public Class NyukinItemTests
     End Sub
 
     <Fact>
-    Public Sub J70_Associate_LinksADepositToAnotherUpdateItem()
+    Public Sub Associate_LinksADepositToAnotherUpdateItem()
         AddItem(3005, "敷引金(更新)", 3, 320)
         Dim list = OpenItems(Session.LoginAsAdmin())
         Ui.Do(Sub() list.tabMain.SelectedTab = list.tabAssociate)

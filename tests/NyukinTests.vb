@@ -1,9 +1,9 @@
-''' <summary>J28-J31: receipts by tenant/payer and by account/property, one invoice's payments, invoice correction.</summary>
+''' <summary>Receipts by tenant/payer and by account/property, one invoice's payments, invoice correction.</summary>
 <Collection("REMS")>
 Public Class NyukinTests
 
     <Fact>
-    Public Sub J28_KeiyakuNyukin_BulkClearing_PostsFullPayments()
+    Public Sub KeiyakuNyukin_BulkClearing_PostsFullPayments()
         Dim menu = Session.LoginAsAdmin()
         ' 賃料 50,000 a month, 礼金 3,000 on the first invoice
         Dim first = NyukinData.Contracts(menu, 500, 50000, 0, 3000)
@@ -78,7 +78,7 @@ Public Class NyukinTests
     End Sub
 
     <Fact>
-    Public Sub J29_KozaNyukin_ByProperty_ListsAndClearsThatPropertyOnly()
+    Public Sub KozaNyukin_ByProperty_ListsAndClearsThatPropertyOnly()
         Dim menu = Session.LoginAsAdmin()
         ' property 510: tenants 510 (60,000) and 511 (65,000); property 520: tenant 520 (70,000)
         Dim first = NyukinData.Contracts(menu, 510, 60000, 65000)
@@ -115,7 +115,7 @@ Public Class NyukinTests
     End Sub
 
     <Fact>
-    Public Sub J30_KeiyakuNyukinEnt_PartAndOverPayment_LeavesBalanceAndSurplus()
+    Public Sub KeiyakuNyukinEnt_PartAndOverPayment_LeavesBalanceAndSurplus()
         Dim menu = Session.LoginAsAdmin()
         ' the first invoice: 賃料 50,000 and 礼金 3,000
         Dim first = NyukinData.Contracts(menu, 530, 50000, 0, 3000)
@@ -230,7 +230,7 @@ Public Class NyukinTests
     End Sub
 
     <Fact>
-    Public Sub J31_SeikyuSokin_CorrectsTheInvoiceAmount()
+    Public Sub SeikyuSokin_CorrectsTheInvoiceAmount()
         Dim menu = Session.LoginAsAdmin()
         ' the first invoice: 賃料 45,000 and 礼金 2,000
         Dim first = NyukinData.Contracts(menu, 540, 45000, 0, 2000)

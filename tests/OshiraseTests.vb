@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-''' <summary>J51-J52: the target dashboard (お知らせ一覧), its charts and drill-downs, and the details behind a figure.</summary>
+''' <summary>The target dashboard (お知らせ一覧), its charts and drill-downs, and the details behind a figure.</summary>
 <Collection("REMS")>
 Public Class OshiraseTests
 
@@ -11,7 +11,7 @@ Public Class OshiraseTests
     ''' first month, and the drill-downs behind the figures.
     ''' </summary>
     <Fact>
-    Public Sub J51_Oshirase_PropertyByMonth_ShowsFiguresChartsAndDrillDowns()
+    Public Sub Oshirase_PropertyByMonth_ShowsFiguresChartsAndDrillDowns()
         Dim menu = Session.LoginAsAdmin()
         Dim first = OshiraseData.Contracts(menu, 9100)
         OshiraseData.Pay(menu, 9100, first)
@@ -44,9 +44,9 @@ Public Class OshiraseTests
         Ui.CloseAll()
     End Sub
 
-    ''' <summary>J52: 詳細画面 behind the rent figure lists the property's rooms with the rent of their contracts.</summary>
+    ''' <summary>The 詳細画面 behind the rent figure lists the property's rooms with the rent of their contracts.</summary>
     <Fact>
-    Public Sub J52_OshiraseSub_Property_ListsRoomsWithRent()
+    Public Sub OshiraseSub_Property_ListsRoomsWithRent()
         Dim menu = Session.LoginAsAdmin()
         Dim first = OshiraseData.Contracts(menu, 9200)
         Dim f = OshiraseData.Open(menu, 0, 9200, first)

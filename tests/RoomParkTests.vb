@@ -1,4 +1,4 @@
-''' <summary>J15: parking spaces (駐車場) of a property.</summary>
+''' <summary>Parking spaces (駐車場) of a property.</summary>
 <Collection("REMS")>
 Public Class RoomParkTests
 
@@ -19,7 +19,7 @@ Public Class RoomParkTests
     End Function
 
     <Fact>
-    Public Sub J15_RoomEntPark_RegisterUpdateDelete()
+    Public Sub RoomEntPark_RegisterUpdateDelete()
         Dim menu = Session.LoginAsAdmin()
         Bk.RegisterOwners(menu, "駐車貸主", "駐車所有")
         Dim list = Bk.OpenList(menu)
@@ -55,7 +55,7 @@ Public Class RoomParkTests
     End Sub
 
     <Fact>
-    Public Sub J15_RoomEntPark_Rules_RequiredNumberDuplicateNothingChangedNoSelection()
+    Public Sub RoomEntPark_Rules_RequiredNumberDuplicateNothingChangedNoSelection()
         Dim menu = Session.LoginAsAdmin()
         Bk.RegisterOwners(menu, "規則駐車貸主", "規則駐車所有")
         Dim list = Bk.OpenList(menu)

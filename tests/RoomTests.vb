@@ -46,12 +46,12 @@ Friend NotInheritable Class Rm
 
 End Class
 
-''' <summary>J13-J14: rooms (部屋) of a property.</summary>
+''' <summary>Rooms (部屋) of a property.</summary>
 <Collection("REMS")>
 Public Class RoomTests
 
     <Fact>
-    Public Sub J13_RoomEnt_Register()
+    Public Sub RoomEnt_Register()
         Dim menu = Session.LoginAsAdmin()
         Bk.RegisterOwners(menu, "部屋貸主", "部屋所有")
         Dim list = Bk.OpenList(menu)
@@ -70,7 +70,7 @@ Public Class RoomTests
     End Sub
 
     <Fact>
-    Public Sub J13_RoomEnt_UpdateWithBillingItems()
+    Public Sub RoomEnt_UpdateWithBillingItems()
         Dim menu = Session.LoginAsAdmin()
         Bk.RegisterOwners(menu, "更新部屋貸主", "更新部屋所有")
         Dim list = Bk.OpenList(menu)
@@ -126,7 +126,7 @@ Public Class RoomTests
     End Sub
 
     <Fact>
-    Public Sub J13_RoomEnt_Delete()
+    Public Sub RoomEnt_Delete()
         Dim menu = Session.LoginAsAdmin()
         Bk.RegisterOwners(menu, "削除部屋貸主", "削除部屋所有")
         Dim list = Bk.OpenList(menu)
@@ -149,7 +149,7 @@ Public Class RoomTests
     End Sub
 
     <Fact>
-    Public Sub J13_RoomEnt_Rules_RequiredNumberDuplicateNumberUnsettledCancellation()
+    Public Sub RoomEnt_Rules_RequiredNumberDuplicateNumberUnsettledCancellation()
         Dim menu = Session.LoginAsAdmin()
         Bk.RegisterOwners(menu, "規則部屋貸主", "規則部屋所有")
         Dim list = Bk.OpenList(menu)
@@ -195,7 +195,7 @@ Public Class RoomTests
     End Sub
 
     <Fact>
-    Public Sub J14_RoomEnt_ChangeOwner_KeptInHistory()
+    Public Sub RoomEnt_ChangeOwner_KeptInHistory()
         Dim menu = Session.LoginAsAdmin()
         Dim owners = Bk.RegisterOwners(menu, "区分貸主", "区分前所有", "区分後所有")
         Dim list = Bk.OpenList(menu)

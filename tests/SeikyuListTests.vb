@@ -1,9 +1,9 @@
-''' <summary>J25: the invoice list (請求一覧) with the payment state; CSV.</summary>
+''' <summary>The invoice list (請求一覧) with the payment state; CSV.</summary>
 <Collection("REMS")>
 Public Class SeikyuListTests
 
     ''' <summary>
-    ''' J25: search the first month of two contracts registered through the contract screen (tenant A's rent,
+    ''' Search the first month of two contracts registered through the contract screen (tenant A's rent,
     ''' tenant B's rent and key money), narrow it to one payer, write the grid as CSV.
     ''' </summary>
     <Fact>
@@ -45,7 +45,7 @@ Public Class SeikyuListTests
         Ui.CloseAll()
     End Sub
 
-    ''' <summary>J25 rule: a month range whose start is after its end is refused before searching.</summary>
+    ''' <summary>請求一覧 rule: a month range whose start is after its end is refused before searching.</summary>
     <Fact>
     Public Sub Search_MonthFromAfterTo_Refused()
         Dim menu = Session.LoginAsAdmin()

@@ -1,12 +1,12 @@
 ''' <summary>
-''' J23: invoices written as .xlsx through repSeikyu (請求書作成). One report run a class: under Mono the
+''' Invoices written as .xlsx through repSeikyu (請求書作成). One report run a class: under Mono the
 ''' progress dialog's completion goes to the process's first UI thread, and each test starts a new one.
 ''' </summary>
 <Collection("REMS")>
 Public Class SeikyushoTests
 
     ''' <summary>
-    ''' J23 per payer (請求先): one workbook a tenant with all of its invoice lines of the months searched, from
+    ''' 請求書作成 per payer (請求先): one workbook a tenant with all of its invoice lines of the months searched, from
     ''' the first invoices of two contracts registered through the contract screen (tenant B's with key money).
     ''' </summary>
     <Fact>
@@ -43,7 +43,7 @@ Public Class SeikyushoTests
 
 End Class
 
-''' <summary>J23 per line (明細): only the ticked lines of an invoice go into its workbook.</summary>
+''' <summary>請求書作成 per line (明細): only the ticked lines of an invoice go into its workbook.</summary>
 <Collection("REMS")>
 Public Class SeikyushoMeisaiTests
 
@@ -81,7 +81,7 @@ Public Class SeikyushoMeisaiTests
 
 End Class
 
-''' <summary>J23 rules before any output: the search of a month with no invoices, output without a due date.</summary>
+''' <summary>請求書作成 rules before any output: the search of a month with no invoices, output without a due date.</summary>
 <Collection("REMS")>
 Public Class SeikyushoCheckTests
 

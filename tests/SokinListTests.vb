@@ -1,15 +1,15 @@
 Imports System.IO
 
-''' <summary>J53, J54, J56: income and remittance lists (J55 in SokinNenkanTests below).</summary>
+''' <summary>Income and remittance lists (物件別年間送金一覧 in SokinNenkanTests below).</summary>
 <Collection("REMS")>
 Public Class SokinListTests
 
     ''' <summary>
-    ''' J53: 入金・送金一覧 lists each invoice line of a property's contracts in the chosen billing month with its
+    ''' 入金・送金一覧 lists each invoice line of a property's contracts in the chosen billing month with its
     ''' receipt and its remittance; 未入金 leaves the paid line out; CSV writes the rows.
     ''' </summary>
     <Fact>
-    Public Sub J53_NyukinSokin_PropertyMonth_ListsInvoiceReceiptAndRemittance()
+    Public Sub NyukinSokin_PropertyMonth_ListsInvoiceReceiptAndRemittance()
         Dim menu = Session.LoginAsAdmin()
         Dim first = SokinListData.InvoiceReceiptRemittance(menu, 9300)
         Ui.Click(menu.btnNyukinSokinList)
@@ -41,11 +41,11 @@ Public Class SokinListTests
     End Sub
 
     ''' <summary>
-    ''' J54: 物件別送金一覧 shows, per property, the transfer account and the amounts by item (rent, deduction,
+    ''' 物件別送金一覧 shows, per property, the transfer account and the amounts by item (rent, deduction,
     ''' refund), the fee and the transfer total; another owner's remittance is not listed; CSV writes the rows.
     ''' </summary>
     <Fact>
-    Public Sub J54_BukkenSokin_Owner_ListsAmountsByItemAndCsv()
+    Public Sub BukkenSokin_Owner_ListsAmountsByItemAndCsv()
         Dim menu = Session.LoginAsAdmin()
         Dim o = SokinListData.OwnerWithRemittances(menu, 9400, {60000, 70000})
         Dim other = SokinListData.OwnerWithRemittances(menu, 9500, {90000})
@@ -68,11 +68,11 @@ Public Class SokinListTests
     End Sub
 
     ''' <summary>
-    ''' J56: 送金明細 shows the owner's remittance schedule with its items, fee and total, and for the chosen
+    ''' 送金明細 shows the owner's remittance schedule with its items, fee and total, and for the chosen
     ''' schedule row the invoices by room that the remittance comes from.
     ''' </summary>
     <Fact>
-    Public Sub J56_SokinMeisai_Owner_ShowsSchedule()
+    Public Sub SokinMeisai_Owner_ShowsSchedule()
         Dim menu = Session.LoginAsAdmin()
         Dim o = SokinListData.OwnerWithRemittances(menu, 9600, {50000, 40000})
         SokinListData.OwnerWithRemittances(menu, 9700, {90000})
@@ -97,13 +97,13 @@ Public Class SokinListTests
 
 End Class
 
-''' <summary>J55 (its report runs on a BackgroundWorker, so it sits in a class of its own).</summary>
+''' <summary>物件別年間送金一覧 (its report runs on a BackgroundWorker, so it sits in a class of its own).</summary>
 <Collection("REMS")>
 Public Class SokinNenkanTests
 
-    ''' <summary>J55: 物件別年間送金一覧 lists an owner's remittances of the year by room and writes the .xlsx report.</summary>
+    ''' <summary>物件別年間送金一覧 lists an owner's remittances of the year by room and writes the .xlsx report.</summary>
     <Fact>
-    Public Sub J55_NenkanSokin_OwnerYear_ListsRoomsAndReport()
+    Public Sub NenkanSokin_OwnerYear_ListsRoomsAndReport()
         Dim menu = Session.LoginAsAdmin()
         Dim o = SokinListData.OwnerWithRemittances(menu, 9800, {60000, 70000})
         Dim first = New Date(Today.Year, Today.Month, 1).AddMonths(2)
@@ -211,7 +211,7 @@ Public NotInheritable Class SokinListData
     End Function
 
     ''' <summary>
-    ''' J53's records: Ky.Seed(id) and two contracts through the contract screen (room 101: rent 70,000 and key
+    ''' Records for 入金・送金一覧: Ky.Seed(id) and two contracts through the contract screen (room 101: rent 70,000 and key
     ''' money 120,000; room 102: rent 60,000). Of the first month's invoices room 102's is received through the
     ''' receipt screen and its rent remitted (57,000: 送金率 100 %, 手数料率 5 %; the remittance line is written
     ''' directly, as the remittance job leaves it); room 101's stays unpaid. Returns the month.

@@ -1,14 +1,14 @@
 Imports System.IO
 
 ''' <summary>
-''' J47 送金データ作成, J48 送金確定/解除と手数料修正, J49 送金ファイル出力, on contracts registered through the
+''' 送金データ作成, 送金確定/解除と手数料修正 and 送金ファイル出力, on contracts registered through the
 ''' contract screen (with their remittance rules and invoices) and invoices paid through 口座別入金.
 ''' </summary>
 <Collection("REMS")>
 Public Class SokinMeisaiMakeTests
 
     <Fact>
-    Public Sub J47_SokinMake_RemitsPaidRentLessManagementFeeAndTransferFee()
+    Public Sub SokinMake_RemitsPaidRentLessManagementFeeAndTransferFee()
         Dim menu = Session.LoginAsAdmin()
         Dim owner = 10
         SokinData.Contracts(menu, owner, 80000, 60000)
@@ -32,7 +32,7 @@ Public Class SokinMeisaiMakeTests
 
     ''' <summary>With the company's other rounding set to 四捨五入, the non-taxed rent is still remitted in full.</summary>
     <Fact>
-    Public Sub J47_SokinMake_RoundedTaxShare_RemitsNonTaxedRent()
+    Public Sub SokinMake_RoundedTaxShare_RemitsNonTaxedRent()
         Db.Execute("UPDATE M_COMPANY SET OTHER_HASU_KBN = 1")
         Try
             Dim menu = Session.LoginAsAdmin()
@@ -53,7 +53,7 @@ Public Class SokinMeisaiMakeTests
     ''' (固定控除), less the transfer fee.
     ''' </summary>
     <Fact>
-    Public Sub J47_SokinMake_TakesOffOwnerAndFixedDeductions()
+    Public Sub SokinMake_TakesOffOwnerAndFixedDeductions()
         Dim menu = Session.LoginAsAdmin()
         Dim owner = 40
         SokinData.Contracts(menu, owner, 90000, 50000)
@@ -84,7 +84,7 @@ Public Class SokinMeisaiMakeTests
     End Sub
 
     <Fact>
-    Public Sub J48_SokinKakutei_FeeCorrected_Confirmed_ThenRefusesChange_Unconfirmed()
+    Public Sub SokinKakutei_FeeCorrected_Confirmed_ThenRefusesChange_Unconfirmed()
         Dim menu = Session.LoginAsAdmin()
         Dim owner = 20
         SokinData.Contracts(menu, owner, 70000, 50000)
@@ -136,7 +136,7 @@ Public Class SokinMeisaiMakeTests
     End Sub
 
     <Fact>
-    Public Sub J49_SokinFileMake_WritesTheZenginFile_ThenResetsTheStatus()
+    Public Sub SokinFileMake_WritesTheZenginFile_ThenResetsTheStatus()
         Dim menu = Session.LoginAsAdmin()
         Dim owner = 30
         SokinData.Contracts(menu, owner, 40000, 20000)

@@ -36,12 +36,12 @@ Friend NotInheritable Class Sr
 
 End Class
 
-''' <summary>J16: the remittance and deduction rules (送金ルール) of a property and of a room.</summary>
+''' <summary>The remittance and deduction rules (送金ルール) of a property and of a room.</summary>
 <Collection("REMS")>
 Public Class SokinRuleTests
 
     <Fact>
-    Public Sub J16_Sokinrule_Bukken_RegisterUpdateDelete()
+    Public Sub Sokinrule_Bukken_RegisterUpdateDelete()
         Dim menu = Session.LoginAsAdmin()
         Sr.Seed(30, "送金荘")
         Dim f = Sr.OpenBukken(menu, "送金荘")
@@ -104,7 +104,7 @@ Public Class SokinRuleTests
     End Sub
 
     <Fact>
-    Public Sub J16_Sokinrule_Room_Register()
+    Public Sub Sokinrule_Room_Register()
         Dim menu = Session.LoginAsAdmin()
         Sr.Seed(40, "部屋送金荘")
         Dim f = Sr.OpenBukken(menu, "部屋送金荘")
@@ -129,7 +129,7 @@ Public Class SokinRuleTests
     End Sub
 
     <Fact>
-    Public Sub J16_Sokinrule_RateLineChecks_ShowMessage_WriteNothing()
+    Public Sub Sokinrule_RateLineChecks_ShowMessage_WriteNothing()
         Dim menu = Session.LoginAsAdmin()
         Sr.Seed(50, "検査送金荘")
         Dim f = Sr.OpenBukken(menu, "検査送金荘")

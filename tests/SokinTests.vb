@@ -1,12 +1,12 @@
 ''' <summary>
-''' J47 送金データ作成 and J49 送金ファイル出力, as far as they go without contracts: a month's remittance data is
+''' 送金データ作成 and 送金ファイル出力, as far as they go without contracts: a month's remittance data is
 ''' built only from contracts' remittance rules, and only confirmed remittances reach the transfer file.
 ''' </summary>
 <Collection("REMS")>
 Public Class SokinTests
 
     <Fact>
-    Public Sub J47_SokinMake_WithoutContractRule_IsRefusedAndWritesNothing()
+    Public Sub SokinMake_WithoutContractRule_IsRefusedAndWritesNothing()
         Try
             Dim menu = Session.LoginAsAdmin()
             Dim no = Sk.RegisterProperty(menu, "送金荘", "送金家主")
@@ -39,7 +39,7 @@ Public Class SokinTests
     End Sub
 
     <Fact>
-    Public Sub J49_SokinFileMake_NothingConfirmed_NoFileMade()
+    Public Sub SokinFileMake_NothingConfirmed_NoFileMade()
         Try
             Dim menu = Session.LoginAsAdmin()
             Ui.Click(menu.btnSokinFileMake)

@@ -1,4 +1,4 @@
-''' <summary>J01: the program's start, in front of the licence check.</summary>
+''' <summary>The program's start, in front of the licence check.</summary>
 <Collection("REMS")>
 Public Class StartTests
 

@@ -1,12 +1,12 @@
 Imports System.IO
 Imports System.Text
 
-''' <summary>J50: inquiries (問い合わせ一覧 with 問い合わせ入力): search, register, update, delete, CSV.</summary>
+''' <summary>Inquiries (問い合わせ一覧 with 問い合わせ入力): search, register, update, delete, CSV.</summary>
 <Collection("REMS")>
 Public Class ToiawaseTests
 
     <Fact>
-    Public Sub J50_Toiawase_RegisterUpdateDelete_TwoInquiries_ListAndCsv()
+    Public Sub Toiawase_RegisterUpdateDelete_TwoInquiries_ListAndCsv()
         Dim menu = Session.LoginAsAdmin()
         Dim list = ToiawaseData.OpenList(menu)
         Ui.SetText(list.txtRENRAKUSHA_MEI, "登録")

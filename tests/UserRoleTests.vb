@@ -1,4 +1,4 @@
-''' <summary>J64-J65: users (frmUser, frmUserDetail) and roles with their rights (frmMenuMenteList, frmMenuMenteEnt).</summary>
+''' <summary>Users (frmUser, frmUserDetail) and roles with their rights (frmMenuMenteList, frmMenuMenteEnt).</summary>
 <Collection("REMS")>
 Public Class UserRoleTests
 
@@ -37,7 +37,7 @@ Public Class UserRoleTests
     End Function
 
     <Fact>
-    Public Sub J64_Users_RegisterUpdateDeleteAndCsv()
+    Public Sub Users_RegisterUpdateDeleteAndCsv()
         Dim menu = Session.LoginAsAdmin()
         Dim list = OpenUsers(menu)
         Dim pwA = RegisterUser(list, "u64a", "山田 花子", "ﾔﾏﾀﾞ ﾊﾅｺ", "管理者")
@@ -94,7 +94,7 @@ Public Class UserRoleTests
     End Sub
 
     <Fact>
-    Public Sub J64_UserDetail_RefusesMissingFieldsADuplicateIdAndFullWidthKana()
+    Public Sub UserDetail_RefusesMissingFieldsADuplicateIdAndFullWidthKana()
         AddUser("u64c", "既存 利用者", "init64c", "pass64c")
         Dim users0 = CInt(Db.Scalar("SELECT COUNT(*) FROM M_USER"))
         Dim list = OpenUsers(Session.LoginAsAdmin())
@@ -129,7 +129,7 @@ Public Class UserRoleTests
     End Sub
 
     <Fact>
-    Public Sub J64_UserDetail_PasswordReset_MakesTheUserStartFromTheInitialPassword()
+    Public Sub UserDetail_PasswordReset_MakesTheUserStartFromTheInitialPassword()
         AddUser("u64d", "利用者D", "init64d", "pass64d")
         AddUser("u64e", "利用者E", "init64e", "pass64e")
         Dim list = OpenUsers(Session.LoginAsAdmin())
@@ -203,7 +203,7 @@ Public Class UserRoleTests
     End Function
 
     <Fact>
-    Public Sub J65_Roles_RegisterUpdateDeleteWithTheirRights()
+    Public Sub Roles_RegisterUpdateDeleteWithTheirRights()
         Dim list = OpenRoles(Session.LoginAsAdmin())
         RegisterRole(list, "R65A", "一般", "USER_01", "USER_02")
         RegisterRole(list, "R65B", "参照", "BUKKEN_LIST_01")
@@ -247,7 +247,7 @@ Public Class UserRoleTests
     End Sub
 
     <Fact>
-    Public Sub J65_ARoleWithoutARight_DisablesItsMenuButtonAndItsScreenButtons()
+    Public Sub ARoleWithoutARight_DisablesItsMenuButtonAndItsScreenButtons()
         Dim list = OpenRoles(Session.LoginAsAdmin())
         ' the users list may be opened, users may not be changed; the roles screen is closed to it
         RegisterRole(list, "R65C", "閲覧", "USER_02", "MENUMENTE_01", "MENUMENTE_02")

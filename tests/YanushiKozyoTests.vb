@@ -49,7 +49,7 @@ Friend NotInheritable Class Sk
 
 End Class
 
-''' <summary>J42 家主控除, J43 固定控除.</summary>
+''' <summary>家主控除 and 固定控除.</summary>
 <Collection("REMS")>
 Public Class YanushiKozyoTests
 
@@ -81,7 +81,7 @@ Public Class YanushiKozyoTests
     End Function
 
     <Fact>
-    Public Sub J42_YanushiKozyo_RegisterUpdateDeleteCsv()
+    Public Sub YanushiKozyo_RegisterUpdateDeleteCsv()
         Try
             Dim menu = Session.LoginAsAdmin()
             Dim no = Sk.RegisterProperty(menu, "控除荘", "控除家主")
@@ -124,7 +124,7 @@ Public Class YanushiKozyoTests
     End Sub
 
     <Fact>
-    Public Sub J42_YanushiKozyo_SplitIntoInstalments_CountMustCoverAmount()
+    Public Sub YanushiKozyo_SplitIntoInstalments_CountMustCoverAmount()
         Try
             Dim menu = Session.LoginAsAdmin()
             Dim no = Sk.RegisterProperty(menu, "分割荘", "分割家主")
@@ -161,7 +161,7 @@ Public Class YanushiKozyoTests
     End Sub
 
     <Fact>
-    Public Sub J42_YanushiKozyo_ZeroAmount_IsRefused()
+    Public Sub YanushiKozyo_ZeroAmount_IsRefused()
         Try
             Dim menu = Session.LoginAsAdmin()
             Dim no = Sk.RegisterProperty(menu, "零円荘", "零円家主")
@@ -187,7 +187,7 @@ Public Class YanushiKozyoTests
     End Sub
 
     <Fact>
-    Public Sub J43_KoteiKoujo_RegisterUpdateDeleteCsv()
+    Public Sub KoteiKoujo_RegisterUpdateDeleteCsv()
         Try
             Dim menu = Session.LoginAsAdmin()
             Dim no = Sk.RegisterProperty(menu, "固定荘", "固定家主")
@@ -231,7 +231,7 @@ Public Class YanushiKozyoTests
     End Sub
 
     <Fact>
-    Public Sub J43_KoteiKoujo_TaxNotBelowAmount_IsRefused()
+    Public Sub KoteiKoujo_TaxNotBelowAmount_IsRefused()
         Try
             Dim menu = Session.LoginAsAdmin()
             Dim no = Sk.RegisterProperty(menu, "税額荘", "税額家主")

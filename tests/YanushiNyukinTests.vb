@@ -1,9 +1,9 @@
-''' <summary>J32: receipts from owners and vendors against owner invoices.</summary>
+''' <summary>Receipts from owners and vendors against owner invoices.</summary>
 <Collection("REMS")>
 Public Class YanushiNyukinTests
 
     <Fact>
-    Public Sub J32_YanushiNyukin_RegisterUpdateDelete_AgainstOwnerInvoice()
+    Public Sub YanushiNyukin_RegisterUpdateDelete_AgainstOwnerInvoice()
         Dim owner = YanushiNyukinData.NewOwner("家主　太郎")
         Dim menu = Session.LoginAsAdmin()
         ' the owner's invoices, through 家主請求 → 登録

@@ -1,4 +1,4 @@
-''' <summary>J44 家主請求 (register, update, delete, CSV), J45 請求書発行.</summary>
+''' <summary>家主請求 (register, update, delete, CSV) and 請求書発行.</summary>
 <Collection("REMS")>
 Public Class YanushiSeikyuTests
 
@@ -23,7 +23,7 @@ Public Class YanushiSeikyuTests
     End Function
 
     <Fact>
-    Public Sub J44_YanushiSeikyu_RegisterUpdateDeleteCsv()
+    Public Sub YanushiSeikyu_RegisterUpdateDeleteCsv()
         Try
             Dim menu = Session.LoginAsAdmin()
             Dim owners = Bk.RegisterOwners(menu, "請求家主")
@@ -71,7 +71,7 @@ Public Class YanushiSeikyuTests
     End Sub
 
     <Fact>
-    Public Sub J45_YanushiSeikyu_IssueInvoices_WritesWorkbook()
+    Public Sub YanushiSeikyu_IssueInvoices_WritesWorkbook()
         Try
             Dim menu = Session.LoginAsAdmin()
             Dim owners = Bk.RegisterOwners(menu, "発行家主一", "発行家主/二")

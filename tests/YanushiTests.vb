@@ -101,7 +101,7 @@ Friend Module Grid16
 
 End Module
 
-''' <summary>J57-J58: owners (家主) with their bank accounts, and the owner's transfer-source account.</summary>
+''' <summary>Owners (家主) with their bank accounts, and the owner's transfer-source account.</summary>
 <Collection("REMS")>
 Public Class YanushiTests
 
@@ -125,7 +125,7 @@ Public Class YanushiTests
     End Function
 
     <Fact>
-    Public Sub J57_Owners_RegisterUpdateDeleteSearchCsv()
+    Public Sub Owners_RegisterUpdateDeleteSearchCsv()
         Dim menu = Session.LoginAsAdmin()
         Ui.Click(menu.btnYanushiList)
         If Db.Scalar("SELECT COUNT(*) FROM M_OWNER WHERE DFG = 0").Equals(0) Then Assert.Equal("該当するデータがありません。", Ui.Answer())
@@ -182,7 +182,7 @@ Public Class YanushiTests
     End Sub
 
     <Fact>
-    Public Sub J58_OwnerTransferAccount_SetFromTheOwnersBankAccount()
+    Public Sub OwnerTransferAccount_SetFromTheOwnersBankAccount()
         Dim menu = Session.LoginAsAdmin()
         Ui.Click(menu.btnYanushiList)
         If Db.Scalar("SELECT COUNT(*) FROM M_OWNER WHERE DFG = 0").Equals(0) Then Ui.Answer()

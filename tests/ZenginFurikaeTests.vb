@@ -1,9 +1,9 @@
-''' <summary>J24: the direct-debit request file (口座振替依頼, Zengin, 120-byte Shift_JIS records) and its backup.</summary>
+''' <summary>The direct-debit request file (口座振替依頼, Zengin, 120-byte Shift_JIS records) and its backup.</summary>
 <Collection("REMS")>
 Public Class ZenginFurikaeTests
 
     ''' <summary>
-    ''' J24: search the month's debits of one debit contract (the first invoices of two contracts registered through
+    ''' Search the month's debits of one debit contract (the first invoices of two contracts registered through
     ''' the contract screen, tenant B's with key money; the debit contract and the tenants' debit accounts entered
     ''' through their screens), leave one invoice line out through 請求明細選択,
     ''' write the grid as CSV and the file: header, one data record a payer, trailer (count and total), end; and its backup copy.
@@ -81,7 +81,7 @@ Public Class ZenginFurikaeTests
         Ui.CloseAll()
     End Sub
 
-    ''' <summary>J24 rule: searching without a debit contract is refused with the program's message.</summary>
+    ''' <summary>口座振替依頼 rule: searching without a debit contract is refused with the program's message.</summary>
     <Fact>
     Public Sub Search_WithoutDebitContract_Refused()
         Dim menu = Session.LoginAsAdmin()
