@@ -223,7 +223,7 @@ Partial Public Class frmKeiyakuNyukinDetail
             Exit Sub
         End If
         ' A line whose colKBN is 2 is already of the offset type, so it is refused here.
-        If dgvSeikyu.SelectedRows(0).Cells("colKBN").Value = 2 Then
+        If dgvSeikyu.SelectedRows(0).Cells("colKBN").Value = Enums.NyukinKBN.Sousai Then
             comMsg.DispMsg("E0034", _strDefaultFormText, "相殺", btnSeikyuSokin.Text, "", "", "")
             Exit Sub
         End If

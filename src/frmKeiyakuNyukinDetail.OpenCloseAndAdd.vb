@@ -99,7 +99,7 @@ Partial Public Class frmKeiyakuNyukinDetail
         End If
 
         '相殺行選択理
-        If dgvSeikyu.SelectedRows(0).Cells("colKBN").Value = 2 Then
+        If dgvSeikyu.SelectedRows(0).Cells("colKBN").Value = Enums.NyukinKBN.Sousai Then
 
             ' Lines with colKBN = 2 are offset lines, and payments cannot be entered against them.
             comMsg.DispMsg("E0034", _strDefaultFormText, "相殺", btnIns.Text)

@@ -153,8 +153,8 @@ Public Class frmToiawaseEnt
     End Sub
 
     Private Sub SetCmb()
-        Common.SetComboBox.SetCmbKbn(cmbINQUIRY_STATUS, True, 38, 0) 'ステータス
-        Common.SetComboBox.SetCmbKbn(cmbCLASS, True, 37, 0) '分類
+        Common.SetComboBox.SetCmbKbn(cmbINQUIRY_STATUS, True, intKbnKind_InquiryStatus, 0) 'ステータス
+        Common.SetComboBox.SetCmbKbn(cmbCLASS, True, intKbnKind_InquiryClass, 0) '分類
     End Sub
 
     '---------------------------------------------------------------------------
