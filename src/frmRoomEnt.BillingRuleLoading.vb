@@ -321,7 +321,7 @@ Partial Public Class frmRoomEnt
                     Me.dgvSokinRoleList.Rows(index).Cells("colKANRI_KEITAI_MEI").Value = dt.Rows(index)("KANRI_KEITAI_MEI")
 
                     '条件式　：　契約開始月のみ入力する場合○　開始月・終了月を入力する場合◎　開始月の入力なしはCheck不要
-                    Dim gyomu_kikan_fr_1 As String = Strings.Left(CStr(comFnc.FncConvEmpty(dt.Rows(index)("GYOMU_KIKAN_FR"))).ToString, 7)                                '業務対象期間From（年／月入力）
+                    Dim gyomu_kikan_fr_1 As String = Strings.Left(comFnc.FncConvEmpty(dt.Rows(index)("GYOMU_KIKAN_FR")), 7)                                '業務対象期間From（年／月入力）
                     ' The From text on the line above is cut to "yyyy/MM" by its first seven
                     ' characters; an empty start date leaves From and To blank. Together with this To
                     ' the cell reads, for example, "2023/04" & vbNewLine & "～ 2024/03".

@@ -586,7 +586,7 @@ Public Class frmToiawaseEnt
                     If dgvTaioHist.Rows(i).IsNewRow OrElse IsBlankHistRow(i) Then Continue For
 
                     Dim strMsg As String = String.Empty
-                    Dim strDate As String = cmn.FncConvEmpty(dgvTaioHist.Rows(i).Cells(colTAIO_DATE.Name).Value).ToString
+                    Dim strDate As String = cmn.FncConvEmpty(dgvTaioHist.Rows(i).Cells(colTAIO_DATE.Name).Value)
                     If String.IsNullOrWhiteSpace(strDate) Then
                         strMsg = "対応日時"
                     ElseIf String.IsNullOrWhiteSpace(cmn.FncConvEmpty(dgvTaioHist.Rows(i).Cells(colTAIO_TANTO_ID.Name).Value)) Then
