@@ -139,7 +139,7 @@ Public Class CustomHeaderDataGridView
 
             ' 左端の列には左の罫線、全列に上の罫線を引く
             Using pen As New Pen(Me.GridColor)
-                If e.ColumnIndex = FirstDisplayedColumnIndex() Then
+                If e.ColumnIndex = FirstVisibleColumnIndex() Then
                     g.DrawLine(pen, bounds.Left, bounds.Top, bounds.Left, bounds.Bottom - 1)
                 End If
                 g.DrawLine(pen, bounds.Left, bounds.Top, bounds.Right - 1, bounds.Top)
@@ -189,7 +189,7 @@ Public Class CustomHeaderDataGridView
         Return New Rectangle(left, top, width, bottom - top)
     End Function
 
-    Private Function FirstDisplayedColumnIndex() As Integer
+    Private Function FirstVisibleColumnIndex() As Integer
         Dim col As DataGridViewColumn = Me.Columns.GetFirstColumn(DataGridViewElementStates.Visible)
         If col Is Nothing Then Return -1
         Return col.Index

@@ -1331,20 +1331,20 @@ Public Class frmToiawaseEnt
     Private Sub txtROOM_NO_Validating(sender As Object, e As CancelEventArgs) Handles txtROOM_NO.Validating
         Dim ctlControl As New CommonControl
         Dim cm As New CommonMsg
-        Dim RoomNo As String = ""
+        Dim RoomId As String = ""
 
         If Not String.IsNullOrWhiteSpace(txtROOM_NO.Text) Then
             '部屋マスタ存在チェック（物件が決まっていない時は存在しない扱い）
             If Not String.IsNullOrWhiteSpace(lblBUKKEN_ID.Text) Then
-                RoomNo = ctlControl.GetRoomNo(txtROOM_NO.Text, CInt(lblBUKKEN_ID.Text))
+                RoomId = ctlControl.GetRoomNo(txtROOM_NO.Text, CInt(lblBUKKEN_ID.Text))
             End If
-            If String.IsNullOrWhiteSpace(RoomNo) Then
+            If String.IsNullOrWhiteSpace(RoomId) Then
                 cm.DispMsg("E0100", _strDefaultFormText, txtROOM_NO.Text, "部屋情報", "", "", "")
                 txtROOM_NO.SelectAll()
                 e.Cancel = True
             End If
         End If
-        lblROOM_ID.Text = RoomNo
+        lblROOM_ID.Text = RoomId
     End Sub
 
     Private Sub btnLst_Click(sender As Object, e As EventArgs) Handles btnLst.Click
