@@ -1,4 +1,0 @@
-Partial Class frmBukkenEnt
-    Inherits System.Windows.Forms.Form
-
-End Class
