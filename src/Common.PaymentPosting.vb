@@ -176,7 +176,7 @@ Partial Public Class Common
             If Not String.IsNullOrWhiteSpace(util.FncConvEmpty(drSousai("SOSAI_NYUKINITEM"))) Then
                 AddParamDataTable(param, "@NYUKIN_ITEM", SqlDbType.Decimal, drSousai("SOSAI_NYUKINITEM"))
             End If
-            dt = GetDataTable(command, CType(sb.ToString, String), param)
+            dt = GetDataTable(command, sb.ToString, param)
             log.Info(mdlCommandTextWithParameters)
 
             '入金Ｍテーブル設定用一括パラメータ作成
@@ -355,7 +355,7 @@ Partial Public Class Common
 
             Dim param As DataTable = CreateParamDataTable()
             AddParamDataTable(param, "@SEIKYU_ID", SqlDbType.Decimal, _SEIKYU_ID)
-            dt = GetDataTable(command, CType(sb.ToString, String), param)
+            dt = GetDataTable(command, sb.ToString, param)
             log.Info(mdlCommandTextWithParameters)
 
         Catch ex As Exception
@@ -664,7 +664,7 @@ Partial Public Class Common
                 AddParamDataTable(param, "@SEQ_NO", SqlDbType.SmallInt, Integer.Parse(_seqno))
             End If
 
-            dt = GetDataTable(command, CType(sb.ToString, String), param)
+            dt = GetDataTable(command, sb.ToString, param)
             log.Info(mdlCommandTextWithParameters)
 
         Catch ex As Exception

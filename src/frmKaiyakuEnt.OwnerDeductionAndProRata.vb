@@ -388,13 +388,13 @@ Partial Public Class frmKaiyakuEnt
 
         iCancel_date = Date.Parse(Format(txtCancel_date.Value, "yyyy/MM/dd"))
 
-        Dim firstDayOfMonth = New Date(CDate(iCancel_date).Year, CDate(iCancel_date).Month, 1)
+        Dim firstDayOfMonth = New Date(iCancel_date.Year, iCancel_date.Month, 1)
         ' Days in the cancellation month, from the first day to the last day inclusive: 31 for
         ' March, 29 for February in a leap year.
         Dim dblFirsyDayAddMonths As Double = (firstDayOfMonth.AddMonths(1).AddDays(-1) - firstDayOfMonth).TotalDays + 1
         ' Day of the month of the cancellation date, counted inclusively. A cancellation on 15
         ' March gives 15, so 15 of 31 days are charged.
-        Dim dlbCancel As Double = (CDate(iCancel_date) - firstDayOfMonth).TotalDays + 1
+        Dim dlbCancel As Double = (iCancel_date - firstDayOfMonth).TotalDays + 1
 
         ' The day count is shown only for a partial month; cancelling on the last day shows a
         ' blank count.

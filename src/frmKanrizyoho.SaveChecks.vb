@@ -146,7 +146,7 @@ Partial Public Class frmKanrizyoho
                 For j As Integer = 0 To 1
                     If String.IsNullOrWhiteSpace(objCmn.FncConvEmpty(Me.dgvTaxList.Rows(i).Cells(j).Value)) Then
                         flg = True
-                        strMsg.Add(CType(dgvTaxList.Columns(j).HeaderText, String))
+                        strMsg.Add(dgvTaxList.Columns(j).HeaderText)
                         Exit For
                     End If
                 Next
@@ -170,7 +170,7 @@ Partial Public Class frmKanrizyoho
                 For j As Integer = 1 To 6
                     If String.IsNullOrWhiteSpace(objCmn.FncConvEmpty(Me.dgvBankList.Rows(i).Cells(j).Value)) Then
                         cnt += 1
-                        strMsg.Add(CType(dgvBankList.Columns(j).HeaderText, String))
+                        strMsg.Add(dgvBankList.Columns(j).HeaderText)
                     End If
                 Next
 
@@ -253,7 +253,7 @@ Partial Public Class frmKanrizyoho
                 For j As Integer = 0 To 2
                     If String.IsNullOrWhiteSpace(objCmn.FncConvEmpty(Me.dgvSeikyuNyukinList_Maitsuki.Rows(i).Cells(j).Value)) Then
                         cnt += 1
-                        strMsg.Add(CType(dgvSeikyuNyukinList_Maitsuki.Columns(j).HeaderText, String))
+                        strMsg.Add(dgvSeikyuNyukinList_Maitsuki.Columns(j).HeaderText)
                     End If
                 Next
                 If cnt = 1 Or cnt = 2 Then
@@ -318,7 +318,7 @@ Partial Public Class frmKanrizyoho
                 For j As Integer = 0 To 2
                     If String.IsNullOrWhiteSpace(objCmn.FncConvEmpty(Me.dgvSeikyuNyukinList_Keiyaku.Rows(i).Cells(j).Value)) Then
                         cnt += 1
-                        strMsg.Add(CType(dgvSeikyuNyukinList_Keiyaku.Columns(j).HeaderText, String))
+                        strMsg.Add(dgvSeikyuNyukinList_Keiyaku.Columns(j).HeaderText)
                     End If
                 Next
                 If cnt = 1 Or cnt = 2 Then
@@ -377,7 +377,7 @@ Partial Public Class frmKanrizyoho
                 For j As Integer = 0 To 2
                     If String.IsNullOrWhiteSpace(objCmn.FncConvEmpty(Me.dgvSeikyuNyukinList_Koshin.Rows(i).Cells(j).Value)) Then
                         cnt += 1
-                        strMsg.Add(CType(dgvSeikyuNyukinList_Koshin.Columns(j).HeaderText, String))
+                        strMsg.Add(dgvSeikyuNyukinList_Koshin.Columns(j).HeaderText)
                     End If
                 Next
                 If cnt = 1 Or cnt = 2 Then
@@ -971,7 +971,7 @@ Partial Public Class frmKanrizyoho
                     OrElse Not Regex.IsMatch(tmpNum, "^[0-9]+$") _
                     OrElse Not tmpNum.Length.Equals(13) Then
 
-                    objCmnMsg.DispMsg("E0020", Me._strDefaultFormText, "登録番号", CType("「T」+ 数字13桁 ", String))
+                    objCmnMsg.DispMsg("E0020", Me._strDefaultFormText, "登録番号", "「T」+ 数字13桁 ")
                     Me.tabMain.SelectedTab = Me.tabGeneral      '宛先
                     Me.tabSub.SelectedTab = Me.tabBase          '基本情報
                     Me.txtREG_NUMBER.Focus()

@@ -82,20 +82,20 @@ Partial Public Class frmKeiyakuEnt
             Dim mid_term_s As Double = 0
             Dim mid_term_t As Double = 0
 
-            Dim ev_from As Date = New Date(CInt(Date.Parse(Format(Date.Parse(dgvTougetsu.Rows(i).Cells("txtTougetsu_Freerent_from").Value), "yyyy/MM/dd")).Year()), _
-                CInt(Date.Parse(Format(Date.Parse(dgvTougetsu.Rows(i).Cells("txtTougetsu_Freerent_from").Value), "yyyy/MM/dd")).Month()), 1)
+            Dim ev_from As Date = New Date(Date.Parse(Format(Date.Parse(dgvTougetsu.Rows(i).Cells("txtTougetsu_Freerent_from").Value), "yyyy/MM/dd")).Year(), _
+                Date.Parse(Format(Date.Parse(dgvTougetsu.Rows(i).Cells("txtTougetsu_Freerent_from").Value), "yyyy/MM/dd")).Month(), 1)
             Dim fst_month_end As Date = ev_from.AddMonths(1).AddDays(-1)
             ' For a start on the 20th of a 31-day month, fst_days_s is 31 and fst_days_t is 12,
             ' the 20th through the 31st inclusive.
             Dim fst_days_s As Double = (fst_month_end - ev_from).TotalDays + 1
-            Dim fst_days_t As Double = (fst_month_end - CDate(Date.Parse(Format(Date.Parse(dgvTougetsu.Rows(i).Cells("txtTougetsu_Freerent_from").Value), "yyyy/MM/dd")))).TotalDays + 1
+            Dim fst_days_t As Double = (fst_month_end - Date.Parse(Format(Date.Parse(dgvTougetsu.Rows(i).Cells("txtTougetsu_Freerent_from").Value), "yyyy/MM/dd"))).TotalDays + 1
 
-            Dim ev_to As Date = New Date(CInt(Date.Parse(Format(Date.Parse(dgvTougetsu.Rows(i).Cells("txtTougetsu_Freerent_to").Value), "yyyy/MM/dd")).Year()), _
-                CInt(Date.Parse(Format(Date.Parse(dgvTougetsu.Rows(i).Cells("txtTougetsu_Freerent_to").Value), "yyyy/MM/dd")).Month()), 1)
+            Dim ev_to As Date = New Date(Date.Parse(Format(Date.Parse(dgvTougetsu.Rows(i).Cells("txtTougetsu_Freerent_to").Value), "yyyy/MM/dd")).Year(), _
+                Date.Parse(Format(Date.Parse(dgvTougetsu.Rows(i).Cells("txtTougetsu_Freerent_to").Value), "yyyy/MM/dd")).Month(), 1)
             ' For an end on the 10th of a 31-day month, lst_days_s is 31 and lst_days_t is 10, the
             ' 1st through the 10th inclusive.
             Dim lst_days_s As Double = (ev_to.AddMonths(1).AddDays(-1) - ev_to).TotalDays + 1
-            Dim lst_days_t As Double = (CDate(Date.Parse(Format(Date.Parse(dgvTougetsu.Rows(i).Cells("txtTougetsu_Freerent_to").Value), "yyyy/MM/dd"))) - ev_to).TotalDays + 1
+            Dim lst_days_t As Double = (Date.Parse(Format(Date.Parse(dgvTougetsu.Rows(i).Cells("txtTougetsu_Freerent_to").Value), "yyyy/MM/dd")) - ev_to).TotalDays + 1
 
             Dim fromy As String = Format(Date.Parse(dgvTougetsu.Rows(i).Cells("txtTougetsu_Freerent_from").Value), "yyyy/MM")
             Dim Y As String = Format(Date.Parse(dgvTougetsu.Rows(i).Cells("txtTougetsu_Freerent_to").Value), "yyyy/MM")

@@ -288,7 +288,7 @@ Public Class frmKoteiKoujoEnt
                 Me.txtROOM_NO.Text = _roomNO
                 ' lblBUKKEN_ID must already hold a numeric ID for CInt, so the room can only be
                 ' resolved after the property above.
-                bukkenNoData = csControl.GetRoomNo(CStr(Me.txtROOM_NO.Text), CInt(lblBUKKEN_ID.Text))
+                bukkenNoData = csControl.GetRoomNo(Me.txtROOM_NO.Text, CInt(lblBUKKEN_ID.Text))
                 Me.lblROOM_ID.Text = bukkenNoData
             End If
 
@@ -556,7 +556,7 @@ Public Class frmKoteiKoujoEnt
         Dim csMsg As New CommonMsg()
         Dim ROOMNo As String = ""
         If Not String.IsNullOrWhiteSpace(Me.txtROOM_NO.Text) Then
-            ROOMNo = csComControl.GetRoomNo(CStr(Me.txtROOM_NO.Text), CInt(lblBUKKEN_ID.Text))
+            ROOMNo = csComControl.GetRoomNo(Me.txtROOM_NO.Text, CInt(lblBUKKEN_ID.Text))
             If String.IsNullOrWhiteSpace(ROOMNo) Then
                 csMsg.DispMsg("E0100", _strDefaultFormText, Me.txtROOM_NO.Text, "部屋情報", "", "", "")
                 Me.txtROOM_NO.SelectAll()

@@ -516,7 +516,7 @@ Public Class frmKoteiKoujoList
 
             '一覧画面から「更新」で戻ってきた時（列を選択した状態にする）
             If Integer.Parse(lblRow.Text).Equals(-1) = False Then
-                For i = 0 To CInt(dgvKoteiKoujoList.Rows.Count) - 1
+                For i = 0 To dgvKoteiKoujoList.Rows.Count - 1
                     ' Cells(8) is colFIX_KOUJO_ID, the ninth column in the designer's AddRange
                     ' order. Moving or inserting a column breaks this and every other Cells(8)
                     ' lookup. The string in lblRow is compared with the cell's Object value by
@@ -706,7 +706,7 @@ Public Class frmKoteiKoujoList
     ''' <param name="e">使われない変数</param>
     ''' <remarks>イベント関数</remarks>
     Private Sub dgvKoteiKoujoList_Sorted(sender As Object, e As EventArgs) Handles dgvKoteiKoujoList.Sorted
-        For i = 0 To CInt(dgvKoteiKoujoList.Rows.Count) - 1
+        For i = 0 To dgvKoteiKoujoList.Rows.Count - 1
             If lblRow.Text = dgvKoteiKoujoList.Rows(i).Cells(8).Value Then
                 dgvKoteiKoujoList.CurrentCell = dgvKoteiKoujoList.Item(0, i)
                 Exit For

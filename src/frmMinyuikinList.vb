@@ -760,7 +760,7 @@ Public Class frmMinyuikinList
         ' CSV出力関数呼出
         Dim objCommKys As New Common
 
-        Call objCommKys.OutPutCsv(CType(dgvMinyukinList, DataGridView), _strDefaultFormText, True, 0)
+        Call objCommKys.OutPutCsv(dgvMinyukinList, _strDefaultFormText, True, 0)
 
     End Sub
 

@@ -66,7 +66,7 @@ Public Class frmNyukinMaching_Sub
         ' throws if the ID is not numeric.
         If Not String.IsNullOrWhiteSpace(_intSeikyusakiId) Then
             txtSEIKYUSAKI_ID.Text = _intSeikyusakiId
-            txtKys_Mei.Text = CType(comconfact.GetKYSMei(CInt((_intSeikyusakiId)), 0), String)
+            txtKys_Mei.Text = comconfact.GetKYSMei(CInt((_intSeikyusakiId)), 0)
         Else
             txtKana.Text = _strSeikyusakmei
         End If

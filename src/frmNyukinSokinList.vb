@@ -634,11 +634,11 @@ Public Class frmNyukinSokinList
     ''' </summary>
     Private Sub SetComboBox()
         '入金指定区分の設定
-        Common.SetComboBox.SetCmbNyukinShiteiKbn(CType(Me.cmbNyukinShiteiKbn, ComboBox))
+        Common.SetComboBox.SetCmbNyukinShiteiKbn(Me.cmbNyukinShiteiKbn)
         '送金指定区分の設定
-        Common.SetComboBox.SetCmbSokinShiteiKbn(CType(Me.cmbSokinShiteiKbn, ComboBox))
+        Common.SetComboBox.SetCmbSokinShiteiKbn(Me.cmbSokinShiteiKbn)
         '請求指定区分の設定
-        Common.SetComboBox.SetCmbSeikyuShiteiKbn(CType(Me.cmbSeikyuShiteiKbn, ComboBox))
+        Common.SetComboBox.SetCmbSeikyuShiteiKbn(Me.cmbSeikyuShiteiKbn)
     End Sub
 
 #End Region

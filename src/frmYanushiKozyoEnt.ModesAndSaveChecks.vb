@@ -649,7 +649,7 @@ Partial Public Class frmYanushiKozyoEnt
                 '5-2-1.未入力チェック END
 
 
-                If Integer.Parse(cmbTaxKbn.SelectedValue.ToString).Equals(CInt(TAX_KBN_2)) Then
+                If Integer.Parse(cmbTaxKbn.SelectedValue.ToString).Equals(TAX_KBN_2) Then
                     ' Tax class TAX_KBN_2 needs a rate other than 0 and a tax amount. TAX_KBN_3
                     ' below needs only the tax amount.
                     If String.IsNullOrWhiteSpace(cmbTaxRate.SelectedValue.ToString) OrElse cmbTaxRate.SelectedValue.Equals(0) Then
@@ -666,7 +666,7 @@ Partial Public Class frmYanushiKozyoEnt
                     End If
                 End If
 
-                If Integer.Parse(cmbTaxKbn.SelectedValue.ToString).Equals(CInt(TAX_KBN_3)) Then
+                If Integer.Parse(cmbTaxKbn.SelectedValue.ToString).Equals(TAX_KBN_3) Then
                     If String.IsNullOrWhiteSpace(txtTAX_GAKU.Text) Then
                         msg.DispMsg("E0002", _strDefaultFormText, "税額")
                         txtTAX_GAKU.Focus()

@@ -543,7 +543,7 @@ Partial Public Class frmYanushiKozyoEnt
     Private Sub ctlEnabledTaxRate()
 
         '内税区分のみの場合
-        If CStr(Me.cmbTaxKbn.SelectedValue.ToString) = CStr(2) Then
+        If Me.cmbTaxKbn.SelectedValue.ToString = CStr(2) Then
             Me.cmbTaxRate.Enabled = True
 
         Else '以外は非活性
@@ -559,7 +559,7 @@ Partial Public Class frmYanushiKozyoEnt
     ''' </summary>
     Private Sub ctlEnabledTaxGaku()
 
-        Select Case CStr(Me.cmbTaxKbn.SelectedValue.ToString)
+        Select Case Me.cmbTaxKbn.SelectedValue.ToString
             Case CStr(2), CStr(3)
                 Me.txtTAX_GAKU.Enabled = True
             Case Else

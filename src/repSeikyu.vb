@@ -295,7 +295,7 @@ Public Class repSeikyu
             Dim strSQLgetSeikyu As String = sql.ToString
             ' Zero rows and a query exception both return Nothing, so both land in the not-created
             ' list.
-            dtSeikyu = GetRepSeikyu(strSQLgetSeikyu, CInt(objSeikyuID))
+            dtSeikyu = GetRepSeikyu(strSQLgetSeikyu, objSeikyuID)
 
             If IsNothing(dtSeikyu) Then
                 'データがとれない場合、出力対象なしとする
