@@ -114,7 +114,7 @@ Partial Public Class Common
         Dim outDt As New DataTable
         ' -1 is the failure value. It is returned both when the query does not give exactly one
         ' row and when it throws, so callers must check for it before using the number.
-        Dim RetSeq As Decimal = Decimal.Parse(-1)
+        Dim RetSeq As Decimal = -1D
         Try
 
             tmpDt = Nothing
@@ -166,7 +166,7 @@ Partial Public Class Common
         Dim sb As New System.Text.StringBuilder
         Dim tmpDt As New DataTable
         Dim outDt As New DataTable
-        Dim RetSeq As Decimal = Decimal.Parse(-1)
+        Dim RetSeq As Decimal = -1D
         Try
 
             tmpDt = Nothing
@@ -214,7 +214,7 @@ Partial Public Class Common
         Dim sb As New System.Text.StringBuilder
         Dim tmpDt As New DataTable
         Dim outDt As New DataTable
-        Dim RetSeq As Decimal = Decimal.Parse(-1)
+        Dim RetSeq As Decimal = -1D
         Try
 
             tmpDt = Nothing
@@ -481,7 +481,7 @@ Partial Public Class Common
         Dim sb As New System.Text.StringBuilder
         Dim tmpDt As New DataTable
         Dim outDt As New DataTable
-        Dim RetSeq As Decimal = Decimal.Parse(-1)
+        Dim RetSeq As Decimal = -1D
         Try
 
             tmpDt = Nothing

@@ -189,7 +189,7 @@ Partial Public Class Common
         ' -1 means no number. It is returned on an exception and whenever the query yields
         ' anything other than exactly one row, so callers must check for it before using the
         ' result as OWNER_KOUJO_ID.
-        Dim errReturn As Decimal = Decimal.Parse(-1)
+        Dim errReturn As Decimal = -1D
 
         Try
             dt = Nothing

@@ -392,9 +392,9 @@ Partial Public Class Common
         Dim drNyukin As DataTable           '入金Ｔテーブル パラメータ
         Dim drNyukinm As DataRow            '入金Ｍテーブル
         Dim UpDateFlg As Boolean = False    '請求Ｍ更新フラッグ
-        Dim _Seq As Decimal = Decimal.Parse(CType(-1, String))
-        Dim _NyukinGaku As Decimal = Decimal.Parse(CType(0, String))
-        Dim _WRow As Integer = Integer.Parse(CType(1, String))
+        Dim _Seq As Decimal = -1D
+        Dim _NyukinGaku As Decimal = 0D
+        Dim _WRow As Integer = 1
         Dim dt As DataTable
         Dim result As New NyukinResult()
 
@@ -561,7 +561,7 @@ Partial Public Class Common
             If _Result AndAlso _pDt.Rows.Count > 0 AndAlso Not String.IsNullOrWhiteSpace(FncConvEmpty(_pDt.Rows(0)("KEIYAKU_ID"))) Then
                 ' History numbering restarts at 1, independently of the 入金Ｍ line numbers, which
                 ' continued on from the offset rows.
-                _WRow = Integer.Parse(CType(1, String))
+                _WRow = 1
                 If _Type <> 0 Then
                     'マルチレコード処理
                     For i As Integer = 0 To _pDt.Rows.Count - 1
@@ -693,7 +693,7 @@ Partial Public Class Common
         Dim log As ILog = LogManager.GetLogger(System.Reflection.MethodBase.GetCurrentMethod().Name)
 
         Try
-            Dim resultID As Decimal = Decimal.Parse(CType(-1, String))
+            Dim resultID As Decimal = -1D
             resultID = getSeq_Result(command)
             ' -1 is the numbering failure value, and no row is inserted.
             If resultID = -1 Then

@@ -66,7 +66,7 @@ Partial Public Class Common
         Dim dt As New DataTable
         ' -1 is the failure value. It is returned when the query does not give exactly one row or
         ' when it throws, so callers must check for it before using the result as an ID.
-        Dim ret As Decimal = Decimal.Parse(-1)
+        Dim ret As Decimal = -1D
 
         Try
 
@@ -105,7 +105,7 @@ Partial Public Class Common
         Dim sbSql As New StringBuilder
         Dim pDt As New DataTable
         Dim dt As New DataTable
-        Dim ret As Decimal = Decimal.Parse(-1)
+        Dim ret As Decimal = -1D
 
         Try
 
@@ -216,7 +216,7 @@ Partial Public Class Common
         Dim sbSql As New StringBuilder
         Dim pDt As New DataTable
         Dim dt As New DataTable
-        Dim ret As Decimal = Decimal.Parse(-1)
+        Dim ret As Decimal = -1D
 
         Try
 

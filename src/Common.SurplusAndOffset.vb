@@ -325,7 +325,7 @@ Partial Public Class Common
                     Exit Do
                 End If
 
-                intSubKin = Decimal.Parse(0)
+                intSubKin = 0D
 
                 'プラスよりマイナスが同額 or 大きい場合
                 If System.Math.Abs(_wKingaku) >= DtSousai.Rows(0)("MISHU") Then
@@ -578,7 +578,7 @@ Partial Public Class Common
                 End If
 
                 Dim intSubKin As Decimal
-                intSubKin = Decimal.Parse(0)
+                intSubKin = 0D
                 'プラスよりマイナスが同額 or 大きい場合
                 If System.Math.Abs(_wKingaku) >= DtSousai.Rows(0)("MISHU") Then
                     intSubKin = CDec(DtSousai.Rows(0)("MISHU"))

@@ -108,7 +108,7 @@ Partial Public Class Common
                     Exit While
                 End If
 
-                Dim wNyukinGaku As Decimal = Decimal.Parse(0)
+                Dim wNyukinGaku As Decimal = 0D
                 '入金額大于等于未收
                 If Math.Abs(_wKingaku) >= _dtSeikyu.Rows(0)("MISHU") Then
                     wNyukinGaku = _dtSeikyu.Rows(0)("MISHU")

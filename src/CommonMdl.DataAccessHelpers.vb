@@ -955,7 +955,7 @@ Partial Module CommonMdl
     ''' 消費税計算処理
     ''' </summary>
     Public Function CalcTax(Kingaku As Decimal, Zeiristu As Integer) As Decimal
-        Dim wariKingaku As Decimal = Decimal.Parse(0)
+        Dim wariKingaku As Decimal = 0D
 
         '消費税
         Select Case sCompanyInfo.Taxhasukbn

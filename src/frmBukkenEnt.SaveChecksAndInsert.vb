@@ -559,7 +559,7 @@ Partial Public Class frmBukkenEnt
                 cmd.Connection = Con
                 cmd.Transaction = tran
 
-                Dim seq As Decimal = Decimal.Parse(-1)
+                Dim seq As Decimal = -1D
                 ''物件管理NO採番********************************************************
                 seq = GetSeq(cmd)
                 If seq = -1 Then
@@ -623,7 +623,7 @@ Partial Public Class frmBukkenEnt
         Dim sbSelectSQL As New StringBuilder
         Dim dtTable As System.Data.DataTable
         Dim paramList As DataTable
-        Dim seq As Decimal = Decimal.Parse(-1)
+        Dim seq As Decimal = -1D
 
         Try
             paramList = CreateParamDataTable()

@@ -636,7 +636,7 @@ Public Class frmCsvMake
         End Using
 
         buf = Nothing
-        decHiki = Decimal.Parse(0)
+        decHiki = 0D
 
       Next i
 

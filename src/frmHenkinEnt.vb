@@ -1713,7 +1713,7 @@ Public Class frmHenkinEnt
                 Command.Connection = con
                 Command.Transaction = Tran
 
-                Dim _seq As Decimal = Decimal.Parse(-1)
+                Dim _seq As Decimal = -1D
 
                 'シーケンス取得
                 _seq = getSeq(Command)
@@ -1758,7 +1758,7 @@ Public Class frmHenkinEnt
     Private Function getSeq(ByVal command As SqlCommand) As Decimal
         Dim sb As New System.Text.StringBuilder
         Dim ret As System.Data.DataTable
-        Dim retDec As Decimal = Decimal.Parse(-1)
+        Dim retDec As Decimal = -1D
         Try
 
             Dim params As DataTable
@@ -1936,7 +1936,7 @@ Public Class frmHenkinEnt
         Try
 
             '入金ＩＤ
-            Dim _seqNyukin As Decimal = Decimal.Parse(-1)
+            Dim _seqNyukin As Decimal = -1D
             '処理区分'入金
             Dim _shoriKbn As Integer = 1
             Dim drSeikyu As DataRow

@@ -160,7 +160,7 @@ Partial Public Class frmJishashiharaiEnt
             ' UPDATETIME.
             Dim createDate As DateTime = cFmt.GetDateTime
             Dim blnSuccess As Boolean = True
-            Dim _seq As Decimal = Decimal.Parse(-1)
+            Dim _seq As Decimal = -1D
 
             If Not ConnectionSet(Nothing) Then
                 Return 9
@@ -245,7 +245,7 @@ Partial Public Class frmJishashiharaiEnt
 
         Dim sbSQL As New StringBuilder
         Dim dt As Data.DataTable
-        Dim _seq As Decimal = Decimal.Parse(-1)
+        Dim _seq As Decimal = -1D
 
         Try
             'Seqを使って採番を取るためのsql実行
@@ -527,7 +527,7 @@ Partial Public Class frmJishashiharaiEnt
         Try
 
             ''SQLの設定
-            Dim SeikyuSeq As Decimal = Decimal.Parse(-1)
+            Dim SeikyuSeq As Decimal = -1D
             ' Always 1: each offset receipt holds exactly one detail line.
             Dim nyuukinSeq As Integer = 1
             Dim nyukinmRow As DataRow

@@ -24,8 +24,8 @@ Partial Public Class frmKaiyakuEnt
         Dim SEIKYUmdt As DataTable
 
         ' -1 is also the value treated as a numbering failure below.
-        Dim Seq As Decimal = Decimal.Parse(-1)
-        Dim SeikyuGaku As Decimal = Decimal.Parse(0)
+        Dim Seq As Decimal = -1D
+        Dim SeikyuGaku As Decimal = 0D
         ' Detail numbering starts at 1, so the first written row gets SEQ_NO 1.
         Dim intRow As Integer = Int32.Parse(1)
 
@@ -325,8 +325,8 @@ Partial Public Class frmKaiyakuEnt
         Dim URIKAKEdt As DataTable
         Dim SEIKYUdt As DataTable
         Dim SEIKYUmdt As DataTable
-        Dim Seq As Decimal = Decimal.Parse(-1)
-        Dim SeikyuGaku As Decimal = Decimal.Parse(0)
+        Dim Seq As Decimal = -1D
+        Dim SeikyuGaku As Decimal = 0D
         Dim intRow As Integer = Int32.Parse(1)
         Dim flg As Boolean = False
 

@@ -543,8 +543,8 @@ Partial Public Class frmKaiyakuEnt
 
         '請求Ｍパラメータ
         Dim no_seq As Integer = 1                                   'SEQ
-        Dim _SeikyuGaku As Decimal = Decimal.Parse(0)               '請求額
-        Dim _OwnId As Decimal = Decimal.Parse(0)                    '所有者ID
+        Dim _SeikyuGaku As Decimal = 0D               '請求額
+        Dim _OwnId As Decimal = 0D                    '所有者ID
         Dim dtSeikyum As DataTable                                  '請求明細用DataTable
         Dim dtSeikyu As DataTable                                   '請求用DataTable
         Dim sb As New StringBuilder

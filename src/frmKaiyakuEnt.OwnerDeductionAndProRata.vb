@@ -23,8 +23,8 @@ Partial Public Class frmKaiyakuEnt
         Dim intRow As Integer
 
 
-        Dim ownerkoujoseq As Decimal = Decimal.Parse(-1)
-        Dim seqhakkouseq As Decimal = Decimal.Parse(0)
+        Dim ownerkoujoseq As Decimal = -1D
+        Dim seqhakkouseq As Decimal = 0D
         Dim _KOUJO_KBN As Integer = Int32.Parse(1)
         Dim tblOwnerKoujo As DataTable
         Try
@@ -358,7 +358,7 @@ Partial Public Class frmKaiyakuEnt
     Private Function CalcHiwari(ByVal Kingaku As Decimal, ByVal pDateCnt As Integer, ByVal pHiwariDateCnt As Integer) As Decimal
 
         ' Any rounding setting other than 0, 1 or 2 leaves the result at 0.
-        CalcHiwari = System.Decimal.Parse(0)
+        CalcHiwari = 0D
 
         '日割り計算のロジックを行う。
         Select Case sCompanyInfo.Dailycalchasukbn

@@ -464,9 +464,9 @@ Partial Public Class frmKaiyakuEnt
         Dim strCmdTimeOut As String '//タイムアウト
         Dim dtmSysDate As DateTime = com.GetDateTime()
         Dim blnRet As Boolean = True
-        Dim bytChangeFlg_Seikyu As Decimal = Decimal.Parse(-1) '請求データ作成対象:1
-        Dim bytChangeFlg_Yanushi As Decimal = Decimal.Parse(0) '請求データ作成対象:1
-        Dim intDefaultFuriDateAdd As Integer = Integer.Parse(1) '振替日付加算日数:当月
+        Dim bytChangeFlg_Seikyu As Decimal = -1D '請求データ作成対象:1
+        Dim bytChangeFlg_Yanushi As Decimal = 0D '請求データ作成対象:1
+        Dim intDefaultFuriDateAdd As Integer = 1 '振替日付加算日数:当月
 
         Try
             '//DBオープン

@@ -601,7 +601,7 @@ Public Class frmKanrizyohoFurikaeInfoEnt
             Dim dtmCreateDate As Date = cmn.GetDateTime()  '作成(更新)日時取得
 
             Dim strTimeout As String
-            Dim decKeikajikanVal As Decimal = Decimal.Parse(-1)   '"指定なし値"
+            Dim decKeikajikanVal As Decimal = -1D   '"指定なし値"
 
             '-----------------------------------------------------
             'コネクション確立

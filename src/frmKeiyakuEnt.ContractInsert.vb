@@ -37,7 +37,7 @@ Partial Public Class frmKeiyakuEnt
                 command.Transaction = _tran    'トランザクションオブジェクト設定
                 ' -1 marks failure. getSeq returns -1 when it does not get exactly one row or when
                 ' it throws.
-                Dim _seq As Decimal = Decimal.Parse(-1)
+                Dim _seq As Decimal = -1D
                 ' The number is drawn on this command inside the open transaction. A SQL Server
                 ' sequence value is not returned on rollback, so a failed registration still uses
                 ' up its number and contract IDs can have gaps.
@@ -55,40 +55,40 @@ Partial Public Class frmKeiyakuEnt
                 Dim _bSuccess As Boolean
                 ' A new contract starts KY_SEQ, KY_RENEW_SEQ and KY_UPD_SEQ at 1. Every later
                 ' insert gets the same 1 as its KY_SEQ, so all rows share the key pair (_seq, 1).
-                _bSuccess = insKeiyaku(command, _seq, Integer.Parse(1), Integer.Parse(1), Integer.Parse(1), _dtmdatetime, strTimeout)
+                _bSuccess = insKeiyaku(command, _seq, 1, 1, 1, _dtmdatetime, strTimeout)
                 If _bSuccess = True Then
                     '契約履歴に登録
-                    _bSuccess = insKeiyakuRireki(command, _seq, Integer.Parse(1), _dtmdatetime, strTimeout)
+                    _bSuccess = insKeiyakuRireki(command, _seq, 1, _dtmdatetime, strTimeout)
                 End If
 
                 If _bSuccess = True Then
                     '賃借人テーブルに登録
-                    _bSuccess = insKeiyakuChinshaku(command, _seq, Integer.Parse(1), _dtmdatetime, strTimeout)
+                    _bSuccess = insKeiyakuChinshaku(command, _seq, 1, _dtmdatetime, strTimeout)
                 End If
 
                 If _bSuccess Then
                     '請求先(翌月)
-                    _bSuccess = insKeiyakuSeikyu_Yokutsuki(command, _seq, Integer.Parse(1), _dtmdatetime, strTimeout)
+                    _bSuccess = insKeiyakuSeikyu_Yokutsuki(command, _seq, 1, _dtmdatetime, strTimeout)
                 End If
                 If _bSuccess Then
                     '請求先(当月)
-                    _bSuccess = insKeiyakuSeikyu_Tougetsu(command, _seq, Integer.Parse(1), _dtmdatetime, strTimeout)
+                    _bSuccess = insKeiyakuSeikyu_Tougetsu(command, _seq, 1, _dtmdatetime, strTimeout)
                 End If
                 If _bSuccess Then
                     '請求先(契約者)
-                    _bSuccess = insKeiyakuSeikyu_Keiyakusha(command, _seq, Integer.Parse(1), _dtmdatetime, strTimeout)
+                    _bSuccess = insKeiyakuSeikyu_Keiyakusha(command, _seq, 1, _dtmdatetime, strTimeout)
                 End If
                 If _bSuccess Then
                     '請求先(業者)
-                    _bSuccess = insKeiyakuSeikyu_Gyosha(command, _seq, Integer.Parse(1), _dtmdatetime, strTimeout)
+                    _bSuccess = insKeiyakuSeikyu_Gyosha(command, _seq, 1, _dtmdatetime, strTimeout)
                 End If
                 If _bSuccess Then
                     '請求先(次回)
-                    _bSuccess = insKeiyakuSeikyu_Jikai(command, _seq, Integer.Parse(1), _dtmdatetime, strTimeout)
+                    _bSuccess = insKeiyakuSeikyu_Jikai(command, _seq, 1, _dtmdatetime, strTimeout)
                 End If
                 If _bSuccess Then
                     '請求先(次回毎月)
-                    _bSuccess = insKeiyakuSeikyu_JikaiMaitsuki(command, _seq, Integer.Parse(1), _dtmdatetime, strTimeout)
+                    _bSuccess = insKeiyakuSeikyu_JikaiMaitsuki(command, _seq, 1, _dtmdatetime, strTimeout)
 
                 End If
 
@@ -98,41 +98,41 @@ Partial Public Class frmKeiyakuEnt
                 If _bSuccess AndAlso Not String.IsNullOrWhiteSpace(Me.dtpKaishiDate.Text) Then
 
                     '送金マスタに登録
-                    _bSuccess = insSokin(command, _seq, Integer.Parse(1), _dtmdatetime, strTimeout)
+                    _bSuccess = insSokin(command, _seq, 1, _dtmdatetime, strTimeout)
 
                     '送金先マスタに登録
                     If chkShitei_koza_sokin_kbn.Checked Then
                         ' With the checkbox cleared no destination row is written, and _bSuccess
                         ' carries on from insSokin.
                         If _bSuccess Then
-                            _bSuccess = insSokin_Sokinsaki(command, _seq, Integer.Parse(1), _dtmdatetime, strTimeout)
+                            _bSuccess = insSokin_Sokinsaki(command, _seq, 1, _dtmdatetime, strTimeout)
                         End If
 
                     End If
                     If _bSuccess Then
                         ' The same method is called for the monthly, contract and renewal grids in
                         ' turn, so each grid gets its own rows under the same contract.
-                        _bSuccess = insSokin_Maitsuki(command, _seq, Integer.Parse(1), _dtmdatetime, strTimeout, Me.dgvMaitsuki)
+                        _bSuccess = insSokin_Maitsuki(command, _seq, 1, _dtmdatetime, strTimeout, Me.dgvMaitsuki)
                     End If
 
                     If _bSuccess Then
-                        _bSuccess = insSokin_Maitsuki(command, _seq, Integer.Parse(1), _dtmdatetime, strTimeout, Me.dgvKeiyaku)
+                        _bSuccess = insSokin_Maitsuki(command, _seq, 1, _dtmdatetime, strTimeout, Me.dgvKeiyaku)
                     End If
                     If _bSuccess Then
-                        _bSuccess = insSokin_Maitsuki(command, _seq, Integer.Parse(1), _dtmdatetime, strTimeout, Me.dgvKoshin)
+                        _bSuccess = insSokin_Maitsuki(command, _seq, 1, _dtmdatetime, strTimeout, Me.dgvKoshin)
                     End If
 
 
                     If _bSuccess Then
                         ' Each deduction grid is paired with its own number 1, 2 or 3. Keep each
                         ' grid with its number when you change this.
-                        _bSuccess = insSokin_Maitsuki_Koujo(command, _seq, Integer.Parse(1), _dtmdatetime, strTimeout, Me.dgvMaitsuki_koujo, 1)
+                        _bSuccess = insSokin_Maitsuki_Koujo(command, _seq, 1, _dtmdatetime, strTimeout, Me.dgvMaitsuki_koujo, 1)
                     End If
                     If _bSuccess Then
-                        _bSuccess = insSokin_Maitsuki_Koujo(command, _seq, Integer.Parse(1), _dtmdatetime, strTimeout, Me.dgvKeiyaku_koujo, 2)
+                        _bSuccess = insSokin_Maitsuki_Koujo(command, _seq, 1, _dtmdatetime, strTimeout, Me.dgvKeiyaku_koujo, 2)
                     End If
                     If _bSuccess Then
-                        _bSuccess = insSokin_Maitsuki_Koujo(command, _seq, Integer.Parse(1), _dtmdatetime, strTimeout, Me.dgvKoshin_koujo, 3)
+                        _bSuccess = insSokin_Maitsuki_Koujo(command, _seq, 1, _dtmdatetime, strTimeout, Me.dgvKoshin_koujo, 3)
                     End If
 
                 End If
@@ -141,7 +141,7 @@ Partial Public Class frmKeiyakuEnt
                 ' The one-time billing runs whether or not a start date was given.
                 If _bSuccess Then
                     '契約請求マスタ（一回限り）に登録
-                    _bSuccess = makeSeikyu_Once(command, _seq, Integer.Parse(1), _dtmdatetime, strTimeout)
+                    _bSuccess = makeSeikyu_Once(command, _seq, 1, _dtmdatetime, strTimeout)
                 End If
 
                 If _bSuccess Then
@@ -153,7 +153,7 @@ Partial Public Class frmKeiyakuEnt
 
                     ' The period end is also cut to the 1st of its month, so only the year and
                     ' month of both bounds reach makeSeikyu_Cycle.
-                    _bSuccess = makeSeikyu_Cycle(command, _seq, Integer.Parse(1), _dtmdatetime, strTimeout, KeiyakuDate, Format(txtKeiyaku_kikan_to.Value, "yyyy/MM/01"))
+                    _bSuccess = makeSeikyu_Cycle(command, _seq, 1, _dtmdatetime, strTimeout, KeiyakuDate, Format(txtKeiyaku_kikan_to.Value, "yyyy/MM/01"))
 
                 End If
 
@@ -194,7 +194,7 @@ Partial Public Class frmKeiyakuEnt
     Private Function getSeq(command As SqlClient.SqlCommand) As Decimal
 
         Dim strSQL As New StringBuilder
-        Dim _seq As Decimal = Decimal.Parse(-1)
+        Dim _seq As Decimal = -1D
         Dim data As DataTable
 
 

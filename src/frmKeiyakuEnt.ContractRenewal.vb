@@ -308,7 +308,7 @@ Partial Public Class frmKeiyakuEnt
                     ' and passed to every insert so all rows of this renewal share it.
                     Dim _KYseq As Integer = Integer.Parse(txtKySeq.Text) + 1  'KYseqを+1
                     '契約の追加
-                    If _blnResult = True Then _blnResult = insKeiyaku(cmdDB, txtKeiyaku_id.Text, _KYseq, Integer.Parse(txtKyRenewSeq.Text) + 1, Integer.Parse(1), _strCreateDate, _strTimeout)
+                    If _blnResult = True Then _blnResult = insKeiyaku(cmdDB, txtKeiyaku_id.Text, _KYseq, Integer.Parse(txtKyRenewSeq.Text) + 1, 1, _strCreateDate, _strTimeout)
 
                     '契約履歴の追加
                     If _blnResult = True Then _blnResult = insKeiyakuRireki(cmdDB, txtKeiyaku_id.Text, _KYseq, _strCreateDate, _strTimeout)
@@ -522,8 +522,8 @@ Partial Public Class frmKeiyakuEnt
         Dim _Param As DataTable
         Dim _ParamD As DataTable
         Dim _Detno As Integer = 1
-        Dim _Zeinukigaku As Decimal = Decimal.Parse(0)
-        Dim _OwnSeq As Decimal = Decimal.Parse(0)
+        Dim _Zeinukigaku As Decimal = 0D
+        Dim _OwnSeq As Decimal = 0D
         Dim _SeikyuMonth As Date
         Dim _flg As Boolean = False
 

@@ -19,8 +19,8 @@ Partial Public Class frmKeiyakuEnt
         Dim jds As DataTable
         Dim jpds As DataTable
 
-        Dim wTotalKingaku As Decimal = Decimal.Parse(0)
-        Dim wTotalZeigaku As Decimal = Decimal.Parse(0)
+        Dim wTotalKingaku As Decimal = 0D
+        Dim wTotalZeigaku As Decimal = 0D
         Dim seikyu_yyyymm As Integer
         Dim wMeisaiNo As Integer
         Dim wKeiyakushaNyukinGaku As Decimal = Decimal.MinusOne
@@ -120,8 +120,8 @@ Partial Public Class frmKeiyakuEnt
                                     ' billing ID instead of recording a payment.
                                     Case 1 '貸主入金で充当
 
-                                        Dim ParamSeikyuID As Decimal = Decimal.Parse(-1)
-                                        Dim ParamDenpyoKbn As Integer = Integer.Parse(1)
+                                        Dim ParamSeikyuID As Decimal = -1D
+                                        Dim ParamDenpyoKbn As Integer = 1
                                         Dim wTotalMeisaiZeigaku = Decimal.Add(com.FncConvZeno(dgvGyosha.Rows(R).Cells("txtGyosha_Kingaku").Value),
                                                                           com.FncConvZeno(dgvGyosha.Rows(R).Cells("txtGyosha_Zeigaku").Value))
 
@@ -156,7 +156,7 @@ Partial Public Class frmKeiyakuEnt
                                     ' payment under a new sequence from getPaySeq.
                                     Case Else '2:入金（通帳、現金）3:オーナー貸主直接払い時 '2019/10/9 3を追加
 
-                                        Dim ParamNyukinSeq As Decimal = Decimal.Parse(-1)
+                                        Dim ParamNyukinSeq As Decimal = -1D
 
                                         ParamNyukinSeq = getPaySeq(command)
 
@@ -224,7 +224,7 @@ Partial Public Class frmKeiyakuEnt
     Private Function ChkSekyusaki(Command As SqlCommand, pDicSeikyusakiSeikyuid As Dictionary(Of Integer, Tuple(Of Decimal, Integer, Decimal)), pSeikyusakiId_New As Decimal, pKingaku As Decimal) As Tuple(Of Boolean, Decimal, Integer, Decimal, Boolean)
         Dim log As ILog = LogManager.GetLogger(System.Reflection.MethodBase.GetCurrentMethod().Name)
         Dim wSeikyuId As Decimal = Decimal.MinusOne
-        Dim wSeikyugaku As Decimal = Decimal.Parse(0)
+        Dim wSeikyugaku As Decimal = 0D
         Dim seikyu_yyyymm As Integer
         Dim _mute As Boolean = False
         Try
@@ -271,7 +271,7 @@ Partial Public Class frmKeiyakuEnt
         Dim jds As DataTable
 
         Dim seikyu_yyyymm As Integer = 1 '(契約期間の年月)
-        Dim wTotalKingaku As Decimal = Decimal.Parse(0)      '月極１ヶ月分
+        Dim wTotalKingaku As Decimal = 0D      '月極１ヶ月分
         Dim wDateValue As Date 'メモリー #2804 請求対象月の修正 2014/06/24
         Dim wNyukyoubi As Date
         Dim wKeiyakushaNyukinGaku As Decimal = Decimal.MinusOne
@@ -472,8 +472,8 @@ Partial Public Class frmKeiyakuEnt
 
             '仮相殺の保留点の相殺処理
             If (Not IsNothing(com.GetWSousaiZanInfo())) Then
-                Dim wFukugouSeikyuSeq As Decimal = Decimal.Parse(-1)
-                Dim wFukugouDenpyoKbn As Integer = Integer.Parse(1)
+                Dim wFukugouSeikyuSeq As Decimal = -1D
+                Dim wFukugouDenpyoKbn As Integer = 1
 
                 '保留中の仮相殺の回数分処理を繰り返す。
                 For i As Integer = 0 To com.GetWSousaiZanInfo.Rows.Count - 1

@@ -418,7 +418,7 @@ Partial Public Class frmKeiyakuEnt
         Dim dt As DataTable
         Dim pDt As DataTable
         ' -1 is the failure result returned when no number is drawn.
-        Dim _Decimal As Decimal = Decimal.Parse(-1)
+        Dim _Decimal As Decimal = -1D
         Try
             pDt = CreateParamDataTable()
             ' Sequence values are consumed when drawn, even if the surrounding transaction is

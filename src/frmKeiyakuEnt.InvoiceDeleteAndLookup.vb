@@ -30,7 +30,7 @@ Partial Public Class frmKeiyakuEnt
         Dim dtNyukin As Data.DataTable
 
         Dim _R_Seq As Integer = 1
-        Dim _GetT_Kurisan As Decimal = Decimal.Parse(0)
+        Dim _GetT_Kurisan As Decimal = 0D
         ' Before the first row is built, ChkSekyusaki always replaces this -1, because bRtn is
         ' still True at that point.
         Dim _Nc As Decimal = -1

@@ -132,7 +132,7 @@ Partial Public Class frmKeiyakuEnt
                                     ' the Catch.
                                     If Integer.Parse(dgvGyosha.Rows(i).Cells("cmbGyosha_Nyukinkubun").Value.ToString).CompareTo(1) = 0 Then
                                         Dim _ownerSseiqSave As Decimal = CDec(-1)
-                                        Dim _insSeqkubun As Integer = Integer.Parse(1)
+                                        Dim _insSeqkubun As Integer = 1
                                         Dim totalAmountGyousha As Decimal = com.FncConvZeno(dgvGyosha.Rows(i).Cells("txtGyosha_Kingaku").Value) + com.FncConvZeno(dgvGyosha.Rows(i).Cells("txtGyosha_Zeigaku").Value)
                                         _Outerid += totalAmountGyousha
 

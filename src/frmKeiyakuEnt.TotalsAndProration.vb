@@ -356,7 +356,7 @@ Partial Public Class frmKeiyakuEnt
     Private Function CalcHiwari(Kingaku As Decimal, pDateCnt As Integer, pHiwariDateCnt As Integer) As Decimal
 
         ' Any Dailycalchasukbn other than 0, 1 or 2 leaves the result at 0.
-        CalcHiwari = Decimal.Parse(0)
+        CalcHiwari = 0D
 
         ' Dailycalcketa sets the unit rounded to: 100000 over 10 of 30 days is 33333.33; with 0
         ' digits, 0 gives 33333, 1 gives 33333 and 2 gives 33334; with 1 digit, 0 gives 33330.

@@ -416,7 +416,7 @@ Partial Public Class frmKeiyakuNyukinDetail
             lblKaiyakubi.Text = IIf(dt2.Rows(0)("CANCEL_DATE") = "0", "", dt2.Rows(0)("CANCEL_DATE"))
             lblSeikyutsuki.Text = Format(dt2.Rows(0)("SEIKYU_MONTH"), "yyyy/MM")
 
-            Dim d1 As Decimal = Decimal.Parse(0)
+            Dim d1 As Decimal = 0D
             ' If the total cannot be parsed, d1 ends as 0 and the label shows "0". Otherwise the
             ' amount gets thousands separators, for example 1234567 becomes "1,234,567".
             Decimal.TryParse(dt2.Rows(0)("SEIKYU_GAKU_TOTAL"), d1)

@@ -803,11 +803,11 @@ Public Class frmKeiyakushaSeikyuEnt
             Dim dttb As DataTable
             Dim dttbSeikyuM As DataTable
             Dim dttbUr As DataTable
-            Dim seikyu_gaku As Decimal = Decimal.Parse(0)
-            Dim tax_gaku As Decimal = Decimal.Parse(0)
-            Dim sougaku As Decimal = Decimal.Parse(0)
-            Dim intRow As Integer = Integer.Parse(1)
-            Dim seq As Decimal = Decimal.Parse(-1)
+            Dim seikyu_gaku As Decimal = 0D
+            Dim tax_gaku As Decimal = 0D
+            Dim sougaku As Decimal = 0D
+            Dim intRow As Integer = 1
+            Dim seq As Decimal = -1D
 
             If Not ConnectionSet(Nothing) Then
                 Return 9
@@ -823,7 +823,7 @@ Public Class frmKeiyakushaSeikyuEnt
                 '新規シーケンスNo採番
                 seq = Common.getSeq(command)
                 ' -1 from getSeq means no number could be issued.
-                If seq.CompareTo(Decimal.Parse(-1)) = 0 Then
+                If seq.CompareTo(-1D) = 0 Then
                     MessageBox.Show("採番取得エラー")
                     log.Error("採番取得エラー")
                     Return 9
@@ -900,11 +900,11 @@ Public Class frmKeiyakushaSeikyuEnt
             Dim dttb As DataTable
             Dim dttbSeikyuM As DataTable
             Dim dttbUr As DataTable
-            Dim seikyu_gaku As Decimal = Decimal.Parse(0)
-            Dim tax_gaku As Decimal = Decimal.Parse(0)
-            Dim sougaku As Decimal = Decimal.Parse(0)
-            Dim intSeq As Integer = Integer.Parse(1)
-            Dim seq As Decimal = Decimal.Parse(-1)
+            Dim seikyu_gaku As Decimal = 0D
+            Dim tax_gaku As Decimal = 0D
+            Dim sougaku As Decimal = 0D
+            Dim intSeq As Integer = 1
+            Dim seq As Decimal = -1D
 
             If Not ConnectionSet(Nothing) Then
                 Return 9
@@ -1018,11 +1018,11 @@ Public Class frmKeiyakushaSeikyuEnt
             Dim bolSQLstr As Boolean = True
             Dim dttbChk As DataTable
             Dim dttbUr As DataTable
-            Dim seikyu_gaku As Decimal = Decimal.Parse(0)
-            Dim tax_gaku As Decimal = Decimal.Parse(0)
-            Dim sougaku As Decimal = Decimal.Parse(0)
-            Dim intSeq As Integer = Integer.Parse(0)
-            Dim intRow As Integer = Integer.Parse(1)
+            Dim seikyu_gaku As Decimal = 0D
+            Dim tax_gaku As Decimal = 0D
+            Dim sougaku As Decimal = 0D
+            Dim intSeq As Integer = 0
+            Dim intRow As Integer = 1
 
             If Not ConnectionSet(Nothing) Then
                 Return 9

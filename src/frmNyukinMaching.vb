@@ -492,9 +492,9 @@ Public Class frmNyukinMaching
         ' each by payer name and amount. Returns True on success. On an exception it shows the
         ' message and returns the default False.
         Dim log As log4net.ILog = log4net.LogManager.GetLogger(System.Reflection.MethodBase.GetCurrentMethod().Name)
-        Dim hikiotoshiGaku As Decimal = Decimal.Parse(0)
-        Dim kingaku As Decimal = Decimal.Parse(0)
-        Dim kensuu As Decimal = Decimal.Parse(0)
+        Dim hikiotoshiGaku As Decimal = 0D
+        Dim kingaku As Decimal = 0D
+        Dim kensuu As Decimal = 0D
 
         Try
             Dim sbSQL As New System.Text.StringBuilder

@@ -422,7 +422,7 @@ Public Class frmNyukinMaching_Sub
     Private Sub btnSelect_Click(sender As Object, e As EventArgs) Handles btnSelect.Click
         Dim sSeikyuId As String = ""
         Dim sSeqNo As String = ""
-        Dim dMishuGokei As Decimal = Decimal.Parse(0)
+        Dim dMishuGokei As Decimal = 0D
         Dim sSeikyusakiId As String = ""
         Dim sSeikyusakiMei As String = ""
         Dim bFlg As Boolean = False

@@ -395,7 +395,7 @@ Partial Public Class frmSokinrule
                 command.Transaction = transaction
 
                 ''採番用シーケンスの取得
-                Dim seq = Decimal.Parse(-1)
+                Dim seq = -1D
                 ' getSeq returns -1 on any failure, and that value stops the save here before any
                 ' row is written.
                 seq = getSeq(command)
@@ -472,7 +472,7 @@ Partial Public Class frmSokinrule
 
         Dim dtbGetSeq As DataTable
 
-        Dim lngRet As Decimal = Decimal.Parse(-1)
+        Dim lngRet As Decimal = -1D
 
         Try
             Dim prmList As DataTable = CreateParamDataTable()

@@ -112,7 +112,7 @@ Partial Public Class frmYanushiKozyoEnt
                     ' inserted. A count of 1 inserts nothing, and a non-numeric count throws into
                     ' the rollback below.
                     For i As Integer = 1 To (CType(txtBUNKATSU_NUM.Text, Double) - 1)
-                        Dim seq As Decimal = Decimal.Parse(-1)
+                        Dim seq As Decimal = -1D
                         seq = GetSeq(command)
                         ' GetSeq signals failure with -1. No new ID means no installment row can
                         ' be inserted.

@@ -749,8 +749,8 @@ Public Class frmYanushiNyukin
         Dim dateNow As DateTime = com.GetDateTime()
         Dim blnRec As Boolean = True
         Dim dtWork As DataTable
-        Dim errKingaku As Decimal = Decimal.Parse(0)
-        Dim errCnt As Decimal = Decimal.Parse(1)
+        Dim errKingaku As Decimal = 0D
+        Dim errCnt As Decimal = 1D
         Dim blnUpdSeikyuFlg As Boolean
 
         Try
@@ -1085,7 +1085,7 @@ Public Class frmYanushiNyukin
         Dim dtParam As DataTable
         Dim dtSelect As DataTable
         ' Returned when the sequence query does not yield exactly one row or throws.
-        Dim errSeq As Decimal = Decimal.Parse(-1)
+        Dim errSeq As Decimal = -1D
         Try
 
             dtParam = Nothing

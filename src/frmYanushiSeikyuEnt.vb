@@ -952,12 +952,12 @@ Public Class frmYanushiSeikyuEnt
             Dim createDate As Date = cmn.GetDateTime
             Dim tmpOwnerSeikyuPara As DataTable
             Dim tmpOwnerSeikyumPara As DataTable
-            Dim seikyu As Decimal = Decimal.Parse(0)
-            Dim tax As Decimal = Decimal.Parse(0)
-            Dim SeikyuGakuTotal As Decimal = Decimal.Parse(0)
+            Dim seikyu As Decimal = 0D
+            Dim tax As Decimal = 0D
+            Dim SeikyuGakuTotal As Decimal = 0D
             ' Passed as SEQ_NO. Each bill has a single detail row numbered 1, and that is the row
             ' UpdOwnerSeikyum and DelOwnerSeikyum address.
-            Dim SeikyuKbn As Integer = Integer.Parse(1)
+            Dim SeikyuKbn As Integer = 1
 
             If ConnectionSet() = False Then
                 Return 9
@@ -969,7 +969,7 @@ Public Class frmYanushiSeikyuEnt
                 command.Transaction = tran
 
                 '採番
-                Dim ownerSeikyuDate As Decimal = Decimal.Parse(-1)
+                Dim ownerSeikyuDate As Decimal = -1D
                 ' The new ID is taken inside the transaction before any row is written; -1 reports
                 ' failure.
                 ownerSeikyuDate = Common.getOwnerSeq(command)
@@ -1541,11 +1541,11 @@ Public Class frmYanushiSeikyuEnt
             Dim createDate As Date = cmn.GetDateTime
 
             Dim flagProc As Boolean = True
-            Dim seikyu As Decimal = Decimal.Parse(0)
-            Dim tax As Decimal = Decimal.Parse(0)
-            Dim SeikyuGakuTotal As Decimal = Decimal.Parse(0)
-            Dim SeikyuKbn As Integer = Integer.Parse(0)
-            Dim SeikyuBikouNbr As Integer = Integer.Parse(1)
+            Dim seikyu As Decimal = 0D
+            Dim tax As Decimal = 0D
+            Dim SeikyuGakuTotal As Decimal = 0D
+            Dim SeikyuKbn As Integer = 0
+            Dim SeikyuBikouNbr As Integer = 1
 
             If ConnectionSet() = False Then
                 Return 9

@@ -557,13 +557,13 @@ Public Class repKeiyakuKoshin
         Dim rowKoshinji As Integer
         Dim rowKoshintsuki As Integer
 
-        Dim total_1 As Decimal = Decimal.Parse(0)         '入金区分2 請求額
-        Dim total_2 As Decimal = Decimal.Parse(0)         '入金区分2 消費税
-        Dim total_3 As Decimal = Decimal.Parse(0)         '入金区分3 請求額
-        Dim total_4 As Decimal = Decimal.Parse(0)         '入金区分3 消費税
-        Dim total_5 As Decimal = Decimal.Parse(0)         'それ以外の金額
-        Dim total_6 As Decimal = Decimal.Parse(0)         'それ以外の消費税
-        _allTotalGaku = Decimal.Parse(0)
+        Dim total_1 As Decimal = 0D         '入金区分2 請求額
+        Dim total_2 As Decimal = 0D         '入金区分2 消費税
+        Dim total_3 As Decimal = 0D         '入金区分3 請求額
+        Dim total_4 As Decimal = 0D         '入金区分3 消費税
+        Dim total_5 As Decimal = 0D         'それ以外の金額
+        Dim total_6 As Decimal = 0D         'それ以外の消費税
+        _allTotalGaku = 0D
 
         'テンプレートのセルに書き込み
         _RowStart = 23

@@ -605,7 +605,7 @@ Public Class repOwnerSeikyu
                 ' decGakuTotal is the sum for this line only, not a running total. A non-numeric
                 ' amount or tax, such as a null column, prints "-" and adds 0. An amount of 10000
                 ' with tax of 1000 prints "11,000".
-                decGakuTotal = Decimal.Parse(0)
+                decGakuTotal = 0D
                 '請求額
                 If IsNumeric(rwData.Item("SEIKYU_GAKU")) Then
                     oeOutPut.SetRengeValue(oeSheet, csSiekyuGaku & intRowCnt, Format(rwData.Item("SEIKYU_GAKU"), "#,0"))
