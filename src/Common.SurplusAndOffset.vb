@@ -340,7 +340,7 @@ Partial Public Class Common
 
                     intSubKin = System.Math.Abs(_wKingaku)
 
-                    _wKingaku = CDec(0)                     '入金額 - 入金額
+                    _wKingaku = 0D                     '入金額 - 入金額
 
                 End If
 
@@ -585,7 +585,7 @@ Partial Public Class Common
                     _wKingaku = _wKingaku - DtSousai.Rows(0)("MISHU")    '入金額 - 未収額
                 Else
                     intSubKin = System.Math.Abs(_wKingaku)
-                    _wKingaku = CDec(0)                     '入金額 - 入金額
+                    _wKingaku = 0D                     '入金額 - 入金額
                 End If
 
                 '相殺分の入金データを作成

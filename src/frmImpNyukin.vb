@@ -899,7 +899,7 @@ ex:
                 command.Connection = Con
                 command.Transaction = Trans
 
-                Dim retSeq As Decimal = CDec(-1)
+                Dim retSeq As Decimal = -1D
                 Dim dtParams As DataTable
                 Dim dt As DataTable
 

@@ -824,7 +824,7 @@ Partial Public Class frmKYSEnt
             sbSQL.Append("UPDATE M_KYS SET ")
             ' This is a soft delete: the row stays and DFG becomes 1. The 1 is a constant in the
             ' SQL text, not a parameter.
-            sbSQL.Append("DFG = " & CInt(1))
+            sbSQL.Append("DFG = " & 1)
             sbSQL.Append(",UPDATEID = @UPDATEID")
             sbSQL.Append(",UPDATETIME = @UPDATETIME")
             sbSQL.Append(" WHERE KYS_ID = @KYS_ID ")

@@ -131,7 +131,7 @@ Partial Public Class frmKeiyakuEnt
                                     ' instead. An empty cell makes ToString throw, which ends in
                                     ' the Catch.
                                     If Integer.Parse(dgvGyosha.Rows(i).Cells("cmbGyosha_Nyukinkubun").Value.ToString).CompareTo(1) = 0 Then
-                                        Dim _ownerSseiqSave As Decimal = CDec(-1)
+                                        Dim _ownerSseiqSave As Decimal = -1D
                                         Dim _insSeqkubun As Integer = 1
                                         Dim totalAmountGyousha As Decimal = com.FncConvZeno(dgvGyosha.Rows(i).Cells("txtGyosha_Kingaku").Value) + com.FncConvZeno(dgvGyosha.Rows(i).Cells("txtGyosha_Zeigaku").Value)
                                         _Outerid += totalAmountGyousha
@@ -162,7 +162,7 @@ Partial Public Class frmKeiyakuEnt
 
                                         Next j
                                     Else
-                                        Dim _ownerSseiqSave As Decimal = CDec(-1)
+                                        Dim _ownerSseiqSave As Decimal = -1D
                                         ' Each own-company payment row takes its own sequence from
                                         ' getPaySeq before it is inserted.
                                         _ownerSseiqSave = getPaySeq(command)

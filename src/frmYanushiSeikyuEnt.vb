@@ -1176,11 +1176,11 @@ Public Class frmYanushiSeikyuEnt
         row("SEIKYU_GAKU_TOTAL") = _SEIKYU_GAKU_TOTAL
         ' A new bill starts with nothing received and 入金フラグ 0, which is the state in which
         ' SaveDataCheck allows a delete.
-        row("NYUKIN_GAKU_TOTAL") = CInt(0)
-        row("NYUKIN_FLG") = CInt(0)
+        row("NYUKIN_GAKU_TOTAL") = 0
+        row("NYUKIN_FLG") = 0
         row("SEIKYUSHO_HAKKO_FLG") = _SEIKYUSHO_HAKKO_FLG
-        row("SAKUSEI_MOTO_FUNC") = CInt(2)
-        row("DFG") = CInt(0)
+        row("SAKUSEI_MOTO_FUNC") = 2
+        row("DFG") = 0
         row("CREATEID") = sLoginInfo.LoginUserID
         row("CREATEDATE") = _CREATEDATE
         row("UPDATEID") = sLoginInfo.LoginUserID
@@ -1234,7 +1234,7 @@ Public Class frmYanushiSeikyuEnt
         row("TAX_GAKU") = decTax
         row("NYUKIN_KBN") = ""
         row("NYUKIN_GAKU") = ""
-        row("DFG") = CInt(0)
+        row("DFG") = 0
         row("CREATEID") = sLoginInfo.LoginUserID
         row("CREATEDATE") = createDate
         row("UPDATEID") = sLoginInfo.LoginUserID

@@ -860,7 +860,7 @@ Public Class repBukkenNenkanSokinList
 
                 ' sum_s is overwritten for each row, not added to. After the loop it holds the
                 ' last row, which is the 収入合計① total row because '9999' sorts last.
-                sum_s(0) = CDec(0)
+                sum_s(0) = 0D
                 If IsNumeric(dr.Item("SOKIN1")) Then
                     ' "#,0" shows whole units only, while sum_s keeps the full Decimal.
                     ClsExcel.SetRengeValue(oeSheet, "F" & CStr(RowCnt), Format(dr.Item("SOKIN1"), "#,0")) '2007.07.26()
@@ -868,7 +868,7 @@ Public Class repBukkenNenkanSokinList
 
                 Else
                     ClsExcel.SetRengeValue(oeSheet, "F" & CStr(RowCnt), "")
-                    sum_s(0) = CDec(0)
+                    sum_s(0) = 0D
                 End If
                 If IsNumeric(dr.Item("SOKIN2")) Then
                     ClsExcel.SetRengeValue(oeSheet, "I" & CStr(RowCnt), Format(dr.Item("SOKIN2"), "#,0")) '2007.07.26()
@@ -876,7 +876,7 @@ Public Class repBukkenNenkanSokinList
 
                 Else
                     ClsExcel.SetRengeValue(oeSheet, "I" & CStr(RowCnt), "")
-                    sum_s(1) = CDec(0)
+                    sum_s(1) = 0D
                 End If
                 If IsNumeric(dr.Item("SOKIN3")) Then
                     ClsExcel.SetRengeValue(oeSheet, "L" & CStr(RowCnt), Format(dr.Item("SOKIN3"), "#,0")) '2007.07.26()
@@ -884,77 +884,77 @@ Public Class repBukkenNenkanSokinList
 
                 Else
                     ClsExcel.SetRengeValue(oeSheet, "L" & CStr(RowCnt), "")
-                    sum_s(2) = CDec(0)
+                    sum_s(2) = 0D
                 End If
                 If IsNumeric(dr.Item("SOKIN4")) Then
                     ClsExcel.SetRengeValue(oeSheet, "O" & CStr(RowCnt), Format(dr.Item("SOKIN4"), "#,0")) '2007.07.26()
                     sum_s(3) = Decimal.Parse(dr.Item("SOKIN4").ToString)
                 Else
                     ClsExcel.SetRengeValue(oeSheet, "O" & CStr(RowCnt), "")
-                    sum_s(3) = CDec(0)
+                    sum_s(3) = 0D
                 End If
                 If IsNumeric(dr.Item("SOKIN5")) Then
                     ClsExcel.SetRengeValue(oeSheet, "R" & CStr(RowCnt), Format(dr.Item("SOKIN5"), "#,0")) '2007.07.26()
                     sum_s(4) = Decimal.Parse(dr.Item("SOKIN5").ToString)
                 Else
                     ClsExcel.SetRengeValue(oeSheet, "R" & CStr(RowCnt), "")
-                    sum_s(4) = CDec(0)
+                    sum_s(4) = 0D
                 End If
                 If IsNumeric(dr.Item("SOKIN6")) Then
                     ClsExcel.SetRengeValue(oeSheet, "U" & CStr(RowCnt), Format(dr.Item("SOKIN6"), "#,0")) '2007.07.26()
                     sum_s(5) = Decimal.Parse(dr.Item("SOKIN6").ToString)
                 Else
                     ClsExcel.SetRengeValue(oeSheet, "U" & CStr(RowCnt), "")
-                    sum_s(5) = CDec(0)
+                    sum_s(5) = 0D
                 End If
                 If IsNumeric(dr.Item("SOKIN7")) Then
                     ClsExcel.SetRengeValue(oeSheet, "X" & CStr(RowCnt), Format(dr.Item("SOKIN7"), "#,0")) '2007.07.26()
                     sum_s(6) = Decimal.Parse(dr.Item("SOKIN7").ToString)
                 Else
                     ClsExcel.SetRengeValue(oeSheet, "X" & CStr(RowCnt), "")
-                    sum_s(6) = CDec(0)
+                    sum_s(6) = 0D
                 End If
                 If IsNumeric(dr.Item("SOKIN8")) Then
                     ClsExcel.SetRengeValue(oeSheet, "AA" & CStr(RowCnt), Format(dr.Item("SOKIN8"), "#,0")) '2007.07.26()
                     sum_s(7) = Decimal.Parse(dr.Item("SOKIN8").ToString)
                 Else
                     ClsExcel.SetRengeValue(oeSheet, "AA" & CStr(RowCnt), "")
-                    sum_s(7) = CDec(0)
+                    sum_s(7) = 0D
                 End If
                 If IsNumeric(dr.Item("SOKIN9")) Then
                     ClsExcel.SetRengeValue(oeSheet, "AD" & CStr(RowCnt), Format(dr.Item("SOKIN9"), "#,0")) '2007.07.26()
                     sum_s(8) = Decimal.Parse(dr.Item("SOKIN9").ToString)
                 Else
                     ClsExcel.SetRengeValue(oeSheet, "AD" & CStr(RowCnt), "")
-                    sum_s(8) = CDec(0)
+                    sum_s(8) = 0D
                 End If
                 If IsNumeric(dr.Item("SOKIN10")) Then
                     ClsExcel.SetRengeValue(oeSheet, "AG" & CStr(RowCnt), Format(dr.Item("SOKIN10"), "#,0")) '2007.07.26()
                     sum_s(9) = Decimal.Parse(dr.Item("SOKIN10").ToString)
                 Else
                     ClsExcel.SetRengeValue(oeSheet, "AG" & CStr(RowCnt), "")
-                    sum_s(9) = CDec(0)
+                    sum_s(9) = 0D
                 End If
                 If IsNumeric(dr.Item("SOKIN11")) Then
                     ClsExcel.SetRengeValue(oeSheet, "AJ" & CStr(RowCnt), Format(dr.Item("SOKIN11"), "#,0")) '2007.07.26()
                     sum_s(10) = Decimal.Parse(dr.Item("SOKIN11").ToString)
                 Else
                     ClsExcel.SetRengeValue(oeSheet, "AJ" & CStr(RowCnt), "")
-                    sum_s(10) = CDec(0)
+                    sum_s(10) = 0D
                 End If
                 If IsNumeric(dr.Item("SOKIN12")) Then
                     ClsExcel.SetRengeValue(oeSheet, "AM" & CStr(RowCnt), Format(dr.Item("SOKIN12"), "#,0")) '2007.07.26()
                     sum_s(11) = Decimal.Parse(dr.Item("SOKIN12").ToString)
                 Else
                     ClsExcel.SetRengeValue(oeSheet, "AM" & CStr(RowCnt), "")
-                    sum_s(11) = CDec(0)
+                    sum_s(11) = 0D
                 End If
                 If IsNumeric(dr.Item("TOTAL")) Then
                     ClsExcel.SetRengeValue(oeSheet, "AP" & CStr(RowCnt), Format(dr.Item("TOTAL"), "#,0")) '2007.07.26()
                     sum_s(12) = Decimal.Parse(dr.Item("TOTAL").ToString)
                 Else
                     ClsExcel.SetRengeValue(oeSheet, "AP" & CStr(RowCnt), "") '2007.07.26()
-                    sum_s(12) = CDec(0) '2007.07.26()
+                    sum_s(12) = 0D '2007.07.26()
                 End If
 
                 RowCnt = RowCnt + 1
@@ -988,84 +988,84 @@ Public Class repBukkenNenkanSokinList
                     Else
                         ClsExcel.SetRengeValue(oeSheet, "B" & CStr(RowCnt), "支出合計②")
                     End If
-                    sum_i(0) = CDec(0)
+                    sum_i(0) = 0D
                     If m = 0 Then
                         ClsExcel.SetRengeValue(oeSheet, "F" & CStr(RowCnt), "")
                     Else
                         ClsExcel.SetRengeValue(oeSheet, "F" & CStr(RowCnt), 0) '2007.07.26()
-                        sum_i(0) = CDec(0)
+                        sum_i(0) = 0D
                     End If
                     If m = 0 Then
                         ClsExcel.SetRengeValue(oeSheet, "I" & CStr(RowCnt), "")
                     Else
                         ClsExcel.SetRengeValue(oeSheet, "I" & CStr(RowCnt), 0) '2007.07.26()
-                        sum_i(1) = CDec(0)
+                        sum_i(1) = 0D
                     End If
                     If m = 0 Then
                         ClsExcel.SetRengeValue(oeSheet, "L" & CStr(RowCnt), "")
                     Else
                         ClsExcel.SetRengeValue(oeSheet, "L" & CStr(RowCnt), 0) '2007.07.26()
-                        sum_i(2) = CDec(0)
+                        sum_i(2) = 0D
                     End If
                     If m = 0 Then
                         ClsExcel.SetRengeValue(oeSheet, "O" & CStr(RowCnt), "")
                     Else
                         ClsExcel.SetRengeValue(oeSheet, "O" & CStr(RowCnt), 0) '2007.07.26()
-                        sum_i(3) = CDec(0)
+                        sum_i(3) = 0D
                     End If
                     If m = 0 Then
                         ClsExcel.SetRengeValue(oeSheet, "R" & CStr(RowCnt), "")
                     Else
                         ClsExcel.SetRengeValue(oeSheet, "R" & CStr(RowCnt), 0) '2007.07.26()
-                        sum_i(4) = CDec(0)
+                        sum_i(4) = 0D
                     End If
                     If m = 0 Then
                         ClsExcel.SetRengeValue(oeSheet, "U" & CStr(RowCnt), "")
                     Else
                         ClsExcel.SetRengeValue(oeSheet, "U" & CStr(RowCnt), 0) '2007.07.26()
-                        sum_i(5) = CDec(0)
+                        sum_i(5) = 0D
                     End If
                     If m = 0 Then
                         ClsExcel.SetRengeValue(oeSheet, "X" & CStr(RowCnt), "")
                     Else
                         ClsExcel.SetRengeValue(oeSheet, "X" & CStr(RowCnt), 0) '2007.07.26()
-                        sum_i(6) = CDec(0)
+                        sum_i(6) = 0D
                     End If
                     If m = 0 Then
                         ClsExcel.SetRengeValue(oeSheet, "AA" & CStr(RowCnt), "")
                     Else
                         ClsExcel.SetRengeValue(oeSheet, "AA" & CStr(RowCnt), 0) '2007.07.26()
-                        sum_i(7) = CDec(0)
+                        sum_i(7) = 0D
                     End If
                     If m = 0 Then
                         ClsExcel.SetRengeValue(oeSheet, "AD" & CStr(RowCnt), "")
                     Else
                         ClsExcel.SetRengeValue(oeSheet, "AD" & CStr(RowCnt), 0) '2007.07.26()
-                        sum_i(8) = CDec(0)
+                        sum_i(8) = 0D
                     End If
                     If m = 0 Then
                         ClsExcel.SetRengeValue(oeSheet, "AG" & CStr(RowCnt), "")
                     Else
                         ClsExcel.SetRengeValue(oeSheet, "AG" & CStr(RowCnt), 0) '2007.07.26()
-                        sum_i(9) = CDec(0)
+                        sum_i(9) = 0D
                     End If
                     If m = 0 Then
                         ClsExcel.SetRengeValue(oeSheet, "AJ" & CStr(RowCnt), "")
                     Else
                         ClsExcel.SetRengeValue(oeSheet, "AJ" & CStr(RowCnt), 0) '2007.07.26()
-                        sum_i(10) = CDec(0)
+                        sum_i(10) = 0D
                     End If
                     If m = 0 Then
                         ClsExcel.SetRengeValue(oeSheet, "AM" & CStr(RowCnt), "")
                     Else
                         ClsExcel.SetRengeValue(oeSheet, "AM" & CStr(RowCnt), 0) '2007.07.26()
-                        sum_i(11) = CDec(0)
+                        sum_i(11) = 0D
                     End If
                     If m = 0 Then
                         ClsExcel.SetRengeValue(oeSheet, "AP" & CStr(RowCnt), "")
                     Else
                         ClsExcel.SetRengeValue(oeSheet, "AP" & CStr(RowCnt), 0) '2007.07.26()
-                        sum_i(12) = CDec(0)
+                        sum_i(12) = 0D
                     End If
                     RowCnt = RowCnt + 1
                 Next
@@ -1084,7 +1084,7 @@ Public Class repBukkenNenkanSokinList
                     '項目名
                     ClsExcel.SetRengeValue(oeSheet, "B" & CStr(RowCnt), dr.Item("NYUKIN_ITEM_MEI"))
 
-                    sum_i(0) = CDec(0)
+                    sum_i(0) = 0D
                     If IsNumeric(dr.Item("SOKIN1")) Then
                         ' Multiplying the "#,0" text by -1 makes VB convert it back to a number.
                         ' Expense cells therefore get numbers with the sign flipped, while income
@@ -1094,7 +1094,7 @@ Public Class repBukkenNenkanSokinList
 
                     Else
                         ClsExcel.SetRengeValue(oeSheet, "F" & CStr(RowCnt), "")
-                        sum_i(0) = CDec(0)
+                        sum_i(0) = 0D
                     End If
                     If IsNumeric(dr.Item("SOKIN2")) Then
                         ClsExcel.SetRengeValue(oeSheet, "I" & CStr(RowCnt), -1 * Format(dr.Item("SOKIN2"), "#,0")) '2007.07.26()
@@ -1102,7 +1102,7 @@ Public Class repBukkenNenkanSokinList
 
                     Else
                         ClsExcel.SetRengeValue(oeSheet, "I" & CStr(RowCnt), "")
-                        sum_i(1) = CDec(0)
+                        sum_i(1) = 0D
                     End If
                     If IsNumeric(dr.Item("SOKIN3")) Then
                         ClsExcel.SetRengeValue(oeSheet, "L" & CStr(RowCnt), -1 * Format(dr.Item("SOKIN3"), "#,0")) '2007.07.26()
@@ -1110,77 +1110,77 @@ Public Class repBukkenNenkanSokinList
 
                     Else
                         ClsExcel.SetRengeValue(oeSheet, "L" & CStr(RowCnt), "")
-                        sum_i(2) = CDec(0)
+                        sum_i(2) = 0D
                     End If
                     If IsNumeric(dr.Item("SOKIN4")) Then
                         ClsExcel.SetRengeValue(oeSheet, "O" & CStr(RowCnt), -1 * Format(dr.Item("SOKIN4"), "#,0")) '2007.07.26()
                         sum_i(3) = (-1) * Decimal.Parse(dr.Item("SOKIN4").ToString)
                     Else
                         ClsExcel.SetRengeValue(oeSheet, "O" & CStr(RowCnt), "")
-                        sum_i(3) = CDec(0)
+                        sum_i(3) = 0D
                     End If
                     If IsNumeric(dr.Item("SOKIN5")) Then
                         ClsExcel.SetRengeValue(oeSheet, "R" & CStr(RowCnt), -1 * Format(dr.Item("SOKIN5"), "#,0")) '2007.07.26()
                         sum_i(4) = (-1) * Decimal.Parse(dr.Item("SOKIN5").ToString)
                     Else
                         ClsExcel.SetRengeValue(oeSheet, "R" & CStr(RowCnt), "")
-                        sum_i(4) = CDec(0)
+                        sum_i(4) = 0D
                     End If
                     If IsNumeric(dr.Item("SOKIN6")) Then
                         ClsExcel.SetRengeValue(oeSheet, "U" & CStr(RowCnt), -1 * Format(dr.Item("SOKIN6"), "#,0")) '2007.07.26()
                         sum_i(5) = (-1) * Decimal.Parse(dr.Item("SOKIN6").ToString)
                     Else
                         ClsExcel.SetRengeValue(oeSheet, "U" & CStr(RowCnt), "")
-                        sum_i(5) = CDec(0)
+                        sum_i(5) = 0D
                     End If
                     If IsNumeric(dr.Item("SOKIN7")) Then
                         ClsExcel.SetRengeValue(oeSheet, "X" & CStr(RowCnt), -1 * Format(dr.Item("SOKIN7"), "#,0")) '2007.07.26()
                         sum_i(6) = (-1) * Decimal.Parse(dr.Item("SOKIN7").ToString)
                     Else
                         ClsExcel.SetRengeValue(oeSheet, "X" & CStr(RowCnt), "")
-                        sum_i(6) = CDec(0)
+                        sum_i(6) = 0D
                     End If
                     If IsNumeric(dr.Item("SOKIN8")) Then
                         ClsExcel.SetRengeValue(oeSheet, "AA" & CStr(RowCnt), -1 * Format(dr.Item("SOKIN8"), "#,0")) '2007.07.26()
                         sum_i(7) = (-1) * Decimal.Parse(dr.Item("SOKIN8").ToString)
                     Else
                         ClsExcel.SetRengeValue(oeSheet, "AA" & CStr(RowCnt), "")
-                        sum_i(7) = CDec(0)
+                        sum_i(7) = 0D
                     End If
                     If IsNumeric(dr.Item("SOKIN9")) Then
                         ClsExcel.SetRengeValue(oeSheet, "AD" & CStr(RowCnt), -1 * Format(dr.Item("SOKIN9"), "#,0")) '2007.07.26()
                         sum_i(8) = (-1) * Decimal.Parse(dr.Item("SOKIN9").ToString)
                     Else
                         ClsExcel.SetRengeValue(oeSheet, "AD" & CStr(RowCnt), "")
-                        sum_i(8) = CDec(0)
+                        sum_i(8) = 0D
                     End If
                     If IsNumeric(dr.Item("SOKIN10")) Then
                         ClsExcel.SetRengeValue(oeSheet, "AG" & CStr(RowCnt), -1 * Format(dr.Item("SOKIN10"), "#,0")) '2007.07.26()
                         sum_i(9) = (-1) * Decimal.Parse(dr.Item("SOKIN10").ToString)
                     Else
                         ClsExcel.SetRengeValue(oeSheet, "AG" & CStr(RowCnt), "")
-                        sum_i(9) = CDec(0)
+                        sum_i(9) = 0D
                     End If
                     If IsNumeric(dr.Item("SOKIN11")) Then
                         ClsExcel.SetRengeValue(oeSheet, "AJ" & CStr(RowCnt), -1 * Format(dr.Item("SOKIN11"), "#,0")) '2007.07.26()
                         sum_i(10) = (-1) * Decimal.Parse(dr.Item("SOKIN11").ToString)
                     Else
                         ClsExcel.SetRengeValue(oeSheet, "AJ" & CStr(RowCnt), "")
-                        sum_i(10) = CDec(0)
+                        sum_i(10) = 0D
                     End If
                     If IsNumeric(dr.Item("SOKIN12")) Then
                         ClsExcel.SetRengeValue(oeSheet, "AM" & CStr(RowCnt), -1 * Format(dr.Item("SOKIN12"), "#,0")) '2007.07.26()
                         sum_i(11) = (-1) * Decimal.Parse(dr.Item("SOKIN12").ToString)
                     Else
                         ClsExcel.SetRengeValue(oeSheet, "AM" & CStr(RowCnt), "")
-                        sum_i(11) = CDec(0)
+                        sum_i(11) = 0D
                     End If
                     If IsNumeric(dr.Item("TOTAL")) Then
                         ClsExcel.SetRengeValue(oeSheet, "AP" & CStr(RowCnt), -1 * Format(dr.Item("TOTAL"), "#,0")) '2007.07.26()
                         sum_i(12) = (-1) * Decimal.Parse(dr.Item("TOTAL").ToString)
                     Else
                         ClsExcel.SetRengeValue(oeSheet, "AP" & CStr(RowCnt), "")
-                        sum_i(12) = CDec(0)
+                        sum_i(12) = 0D
                     End If
                     '2007.07.26() add start
                     If i = dtShishutsu.Rows.Count - 2 And dr.Item("TOTAL") = 0 Then
