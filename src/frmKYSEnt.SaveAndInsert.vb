@@ -556,7 +556,7 @@ Partial Public Class frmKYSEnt
                 Return 9
             End If
 
-            Dim DbcmdTmeout As String = GetDBCommandTimeOutSet()
+            Dim DbcmdTimeout As String = GetDBCommandTimeOutSet()
 
             'DBコマンドオブジェクト生成
             Using dbcm As New SqlClient.SqlCommand()
@@ -571,14 +571,14 @@ Partial Public Class frmKYSEnt
                 End With
 
                 '契約者マスタ 登録処理
-                Dim flgTran As Boolean = SetKYS(dbcm, sysDate, DbcmdTmeout)
+                Dim flgTran As Boolean = SetKYS(dbcm, sysDate, DbcmdTimeout)
                 If flgTran Then
                     '契約者マスタ（口座情報） 登録処理
-                    flgTran = SetKYS_Kouza(dbcm, sysDate, DbcmdTmeout)
+                    flgTran = SetKYS_Kouza(dbcm, sysDate, DbcmdTimeout)
                 End If
                 If flgTran Then
                     '契約者マスタ（署名欄） 登録処理
-                    flgTran = SetKYS_Shougou(dbcm, sysDate, DbcmdTmeout, True)
+                    flgTran = SetKYS_Shougou(dbcm, sysDate, DbcmdTimeout, True)
                 End If
 
                 '採番の取得
@@ -597,7 +597,7 @@ Partial Public Class frmKYSEnt
 
                 '契約者保証人マスタ 登録処理
                 If flgTran Then
-                    flgTran = SetKYS_Hosho(dbcm, dbSeqNo, sysDate, DbcmdTmeout)
+                    flgTran = SetKYS_Hosho(dbcm, dbSeqNo, sysDate, DbcmdTimeout)
                 End If
 
                 If flgTran Then

@@ -24,7 +24,7 @@ Partial Public Class frmKanrizyoho
             End If
 
             ' The same timeout setting is passed to every write in this save.
-            Dim strDBTimeulttoutSet As String = GetDBCommandTimeOutSet()
+            Dim strDBTimeoutSet As String = GetDBCommandTimeOutSet()
 
             Using command As New SqlCommand
 
@@ -39,49 +39,49 @@ Partial Public Class frmKanrizyoho
 
                 '会社マスタ更新
                 If (blnResult And _blnUpdCompany) Then
-                    blnResult = UpdCompany(command, createDate, strDBTimeulttoutSet)
+                    blnResult = UpdCompany(command, createDate, strDBTimeoutSet)
                 End If
 
                 '会社口座マスタ更新
                 If (blnResult And _blnUpdBank) Then
-                    blnResult = UpdCompanyKouza(command, createDate, strDBTimeulttoutSet)
+                    blnResult = UpdCompanyKouza(command, createDate, strDBTimeoutSet)
                 End If
 
                 '消費税率マスタ更新
                 If (blnResult And _blnUpdTax) Then
-                    blnResult = UpdTax(command, createDate, strDBTimeulttoutSet)
+                    blnResult = UpdTax(command, createDate, strDBTimeoutSet)
                 End If
 
                 '請求入金見込マスタ更新（毎月）
                 If (blnResult And _blnUpdSeikyuNyukin_Maitsuki) Then
                     ' The last argument picks the pattern: 1 is monthly, 2 is at contract and 3 is
                     ' at renewal, as the section headers say.
-                    blnResult = UpdSeikyuNyukin(command, createDate, strDBTimeulttoutSet, 1)
+                    blnResult = UpdSeikyuNyukin(command, createDate, strDBTimeoutSet, 1)
                 End If
 
                 '請求入金見込マスタ更新（契約時）
                 If (blnResult And _blnUpdSeikyuNyukin_Keiyaku) Then
-                    blnResult = UpdSeikyuNyukin(command, createDate, strDBTimeulttoutSet, 2)
+                    blnResult = UpdSeikyuNyukin(command, createDate, strDBTimeoutSet, 2)
                 End If
 
                 '請求入金見込マスタ更新（更新時）
                 If (blnResult And _blnUpdSeikyuNyukin_Koshin) Then
-                    blnResult = UpdSeikyuNyukin(command, createDate, strDBTimeulttoutSet, 3)
+                    blnResult = UpdSeikyuNyukin(command, createDate, strDBTimeoutSet, 3)
                 End If
 
                 '個人入金見込マスタ更新（毎月）
                 If (blnResult And _blnUpdKojoNyukin_Maitsuki) Then
-                    blnResult = UpdKojoNyukin(command, createDate, strDBTimeulttoutSet, 1)
+                    blnResult = UpdKojoNyukin(command, createDate, strDBTimeoutSet, 1)
                 End If
 
                 '個人入金見込マスタ更新（契約時）
                 If (blnResult And _blnUpdKojoNyukin_Keiyaku) Then
-                    blnResult = UpdKojoNyukin(command, createDate, strDBTimeulttoutSet, 2)
+                    blnResult = UpdKojoNyukin(command, createDate, strDBTimeoutSet, 2)
                 End If
 
                 '個人入金見込マスタ更新（更新時）
                 If (blnResult And _blnUpdKojoNyukin_Koshin) Then
-                    blnResult = UpdKojoNyukin(command, createDate, strDBTimeulttoutSet, 3)
+                    blnResult = UpdKojoNyukin(command, createDate, strDBTimeoutSet, 3)
                 End If
 
                 If blnResult Then

@@ -131,7 +131,7 @@ Partial Public Class frmKeiyakuEnt
                                     ' instead. An empty cell makes ToString throw, which ends in
                                     ' the Catch.
                                     If Integer.Parse(dgvGyosha.Rows(i).Cells("cmbGyosha_Nyukinkubun").Value.ToString).CompareTo(1) = 0 Then
-                                        Dim _ownerSseiqSave As Decimal = -1D
+                                        Dim _ownerSeqSave As Decimal = -1D
                                         Dim _insSeqkubun As Integer = 1
                                         Dim totalAmountGyousha As Decimal = com.FncConvZeno(dgvGyosha.Rows(i).Cells("txtGyosha_Kingaku").Value) + com.FncConvZeno(dgvGyosha.Rows(i).Cells("txtGyosha_Zeigaku").Value)
                                         _Outerid += totalAmountGyousha
@@ -146,7 +146,7 @@ Partial Public Class frmKeiyakuEnt
                                             _taishoId = dicTaishDate.Values(j).Item1
                                             '業者送り作成
                                             result = com.fncGyoshaSousai(command,
-                                                           _ownerSseiqSave,
+                                                           _ownerSeqSave,
                                                            _insSeqkubun,
                                                            _taishoId,
                                                            totalAmountGyousha,
@@ -162,11 +162,11 @@ Partial Public Class frmKeiyakuEnt
 
                                         Next j
                                     Else
-                                        Dim _ownerSseiqSave As Decimal = -1D
+                                        Dim _ownerSeqSave As Decimal = -1D
                                         ' Each own-company payment row takes its own sequence from
                                         ' getPaySeq before it is inserted.
-                                        _ownerSseiqSave = getPaySeq(command)
-                                        _dt_jishaPay = setJishaPay(_ownerSseiqSave, _seq, _kyseq, dgvGyosha.Rows(i), _CreateDate, _strTimeout)
+                                        _ownerSeqSave = getPaySeq(command)
+                                        _dt_jishaPay = setJishaPay(_ownerSeqSave, _seq, _kyseq, dgvGyosha.Rows(i), _CreateDate, _strTimeout)
                                         If result = True Then result = InsJishashiharai(command, _dt_jishaPay)
                                     End If
 

@@ -373,7 +373,7 @@ Public Class frmNyukinItemAssociate
     ''' 敷金・保証金関連付情報項目の変更時刻を取得する関数
     ''' SQL処理失敗時には FALSE を返却する
     ''' </summary>
-    Private Function GetAssociateUpdateTimeData(pLstCassKbn As List(Of Integer)) As Boolean
+    Private Function GetAssociateUpdateTimeData(pLstClassKbn As List(Of Integer)) As Boolean
         Dim log As log4net.ILog = log4net.LogManager.GetLogger(MethodBase.GetCurrentMethod().Name)
         Dim mdl As New CommonFormat
         Dim msg As New CommonMsg
@@ -388,13 +388,13 @@ Public Class frmNyukinItemAssociate
             sbSql.Append("FROM (")
             ' The class list is read at positions 1 to 4 only, so it needs at least five entries.
             ' The values are integers inlined into the SQL.
-            sbSql.Append("    SELECT NYUKIN_ITEM, UPDATETIME FROM M_NYUKIN_ITEM WHERE CLASS_KBN = " & pLstCassKbn.Item(1) & " AND DFG = " & 0)
+            sbSql.Append("    SELECT NYUKIN_ITEM, UPDATETIME FROM M_NYUKIN_ITEM WHERE CLASS_KBN = " & pLstClassKbn.Item(1) & " AND DFG = " & 0)
             sbSql.Append("  UNION")
-            sbSql.Append("    SELECT NYUKIN_ITEM, UPDATETIME FROM M_NYUKIN_ITEM WHERE CLASS_KBN = " & pLstCassKbn.Item(2) & " AND DFG = " & 0)
+            sbSql.Append("    SELECT NYUKIN_ITEM, UPDATETIME FROM M_NYUKIN_ITEM WHERE CLASS_KBN = " & pLstClassKbn.Item(2) & " AND DFG = " & 0)
             sbSql.Append("  UNION")
-            sbSql.Append("    SELECT NYUKIN_ITEM, UPDATETIME FROM M_NYUKIN_ITEM WHERE CLASS_KBN = " & pLstCassKbn.Item(3) & " AND DFG = " & 0)
+            sbSql.Append("    SELECT NYUKIN_ITEM, UPDATETIME FROM M_NYUKIN_ITEM WHERE CLASS_KBN = " & pLstClassKbn.Item(3) & " AND DFG = " & 0)
             sbSql.Append("  UNION")
-            sbSql.Append("    SELECT NYUKIN_ITEM, UPDATETIME FROM M_NYUKIN_ITEM WHERE CLASS_KBN = " & pLstCassKbn.Item(4) & " AND DFG = " & 0)
+            sbSql.Append("    SELECT NYUKIN_ITEM, UPDATETIME FROM M_NYUKIN_ITEM WHERE CLASS_KBN = " & pLstClassKbn.Item(4) & " AND DFG = " & 0)
             sbSql.Append("  ) a")
 
             dtAssociate = GetDataTable(sbSql.ToString())
@@ -424,7 +424,7 @@ Public Class frmNyukinItemAssociate
     ''' <summary>
     ''' 敷金・保証金関連付け入金項目の入金項目の関連付入金項目を取得する処理
     ''' </summary>
-    Private Function GetNyukinItemAssociate(pLstCassKbn As List(Of Integer)) As Boolean
+    Private Function GetNyukinItemAssociate(pLstClassKbn As List(Of Integer)) As Boolean
         Dim log As log4net.ILog = log4net.LogManager.GetLogger(MethodBase.GetCurrentMethod().Name)
         Dim mdl As New CommonFormat
         Dim msg As New CommonMsg
@@ -433,13 +433,13 @@ Public Class frmNyukinItemAssociate
             Dim dt As New DataTable
             Dim dtAssociate As New DataTable
             Dim drAssociate As DataRow
-            sbSql.Append("SELECT a.CLASS_KBN, a.NYUKIN_ITEM, a.UPDATETIME FROM M_NYUKIN_ITEM a WHERE a.NYUKIN_ITEM_KEIYAKU = @NYUKIN_ITEM_KEIYAKU AND a.CLASS_KBN = " & pLstCassKbn.Item(1) & " AND a.DFG = " & 0 & " ")
+            sbSql.Append("SELECT a.CLASS_KBN, a.NYUKIN_ITEM, a.UPDATETIME FROM M_NYUKIN_ITEM a WHERE a.NYUKIN_ITEM_KEIYAKU = @NYUKIN_ITEM_KEIYAKU AND a.CLASS_KBN = " & pLstClassKbn.Item(1) & " AND a.DFG = " & 0 & " ")
             sbSql.Append("UNION ")
-            sbSql.Append("SELECT a.CLASS_KBN, a.NYUKIN_ITEM, a.UPDATETIME FROM M_NYUKIN_ITEM a WHERE a.NYUKIN_ITEM_KEIYAKU = @NYUKIN_ITEM_KEIYAKU AND a.CLASS_KBN = " & pLstCassKbn.Item(2) & " AND a.DFG = " & 0 & " ")
+            sbSql.Append("SELECT a.CLASS_KBN, a.NYUKIN_ITEM, a.UPDATETIME FROM M_NYUKIN_ITEM a WHERE a.NYUKIN_ITEM_KEIYAKU = @NYUKIN_ITEM_KEIYAKU AND a.CLASS_KBN = " & pLstClassKbn.Item(2) & " AND a.DFG = " & 0 & " ")
             sbSql.Append("UNION ")
-            sbSql.Append("SELECT a.CLASS_KBN, a.NYUKIN_ITEM, a.UPDATETIME FROM M_NYUKIN_ITEM a WHERE a.NYUKIN_ITEM_KEIYAKU = @NYUKIN_ITEM_KEIYAKU AND a.CLASS_KBN = " & pLstCassKbn.Item(3) & " AND a.DFG = " & 0 & " ")
+            sbSql.Append("SELECT a.CLASS_KBN, a.NYUKIN_ITEM, a.UPDATETIME FROM M_NYUKIN_ITEM a WHERE a.NYUKIN_ITEM_KEIYAKU = @NYUKIN_ITEM_KEIYAKU AND a.CLASS_KBN = " & pLstClassKbn.Item(3) & " AND a.DFG = " & 0 & " ")
             sbSql.Append("UNION ")
-            sbSql.Append("SELECT a.CLASS_KBN, a.NYUKIN_ITEM, a.UPDATETIME FROM M_NYUKIN_ITEM a WHERE a.NYUKIN_ITEM_KEIYAKU = @NYUKIN_ITEM_KEIYAKU AND a.CLASS_KBN = " & pLstCassKbn.Item(4) & " AND a.DFG = " & 0 & " ")
+            sbSql.Append("SELECT a.CLASS_KBN, a.NYUKIN_ITEM, a.UPDATETIME FROM M_NYUKIN_ITEM a WHERE a.NYUKIN_ITEM_KEIYAKU = @NYUKIN_ITEM_KEIYAKU AND a.CLASS_KBN = " & pLstClassKbn.Item(4) & " AND a.DFG = " & 0 & " ")
 
             dt = CreateParamDataTable()
             AddParamDataTable(dt, "@NYUKIN_ITEM_KEIYAKU", SqlDbType.SmallInt, _strNyukinItem)
@@ -452,7 +452,7 @@ Public Class frmNyukinItemAssociate
                 Return False
             End If
 
-            If DispAssociate(dtAssociate, pLstCassKbn) = False Then
+            If DispAssociate(dtAssociate, pLstClassKbn) = False Then
                 msg.DispMsg("E0028", _strDefaultFormText, "敷金・保証金関連付け情報の表示", "", "", "", "")
                 Return False
             End If
@@ -475,7 +475,7 @@ Public Class frmNyukinItemAssociate
     ''' <summary>
     ''' 敷金・保証金関連付け入金項目の入金項目の関連付入金項目を設定する処理
     ''' </summary>
-    Private Function DispAssociate(pDt As DataTable, pLstCassKbn As List(Of Integer)) As Boolean
+    Private Function DispAssociate(pDt As DataTable, pLstClassKbn As List(Of Integer)) As Boolean
         Dim dr As DataRow
         Dim val As String
         Dim targetCmb As Object = New Object
@@ -486,13 +486,13 @@ Public Class frmNyukinItemAssociate
 
                 ' Rows are mapped to combos by the class values at list positions 1 to 4.
                 Select Case FncConvZeno(dr.Item("CLASS_KBN"))
-                    Case pLstCassKbn.Item(1)
+                    Case pLstClassKbn.Item(1)
                         targetCmb = Me.cmbKeiyakuItem
-                    Case pLstCassKbn.Item(2)
+                    Case pLstClassKbn.Item(2)
                         targetCmb = Me.cmbUpdateItem
-                    Case pLstCassKbn.Item(3)
+                    Case pLstClassKbn.Item(3)
                         targetCmb = Me.cmbReturnItem
-                    Case pLstCassKbn.Item(4)
+                    Case pLstClassKbn.Item(4)
                         targetCmb = Me.cmbCancelItem
                 End Select
 

@@ -557,10 +557,10 @@ Partial Public Class frmRoomEnt
         Dim clsMsg As New CommonMsg
 
         Try
-            Dim rtdMsg As Integer
-            rtdMsg = clsMsg.DispMsg("Q0006", _strDefaultFormText, "所有者変更", "実行")
+            Dim rtnMsg As Integer
+            rtnMsg = clsMsg.DispMsg("Q0006", _strDefaultFormText, "所有者変更", "実行")
             ' Only Cancel stops here; any other answer proceeds.
-            If rtdMsg = MsgBoxResult.Cancel Then
+            If rtnMsg = MsgBoxResult.Cancel Then
                 Exit Sub
             End If
 

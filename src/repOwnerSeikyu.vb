@@ -148,21 +148,21 @@ Public Class repOwnerSeikyu
                     End If
                     dtSeikyu = GetOwnerSeikyu(sbSql.ToString, i)
                 End If
-                Dim rntEXCELOUT As Tuple(Of Boolean, String)
+                Dim rtnEXCELOUT As Tuple(Of Boolean, String)
                 ' dtSeikyu is overwritten for each ID and is read by EXCELOUT, HeaderDataSet and
                 ' DataSet, so it must be set before EXCELOUT is called.
                 If IsNothing(dtSeikyu) Then
                     _arrErrSeikyuIDList.Add(i)
                 Else
-                    rntEXCELOUT = EXCELOUT()
-                    If Not rntEXCELOUT.Item1 Then
+                    rtnEXCELOUT = EXCELOUT()
+                    If Not rtnEXCELOUT.Item1 Then
                         ' An empty message means HeaderDataSet or DataSet failed and already
                         ' logged it; the ID is listed and the loop continues. A non-empty message
                         ' means an exception in EXCELOUT, which ends the run.
-                        If rntEXCELOUT.Item2.Equals(String.Empty) Then
+                        If rtnEXCELOUT.Item2.Equals(String.Empty) Then
                             _arrErrSeikyuIDList.Add(i)
                         Else
-                            MessageBox.Show(rntEXCELOUT.Item2)
+                            MessageBox.Show(rtnEXCELOUT.Item2)
                             Return False
                         End If
                     End If
