@@ -969,11 +969,11 @@ Public Class frmYanushiSeikyuEnt
                 command.Transaction = tran
 
                 '採番
-                Dim ownerSeikyuDate As Decimal = -1D
+                Dim ownerSeikyuSeq As Decimal = -1D
                 ' The new ID is taken inside the transaction before any row is written; -1 reports
                 ' failure.
-                ownerSeikyuDate = Common.getOwnerSeq(command)
-                If ownerSeikyuDate = -1 Then
+                ownerSeikyuSeq = Common.getOwnerSeq(command)
+                If ownerSeikyuSeq = -1 Then
                     MessageBox.Show("採番取得エラー")
                     log.Error("採番取得エラー")
                     Return 9
@@ -996,12 +996,12 @@ Public Class frmYanushiSeikyuEnt
                 ' The header row is written before its detail row, both under the new ID.
                 If flgProc Then
                     'Sales
-                    tmpOwnerSeikyuPara = SetOwnerSeikyuPara(ownerSeikyuDate, txtKEIYAKU_ID.Text, txtKy_seq.Text, txtSEIKYU_DATE.Value.ToString, SeikyuGakuTotal, cmbSEIKYUSHO_HAKKO_FLG.SelectedIndex, createDate, strTimeout)
+                    tmpOwnerSeikyuPara = SetOwnerSeikyuPara(ownerSeikyuSeq, txtKEIYAKU_ID.Text, txtKy_seq.Text, txtSEIKYU_DATE.Value.ToString, SeikyuGakuTotal, cmbSEIKYUSHO_HAKKO_FLG.SelectedIndex, createDate, strTimeout)
                     flgProc = cmn.insOwnerSeikyu(command, tmpOwnerSeikyuPara)
                 End If
                 'DetailsSales
                 If flgProc Then
-                    tmpOwnerSeikyumPara = SetOwnerSeikyum(ownerSeikyuDate, SeikyuKbn, seikyu, tax, createDate, strTimeout)
+                    tmpOwnerSeikyumPara = SetOwnerSeikyum(ownerSeikyuSeq, SeikyuKbn, seikyu, tax, createDate, strTimeout)
                     flgProc = cmn.insOwnerSeikyum(command, tmpOwnerSeikyumPara)
                 End If
                 ' Commit only when the receivable, header and detail writes all succeeded;
@@ -1162,17 +1162,16 @@ Public Class frmYanushiSeikyuEnt
         Dim wk_date As Date = Date.Parse(Me.txtSEIKYU_MONTH.Value.Value).AddMonths(addnum)
 
         Dim num As Integer = Date.DaysInMonth(wk_date.Year, wk_date.Month)
-        ' Holds the Date written to NYUKIN_YOTEI_DATE.
-        Dim SEIKYU_GAKU_TOTAL As Date
+        Dim nyukinYoteiDate As Date
         ' The day is Seikyudate clamped to the month's length. With Seikyudate 31 and a 30-day
         ' month the date is the 30th; with Seikyudate 25 it is the 25th.
         If num.CompareTo(sCompanyInfo.Seikyudate) < 0 Then
-            SEIKYU_GAKU_TOTAL = New Date(wk_date.Year, wk_date.Month, num)
+            nyukinYoteiDate = New Date(wk_date.Year, wk_date.Month, num)
         Else
-            SEIKYU_GAKU_TOTAL = New Date(wk_date.Year, wk_date.Month, sCompanyInfo.Seikyudate)
+            nyukinYoteiDate = New Date(wk_date.Year, wk_date.Month, sCompanyInfo.Seikyudate)
         End If
 
-        row("NYUKIN_YOTEI_DATE") = SEIKYU_GAKU_TOTAL
+        row("NYUKIN_YOTEI_DATE") = nyukinYoteiDate
         row("SEIKYU_GAKU_TOTAL") = _SEIKYU_GAKU_TOTAL
         ' A new bill starts with nothing received and 入金フラグ 0, which is the state in which
         ' SaveDataCheck allows a delete.
@@ -1449,13 +1448,13 @@ Public Class frmYanushiSeikyuEnt
             Dim wk_date As Date = Date.Parse(Me.txtSEIKYU_MONTH.Value.Value).AddMonths(addnum)
 
             Dim num As Integer = Date.DaysInMonth(wk_date.Year, wk_date.Month)
-            Dim SEIKYU_GAKU_TOTAL As Date
+            Dim nyukinYoteiDate As Date
             If num.CompareTo(sCompanyInfo.Seikyudate) < 0 Then
-                SEIKYU_GAKU_TOTAL = New Date(wk_date.Year, wk_date.Month, num)
+                nyukinYoteiDate = New Date(wk_date.Year, wk_date.Month, num)
             Else
-                SEIKYU_GAKU_TOTAL = New Date(wk_date.Year, wk_date.Month, sCompanyInfo.Seikyudate)
+                nyukinYoteiDate = New Date(wk_date.Year, wk_date.Month, sCompanyInfo.Seikyudate)
             End If
-            AddParamDataTable(paramList, "@NYUKIN_YOTEI_DATE", SqlDbType.DateTime, SEIKYU_GAKU_TOTAL)
+            AddParamDataTable(paramList, "@NYUKIN_YOTEI_DATE", SqlDbType.DateTime, nyukinYoteiDate)
             AddParamDataTable(paramList, "@UPDATEID", SqlDbType.VarChar, sLoginInfo.LoginUserID)
             AddParamDataTable(paramList, "@UPDATETIME", SqlDbType.DateTime2, createDate)
 
