@@ -158,8 +158,7 @@ Partial Public Class frmKeiyakuEnt
         AddParamDataTable(paramKys, "@KBN_KIND", SqlDbType.SmallInt, 48)
         ' The ID must be numeric text; Integer.Parse throws for anything else.
         AddParamDataTable(paramKys, "@KYS_ID", SqlDbType.Int, Integer.Parse(_Kysis))
-        Dim dtKys As DataTable = GetDataTable(sbSQL.ToString, paramKys)
-        Return dtKys
+        Return GetDataTable(sbSQL.ToString, paramKys)
     End Function
 
     Public Sub txtKYS_ID_Edit(ByVal KYSMst As Object)

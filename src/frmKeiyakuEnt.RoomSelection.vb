@@ -215,8 +215,7 @@ Partial Public Class frmKeiyakuEnt
         AddParamDataTable(dtb, "@BUKKEN_ID", SqlDbType.Int, txtBukken_id.Text)
         AddParamDataTable(dtb, "@ROOM_NO", SqlDbType.NVarChar, txtRoom_no.Text)
 
-        Dim dtbResult As DataTable = GetDataTable(sbSql.ToString, dtb)
-        Return dtbResult
+        Return GetDataTable(sbSql.ToString, dtb)
     End Function
 
     Private Sub setYachinInfo()
