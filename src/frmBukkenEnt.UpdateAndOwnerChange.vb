@@ -19,7 +19,7 @@ Partial Public Class frmBukkenEnt
         ' caller's Catch as an exception.
         Try
             'パラメータ設定
-            AddParamDataTable(dt, "@BUKKEN_ID", SqlDbType.Int, CInt(seq))                  '物件ID
+            AddParamDataTable(dt, "@BUKKEN_ID", SqlDbType.Int, seq)                  '物件ID
             AddParamDataTable(dt, "@BUKKEN_NO", SqlDbType.Int, txtBUKKEN_NO.Text)          '物件NO　[physicalDeleteBukken]で一番若い物件IDに置き換える
             AddParamDataTable(dt, "@BUKKEN_MEI", SqlDbType.NVarChar, txtBUKKEN_MEI.Text)             '物件名
             AddParamDataTable(dt, "@BUKKEN_MEI_KANA", SqlDbType.NVarChar, txtBUKKEN_MEI_KANA.Text)   '物件名カナ

@@ -531,27 +531,27 @@ Public Class frmYanushiSeikyu
 		For Each ctrl As Control In Me.Controls
 			' Matching is by name substring and is case-sensitive, so Label1 to Label11 keep their
 			' captions. The "txt" match also clears the four date pickers.
-			If CType(ctrl, Control).Name.Contains("txt") Then
-				CType(ctrl, Control).Text = Nothing
+			If ctrl.Name.Contains("txt") Then
+				ctrl.Text = Nothing
 			End If
-			If CType(ctrl, Control).Name.Contains("grp") Then
+			If ctrl.Name.Contains("grp") Then
 				' Checking optALL raises CheckedChanged, which clears and disables the payee ID
 				' box.
 				Me.optALL.Checked = True
 			End If
-			If CType(ctrl, Control).Name.Contains("lbl") Then
-				CType(ctrl, Control).Text = Nothing
+			If ctrl.Name.Contains("lbl") Then
+				ctrl.Text = Nothing
 				' Every label whose name contains "lbl" was just emptied, including this hidden
 				' one, so it is put back to -1; BtnSearch_Click runs Integer.Parse on it, and an
 				' empty string would throw there.
 				Me.lblRow.Text = -1
 			End If
-			If CType(ctrl, Control).Name.Contains("cmb") Then
+			If ctrl.Name.Contains("cmb") Then
 				CType(ctrl, ComboBox).SelectedIndex = 0
-				CType(ctrl, Control).Controls.Clear()
+				ctrl.Controls.Clear()
 			End If
-			If CType(ctrl, Control).Name.Contains("dgv") Then
-				CType(ctrl, Control).Controls.Clear()
+			If ctrl.Name.Contains("dgv") Then
+				ctrl.Controls.Clear()
 			End If
 		Next
 
