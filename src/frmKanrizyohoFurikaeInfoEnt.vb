@@ -1149,7 +1149,7 @@ Public Class frmKanrizyohoFurikaeInfoEnt
 
                 ElseIf Not String.IsNullOrWhiteSpace(txtSEND_FILE_MEI.Text) _
                     AndAlso Not String.IsNullOrWhiteSpace(txtRCV_FILE_MEI.Text) _
-                    AndAlso txtSEND_FILE_MEI.Text.ToString.Equals(txtRCV_FILE_MEI.Text.ToString) Then
+                    AndAlso txtSEND_FILE_MEI.Text.Equals(txtRCV_FILE_MEI.Text) Then
 
                     frmMsg.DispMsg("E0149", _strDefaultFormText)     'ファイルを指して「送信ファイルと受信ファイルがが同じです。」を表示
                     txtRCV_FILE_MEI.Focus()

@@ -962,7 +962,7 @@ Public Class frmKoteiKoujoEnt
                     Return False
                 End If
 
-                If String.IsNullOrWhiteSpace(Me.txtBUKKEN_NO.Text.ToString) Then
+                If String.IsNullOrWhiteSpace(Me.txtBUKKEN_NO.Text) Then
                     csMsg.DispMsg("E0002", _strDefaultFormText, "物件番号")
                     Me.txtBUKKEN_NO.Focus()
                     Return False
