@@ -230,7 +230,7 @@ Partial Public Class frmBukkenEnt
 
             ' AndAlso means the send-rule query runs only when the owner class is 1. Otherwise the
             ' end date keeps whatever state DispBukken gave it.
-            If FncConvZeno(cmbOwnClassCD.SelectedValue).Equals(1) AndAlso IsExistGyomuKikanToSokinRule() Then
+            If FncConvZeno(cmbOwnClassCD.SelectedValue).Equals(1) AndAlso IsNoExistGyomuKikanToSokinRule() Then
                 ' 業務期間に紐づく送金ルールが存在するとき
                 ' オーナー終了日のラベル、テキストボックスを有効にする
                 LabelOWN_END_DATE.Enabled = True

@@ -130,10 +130,10 @@ Partial Public Class frmBukkenEnt
     End Function
 
     ''' <summary>
-    ''' Despite the name, True means no open-ended rule was found. An error returns False, the same
+    ''' True means no open-ended rule was found. An error returns False, the same
     ''' as finding one, so a failed lookup never lets the caller pass.
     ''' </summary>
-    Private Function IsExistGyomuKikanToSokinRule() As Boolean
+    Private Function IsNoExistGyomuKikanToSokinRule() As Boolean
 
         ' ***************************************************************
         ' 機能      : 物件に紐づく送金ルール情報を取得し、業務対象期間ToがNULLのレコードが存在するか確認
@@ -199,19 +199,19 @@ Partial Public Class frmBukkenEnt
 
             If _oDt.Rows.Count > 0 Then
 
-                IsExistGyomuKikanToSokinRule = False
+                IsNoExistGyomuKikanToSokinRule = False
 
             Else
 
                 '結果0件の場合
-                IsExistGyomuKikanToSokinRule = True
+                IsNoExistGyomuKikanToSokinRule = True
 
             End If
 
         Catch ex As Exception
             _msgHd.DispMsg("E0028", _strDefaultFormText, "契約に紐づく物件の送金ルール情報の業務対象期間Toの取得", , , , )
             log.Error(ex.StackTrace)
-            IsExistGyomuKikanToSokinRule = False
+            IsNoExistGyomuKikanToSokinRule = False
 
         End Try
 
