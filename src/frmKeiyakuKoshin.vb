@@ -10,7 +10,7 @@ Public Class frmKeiyakuKoshin
     Dim _strDefaultFormText As String
     Private ReadOnly _log4netLogName As String = "契約更新印刷"
     Dim _ShowKYSKensaku As Boolean = False
-    Dim intRow As Integer = -1    '_行番号
+    Dim intKeiyakuId As Integer = -1    '_契約ID
 
     'データグリッド内のCSV出力情報用バッファ
     Private _arrKeiyakuIdList As New ArrayList      '契約IDリスト
@@ -591,9 +591,9 @@ Public Class frmKeiyakuKoshin
         '行が無かったら終了(列見出しをクリック 等）
         If Me.dgvKeiyakuKoshinList.CurrentRow Is Nothing Then Exit Sub
 
-        ' intRow holds the KEIYAKU_ID of the clicked row, not a row index. It stays -1 until a row
+        ' intKeiyakuId holds the KEIYAKU_ID of the clicked row. It stays -1 until a row
         ' is clicked.
-        intRow = CInt(Me.dgvKeiyakuKoshinList.CurrentRow.Cells("colKEIYAKU_ID").Value)    '_行番号
+        intKeiyakuId = CInt(Me.dgvKeiyakuKoshinList.CurrentRow.Cells("colKEIYAKU_ID").Value)    '_契約ID
 
     End Sub
 
@@ -604,7 +604,7 @@ Public Class frmKeiyakuKoshin
     ''' <param name="e"></param>
     Private Sub dgvKeiyakuKoshinList_Sorted(ByVal sender As Object, ByVal e As EventArgs) Handles dgvKeiyakuKoshinList.Sorted
         For i = 0 To dgvKeiyakuKoshinList.Rows.Count - 1
-            If intRow = dgvKeiyakuKoshinList.Rows(i).Cells("colKEIYAKU_ID").Value Then
+            If intKeiyakuId = dgvKeiyakuKoshinList.Rows(i).Cells("colKEIYAKU_ID").Value Then
                 ' After a sort, the same lease becomes current again and the current column is
                 ' kept.
                 dgvKeiyakuKoshinList.CurrentCell = dgvKeiyakuKoshinList(dgvKeiyakuKoshinList.CurrentCell.ColumnIndex, i)

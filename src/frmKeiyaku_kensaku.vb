@@ -104,7 +104,7 @@ Public Class frmKeiyaku_kensaku
     ''' <summary>
     ''' 行番号を保持する変数
     ''' </summary>
-    Dim intRow As Integer
+    Dim intKeiyakuId As Integer
 
     ''' <summary>
     ''' メッセージ用フォーム名
@@ -752,9 +752,9 @@ Public Class frmKeiyaku_kensaku
     ''' <param name="e"></param>
     Private Sub dgvKeiyakuList_CellClick(sender As Object, e As DataGridViewCellEventArgs) Handles dgvKeiyakuList.CellClick
         If dgvKeiyakuList.CurrentRow IsNot Nothing Then
-            ' Despite its name, intRow holds the KEIYAKU_ID of the clicked row, not a row index.
+            ' intKeiyakuId holds the KEIYAKU_ID of the clicked row.
             ' Its initial value is 0.
-            intRow = dgvKeiyakuList.CurrentRow.Cells(colKEIYAKU_ID.Name).Value
+            intKeiyakuId = dgvKeiyakuList.CurrentRow.Cells(colKEIYAKU_ID.Name).Value
         End If
     End Sub
 
@@ -767,7 +767,7 @@ Public Class frmKeiyaku_kensaku
         ' After a sort, the row with the remembered KEIYAKU_ID becomes current again, and the
         ' first match wins. If no row matches, the current cell stays where the sort left it.
         For i As Integer = 0 To dgvKeiyakuList.Rows.Count - 1
-            If intRow = dgvKeiyakuList.Rows(i).Cells(colKEIYAKU_ID.Name).Value Then
+            If intKeiyakuId = dgvKeiyakuList.Rows(i).Cells(colKEIYAKU_ID.Name).Value Then
                 dgvKeiyakuList.CurrentCell = dgvKeiyakuList(0, i)
                 Return
             End If
