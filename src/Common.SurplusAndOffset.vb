@@ -275,7 +275,7 @@ Partial Public Class Common
 
 
             'マイナスがなくなるまでデータを作成
-            Dim intSubKin As Decimal = 0
+            Dim decSubKin As Decimal = 0
 
             ' _wKingaku only moves toward zero. MISHU is above 0 by the WHERE clause, so each pass
             ' either adds a positive amount or sets it to 0, and the loop always ends.
@@ -325,20 +325,20 @@ Partial Public Class Common
                     Exit Do
                 End If
 
-                intSubKin = 0D
+                decSubKin = 0D
 
                 'プラスよりマイナスが同額 or 大きい場合
                 If System.Math.Abs(_wKingaku) >= DtSousai.Rows(0)("MISHU") Then
 
                     ' For example, _wKingaku -1500 against MISHU 1000 books 1000 and leaves -500.
                     ' On the next pass, against MISHU 800, it books 500 and leaves 0.
-                    intSubKin = CDec(DtSousai.Rows(0)("MISHU"))
+                    decSubKin = CDec(DtSousai.Rows(0)("MISHU"))
 
                     _wKingaku = _wKingaku + DtSousai.Rows(0)("MISHU")    '入金額 - 未収額
 
                 Else
 
-                    intSubKin = System.Math.Abs(_wKingaku)
+                    decSubKin = System.Math.Abs(_wKingaku)
 
                     _wKingaku = 0D                     '入金額 - 入金額
 
@@ -346,10 +346,10 @@ Partial Public Class Common
 
                 'マイナス請求分の入金データを作成
                 If blnRet = True Then
-                    ' The negative line gets -intSubKin and the positive line gets +intSubKin,
+                    ' The negative line gets -decSubKin and the positive line gets +decSubKin,
                     ' both with kind 6. The pair nets to zero across the invoice.
                     dtNyukinmIns = setNyukinmPara(seq, wRow, _SEIKYU_ID, _SEQ_NO,
-                                        6, CDec(-intSubKin), "", _createDate, _strTimeout)
+                                        6, CDec(-decSubKin), "", _createDate, _strTimeout)
 
                     blnRet = insNyukinm(command, dtNyukinmIns)
                 End If
@@ -370,7 +370,7 @@ Partial Public Class Common
 
                 'マイナス請求分と同額の横線した金額を作成
                 If blnRet = True Then
-                    dtNyukinmIns = setNyukinmPara(seq, wRow, DtSousai.Rows(0)("SEIKYU_ID"), DtSousai.Rows(0)("SEQ_NO"), 6, intSubKin, "", _createDate, _strTimeout)
+                    dtNyukinmIns = setNyukinmPara(seq, wRow, DtSousai.Rows(0)("SEIKYU_ID"), DtSousai.Rows(0)("SEQ_NO"), 6, decSubKin, "", _createDate, _strTimeout)
                     blnRet = insNyukinm(command, dtNyukinmIns)
                 End If
 
@@ -577,20 +577,20 @@ Partial Public Class Common
                     _NyknId = getSeq_Nyukin(command)
                 End If
 
-                Dim intSubKin As Decimal
-                intSubKin = 0D
+                Dim decSubKin As Decimal
+                decSubKin = 0D
                 'プラスよりマイナスが同額 or 大きい場合
                 If System.Math.Abs(_wKingaku) >= DtSousai.Rows(0)("MISHU") Then
-                    intSubKin = CDec(DtSousai.Rows(0)("MISHU"))
+                    decSubKin = CDec(DtSousai.Rows(0)("MISHU"))
                     _wKingaku = _wKingaku - DtSousai.Rows(0)("MISHU")    '入金額 - 未収額
                 Else
-                    intSubKin = System.Math.Abs(_wKingaku)
+                    decSubKin = System.Math.Abs(_wKingaku)
                     _wKingaku = 0D                     '入金額 - 入金額
                 End If
 
                 '相殺分の入金データを作成
                 dtNyukinmIns = setNyukinmPara(_NyknId, _NyknSeq, _SEIKYU_ID, DtSousai.Rows(0)("SEQ_NO"),
-                                              98, intSubKin, "", _createDate, _strTimeout)
+                                              98, decSubKin, "", _createDate, _strTimeout)
                 blnRet = insNyukinm(command, dtNyukinmIns)
 
                 If blnRet = True Then
