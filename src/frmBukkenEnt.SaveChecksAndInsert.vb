@@ -145,15 +145,15 @@ Partial Public Class frmBukkenEnt
                 If intMode = 2 Then
                     '共同所有の場合
                     If cmbOwnClassCD.SelectedValue = 1 Then
-                        Dim dtmDate As Long = clsFormat.CNGLong(txtOWN_START_DATE.Value)
+                        Dim lngDate As Long = clsFormat.CNGLong(txtOWN_START_DATE.Value)
 
                         '所有終了日が入力されている場合、所有開始日 ≦ 所有終了日チェック
                         If Not String.IsNullOrWhiteSpace(txtOWN_END_DATE.Text) Then
-                            Dim dtmEndDATE As Long = clsFormat.CNGLong(txtOWN_END_DATE.Value)
+                            Dim lngEndDATE As Long = clsFormat.CNGLong(txtOWN_END_DATE.Value)
                             ' Equal dates pass; only a start date later than the end date is
                             ' rejected. Both dates are turned into Long by CNGLong and compared as
                             ' numbers.
-                            If dtmDate > dtmEndDATE Then
+                            If lngDate > lngEndDATE Then
                                 '[所有開始日]は[所有終了日]より小さい日にしてください。 
                                 clsMsg.DispMsg("E0004", _strDefaultFormText, "所有開始日", "所有終了日")
                                 tabMain.SelectedTab = tabKeiyaku
@@ -173,12 +173,12 @@ Partial Public Class frmBukkenEnt
                         Else
                             If txtKASHINUSHI_ID.Text.Equals(_ownKashinushiID.ToString) AndAlso txtOWNER_ID.Text.Equals(_ownOwnerID.ToString) Then
                                 '所有終了日が入力されてないと変更不可
-                                Dim dtmOldDate As Long = clsFormat.CNGLong(dgvBukkenOwnList.Rows(0).Cells("colOWN_START_DATE").Value)
+                                Dim lngOldDate As Long = clsFormat.CNGLong(dgvBukkenOwnList.Rows(0).Cells("colOWN_START_DATE").Value)
                                 ' The start date may be changed only while that row has no end
                                 ' date. Once an end date is stored, the start date must equal the
                                 ' stored one.
                                 If Not String.IsNullOrWhiteSpace(dgvBukkenOwnList.Rows(0).Cells("colOWN_END_DATE").Value.ToString) Then
-                                    If Not dtmDate.Equals(dtmOldDate) Then
+                                    If Not lngDate.Equals(lngOldDate) Then
                                         '[]について登録されている[]は変更できません。 
                                         '[]から[]へ変更して下さい。
                                         clsMsg.DispMsg("E0034", _strDefaultFormText, "既に所有終了日が登録されている貸主、所有者について", "所有開始日を変更")
