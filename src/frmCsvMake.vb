@@ -161,11 +161,11 @@ Public Class frmCsvMake
     Next
 
     ' 設定当月,振替依頼日:操作日付(当月)
-    Dim strFirstDayOfThisMonth As DateTime
+    Dim dtmFirstDayOfThisMonth As DateTime
     ' After all text is cleared, only the month picker gets a default: the first day of the
     ' current month. The closing date and request date stay empty.
-    strFirstDayOfThisMonth = New DateTime(DateTime.Today.Year, DateTime.Today.Month, 1)
-    Me.txtSeikyutsuki.Value = strFirstDayOfThisMonth
+    dtmFirstDayOfThisMonth = New DateTime(DateTime.Today.Year, DateTime.Today.Month, 1)
+    Me.txtSeikyutsuki.Value = dtmFirstDayOfThisMonth
     btnCsv.Enabled = False
     btnSeikyuM.Enabled = False
     btnSakusei.Enabled = False
@@ -716,9 +716,9 @@ Public Class frmCsvMake
     ' The value is snapped to day 1. Setting Value fires this handler again, but the second pass
     ' sets the same date, so the calls stop.
     If Not IsNothing(txtSeikyutsuki.Value) Then
-      Dim dtValue As DateTime = DateTime.Parse(txtSeikyutsuki.Value.Value)
-      Dim strSetDate As DateTime = New DateTime(dtValue.Year, dtValue.Month, 1)
-      Me.txtSeikyutsuki.Value = strSetDate
+      Dim dtmValue As DateTime = DateTime.Parse(txtSeikyutsuki.Value.Value)
+      Dim dtmSetDate As DateTime = New DateTime(dtmValue.Year, dtmValue.Month, 1)
+      Me.txtSeikyutsuki.Value = dtmSetDate
     End If
 
   End Sub
