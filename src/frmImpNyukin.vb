@@ -802,8 +802,8 @@ ex:
 
     Private Function GetNyukinDateText(strMonth As String, strDay As String) As String
         Dim strDate As String = DateTime.Now.ToString("yyyy") & "/" & strMonth.ToString.PadLeft(2, "0") & "/" & strDay.ToString.PadLeft(2, "0")
-        Dim dtWork As DateTime
-        If DateTime.TryParse(strDate, dtWork) AndAlso dtWork > DateTime.Today Then
+        Dim dtmWork As DateTime
+        If DateTime.TryParse(strDate, dtmWork) AndAlso dtmWork > DateTime.Today Then
             strDate = DateTime.Now.AddYears(-1).ToString("yyyy") & strDate.Substring(4)
         End If
         Return strDate
@@ -849,16 +849,16 @@ ex:
 
             ' データをすべて読み込む
             Dim lstRows()() As String = Nothing
-            Dim lngCount As Integer = 0
+            Dim intLineCount As Integer = 0
             ' A file with no lines leaves lstRows as Nothing, so the function returns Nothing, not
             ' an empty array. It also returns Nothing after showing a read error.
             While Not colFld.EndOfData
                 ' 1行読込
                 Dim lstData() As String = colFld.ReadFields()
                 ' 配列を再定義し、読み込んだ値を格納
-                ReDim Preserve lstRows(lngCount)
-                lstRows(lngCount) = lstData
-                lngCount += 1
+                ReDim Preserve lstRows(intLineCount)
+                lstRows(intLineCount) = lstData
+                intLineCount += 1
             End While
 
             ' 戻り値をセット
