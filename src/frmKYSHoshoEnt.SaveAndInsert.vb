@@ -313,7 +313,7 @@ Partial Public Class frmKYSHoshoEnt
             Dim comLogic As New Common
             ' The server time is read once, so CREATEDATE and UPDATETIME of the new row are
             ' identical.
-            Dim strDBSvrDate As Date = comLogic.GetDateTime()
+            Dim dtmDBSvrDate As Date = comLogic.GetDateTime()
 
             If ConnectionSet(Nothing) = False Then Return 9
 
@@ -337,7 +337,7 @@ Partial Public Class frmKYSHoshoEnt
                 End If
 
                 '保証人マスタの処理
-                If SetKYS_Hosho(command, seq, strDBSvrDate, strTimeout) = False Then
+                If SetKYS_Hosho(command, seq, dtmDBSvrDate, strTimeout) = False Then
                     '処理終了（トランザクションロールバック）
                     trn.Rollback()
                     Return 9
