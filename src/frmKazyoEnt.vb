@@ -1032,7 +1032,7 @@ Public Class frmKazyoEnt
             Dim myObj As New Common
             Dim strQueryTimeout As String
 
-            Dim dtWHENS As DateTime = myObj.GetDateTime()
+            Dim dtmWHENS As DateTime = myObj.GetDateTime()
 
             'DB接続
             If Not ConnectionSet(Nothing) Then
@@ -1047,17 +1047,17 @@ Public Class frmKazyoEnt
                 cmd.Transaction = cnttran
 
                 '採番
-                Dim lngID As Decimal = Decimal.Parse(CStr(-1))
+                Dim decID As Decimal = Decimal.Parse(CStr(-1))
 
-                lngID = getSeq(cmd)
-                If lngID = -1 Then   '採番エラー
+                decID = getSeq(cmd)
+                If decID = -1 Then   '採番エラー
                     MessageBox.Show("採番取得エラー")
                     Logger.Error("採番取得エラー")
                     Return 9
                 End If
 
                 '過剰金登録
-                If SetSurplus(cmd, dtWHENS, strQueryTimeout, lngID) Then
+                If SetSurplus(cmd, dtmWHENS, strQueryTimeout, decID) Then
                     cnttran.Commit()
                 Else
                     cnttran.Rollback()
@@ -1217,9 +1217,9 @@ Public Class frmKazyoEnt
             Dim myObj As New Common
             Dim strQueryTimeout As String
 
-            Dim dtWHENS As DateTime = myObj.GetDateTime()
+            Dim dtmWHENS As DateTime = myObj.GetDateTime()
 
-            Dim lngSURPLUS_ID As Decimal = Decimal.Parse(_SURPLUS_ID)
+            Dim decSURPLUS_ID As Decimal = Decimal.Parse(_SURPLUS_ID)
 
             'DB接続
             If Not ConnectionSet(Nothing) Then
@@ -1238,7 +1238,7 @@ Public Class frmKazyoEnt
 
                 '過剰金を更新
                 If bolRet Then
-                    bolRet = UpdSurplus(cmd, dtWHENS, strQueryTimeout, lngSURPLUS_ID)
+                    bolRet = UpdSurplus(cmd, dtmWHENS, strQueryTimeout, decSURPLUS_ID)
                 End If
 
                 If bolRet Then
