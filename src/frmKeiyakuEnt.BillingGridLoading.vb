@@ -22,7 +22,7 @@ Partial Public Class frmKeiyakuEnt
             Dim param As DataTable = New DataTable()
             Dim dt As DataTable = New DataTable()
             ' This starts at 0, so an empty result shows "0" in the total label.
-            Dim dblTougetsuGoukeiGaku As Decimal
+            Dim decTougetsuGoukeiGaku As Decimal
             sql = getKeiyakuSeikyu_Tougetsu_SQL()
 
             param = CreateParamDataTable()
@@ -40,77 +40,77 @@ Partial Public Class frmKeiyakuEnt
             ' loop relies on.
             dgvTougetsu.Rows.Clear()
 
-            For lngIndex As Integer = 0 To dt.Rows.Count - 1 Step 1
+            For intRowIndex As Integer = 0 To dt.Rows.Count - 1 Step 1
                 dgvTougetsu.Rows.Add()
-                dgvTougetsu.Rows(lngIndex).Cells("cmbTougetsu_Nyukin").Value = dt.Rows(lngIndex).Item("NYUKIN_ITEM").ToString()
-                dgvTougetsu.Rows(lngIndex).Cells("txtTougetsu_Seikyugaku").Value = dt.Rows(lngIndex).Item("SEIKYU_GAKU")
-                dgvTougetsu.Rows(lngIndex).Cells("hidTougetsu_Seikyugaku").Value = dt.Rows(lngIndex).Item("BASE_SEIKYU_GAKU")
-                dgvTougetsu.Rows(lngIndex).Cells("cmbTougetsu_Zeikubun").Value = dt.Rows(lngIndex).Item("TAX_KBN")
-                dgvTougetsu.Rows(lngIndex).Cells("cmbTougetsu_Zeiritsu").Value = dt.Rows(lngIndex).Item("TAX_RATE")
+                dgvTougetsu.Rows(intRowIndex).Cells("cmbTougetsu_Nyukin").Value = dt.Rows(intRowIndex).Item("NYUKIN_ITEM").ToString()
+                dgvTougetsu.Rows(intRowIndex).Cells("txtTougetsu_Seikyugaku").Value = dt.Rows(intRowIndex).Item("SEIKYU_GAKU")
+                dgvTougetsu.Rows(intRowIndex).Cells("hidTougetsu_Seikyugaku").Value = dt.Rows(intRowIndex).Item("BASE_SEIKYU_GAKU")
+                dgvTougetsu.Rows(intRowIndex).Cells("cmbTougetsu_Zeikubun").Value = dt.Rows(intRowIndex).Item("TAX_KBN")
+                dgvTougetsu.Rows(intRowIndex).Cells("cmbTougetsu_Zeiritsu").Value = dt.Rows(intRowIndex).Item("TAX_RATE")
 
-                dgvTougetsu.Rows(lngIndex).Cells("txtTougetsu_Zeigaku").Value = dt.Rows(lngIndex).Item("TAX_GAKU")
-                dgvTougetsu.Rows(lngIndex).Cells("hidTougetsu_Zeigaku").Value = dt.Rows(lngIndex).Item("BASE_TAX_GAKU")
-                dgvTougetsu.Rows(lngIndex).Cells("cmbTougetsu_Nyukinkubun").Value = dt.Rows(lngIndex).Item("NYUKIN_KBN")
-                dgvTougetsu.Rows(lngIndex).Cells("cmbTougetsu_Seikyutsuki").Value = dt.Rows(lngIndex).Item("SEIKYU_MONTH_KBN")
-                dgvTougetsu.Rows(lngIndex).Cells("txtTougetsu_Seikyu").Value = dt.Rows(lngIndex).Item("SEIKYUSAKI_ID").ToString()
-                dgvTougetsu.Rows(lngIndex).Cells("txtTougetsu_Seikyusaki").Value = dt.Rows(lngIndex).Item("KYS_MEI")
+                dgvTougetsu.Rows(intRowIndex).Cells("txtTougetsu_Zeigaku").Value = dt.Rows(intRowIndex).Item("TAX_GAKU")
+                dgvTougetsu.Rows(intRowIndex).Cells("hidTougetsu_Zeigaku").Value = dt.Rows(intRowIndex).Item("BASE_TAX_GAKU")
+                dgvTougetsu.Rows(intRowIndex).Cells("cmbTougetsu_Nyukinkubun").Value = dt.Rows(intRowIndex).Item("NYUKIN_KBN")
+                dgvTougetsu.Rows(intRowIndex).Cells("cmbTougetsu_Seikyutsuki").Value = dt.Rows(intRowIndex).Item("SEIKYU_MONTH_KBN")
+                dgvTougetsu.Rows(intRowIndex).Cells("txtTougetsu_Seikyu").Value = dt.Rows(intRowIndex).Item("SEIKYUSAKI_ID").ToString()
+                dgvTougetsu.Rows(intRowIndex).Cells("txtTougetsu_Seikyusaki").Value = dt.Rows(intRowIndex).Item("KYS_MEI")
 
-                dgvTougetsu.Rows(lngIndex).Cells("txtTougetsu_Freerent_tekiyokbn").Value = dt.Rows(lngIndex).Item("FREERENT_TEKIYOKBN")
+                dgvTougetsu.Rows(intRowIndex).Cells("txtTougetsu_Freerent_tekiyokbn").Value = dt.Rows(intRowIndex).Item("FREERENT_TEKIYOKBN")
 
 
                 ' A flag of 0 locks all five free-rent cells. Any other flag locks only the start
                 ' date and leaves the end date, amounts and memo editable.
-                If FncConvZeno(dt.Rows(lngIndex).Item("FREERENT_TEKIYOKBN")).Equals(0) Then
+                If FncConvZeno(dt.Rows(intRowIndex).Item("FREERENT_TEKIYOKBN")).Equals(0) Then
                     '日付以外非活性
-                    dgvTougetsu.Rows(lngIndex).Cells("txtTougetsu_Freerent_from").ReadOnly = True
-                    dgvTougetsu.Rows(lngIndex).Cells("txtTougetsu_Freerent_to").ReadOnly = True
-                    dgvTougetsu.Rows(lngIndex).Cells("txtTougetsu_Freerent_seikyugaku").ReadOnly = True
-                    dgvTougetsu.Rows(lngIndex).Cells("txtTougetsu_Freerent_tekiyougaku").ReadOnly = True
-                    dgvTougetsu.Rows(lngIndex).Cells("txtTougetsu_Freerent_biko").ReadOnly = True
+                    dgvTougetsu.Rows(intRowIndex).Cells("txtTougetsu_Freerent_from").ReadOnly = True
+                    dgvTougetsu.Rows(intRowIndex).Cells("txtTougetsu_Freerent_to").ReadOnly = True
+                    dgvTougetsu.Rows(intRowIndex).Cells("txtTougetsu_Freerent_seikyugaku").ReadOnly = True
+                    dgvTougetsu.Rows(intRowIndex).Cells("txtTougetsu_Freerent_tekiyougaku").ReadOnly = True
+                    dgvTougetsu.Rows(intRowIndex).Cells("txtTougetsu_Freerent_biko").ReadOnly = True
 
                 Else
-                    dgvTougetsu.Rows(lngIndex).Cells("txtTougetsu_Freerent_from").ReadOnly = True
+                    dgvTougetsu.Rows(intRowIndex).Cells("txtTougetsu_Freerent_from").ReadOnly = True
 
                 End If
 
                 ' ReadOnly only blocks user edits, so locked cells can still be written here. A
                 ' null FREERENT_FROM becomes "", which the check below treats as having no free
                 ' rent.
-                dgvTougetsu.Rows(lngIndex).Cells("txtTougetsu_Freerent_from").Value = dt.Rows(lngIndex).Item("FREERENT_FROM").ToString()
-                dgvTougetsu.Rows(lngIndex).Cells("txtTougetsu_Freerent_to").Value = dt.Rows(lngIndex).Item("FREERENT_TO").ToString()
+                dgvTougetsu.Rows(intRowIndex).Cells("txtTougetsu_Freerent_from").Value = dt.Rows(intRowIndex).Item("FREERENT_FROM").ToString()
+                dgvTougetsu.Rows(intRowIndex).Cells("txtTougetsu_Freerent_to").Value = dt.Rows(intRowIndex).Item("FREERENT_TO").ToString()
 
-                dgvTougetsu.Rows(lngIndex).Cells("txtTougetsu_Freerent_seikyugaku").Value = dt.Rows(lngIndex).Item("FREERENT_SEIKYUGAKU")
-                dgvTougetsu.Rows(lngIndex).Cells("txtTougetsu_Freerent_tekiyougaku").Value = dt.Rows(lngIndex).Item("FREERENT_TEKIYOUGAKU")
-                dgvTougetsu.Rows(lngIndex).Cells("txtTougetsu_Freerent_biko").Value = dt.Rows(lngIndex).Item("FREE_BIKO").ToString()
+                dgvTougetsu.Rows(intRowIndex).Cells("txtTougetsu_Freerent_seikyugaku").Value = dt.Rows(intRowIndex).Item("FREERENT_SEIKYUGAKU")
+                dgvTougetsu.Rows(intRowIndex).Cells("txtTougetsu_Freerent_tekiyougaku").Value = dt.Rows(intRowIndex).Item("FREERENT_TEKIYOUGAKU")
+                dgvTougetsu.Rows(intRowIndex).Cells("txtTougetsu_Freerent_biko").Value = dt.Rows(intRowIndex).Item("FREE_BIKO").ToString()
 
 
                 'フリーレントエリアに値があれば、適用額再計算を行う
-                If Not String.IsNullOrWhiteSpace(dgvTougetsu.Rows(lngIndex).Cells("txtTougetsu_Freerent_from").Value) Then
+                If Not String.IsNullOrWhiteSpace(dgvTougetsu.Rows(intRowIndex).Cells("txtTougetsu_Freerent_from").Value) Then
 
                     ' This runs only after all of this row's free-rent cells have been filled from
                     ' the query.
-                    calc_dgvTougetsu_FreeRent_tekiyou(lngIndex)
+                    calc_dgvTougetsu_FreeRent_tekiyou(intRowIndex)
 
                 End If
 
 
                 '月間合計額の計算は以下
-                dblTougetsuGoukeiGaku = dblTougetsuGoukeiGaku + com.FncConvZeno(dt.Rows(lngIndex).Item("SEIKYU_GAKU")) _
-                                                              + com.FncConvZeno(dt.Rows(lngIndex).Item("TAX_GAKU"))
+                decTougetsuGoukeiGaku = decTougetsuGoukeiGaku + com.FncConvZeno(dt.Rows(intRowIndex).Item("SEIKYU_GAKU")) _
+                                                              + com.FncConvZeno(dt.Rows(intRowIndex).Item("TAX_GAKU"))
 
                 ' Columns are addressed by position here: the value in cell 2 decides whether
                 ' cells 3 and 4 can be edited. 0 or 1 locks both, 3 unlocks only cell 4, and any
                 ' other value unlocks both. Reordering the grid's columns changes which cells this
                 ' affects.
-                If FncConvZeno(dgvTougetsu.Rows(lngIndex).Cells(2).Value).Equals(0) Or FncConvZeno(dgvTougetsu.Rows(lngIndex).Cells(2).Value).Equals(1) Then
-                    dgvTougetsu.Rows(lngIndex).Cells(3).ReadOnly = True
-                    dgvTougetsu.Rows(lngIndex).Cells(4).ReadOnly = True
-                ElseIf FncConvZeno(dgvTougetsu.Rows(lngIndex).Cells(2).Value).Equals(3) Then
-                    dgvTougetsu.Rows(lngIndex).Cells(4).ReadOnly = False
-                    dgvTougetsu.Rows(lngIndex).Cells(3).ReadOnly = True
+                If FncConvZeno(dgvTougetsu.Rows(intRowIndex).Cells(2).Value).Equals(0) Or FncConvZeno(dgvTougetsu.Rows(intRowIndex).Cells(2).Value).Equals(1) Then
+                    dgvTougetsu.Rows(intRowIndex).Cells(3).ReadOnly = True
+                    dgvTougetsu.Rows(intRowIndex).Cells(4).ReadOnly = True
+                ElseIf FncConvZeno(dgvTougetsu.Rows(intRowIndex).Cells(2).Value).Equals(3) Then
+                    dgvTougetsu.Rows(intRowIndex).Cells(4).ReadOnly = False
+                    dgvTougetsu.Rows(intRowIndex).Cells(3).ReadOnly = True
                 Else
-                    dgvTougetsu.Rows(lngIndex).Cells(3).ReadOnly = False
-                    dgvTougetsu.Rows(lngIndex).Cells(4).ReadOnly = False
+                    dgvTougetsu.Rows(intRowIndex).Cells(3).ReadOnly = False
+                    dgvTougetsu.Rows(intRowIndex).Cells(4).ReadOnly = False
                 End If
 
             Next
@@ -118,7 +118,7 @@ Partial Public Class frmKeiyakuEnt
             ' The total adds the query's amount and tax, not the grid cells, so the free-rent
             ' recalculation does not change it. For example, rows of 100000+10000 and 5000+500
             ' show "115,500". Fractions are rounded away, so 1234.4 shows "1,234".
-            lblMaitsuki_Tougetsu_Goukei.Text = Format(dblTougetsuGoukeiGaku, "#,0")
+            lblMaitsuki_Tougetsu_Goukei.Text = Format(decTougetsuGoukeiGaku, "#,0")
 
 
             ' The cursor is restored on both the success and error paths, so any new Return must
@@ -155,7 +155,7 @@ Partial Public Class frmKeiyakuEnt
             Dim sql As New System.Text.StringBuilder()
             Dim param As DataTable = New DataTable()
             Dim dt As DataTable = New DataTable()
-            Dim dblKeiyakushaGoukeiGaku As Decimal
+            Dim decKeiyakushaGoukeiGaku As Decimal
             sql = getKeiyakuSeikyu_SQL()
 
             param = CreateParamDataTable()
@@ -181,45 +181,45 @@ Partial Public Class frmKeiyakuEnt
             ' dgvKeiyaku is emptied as well and is not refilled by this method.
             dgvKeiyaku.Rows.Clear()
 
-            For lngIndex As Integer = 0 To dt.Rows.Count - 1 Step 1
+            For intRowIndex As Integer = 0 To dt.Rows.Count - 1 Step 1
                 dgvKeiyakusha.Rows.Add()
-                dgvKeiyakusha.Rows(lngIndex).Cells("cmbKeiyakusha_Nyukin").Value = dt.Rows(lngIndex).Item("NYUKIN_ITEM").ToString()
-                dgvKeiyakusha.Rows(lngIndex).Cells("txtKeiyakusha_Seikyugaku").Value = dt.Rows(lngIndex).Item("SEIKYU_GAKU")
+                dgvKeiyakusha.Rows(intRowIndex).Cells("cmbKeiyakusha_Nyukin").Value = dt.Rows(intRowIndex).Item("NYUKIN_ITEM").ToString()
+                dgvKeiyakusha.Rows(intRowIndex).Cells("txtKeiyakusha_Seikyugaku").Value = dt.Rows(intRowIndex).Item("SEIKYU_GAKU")
 
-                dgvKeiyakusha.Rows(lngIndex).Cells("cmbKeiyakusha_Zeikubun").Value = dt.Rows(lngIndex).Item("TAX_KBN")
-                dgvKeiyakusha.Rows(lngIndex).Cells("cmbKeiyakusha_Zeiritsu").Value = dt.Rows(lngIndex).Item("TAX_RATE")
+                dgvKeiyakusha.Rows(intRowIndex).Cells("cmbKeiyakusha_Zeikubun").Value = dt.Rows(intRowIndex).Item("TAX_KBN")
+                dgvKeiyakusha.Rows(intRowIndex).Cells("cmbKeiyakusha_Zeiritsu").Value = dt.Rows(intRowIndex).Item("TAX_RATE")
 
-                dgvKeiyakusha.Rows(lngIndex).Cells("txtKeiyakusha_Zeigaku").Value = dt.Rows(lngIndex).Item("TAX_GAKU")
-                dgvKeiyakusha.Rows(lngIndex).Cells("cmbKeiyakusha_Nyukinkubun").Value = dt.Rows(lngIndex).Item("NYUKIN_KBN")
-                dgvKeiyakusha.Rows(lngIndex).Cells("cmbKeiyakusha_Seikyutsuki").Value = dt.Rows(lngIndex).Item("SEIKYU_MONTH_KBN")
-                dgvKeiyakusha.Rows(lngIndex).Cells("txtKeiyakusha_Tsuki").Value = dt.Rows(lngIndex).Item("MONTH_CNT")
+                dgvKeiyakusha.Rows(intRowIndex).Cells("txtKeiyakusha_Zeigaku").Value = dt.Rows(intRowIndex).Item("TAX_GAKU")
+                dgvKeiyakusha.Rows(intRowIndex).Cells("cmbKeiyakusha_Nyukinkubun").Value = dt.Rows(intRowIndex).Item("NYUKIN_KBN")
+                dgvKeiyakusha.Rows(intRowIndex).Cells("cmbKeiyakusha_Seikyutsuki").Value = dt.Rows(intRowIndex).Item("SEIKYU_MONTH_KBN")
+                dgvKeiyakusha.Rows(intRowIndex).Cells("txtKeiyakusha_Tsuki").Value = dt.Rows(intRowIndex).Item("MONTH_CNT")
 
-                dgvKeiyakusha.Rows(lngIndex).Cells("txtKeiyakusha_Seikyu").Value = dt.Rows(lngIndex).Item("SEIKYUSAKI_ID").ToString()
-                dgvKeiyakusha.Rows(lngIndex).Cells("txtKeiyakusha_Seikyusakimei").Value = dt.Rows(lngIndex).Item("KYS_MEI")
-                dgvKeiyakusha.Rows(lngIndex).Cells("chkKeiyakusha_Azukari").Value = IIf(com.FncConvZeno(dt.Rows(lngIndex).Item("DEPOSIT_FLG")) = 0, False, True)
-                dgvKeiyakusha.Rows(lngIndex).Cells("cmbKeiyakusha_Azukari").Value = dt.Rows(lngIndex).Item("DEPOSIT_KBN")
-                dgvKeiyakusha.Rows(lngIndex).Cells("txtKeiyakusha_Biko").Value = dt.Rows(lngIndex).Item("BIKO")
+                dgvKeiyakusha.Rows(intRowIndex).Cells("txtKeiyakusha_Seikyu").Value = dt.Rows(intRowIndex).Item("SEIKYUSAKI_ID").ToString()
+                dgvKeiyakusha.Rows(intRowIndex).Cells("txtKeiyakusha_Seikyusakimei").Value = dt.Rows(intRowIndex).Item("KYS_MEI")
+                dgvKeiyakusha.Rows(intRowIndex).Cells("chkKeiyakusha_Azukari").Value = IIf(com.FncConvZeno(dt.Rows(intRowIndex).Item("DEPOSIT_FLG")) = 0, False, True)
+                dgvKeiyakusha.Rows(intRowIndex).Cells("cmbKeiyakusha_Azukari").Value = dt.Rows(intRowIndex).Item("DEPOSIT_KBN")
+                dgvKeiyakusha.Rows(intRowIndex).Cells("txtKeiyakusha_Biko").Value = dt.Rows(intRowIndex).Item("BIKO")
 
                 '月間合計額の計算は以下
-                dblKeiyakushaGoukeiGaku = dblKeiyakushaGoukeiGaku + com.FncConvZeno(dt.Rows(lngIndex).Item("SEIKYU_GAKU")) _
-                                                                  + com.FncConvZeno(dt.Rows(lngIndex).Item("TAX_GAKU"))
+                decKeiyakushaGoukeiGaku = decKeiyakushaGoukeiGaku + com.FncConvZeno(dt.Rows(intRowIndex).Item("SEIKYU_GAKU")) _
+                                                                  + com.FncConvZeno(dt.Rows(intRowIndex).Item("TAX_GAKU"))
 
                 ' This uses the same positional rule as the current-month grid: 0 or 1 locks cells
                 ' 3 and 4, 3 unlocks only cell 4, and anything else unlocks both.
-                If FncConvZeno(dgvKeiyakusha.Rows(lngIndex).Cells(2).Value).Equals(0) Or FncConvZeno(dgvKeiyakusha.Rows(lngIndex).Cells(2).Value).Equals(1) Then
-                    dgvKeiyakusha.Rows(lngIndex).Cells(3).ReadOnly = True
-                    dgvKeiyakusha.Rows(lngIndex).Cells(4).ReadOnly = True
-                ElseIf FncConvZeno(dgvKeiyakusha.Rows(lngIndex).Cells(2).Value).Equals(3) Then
-                    dgvKeiyakusha.Rows(lngIndex).Cells(4).ReadOnly = False
-                    dgvKeiyakusha.Rows(lngIndex).Cells(3).ReadOnly = True
+                If FncConvZeno(dgvKeiyakusha.Rows(intRowIndex).Cells(2).Value).Equals(0) Or FncConvZeno(dgvKeiyakusha.Rows(intRowIndex).Cells(2).Value).Equals(1) Then
+                    dgvKeiyakusha.Rows(intRowIndex).Cells(3).ReadOnly = True
+                    dgvKeiyakusha.Rows(intRowIndex).Cells(4).ReadOnly = True
+                ElseIf FncConvZeno(dgvKeiyakusha.Rows(intRowIndex).Cells(2).Value).Equals(3) Then
+                    dgvKeiyakusha.Rows(intRowIndex).Cells(4).ReadOnly = False
+                    dgvKeiyakusha.Rows(intRowIndex).Cells(3).ReadOnly = True
                 Else
-                    dgvKeiyakusha.Rows(lngIndex).Cells(3).ReadOnly = False
-                    dgvKeiyakusha.Rows(lngIndex).Cells(4).ReadOnly = False
+                    dgvKeiyakusha.Rows(intRowIndex).Cells(3).ReadOnly = False
+                    dgvKeiyakusha.Rows(intRowIndex).Cells(4).ReadOnly = False
                 End If
             Next
 
             ' If no rows are returned, this shows "0".
-            lblKeiyaku_Keiyakusha_Goukei.Text = Format(dblKeiyakushaGoukeiGaku, "#,0")
+            lblKeiyaku_Keiyakusha_Goukei.Text = Format(decKeiyakushaGoukeiGaku, "#,0")
 
 
             Cursor.Current = System.Windows.Forms.Cursors.Default
@@ -252,7 +252,7 @@ Partial Public Class frmKeiyakuEnt
             Dim sql As New System.Text.StringBuilder()
             Dim param As DataTable = New DataTable()
             Dim dt As DataTable = New DataTable()
-            Dim dblGyoushaGoukeiGaku As Decimal
+            Dim decGyoushaGoukeiGaku As Decimal
             sql = getKeiyakuSeikyu_Gyosha_SQL()
 
             param = CreateParamDataTable()
@@ -268,43 +268,43 @@ Partial Public Class frmKeiyakuEnt
 
             dgvGyosha.Rows.Clear()
 
-            For lngIndex As Integer = 0 To dt.Rows.Count - 1 Step 1
+            For intRowIndex As Integer = 0 To dt.Rows.Count - 1 Step 1
                 dgvGyosha.Rows.Add()
-                dgvGyosha.Rows(lngIndex).Cells("cmbGyosha_Nyukin").Value = dt.Rows(lngIndex).Item("NYUKIN_ITEM").ToString()
-                dgvGyosha.Rows(lngIndex).Cells("txtGyosha_Kingaku").Value = dt.Rows(lngIndex).Item("SEIKYU_GAKU")
+                dgvGyosha.Rows(intRowIndex).Cells("cmbGyosha_Nyukin").Value = dt.Rows(intRowIndex).Item("NYUKIN_ITEM").ToString()
+                dgvGyosha.Rows(intRowIndex).Cells("txtGyosha_Kingaku").Value = dt.Rows(intRowIndex).Item("SEIKYU_GAKU")
 
-                dgvGyosha.Rows(lngIndex).Cells("cmbGyosha_Zeikubun").Value = dt.Rows(lngIndex).Item("TAX_KBN")
+                dgvGyosha.Rows(intRowIndex).Cells("cmbGyosha_Zeikubun").Value = dt.Rows(intRowIndex).Item("TAX_KBN")
 
-                dgvGyosha.Rows(lngIndex).Cells("cmbGyosha_Zeiritsu").Value = dt.Rows(lngIndex).Item("TAX_RATE")
+                dgvGyosha.Rows(intRowIndex).Cells("cmbGyosha_Zeiritsu").Value = dt.Rows(intRowIndex).Item("TAX_RATE")
 
-                dgvGyosha.Rows(lngIndex).Cells("txtGyosha_Zeigaku").Value = dt.Rows(lngIndex).Item("TAX_GAKU")
-                dgvGyosha.Rows(lngIndex).Cells("cmbGyosha_Nyukinkubun").Value = dt.Rows(lngIndex).Item("NYUKIN_KBN")
+                dgvGyosha.Rows(intRowIndex).Cells("txtGyosha_Zeigaku").Value = dt.Rows(intRowIndex).Item("TAX_GAKU")
+                dgvGyosha.Rows(intRowIndex).Cells("cmbGyosha_Nyukinkubun").Value = dt.Rows(intRowIndex).Item("NYUKIN_KBN")
                 ' SEIKYU_EXEC_DATE is assigned without ToString, so a null stays DBNull in the
                 ' cell instead of becoming "".
-                dgvGyosha.Rows(lngIndex).Cells("txtGyosha_Jikkou").Value = dt.Rows(lngIndex).Item("SEIKYU_EXEC_DATE")
+                dgvGyosha.Rows(intRowIndex).Cells("txtGyosha_Jikkou").Value = dt.Rows(intRowIndex).Item("SEIKYU_EXEC_DATE")
 
-                dgvGyosha.Rows(lngIndex).Cells("txtGyosha_Shiharai").Value = dt.Rows(lngIndex).Item("SEIKYUSAKI_ID").ToString()
-                dgvGyosha.Rows(lngIndex).Cells("txtGyosha_Shiharaisaki").Value = dt.Rows(lngIndex).Item("KYS_MEI")
+                dgvGyosha.Rows(intRowIndex).Cells("txtGyosha_Shiharai").Value = dt.Rows(intRowIndex).Item("SEIKYUSAKI_ID").ToString()
+                dgvGyosha.Rows(intRowIndex).Cells("txtGyosha_Shiharaisaki").Value = dt.Rows(intRowIndex).Item("KYS_MEI")
 
                 '月間合計額の計算は以下
-                dblGyoushaGoukeiGaku = dblGyoushaGoukeiGaku + com.FncConvZeno(dt.Rows(lngIndex).Item("SEIKYU_GAKU")) _
-                                                            + com.FncConvZeno(dt.Rows(lngIndex).Item("TAX_GAKU"))
+                decGyoushaGoukeiGaku = decGyoushaGoukeiGaku + com.FncConvZeno(dt.Rows(intRowIndex).Item("SEIKYU_GAKU")) _
+                                                            + com.FncConvZeno(dt.Rows(intRowIndex).Item("TAX_GAKU"))
 
                 ' This uses the same positional rule: 0 or 1 locks cells 3 and 4, 3 unlocks only
                 ' cell 4, and anything else unlocks both.
-                If FncConvZeno(dgvGyosha.Rows(lngIndex).Cells(2).Value).Equals(0) Or FncConvZeno(dgvGyosha.Rows(lngIndex).Cells(2).Value).Equals(1) Then
-                    dgvGyosha.Rows(lngIndex).Cells(3).ReadOnly = True
-                    dgvGyosha.Rows(lngIndex).Cells(4).ReadOnly = True
-                ElseIf FncConvZeno(dgvGyosha.Rows(lngIndex).Cells(2).Value).Equals(3) Then
-                    dgvGyosha.Rows(lngIndex).Cells(4).ReadOnly = False
-                    dgvGyosha.Rows(lngIndex).Cells(3).ReadOnly = True
+                If FncConvZeno(dgvGyosha.Rows(intRowIndex).Cells(2).Value).Equals(0) Or FncConvZeno(dgvGyosha.Rows(intRowIndex).Cells(2).Value).Equals(1) Then
+                    dgvGyosha.Rows(intRowIndex).Cells(3).ReadOnly = True
+                    dgvGyosha.Rows(intRowIndex).Cells(4).ReadOnly = True
+                ElseIf FncConvZeno(dgvGyosha.Rows(intRowIndex).Cells(2).Value).Equals(3) Then
+                    dgvGyosha.Rows(intRowIndex).Cells(4).ReadOnly = False
+                    dgvGyosha.Rows(intRowIndex).Cells(3).ReadOnly = True
                 Else
-                    dgvGyosha.Rows(lngIndex).Cells(3).ReadOnly = False
-                    dgvGyosha.Rows(lngIndex).Cells(4).ReadOnly = False
+                    dgvGyosha.Rows(intRowIndex).Cells(3).ReadOnly = False
+                    dgvGyosha.Rows(intRowIndex).Cells(4).ReadOnly = False
                 End If
             Next
 
-            lblKeiyaku_Gyosha_Goukei.Text = Format(dblGyoushaGoukeiGaku, "#,0")
+            lblKeiyaku_Gyosha_Goukei.Text = Format(decGyoushaGoukeiGaku, "#,0")
 
 
             Cursor.Current = System.Windows.Forms.Cursors.Default
@@ -334,7 +334,7 @@ Partial Public Class frmKeiyakuEnt
             Dim sql As New System.Text.StringBuilder()
             Dim param As DataTable = New DataTable()
             Dim dt As DataTable = New DataTable()
-            Dim dblJikaiSheet_Goukei As Decimal
+            Dim decJikaiSheet_Goukei As Decimal
             sql = getKeiyakuSeikyuNext_SQL()
 
             param = CreateParamDataTable()
@@ -352,44 +352,44 @@ Partial Public Class frmKeiyakuEnt
             ' dgvKoshin is emptied as well and is not refilled by this method.
             dgvKoshin.Rows.Clear()
 
-            For lngIndex As Integer = 0 To dt.Rows.Count - 1 Step 1
+            For intRowIndex As Integer = 0 To dt.Rows.Count - 1 Step 1
                 dgvJikai.Rows.Add()
-                dgvJikai.Rows(lngIndex).Cells("cmbJikai_Nyukin").Value = dt.Rows(lngIndex).Item("NYUKIN_ITEM").ToString()
-                dgvJikai.Rows(lngIndex).Cells("txtJikai_Seikyugaku").Value = dt.Rows(lngIndex).Item("SEIKYU_GAKU")
+                dgvJikai.Rows(intRowIndex).Cells("cmbJikai_Nyukin").Value = dt.Rows(intRowIndex).Item("NYUKIN_ITEM").ToString()
+                dgvJikai.Rows(intRowIndex).Cells("txtJikai_Seikyugaku").Value = dt.Rows(intRowIndex).Item("SEIKYU_GAKU")
 
-                dgvJikai.Rows(lngIndex).Cells("cmbJikai_Zeikubun").Value = dt.Rows(lngIndex).Item("TAX_KBN")
+                dgvJikai.Rows(intRowIndex).Cells("cmbJikai_Zeikubun").Value = dt.Rows(intRowIndex).Item("TAX_KBN")
 
-                dgvJikai.Rows(lngIndex).Cells("cmbJikai_Zeiritsu").Value = dt.Rows(lngIndex).Item("TAX_RATE")
+                dgvJikai.Rows(intRowIndex).Cells("cmbJikai_Zeiritsu").Value = dt.Rows(intRowIndex).Item("TAX_RATE")
 
-                dgvJikai.Rows(lngIndex).Cells("txtJikai_Zeigaku").Value = dt.Rows(lngIndex).Item("TAX_GAKU")
-                dgvJikai.Rows(lngIndex).Cells("cmbJikai_Nyukinkubun").Value = dt.Rows(lngIndex).Item("NYUKIN_KBN")
-                dgvJikai.Rows(lngIndex).Cells("cmbJikai_Seikyutsuki").Value = dt.Rows(lngIndex).Item("SEIKYU_MONTH_KBN")
-                dgvJikai.Rows(lngIndex).Cells("txtJikai_Tsuki").Value = dt.Rows(lngIndex).Item("MONTH_CNT")
+                dgvJikai.Rows(intRowIndex).Cells("txtJikai_Zeigaku").Value = dt.Rows(intRowIndex).Item("TAX_GAKU")
+                dgvJikai.Rows(intRowIndex).Cells("cmbJikai_Nyukinkubun").Value = dt.Rows(intRowIndex).Item("NYUKIN_KBN")
+                dgvJikai.Rows(intRowIndex).Cells("cmbJikai_Seikyutsuki").Value = dt.Rows(intRowIndex).Item("SEIKYU_MONTH_KBN")
+                dgvJikai.Rows(intRowIndex).Cells("txtJikai_Tsuki").Value = dt.Rows(intRowIndex).Item("MONTH_CNT")
 
-                dgvJikai.Rows(lngIndex).Cells("txtJikai_Seikyu").Value = dt.Rows(lngIndex).Item("SEIKYUSAKI_ID").ToString()
-                dgvJikai.Rows(lngIndex).Cells("txtJikai_Seikyusaki").Value = dt.Rows(lngIndex).Item("KYS_MEI")
+                dgvJikai.Rows(intRowIndex).Cells("txtJikai_Seikyu").Value = dt.Rows(intRowIndex).Item("SEIKYUSAKI_ID").ToString()
+                dgvJikai.Rows(intRowIndex).Cells("txtJikai_Seikyusaki").Value = dt.Rows(intRowIndex).Item("KYS_MEI")
 
                 '月間合計額の計算は以下
-                dblJikaiSheet_Goukei = dblJikaiSheet_Goukei + com.FncConvZeno(dt.Rows(lngIndex).Item("SEIKYU_GAKU")) _
-                                                            + com.FncConvZeno(dt.Rows(lngIndex).Item("TAX_GAKU"))
+                decJikaiSheet_Goukei = decJikaiSheet_Goukei + com.FncConvZeno(dt.Rows(intRowIndex).Item("SEIKYU_GAKU")) _
+                                                            + com.FncConvZeno(dt.Rows(intRowIndex).Item("TAX_GAKU"))
 
                 ' This uses the same positional rule as the other three grids for cells 2, 3 and
                 ' 4.
-                If FncConvZeno(dgvJikai.Rows(lngIndex).Cells(2).Value).Equals(0) Or FncConvZeno(dgvJikai.Rows(lngIndex).Cells(2).Value).Equals(1) Then
-                    dgvJikai.Rows(lngIndex).Cells(3).ReadOnly = True
-                    dgvJikai.Rows(lngIndex).Cells(4).ReadOnly = True
-                ElseIf FncConvZeno(dgvJikai.Rows(lngIndex).Cells(2).Value).Equals(3) Then
-                    dgvJikai.Rows(lngIndex).Cells(4).ReadOnly = False
-                    dgvJikai.Rows(lngIndex).Cells(3).ReadOnly = True
+                If FncConvZeno(dgvJikai.Rows(intRowIndex).Cells(2).Value).Equals(0) Or FncConvZeno(dgvJikai.Rows(intRowIndex).Cells(2).Value).Equals(1) Then
+                    dgvJikai.Rows(intRowIndex).Cells(3).ReadOnly = True
+                    dgvJikai.Rows(intRowIndex).Cells(4).ReadOnly = True
+                ElseIf FncConvZeno(dgvJikai.Rows(intRowIndex).Cells(2).Value).Equals(3) Then
+                    dgvJikai.Rows(intRowIndex).Cells(4).ReadOnly = False
+                    dgvJikai.Rows(intRowIndex).Cells(3).ReadOnly = True
                 Else
-                    dgvJikai.Rows(lngIndex).Cells(3).ReadOnly = False
-                    dgvJikai.Rows(lngIndex).Cells(4).ReadOnly = False
+                    dgvJikai.Rows(intRowIndex).Cells(3).ReadOnly = False
+                    dgvJikai.Rows(intRowIndex).Cells(4).ReadOnly = False
                 End If
             Next
 
             ' This is the query's amount plus tax over all rows, formatted with thousands
             ' separators and no decimals.
-            lblJikai_Goukei.Text = Format(dblJikaiSheet_Goukei, "#,0")
+            lblJikai_Goukei.Text = Format(decJikaiSheet_Goukei, "#,0")
 
 
             Cursor.Current = System.Windows.Forms.Cursors.Default

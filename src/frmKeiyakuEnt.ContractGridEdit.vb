@@ -146,10 +146,10 @@ Partial Public Class frmKeiyakuEnt
         Dim decWork As Decimal
 
         ' 新規行を除いた最終行まで繰り返し処理
-        For lngRow As Integer = 0 To dgvKeiyakusha.Rows.Count - 2
-            decWork += com.FncConvZeno(dgvKeiyakusha.Rows(lngRow).Cells("txtKeiyakusha_Seikyugaku").Value) +
-                com.FncConvZeno(dgvKeiyakusha.Rows(lngRow).Cells("txtKeiyakusha_Zeigaku").Value)
-        Next lngRow
+        For intRowIndex As Integer = 0 To dgvKeiyakusha.Rows.Count - 2
+            decWork += com.FncConvZeno(dgvKeiyakusha.Rows(intRowIndex).Cells("txtKeiyakusha_Seikyugaku").Value) +
+                com.FncConvZeno(dgvKeiyakusha.Rows(intRowIndex).Cells("txtKeiyakusha_Zeigaku").Value)
+        Next intRowIndex
 
         ' "#,0" rounds to whole units with thousands separators, e.g. 1234567.6 shows as
         ' 1,234,568.
@@ -268,10 +268,10 @@ Partial Public Class frmKeiyakuEnt
         Dim decWork As Decimal
 
         ' 新規行を除いた最終行まで繰り返し処理
-        For lngRow As Integer = 0 To dgvGyosha.Rows.Count - 2
-            decWork += com.FncConvZeno(dgvGyosha.Rows(lngRow).Cells("txtGyosha_Kingaku").Value) +
-                com.FncConvZeno(dgvGyosha.Rows(lngRow).Cells("txtGyosha_Zeigaku").Value)
-        Next lngRow
+        For intRowIndex As Integer = 0 To dgvGyosha.Rows.Count - 2
+            decWork += com.FncConvZeno(dgvGyosha.Rows(intRowIndex).Cells("txtGyosha_Kingaku").Value) +
+                com.FncConvZeno(dgvGyosha.Rows(intRowIndex).Cells("txtGyosha_Zeigaku").Value)
+        Next intRowIndex
 
         lblKeiyaku_Gyosha_Goukei.Text = Format(decWork, "#,0")
     End Sub
