@@ -271,7 +271,7 @@ Partial Public Class frmKeiyakuEnt
 
         ' One timestamp is taken up front and passed to every insert, so all rows of this renewal
         ' share the same creation time.
-        Dim _strCreateDate As DateTime = _cmn.GetDateTime
+        Dim _dtmCreateDate As DateTime = _cmn.GetDateTime
 
         Dim _blnResult As Boolean = True
 
@@ -308,76 +308,76 @@ Partial Public Class frmKeiyakuEnt
                     ' and passed to every insert so all rows of this renewal share it.
                     Dim _KYseq As Integer = Integer.Parse(txtKySeq.Text) + 1  'KYseqを+1
                     '契約の追加
-                    If _blnResult = True Then _blnResult = insKeiyaku(cmdDB, txtKeiyaku_id.Text, _KYseq, Integer.Parse(txtKyRenewSeq.Text) + 1, 1, _strCreateDate, _strTimeout)
+                    If _blnResult = True Then _blnResult = insKeiyaku(cmdDB, txtKeiyaku_id.Text, _KYseq, Integer.Parse(txtKyRenewSeq.Text) + 1, 1, _dtmCreateDate, _strTimeout)
 
                     '契約履歴の追加
-                    If _blnResult = True Then _blnResult = insKeiyakuRireki(cmdDB, txtKeiyaku_id.Text, _KYseq, _strCreateDate, _strTimeout)
+                    If _blnResult = True Then _blnResult = insKeiyakuRireki(cmdDB, txtKeiyaku_id.Text, _KYseq, _dtmCreateDate, _strTimeout)
 
                     '契約賃借の追加
-                    If _blnResult = True Then _blnResult = insKeiyakuChinshaku(cmdDB, txtKeiyaku_id.Text, _KYseq, _strCreateDate, _strTimeout)
+                    If _blnResult = True Then _blnResult = insKeiyakuChinshaku(cmdDB, txtKeiyaku_id.Text, _KYseq, _dtmCreateDate, _strTimeout)
 
                     ' Each step runs only while every earlier step has returned True. After the
                     ' first False the remaining steps are skipped and everything is rolled back
                     ' below. Unpaid future billing is removed before the new billing is built from
                     ' the new period.
-                    If _blnResult = True Then _blnResult = insKeiyakuSeikyu_Yokutsuki_Jikai(cmdDB, txtKeiyaku_id.Text, _KYseq, _strCreateDate, _strTimeout)
+                    If _blnResult = True Then _blnResult = insKeiyakuSeikyu_Yokutsuki_Jikai(cmdDB, txtKeiyaku_id.Text, _KYseq, _dtmCreateDate, _strTimeout)
 
-                    If _blnResult = True Then _blnResult = insKeiyakuSeikyu_Tougetsu_Jikai(cmdDB, txtKeiyaku_id.Text, _KYseq, _strCreateDate, _strTimeout)
+                    If _blnResult = True Then _blnResult = insKeiyakuSeikyu_Tougetsu_Jikai(cmdDB, txtKeiyaku_id.Text, _KYseq, _dtmCreateDate, _strTimeout)
 
-                    If _blnResult = True Then _blnResult = insKeiyakuSeikyu_Keiyakusha_Jikai(cmdDB, txtKeiyaku_id.Text, _KYseq, _strCreateDate, _strTimeout)
+                    If _blnResult = True Then _blnResult = insKeiyakuSeikyu_Keiyakusha_Jikai(cmdDB, txtKeiyaku_id.Text, _KYseq, _dtmCreateDate, _strTimeout)
 
-                    If _blnResult = True Then _blnResult = insKeiyakuSeikyu_Gyosha(cmdDB, txtKeiyaku_id.Text, _KYseq, _strCreateDate, _strTimeout)
+                    If _blnResult = True Then _blnResult = insKeiyakuSeikyu_Gyosha(cmdDB, txtKeiyaku_id.Text, _KYseq, _dtmCreateDate, _strTimeout)
 
                     '契約請求次回の追加
-                    If _blnResult = True Then _blnResult = insKeiyakuSeikyu_Jikai(cmdDB, txtKeiyaku_id.Text, _KYseq, _strCreateDate, _strTimeout)
+                    If _blnResult = True Then _blnResult = insKeiyakuSeikyu_Jikai(cmdDB, txtKeiyaku_id.Text, _KYseq, _dtmCreateDate, _strTimeout)
 
                     '契約請求次回毎月の追加
-                    If _blnResult = True Then _blnResult = insKeiyakuSeikyu_JikaiMaitsuki(cmdDB, txtKeiyaku_id.Text, _KYseq, _strCreateDate, _strTimeout)
+                    If _blnResult = True Then _blnResult = insKeiyakuSeikyu_JikaiMaitsuki(cmdDB, txtKeiyaku_id.Text, _KYseq, _dtmCreateDate, _strTimeout)
 
                     'T_SOKIN
-                    If _blnResult = True Then _blnResult = insSokin(cmdDB, txtKeiyaku_id.Text, _KYseq, _strCreateDate, _strTimeout)
+                    If _blnResult = True Then _blnResult = insSokin(cmdDB, txtKeiyaku_id.Text, _KYseq, _dtmCreateDate, _strTimeout)
 
                     'T_SOKIN 旧　※適用開始日が変わった場合
                     If _blnResult = True Then
                         ' Old remittance rows are updated only when the start date differs from
                         ' the value held when the screen loaded.
                         If _strBeforedtpKaishiDate <> dtpKaishiDate.Value Then
-                            _blnResult = upSokin_Old(cmdDB, _strCreateDate, _strTimeout)
+                            _blnResult = upSokin_Old(cmdDB, _dtmCreateDate, _strTimeout)
                         End If
                     End If
                     ' Designated-account remittance rows are written only while the checkbox is
                     ' on.
                     If chkShitei_koza_sokin_kbn.Checked = True Then
                         'T_SOKIN_SOKINSAKI
-                        If _blnResult = True Then _blnResult = insSokin_Sokinsaki(cmdDB, txtKeiyaku_id.Text, _KYseq, _strCreateDate, _strTimeout)
+                        If _blnResult = True Then _blnResult = insSokin_Sokinsaki(cmdDB, txtKeiyaku_id.Text, _KYseq, _dtmCreateDate, _strTimeout)
                     End If
                     'T_SOKINM 毎月
-                    If _blnResult = True Then _blnResult = insSokin_Maitsuki(cmdDB, txtKeiyaku_id.Text, _KYseq, _strCreateDate, _strTimeout, dgvMaitsuki)
+                    If _blnResult = True Then _blnResult = insSokin_Maitsuki(cmdDB, txtKeiyaku_id.Text, _KYseq, _dtmCreateDate, _strTimeout, dgvMaitsuki)
 
                     'T_SOKINM
-                    If _blnResult = True Then _blnResult = insSokin_Maitsuki(cmdDB, txtKeiyaku_id.Text, _KYseq, _strCreateDate, _strTimeout, dgvKeiyaku)
+                    If _blnResult = True Then _blnResult = insSokin_Maitsuki(cmdDB, txtKeiyaku_id.Text, _KYseq, _dtmCreateDate, _strTimeout, dgvKeiyaku)
 
                     'T_SOKINM 1センテンスで改定分の処理もやる
-                    If _blnResult = True Then _blnResult = insSokin_Maitsuki(cmdDB, txtKeiyaku_id.Text, _KYseq, _strCreateDate, _strTimeout, dgvKoshin)
+                    If _blnResult = True Then _blnResult = insSokin_Maitsuki(cmdDB, txtKeiyaku_id.Text, _KYseq, _dtmCreateDate, _strTimeout, dgvKoshin)
 
                     'T_SOKINM_KOUJO
-                    If _blnResult = True Then _blnResult = insSokin_Maitsuki_Koujo(cmdDB, txtKeiyaku_id.Text, _KYseq, _strCreateDate, _strTimeout, dgvMaitsuki_koujo, 1)
+                    If _blnResult = True Then _blnResult = insSokin_Maitsuki_Koujo(cmdDB, txtKeiyaku_id.Text, _KYseq, _dtmCreateDate, _strTimeout, dgvMaitsuki_koujo, 1)
 
                     'T_SOKINM_KOUJO
-                    If _blnResult = True Then _blnResult = insSokin_Maitsuki_Koujo(cmdDB, txtKeiyaku_id.Text, _KYseq, _strCreateDate, _strTimeout, dgvKeiyaku_koujo, 2)
+                    If _blnResult = True Then _blnResult = insSokin_Maitsuki_Koujo(cmdDB, txtKeiyaku_id.Text, _KYseq, _dtmCreateDate, _strTimeout, dgvKeiyaku_koujo, 2)
 
                     'T_SOKINM_KOUJO
-                    If _blnResult = True Then _blnResult = insSokin_Maitsuki_Koujo(cmdDB, txtKeiyaku_id.Text, _KYseq, _strCreateDate, _strTimeout, dgvKoshin_koujo, 3)
+                    If _blnResult = True Then _blnResult = insSokin_Maitsuki_Koujo(cmdDB, txtKeiyaku_id.Text, _KYseq, _dtmCreateDate, _strTimeout, dgvKoshin_koujo, 3)
 
                     '売上削除（月次更新済みで残っているのを削除する）
                     If _blnResult = True Then _blnResult = delSeikyu_koshin(cmdDB, _strTimeout)
 
                     '売上取得
-                    If _blnResult = True Then _blnResult = makeSeikyu_Cycle_Renew(cmdDB, txtKeiyaku_id.Text, _KYseq, _strCreateDate, _strTimeout,
+                    If _blnResult = True Then _blnResult = makeSeikyu_Cycle_Renew(cmdDB, txtKeiyaku_id.Text, _KYseq, _dtmCreateDate, _strTimeout,
                                              Format(txtKeiyaku_kikan_from.Value, "yyyy/MM/01"), Format(txtKeiyaku_kikan_to.Value, "yyyy/MM/01"))
 
                     '売上（更新2）
-                    If _blnResult = True Then _blnResult = insSeikyu_koshin(cmdDB, txtKeiyaku_id.Text, _KYseq, _strCreateDate, _strTimeout)
+                    If _blnResult = True Then _blnResult = insSeikyu_koshin(cmdDB, txtKeiyaku_id.Text, _KYseq, _dtmCreateDate, _strTimeout)
                 End If
 
                 ' The transaction commits only when every step returned True. Any False rolls back
@@ -410,7 +410,7 @@ Partial Public Class frmKeiyakuEnt
         Dim _Log As ILog = LogManager.GetLogger(
             System.Reflection.MethodBase.GetCurrentMethod().Name
             )
-        Dim intRet As Boolean = True
+        Dim blnRetVal As Boolean = True
         Try
             Dim sql As New StringBuilder
             'データを取得
@@ -430,9 +430,9 @@ Partial Public Class frmKeiyakuEnt
                 End If
 
                 '請求月の消し込み明細の削除
-                If intRet = True Then intRet = com.delSeikyum(command, dtResult.Rows(intLp).Item("SEIKYU_ID"), _strTimeout)
+                If blnRetVal = True Then blnRetVal = com.delSeikyum(command, dtResult.Rows(intLp).Item("SEIKYU_ID"), _strTimeout)
                 '請求月の削除
-                If intRet = True Then intRet = com.delSeikyu(command, dtResult.Rows(intLp).Item("SEIKYU_ID"), _strTimeout)
+                If blnRetVal = True Then blnRetVal = com.delSeikyu(command, dtResult.Rows(intLp).Item("SEIKYU_ID"), _strTimeout)
             Next
         Catch ex As Exception
             'エラー
@@ -440,7 +440,7 @@ Partial Public Class frmKeiyakuEnt
             _Log.Error(ex.StackTrace)
             Return False
         End Try
-        Return intRet
+        Return blnRetVal
     End Function
     ''' <summary>
     ''' T_SEIKYU請求データの取得（改定の月次更新用）
@@ -645,8 +645,8 @@ Partial Public Class frmKeiyakuEnt
         ' The start date is snapped to the 1st of its month, so the 15th becomes the 1st of the
         ' same month. Assigning a different Value raises this event again from inside this
         ' handler, and that nested call finds the day already set to 1.
-        Dim _dtGet As New DateTime(dtpKaishiDate.Value.Year, dtpKaishiDate.Value.Month, 1)
-        dtpKaishiDate.Value = _dtGet
+        Dim _dtmGet As New DateTime(dtpKaishiDate.Value.Year, dtpKaishiDate.Value.Month, 1)
+        dtpKaishiDate.Value = _dtmGet
         If intMode = 2 Then
             setGyomu()
         End If
