@@ -43,7 +43,7 @@ Partial Public Class frmKeiyakuEnt
 
             ' With an empty grid nothing is inserted and True is returned.
             If dgvJikaiMaitsuki.Rows.Count > 0 Then
-                Dim strSeikyubi As Date
+                Dim dtmSeikyubi As Date
 
                 Dim NyukinKey As Integer
                 Dim chkResult As Tuple(Of Boolean, Decimal, Integer, Decimal, Boolean)
@@ -56,7 +56,7 @@ Partial Public Class frmKeiyakuEnt
                 While wDate <= _tDate
                     ' The billing-month setting of the first grid row applies to every row of the
                     ' month.
-                    strSeikyubi = getSeikyuMonth(DateTime.Parse(wDate), FncConvZeno(dgvJikaiMaitsuki.Rows(0).Cells("cmbJikaiMaitsuki_Seikyutsuki").Value))
+                    dtmSeikyubi = getSeikyuMonth(DateTime.Parse(wDate), FncConvZeno(dgvJikaiMaitsuki.Rows(0).Cells("cmbJikaiMaitsuki_Seikyutsuki").Value))
 
                     NcData.Clear()
                     NyukinKey = 0
@@ -128,7 +128,7 @@ Partial Public Class frmKeiyakuEnt
                             _GetT_Kurisan = NcData.Values(ir).Item3
                             '請求データの登録
                             dt = setSeikyuPara(_Nc,
-                                              _seq, _kyseq, _wSeikybi, wDate, strSeikyubi, _GetT_Kurisan, 0, 0,
+                                              _seq, _kyseq, _wSeikybi, wDate, dtmSeikyubi, _GetT_Kurisan, 0, 0,
                                               _CreateDate, _strTimeout)
                             If bRtn = True Then
                                 bRtn = com.insSeikyu(command, dt)

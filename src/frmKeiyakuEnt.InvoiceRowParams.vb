@@ -65,8 +65,8 @@ Partial Public Class frmKeiyakuEnt
             ' Due date is the last day of the billing month, whatever day SEIKYU_MONTH falls on.
             ' For example, 2024-02-15 gives 2024-02-29, and 2024-01-31 gives 2024-01-31. Only the
             ' year and month of _Seikyutsuki are used.
-            Dim dtNyukinyoteibi As Date = (dtum.AddMonths(1)).AddDays(-1)
-            newRow.Item("NYUKIN_YOTEI_DATE") = dtNyukinyoteibi
+            Dim dtmNyukinyoteibi As Date = (dtum.AddMonths(1)).AddDays(-1)
+            newRow.Item("NYUKIN_YOTEI_DATE") = dtmNyukinyoteibi
             newRow.Item("SEIKYU_GAKU_TOTAL") = _SEIKYU_GAKU_TOTAL
             newRow.Item("NYUKIN_GAKU_TOTAL") = _NYUKIN_GAKU_TOTAL
             '入金フラグセット

@@ -182,7 +182,7 @@ Partial Public Class frmKeiyakuEnt
 
                 If result Then
                     Dim _autoKingaku As Integer = 0
-                    Dim intKingaku As Decimal
+                    Dim decKingaku As Decimal
                     '2020/10/14 日割行付き時に消費税を考慮するかどうか
                     If sCompanyInfo.Autohiwaricalc = 1 Then
                         For i As Integer = 0 To dgvTougetsu.RowCount - 1 Step 1
@@ -228,11 +228,11 @@ Partial Public Class frmKeiyakuEnt
                         ' the vendor loop above, so moving the header insert before that loop
                         ' changes what it reads.
                         If outerTaishoId.CompareTo(_taishoId) = 0 Then
-                            intKingaku = _Outerid
-                            intKingaku = com.getSeikyuNyukinGaku(command, _taishoId)
+                            decKingaku = _Outerid
+                            decKingaku = com.getSeikyuNyukinGaku(command, _taishoId)
                         Else
                             ' Nothing assigned to a Decimal is 0.
-                            intKingaku = Nothing
+                            decKingaku = Nothing
                         End If
 
                         '請求パラメータ（前月分）
@@ -243,7 +243,7 @@ Partial Public Class frmKeiyakuEnt
                                     Format(txtKeiyaku_kikan_from.Value, "yyyy/MM/01"),
                                     _today,
                                     totalGyoshaSeikyu,
-                                    intKingaku,
+                                    decKingaku,
                                     _autoKingaku,
                                     _CreateDate,
                                     _strTimeout)
@@ -346,7 +346,7 @@ Partial Public Class frmKeiyakuEnt
 
                 If result Then
                     Dim _autoKingaku As Integer = 0
-                    Dim intKingaku As Decimal
+                    Dim decKingaku As Decimal
                     '2020/10/14 日割行付き時に消費税を考慮するかどうか
                     If sCompanyInfo.Autohiwaricalc = 1 Then
                         For i As Integer = 0 To dgvTougetsu.RowCount - 1 Step 1
@@ -380,10 +380,10 @@ Partial Public Class frmKeiyakuEnt
                         _taishoId = dicTaishDate.Values(j).Item1
                         totalGyoshaSeikyu = dicTaishDate.Values(j).Item3
                         If outerTaishoId.CompareTo(_taishoId) = 0 Then
-                            intKingaku = _Outerid
-                            intKingaku = com.getSeikyuNyukinGaku(command, _taishoId)
+                            decKingaku = _Outerid
+                            decKingaku = com.getSeikyuNyukinGaku(command, _taishoId)
                         Else
-                            intKingaku = Nothing
+                            decKingaku = Nothing
                         End If
 
                         '請求パラメータ（請求月分）
@@ -394,7 +394,7 @@ Partial Public Class frmKeiyakuEnt
                                             Format(txtKeiyaku_kikan_from.Value, "yyyy/MM/01"),
                                             _today,
                                             totalGyoshaSeikyu,
-                                            intKingaku,
+                                            decKingaku,
                                             _autoKingaku,
                                             _CreateDate,
                                             _strTimeout)
