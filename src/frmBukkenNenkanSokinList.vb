@@ -47,7 +47,7 @@ Public Class frmBukkenNenkanSokinList
     ''' <summary>
     ''' The first-of-month date of the month that the shown property list was searched for.
     ''' </summary>
-    Private _dtSearchSokinDate As DateTime
+    Private _dtmSearchSokinDate As DateTime
     ''' <summary>
     ''' The key of the last clicked row of dgvNenkanSokinList, used to restore it after a sort.
     ''' </summary>
@@ -219,7 +219,7 @@ Public Class frmBukkenNenkanSokinList
         Dim strCmdTxt As String
         Dim sDataTable As DataTable
         Dim MyLog As log4net.ILog = log4net.LogManager.GetLogger(System.Reflection.MethodBase.GetCurrentMethod().Name)
-        Dim dtSDate As DateTime = New DateTime()
+        Dim dtmSDate As DateTime = New DateTime()
 
         'CONFIGファイル設定ファイル内の「log4net.csLogLVL key="ログレベル設定値"」を取得する
         CommonMdl.CreateCustomLog(_log4netLogName)
@@ -519,11 +519,11 @@ Public Class frmBukkenNenkanSokinList
             If Not String.IsNullOrWhiteSpace(txtBukkenNo.Text) Then
                 CommonMdl.AddParamDataTable(sDataTable, "@BUKKEN_NO", SqlDbType.Int, txtBukkenNo.Text)
             End If
-            dtSDate = CDate(txtSokinDate.Text + "/01")
+            dtmSDate = CDate(txtSokinDate.Text + "/01")
             ' Twelve whole months ending with the chosen one: choosing March gives April 1st of
             ' the year before through March 31st. The values are sent as yyyy/MM/dd text.
-            CommonMdl.AddParamDataTable(sDataTable, "@SOKINYOTEI_FROM", SqlDbType.VarChar, Format(dtSDate.AddMonths(-11), "yyyy/MM/dd"))
-            CommonMdl.AddParamDataTable(sDataTable, "@SOKINYOTEI_TO", SqlDbType.VarChar, Format(dtSDate.AddMonths(+1).AddDays(-1), "yyyy/MM/dd"))
+            CommonMdl.AddParamDataTable(sDataTable, "@SOKINYOTEI_FROM", SqlDbType.VarChar, Format(dtmSDate.AddMonths(-11), "yyyy/MM/dd"))
+            CommonMdl.AddParamDataTable(sDataTable, "@SOKINYOTEI_TO", SqlDbType.VarChar, Format(dtmSDate.AddMonths(+1).AddDays(-1), "yyyy/MM/dd"))
 
             Cursor.Current = Cursors.WaitCursor
 
@@ -542,7 +542,7 @@ Public Class frmBukkenNenkanSokinList
             If sDataTable.Rows.Count > 0 Then
                 'データグリッドビューにデータセット
                 dgvBukkenSokinList.DataSource = sDataTable
-                _dtSearchSokinDate = dtSDate
+                _dtmSearchSokinDate = dtmSDate
 
             Else
                 '操作ログ(データ無し)
@@ -606,7 +606,7 @@ Public Class frmBukkenNenkanSokinList
         Dim MyLog As log4net.ILog = log4net.LogManager.GetLogger(System.Reflection.MethodBase.GetCurrentMethod().Name)
         Dim intBukkenID As Integer
         Dim intRoomID As Integer
-        Dim dtSDate As DateTime = New DateTime
+        Dim dtmSDate As DateTime = New DateTime
 
 
         'CONFIGファイル設定ファイル内の「log4net.csLogLVL key="ログレベル設定値"」を取得する
@@ -948,34 +948,34 @@ Public Class frmBukkenNenkanSokinList
             intRoomID = CType(dgvBukkenSokinList.CurrentRow.Cells("colRoom_ID").Value, Integer)
             CommonMdl.AddParamDataTable(sDataTable, "@ROOM_ID", SqlDbType.Int, intRoomID)
             ' The month the list was searched for, as a first-of-month date.
-            dtSDate = _dtSearchSokinDate
+            dtmSDate = _dtmSearchSokinDate
             ' Month n runs from the 1st of the chosen month minus (12 - n) to the day before the
             ' next month's 1st. Choosing March makes _1 the April of the year before, ending April
             ' 30, and 1_2 March itself, ending March 31.
-            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_FROM_1", SqlDbType.VarChar, Format(dtSDate.AddMonths(-11), "yyyy/MM/01"))
-            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_TO_1", SqlDbType.VarChar, Format(dtSDate.AddMonths(-10).AddDays(-1), "yyyy/MM/dd"))
-            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_FROM2", SqlDbType.VarChar, Format(dtSDate.AddMonths(-10), "yyyy/MM/01"))
-            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_TO2", SqlDbType.VarChar, Format(dtSDate.AddMonths(-9).AddDays(-1), "yyyy/MM/dd"))
-            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_FROM3", SqlDbType.VarChar, Format(dtSDate.AddMonths(-9), "yyyy/MM/01"))
-            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_TO3", SqlDbType.VarChar, Format(dtSDate.AddMonths(-8).AddDays(-1), "yyyy/MM/dd"))
-            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_FROM4", SqlDbType.VarChar, Format(dtSDate.AddMonths(-8), "yyyy/MM/01"))
-            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_TO4", SqlDbType.VarChar, Format(dtSDate.AddMonths(-7).AddDays(-1), "yyyy/MM/dd"))
-            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_FROM5", SqlDbType.VarChar, Format(dtSDate.AddMonths(-7), "yyyy/MM/01"))
-            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_TO5", SqlDbType.VarChar, Format(dtSDate.AddMonths(-6).AddDays(-1), "yyyy/MM/dd"))
-            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_FROM6", SqlDbType.VarChar, Format(dtSDate.AddMonths(-6), "yyyy/MM/01"))
-            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_TO6", SqlDbType.VarChar, Format(dtSDate.AddMonths(-5).AddDays(-1), "yyyy/MM/dd"))
-            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_FROM7", SqlDbType.VarChar, Format(dtSDate.AddMonths(-5), "yyyy/MM/01"))
-            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_TO7", SqlDbType.VarChar, Format(dtSDate.AddMonths(-4).AddDays(-1), "yyyy/MM/dd"))
-            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_FROM8", SqlDbType.VarChar, Format(dtSDate.AddMonths(-4), "yyyy/MM/01"))
-            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_TO8", SqlDbType.VarChar, Format(dtSDate.AddMonths(-3).AddDays(-1), "yyyy/MM/dd"))
-            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_FROM9", SqlDbType.VarChar, Format(dtSDate.AddMonths(-3), "yyyy/MM/01"))
-            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_TO9", SqlDbType.VarChar, Format(dtSDate.AddMonths(-2).AddDays(-1), "yyyy/MM/dd"))
-            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_FROM1_0", SqlDbType.VarChar, Format(dtSDate.AddMonths(-2), "yyyy/MM/01"))
-            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_TO1_0", SqlDbType.VarChar, Format(dtSDate.AddMonths(-1).AddDays(-1), "yyyy/MM/dd"))
-            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_FROM1_1", SqlDbType.VarChar, Format(dtSDate.AddMonths(-1), "yyyy/MM/01"))
-            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_TO1_1", SqlDbType.VarChar, Format(dtSDate.AddDays(-1), "yyyy/MM/dd"))
-            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_FROM1_2", SqlDbType.VarChar, Format(dtSDate, "yyyy/MM/01"))
-            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_TO1_2", SqlDbType.VarChar, Format(dtSDate.AddMonths(1).AddDays(-1), "yyyy/MM/dd"))
+            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_FROM_1", SqlDbType.VarChar, Format(dtmSDate.AddMonths(-11), "yyyy/MM/01"))
+            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_TO_1", SqlDbType.VarChar, Format(dtmSDate.AddMonths(-10).AddDays(-1), "yyyy/MM/dd"))
+            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_FROM2", SqlDbType.VarChar, Format(dtmSDate.AddMonths(-10), "yyyy/MM/01"))
+            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_TO2", SqlDbType.VarChar, Format(dtmSDate.AddMonths(-9).AddDays(-1), "yyyy/MM/dd"))
+            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_FROM3", SqlDbType.VarChar, Format(dtmSDate.AddMonths(-9), "yyyy/MM/01"))
+            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_TO3", SqlDbType.VarChar, Format(dtmSDate.AddMonths(-8).AddDays(-1), "yyyy/MM/dd"))
+            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_FROM4", SqlDbType.VarChar, Format(dtmSDate.AddMonths(-8), "yyyy/MM/01"))
+            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_TO4", SqlDbType.VarChar, Format(dtmSDate.AddMonths(-7).AddDays(-1), "yyyy/MM/dd"))
+            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_FROM5", SqlDbType.VarChar, Format(dtmSDate.AddMonths(-7), "yyyy/MM/01"))
+            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_TO5", SqlDbType.VarChar, Format(dtmSDate.AddMonths(-6).AddDays(-1), "yyyy/MM/dd"))
+            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_FROM6", SqlDbType.VarChar, Format(dtmSDate.AddMonths(-6), "yyyy/MM/01"))
+            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_TO6", SqlDbType.VarChar, Format(dtmSDate.AddMonths(-5).AddDays(-1), "yyyy/MM/dd"))
+            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_FROM7", SqlDbType.VarChar, Format(dtmSDate.AddMonths(-5), "yyyy/MM/01"))
+            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_TO7", SqlDbType.VarChar, Format(dtmSDate.AddMonths(-4).AddDays(-1), "yyyy/MM/dd"))
+            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_FROM8", SqlDbType.VarChar, Format(dtmSDate.AddMonths(-4), "yyyy/MM/01"))
+            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_TO8", SqlDbType.VarChar, Format(dtmSDate.AddMonths(-3).AddDays(-1), "yyyy/MM/dd"))
+            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_FROM9", SqlDbType.VarChar, Format(dtmSDate.AddMonths(-3), "yyyy/MM/01"))
+            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_TO9", SqlDbType.VarChar, Format(dtmSDate.AddMonths(-2).AddDays(-1), "yyyy/MM/dd"))
+            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_FROM1_0", SqlDbType.VarChar, Format(dtmSDate.AddMonths(-2), "yyyy/MM/01"))
+            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_TO1_0", SqlDbType.VarChar, Format(dtmSDate.AddMonths(-1).AddDays(-1), "yyyy/MM/dd"))
+            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_FROM1_1", SqlDbType.VarChar, Format(dtmSDate.AddMonths(-1), "yyyy/MM/01"))
+            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_TO1_1", SqlDbType.VarChar, Format(dtmSDate.AddDays(-1), "yyyy/MM/dd"))
+            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_FROM1_2", SqlDbType.VarChar, Format(dtmSDate, "yyyy/MM/01"))
+            CommonMdl.AddParamDataTable(sDataTable, "@KENSAKUBI_TO1_2", SqlDbType.VarChar, Format(dtmSDate.AddMonths(1).AddDays(-1), "yyyy/MM/dd"))
 
 
             '検索実行
@@ -1869,7 +1869,7 @@ Public Class frmBukkenNenkanSokinList
             Next
             ' Owner ID is read from row 0, since every row came from one owner's search. On an
             ' empty grid Rows(0) throws, and the Catch shows E0028.
-            rep = New repBukkenNenkanSokinList(_arrBukkenIdList, _arrRoomIdList, _dtSearchSokinDate, dgvBukkenSokinList.Rows(0).Cells("colOwner_ID").Value)
+            rep = New repBukkenNenkanSokinList(_arrBukkenIdList, _arrRoomIdList, _dtmSearchSokinDate, dgvBukkenSokinList.Rows(0).Cells("colOwner_ID").Value)
 
 
             ' Disabled while the report runs so it cannot be started twice; the Finally re-enables
