@@ -1975,8 +1975,8 @@ Public Class frmHenkinEnt
                 '******Sprint-70 Upd Start********
                 If blnResult Then
                     ' The payment date is the scheduled refund date with the time of day removed.
-                    Dim dtPayDate As DateTime = DateTime.Parse(Format(txtREPAY_YOTEI_DATE.Value, "yyyy/MM/dd"))
-                    Dim dtNyukin As DataTable = cCmn.setNyukinPara(_seqNyukin, dtPayDate, decPayGaku.ToString, "", drSeikyu("SEIKYU_ID"), createDate, strTimeout)
+                    Dim dtmPayDate As DateTime = DateTime.Parse(Format(txtREPAY_YOTEI_DATE.Value, "yyyy/MM/dd"))
+                    Dim dtNyukin As DataTable = cCmn.setNyukinPara(_seqNyukin, dtmPayDate, decPayGaku.ToString, "", drSeikyu("SEIKYU_ID"), createDate, strTimeout)
                     blnResult = cCmn.insNyukin(command, dtNyukin)
                 End If
                 '相殺結果の設定
