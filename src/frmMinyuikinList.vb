@@ -146,7 +146,7 @@ Public Class frmMinyuikinList
         Dim dt As DataTable
         Dim cmdText As String
         Dim boolWhereField As Boolean
-        Dim dtToday As Date = Nothing
+        Dim dtmToday As Date = Nothing
 
         ' ログクラス生成
         CreateCustomLog(_strDefaultFormText)
@@ -315,67 +315,67 @@ Public Class frmMinyuikinList
             ' The picker shows yyyy/MM, so appending /01 gives the first day of the base month.
             ' For example, "2023/01" becomes 2023/01/01. All bucket ranges below derive from this
             ' date.
-            dtToday = CDate(txtSeikyuTsuki.Text & "/01")
+            dtmToday = CDate(txtSeikyuTsuki.Text & "/01")
 
             ' Bucket k covers the month k-1 months before the base month, from its first day to
             ' the day before the next month starts. With base 2023/01, bucket 13 ends 2022/01/31
             ' (no lower bound), bucket 2 is 2022/12/01 to 2022/12/31, and bucket 1 is 2023/01/01
             ' to 2023/01/31.
-            AddParamDataTable(dtParams, "@KENSAKUBI_FROM1_3", SqlDbType.Date, Format(dtToday.AddMonths(-12), "yyyy/MM/01"))
-            AddParamDataTable(dtParams, "@KENSAKUBI_TO1_3", SqlDbType.Date, Format(dtToday.AddMonths(-11).AddDays(-1), "yyyy/MM/dd"))
-            AddParamDataTable(dtParams, "@KENSAKUBI_FROM1_2", SqlDbType.Date, Format(dtToday.AddMonths(-11), "yyyy/MM/01"))
-            AddParamDataTable(dtParams, "@KENSAKUBI_TO1_2", SqlDbType.Date, Format(dtToday.AddMonths(-10).AddDays(-1), "yyyy/MM/dd"))
-            AddParamDataTable(dtParams, "@KENSAKUBI_FROM1_1", SqlDbType.Date, Format(dtToday.AddMonths(-10), "yyyy/MM/01"))
-            AddParamDataTable(dtParams, "@KENSAKUBI_TO1_1", SqlDbType.Date, Format(dtToday.AddMonths(-9).AddDays(-1), "yyyy/MM/dd"))
-            AddParamDataTable(dtParams, "@KENSAKUBI_FROM1_0", SqlDbType.Date, Format(dtToday.AddMonths(-9), "yyyy/MM/01"))
-            AddParamDataTable(dtParams, "@KENSAKUBI_TO1_0", SqlDbType.Date, Format(dtToday.AddMonths(-8).AddDays(-1), "yyyy/MM/dd"))
-            AddParamDataTable(dtParams, "@KENSAKUBI_FROM9", SqlDbType.Date, Format(dtToday.AddMonths(-8), "yyyy/MM/01"))
-            AddParamDataTable(dtParams, "@KENSAKUBI_TO9", SqlDbType.Date, Format(dtToday.AddMonths(-7).AddDays(-1), "yyyy/MM/dd"))
-            AddParamDataTable(dtParams, "@KENSAKUBI_FROM8", SqlDbType.Date, Format(dtToday.AddMonths(-7), "yyyy/MM/01"))
-            AddParamDataTable(dtParams, "@KENSAKUBI_TO8", SqlDbType.Date, Format(dtToday.AddMonths(-6).AddDays(-1), "yyyy/MM/dd"))
-            AddParamDataTable(dtParams, "@KENSAKUBI_FROM7", SqlDbType.Date, Format(dtToday.AddMonths(-6), "yyyy/MM/01"))
-            AddParamDataTable(dtParams, "@KENSAKUBI_TO7", SqlDbType.Date, Format(dtToday.AddMonths(-5).AddDays(-1), "yyyy/MM/dd"))
-            AddParamDataTable(dtParams, "@KENSAKUBI_FROM6", SqlDbType.Date, Format(dtToday.AddMonths(-5), "yyyy/MM/01"))
-            AddParamDataTable(dtParams, "@KENSAKUBI_TO6", SqlDbType.Date, Format(dtToday.AddMonths(-4).AddDays(-1), "yyyy/MM/dd"))
-            AddParamDataTable(dtParams, "@KENSAKUBI_FROM5", SqlDbType.Date, Format(dtToday.AddMonths(-4), "yyyy/MM/01"))
-            AddParamDataTable(dtParams, "@KENSAKUBI_TO5", SqlDbType.Date, Format(dtToday.AddMonths(-3).AddDays(-1), "yyyy/MM/dd"))
-            AddParamDataTable(dtParams, "@KENSAKUBI_FROM4", SqlDbType.Date, Format(dtToday.AddMonths(-3), "yyyy/MM/01"))
-            AddParamDataTable(dtParams, "@KENSAKUBI_TO4", SqlDbType.Date, Format(dtToday.AddMonths(-2).AddDays(-1), "yyyy/MM/dd"))
-            AddParamDataTable(dtParams, "@KENSAKUBI_FROM3", SqlDbType.Date, Format(dtToday.AddMonths(-2), "yyyy/MM/01"))
-            AddParamDataTable(dtParams, "@KENSAKUBI_TO3", SqlDbType.Date, Format(dtToday.AddMonths(-1).AddDays(-1), "yyyy/MM/dd"))
-            AddParamDataTable(dtParams, "@KENSAKUBI_FROM2", SqlDbType.Date, Format(dtToday.AddMonths(-1), "yyyy/MM/01"))
-            AddParamDataTable(dtParams, "@KENSAKUBI_TO2", SqlDbType.Date, Format(dtToday.AddDays(-1), "yyyy/MM/dd"))
-            AddParamDataTable(dtParams, "@KENSAKUBI_FROM1", SqlDbType.Date, Format(dtToday, "yyyy/MM/01"))
-            AddParamDataTable(dtParams, "@KENSAKUBI_TO1", SqlDbType.Date, Format(dtToday.AddMonths(1).AddDays(-1), "yyyy/MM/dd"))
+            AddParamDataTable(dtParams, "@KENSAKUBI_FROM1_3", SqlDbType.Date, Format(dtmToday.AddMonths(-12), "yyyy/MM/01"))
+            AddParamDataTable(dtParams, "@KENSAKUBI_TO1_3", SqlDbType.Date, Format(dtmToday.AddMonths(-11).AddDays(-1), "yyyy/MM/dd"))
+            AddParamDataTable(dtParams, "@KENSAKUBI_FROM1_2", SqlDbType.Date, Format(dtmToday.AddMonths(-11), "yyyy/MM/01"))
+            AddParamDataTable(dtParams, "@KENSAKUBI_TO1_2", SqlDbType.Date, Format(dtmToday.AddMonths(-10).AddDays(-1), "yyyy/MM/dd"))
+            AddParamDataTable(dtParams, "@KENSAKUBI_FROM1_1", SqlDbType.Date, Format(dtmToday.AddMonths(-10), "yyyy/MM/01"))
+            AddParamDataTable(dtParams, "@KENSAKUBI_TO1_1", SqlDbType.Date, Format(dtmToday.AddMonths(-9).AddDays(-1), "yyyy/MM/dd"))
+            AddParamDataTable(dtParams, "@KENSAKUBI_FROM1_0", SqlDbType.Date, Format(dtmToday.AddMonths(-9), "yyyy/MM/01"))
+            AddParamDataTable(dtParams, "@KENSAKUBI_TO1_0", SqlDbType.Date, Format(dtmToday.AddMonths(-8).AddDays(-1), "yyyy/MM/dd"))
+            AddParamDataTable(dtParams, "@KENSAKUBI_FROM9", SqlDbType.Date, Format(dtmToday.AddMonths(-8), "yyyy/MM/01"))
+            AddParamDataTable(dtParams, "@KENSAKUBI_TO9", SqlDbType.Date, Format(dtmToday.AddMonths(-7).AddDays(-1), "yyyy/MM/dd"))
+            AddParamDataTable(dtParams, "@KENSAKUBI_FROM8", SqlDbType.Date, Format(dtmToday.AddMonths(-7), "yyyy/MM/01"))
+            AddParamDataTable(dtParams, "@KENSAKUBI_TO8", SqlDbType.Date, Format(dtmToday.AddMonths(-6).AddDays(-1), "yyyy/MM/dd"))
+            AddParamDataTable(dtParams, "@KENSAKUBI_FROM7", SqlDbType.Date, Format(dtmToday.AddMonths(-6), "yyyy/MM/01"))
+            AddParamDataTable(dtParams, "@KENSAKUBI_TO7", SqlDbType.Date, Format(dtmToday.AddMonths(-5).AddDays(-1), "yyyy/MM/dd"))
+            AddParamDataTable(dtParams, "@KENSAKUBI_FROM6", SqlDbType.Date, Format(dtmToday.AddMonths(-5), "yyyy/MM/01"))
+            AddParamDataTable(dtParams, "@KENSAKUBI_TO6", SqlDbType.Date, Format(dtmToday.AddMonths(-4).AddDays(-1), "yyyy/MM/dd"))
+            AddParamDataTable(dtParams, "@KENSAKUBI_FROM5", SqlDbType.Date, Format(dtmToday.AddMonths(-4), "yyyy/MM/01"))
+            AddParamDataTable(dtParams, "@KENSAKUBI_TO5", SqlDbType.Date, Format(dtmToday.AddMonths(-3).AddDays(-1), "yyyy/MM/dd"))
+            AddParamDataTable(dtParams, "@KENSAKUBI_FROM4", SqlDbType.Date, Format(dtmToday.AddMonths(-3), "yyyy/MM/01"))
+            AddParamDataTable(dtParams, "@KENSAKUBI_TO4", SqlDbType.Date, Format(dtmToday.AddMonths(-2).AddDays(-1), "yyyy/MM/dd"))
+            AddParamDataTable(dtParams, "@KENSAKUBI_FROM3", SqlDbType.Date, Format(dtmToday.AddMonths(-2), "yyyy/MM/01"))
+            AddParamDataTable(dtParams, "@KENSAKUBI_TO3", SqlDbType.Date, Format(dtmToday.AddMonths(-1).AddDays(-1), "yyyy/MM/dd"))
+            AddParamDataTable(dtParams, "@KENSAKUBI_FROM2", SqlDbType.Date, Format(dtmToday.AddMonths(-1), "yyyy/MM/01"))
+            AddParamDataTable(dtParams, "@KENSAKUBI_TO2", SqlDbType.Date, Format(dtmToday.AddDays(-1), "yyyy/MM/dd"))
+            AddParamDataTable(dtParams, "@KENSAKUBI_FROM1", SqlDbType.Date, Format(dtmToday, "yyyy/MM/01"))
+            AddParamDataTable(dtParams, "@KENSAKUBI_TO1", SqlDbType.Date, Format(dtmToday.AddMonths(1).AddDays(-1), "yyyy/MM/dd"))
 
             ' These are the same ranges as KENSAKUBI, but typed DateTime and applied to PAY_MONTH
             ' in the payment half.
-            AddParamDataTable(dtParams, "@PAYMONTH_FROM1_3", SqlDbType.DateTime, Format(dtToday.AddMonths(-12), "yyyy/MM/01"))
-            AddParamDataTable(dtParams, "@PAYMONTH_TO1_3", SqlDbType.DateTime, Format(dtToday.AddMonths(-11).AddDays(-1), "yyyy/MM/dd"))
-            AddParamDataTable(dtParams, "@PAYMONTH_FROM1_2", SqlDbType.DateTime, Format(dtToday.AddMonths(-11), "yyyy/MM/01"))
-            AddParamDataTable(dtParams, "@PAYMONTH_TO1_2", SqlDbType.DateTime, Format(dtToday.AddMonths(-10).AddDays(-1), "yyyy/MM/dd"))
-            AddParamDataTable(dtParams, "@PAYMONTH_FROM1_1", SqlDbType.DateTime, Format(dtToday.AddMonths(-10), "yyyy/MM/01"))
-            AddParamDataTable(dtParams, "@PAYMONTH_TO1_1", SqlDbType.DateTime, Format(dtToday.AddMonths(-9).AddDays(-1), "yyyy/MM/dd"))
-            AddParamDataTable(dtParams, "@PAYMONTH_FROM1_0", SqlDbType.DateTime, Format(dtToday.AddMonths(-9), "yyyy/MM/01"))
-            AddParamDataTable(dtParams, "@PAYMONTH_TO1_0", SqlDbType.DateTime, Format(dtToday.AddMonths(-8).AddDays(-1), "yyyy/MM/dd"))
-            AddParamDataTable(dtParams, "@PAYMONTH_FROM9", SqlDbType.DateTime, Format(dtToday.AddMonths(-8), "yyyy/MM/01"))
-            AddParamDataTable(dtParams, "@PAYMONTH_TO9", SqlDbType.DateTime, Format(dtToday.AddMonths(-7).AddDays(-1), "yyyy/MM/dd"))
-            AddParamDataTable(dtParams, "@PAYMONTH_FROM8", SqlDbType.DateTime, Format(dtToday.AddMonths(-7), "yyyy/MM/01"))
-            AddParamDataTable(dtParams, "@PAYMONTH_TO8", SqlDbType.DateTime, Format(dtToday.AddMonths(-6).AddDays(-1), "yyyy/MM/dd"))
-            AddParamDataTable(dtParams, "@PAYMONTH_FROM7", SqlDbType.DateTime, Format(dtToday.AddMonths(-6), "yyyy/MM/01"))
-            AddParamDataTable(dtParams, "@PAYMONTH_TO7", SqlDbType.DateTime, Format(dtToday.AddMonths(-5).AddDays(-1), "yyyy/MM/dd"))
-            AddParamDataTable(dtParams, "@PAYMONTH_FROM6", SqlDbType.DateTime, Format(dtToday.AddMonths(-5), "yyyy/MM/01"))
-            AddParamDataTable(dtParams, "@PAYMONTH_TO6", SqlDbType.DateTime, Format(dtToday.AddMonths(-4).AddDays(-1), "yyyy/MM/dd"))
-            AddParamDataTable(dtParams, "@PAYMONTH_FROM5", SqlDbType.DateTime, Format(dtToday.AddMonths(-4), "yyyy/MM/01"))
-            AddParamDataTable(dtParams, "@PAYMONTH_TO5", SqlDbType.DateTime, Format(dtToday.AddMonths(-3).AddDays(-1), "yyyy/MM/dd"))
-            AddParamDataTable(dtParams, "@PAYMONTH_FROM4", SqlDbType.DateTime, Format(dtToday.AddMonths(-3), "yyyy/MM/01"))
-            AddParamDataTable(dtParams, "@PAYMONTH_TO4", SqlDbType.DateTime, Format(dtToday.AddMonths(-2).AddDays(-1), "yyyy/MM/dd"))
-            AddParamDataTable(dtParams, "@PAYMONTH_FROM3", SqlDbType.DateTime, Format(dtToday.AddMonths(-2), "yyyy/MM/01"))
-            AddParamDataTable(dtParams, "@PAYMONTH_TO3", SqlDbType.DateTime, Format(dtToday.AddMonths(-1).AddDays(-1), "yyyy/MM/dd"))
-            AddParamDataTable(dtParams, "@PAYMONTH_FROM2", SqlDbType.DateTime, Format(dtToday.AddMonths(-1), "yyyy/MM/01"))
-            AddParamDataTable(dtParams, "@PAYMONTH_TO2", SqlDbType.DateTime, Format(dtToday.AddDays(-1), "yyyy/MM/dd"))
-            AddParamDataTable(dtParams, "@PAYMONTH_FROM1", SqlDbType.DateTime, Format(dtToday, "yyyy/MM/01"))
-            AddParamDataTable(dtParams, "@PAYMONTH_TO1", SqlDbType.DateTime, Format(dtToday.AddMonths(1).AddDays(-1), "yyyy/MM/dd"))
+            AddParamDataTable(dtParams, "@PAYMONTH_FROM1_3", SqlDbType.DateTime, Format(dtmToday.AddMonths(-12), "yyyy/MM/01"))
+            AddParamDataTable(dtParams, "@PAYMONTH_TO1_3", SqlDbType.DateTime, Format(dtmToday.AddMonths(-11).AddDays(-1), "yyyy/MM/dd"))
+            AddParamDataTable(dtParams, "@PAYMONTH_FROM1_2", SqlDbType.DateTime, Format(dtmToday.AddMonths(-11), "yyyy/MM/01"))
+            AddParamDataTable(dtParams, "@PAYMONTH_TO1_2", SqlDbType.DateTime, Format(dtmToday.AddMonths(-10).AddDays(-1), "yyyy/MM/dd"))
+            AddParamDataTable(dtParams, "@PAYMONTH_FROM1_1", SqlDbType.DateTime, Format(dtmToday.AddMonths(-10), "yyyy/MM/01"))
+            AddParamDataTable(dtParams, "@PAYMONTH_TO1_1", SqlDbType.DateTime, Format(dtmToday.AddMonths(-9).AddDays(-1), "yyyy/MM/dd"))
+            AddParamDataTable(dtParams, "@PAYMONTH_FROM1_0", SqlDbType.DateTime, Format(dtmToday.AddMonths(-9), "yyyy/MM/01"))
+            AddParamDataTable(dtParams, "@PAYMONTH_TO1_0", SqlDbType.DateTime, Format(dtmToday.AddMonths(-8).AddDays(-1), "yyyy/MM/dd"))
+            AddParamDataTable(dtParams, "@PAYMONTH_FROM9", SqlDbType.DateTime, Format(dtmToday.AddMonths(-8), "yyyy/MM/01"))
+            AddParamDataTable(dtParams, "@PAYMONTH_TO9", SqlDbType.DateTime, Format(dtmToday.AddMonths(-7).AddDays(-1), "yyyy/MM/dd"))
+            AddParamDataTable(dtParams, "@PAYMONTH_FROM8", SqlDbType.DateTime, Format(dtmToday.AddMonths(-7), "yyyy/MM/01"))
+            AddParamDataTable(dtParams, "@PAYMONTH_TO8", SqlDbType.DateTime, Format(dtmToday.AddMonths(-6).AddDays(-1), "yyyy/MM/dd"))
+            AddParamDataTable(dtParams, "@PAYMONTH_FROM7", SqlDbType.DateTime, Format(dtmToday.AddMonths(-6), "yyyy/MM/01"))
+            AddParamDataTable(dtParams, "@PAYMONTH_TO7", SqlDbType.DateTime, Format(dtmToday.AddMonths(-5).AddDays(-1), "yyyy/MM/dd"))
+            AddParamDataTable(dtParams, "@PAYMONTH_FROM6", SqlDbType.DateTime, Format(dtmToday.AddMonths(-5), "yyyy/MM/01"))
+            AddParamDataTable(dtParams, "@PAYMONTH_TO6", SqlDbType.DateTime, Format(dtmToday.AddMonths(-4).AddDays(-1), "yyyy/MM/dd"))
+            AddParamDataTable(dtParams, "@PAYMONTH_FROM5", SqlDbType.DateTime, Format(dtmToday.AddMonths(-4), "yyyy/MM/01"))
+            AddParamDataTable(dtParams, "@PAYMONTH_TO5", SqlDbType.DateTime, Format(dtmToday.AddMonths(-3).AddDays(-1), "yyyy/MM/dd"))
+            AddParamDataTable(dtParams, "@PAYMONTH_FROM4", SqlDbType.DateTime, Format(dtmToday.AddMonths(-3), "yyyy/MM/01"))
+            AddParamDataTable(dtParams, "@PAYMONTH_TO4", SqlDbType.DateTime, Format(dtmToday.AddMonths(-2).AddDays(-1), "yyyy/MM/dd"))
+            AddParamDataTable(dtParams, "@PAYMONTH_FROM3", SqlDbType.DateTime, Format(dtmToday.AddMonths(-2), "yyyy/MM/01"))
+            AddParamDataTable(dtParams, "@PAYMONTH_TO3", SqlDbType.DateTime, Format(dtmToday.AddMonths(-1).AddDays(-1), "yyyy/MM/dd"))
+            AddParamDataTable(dtParams, "@PAYMONTH_FROM2", SqlDbType.DateTime, Format(dtmToday.AddMonths(-1), "yyyy/MM/01"))
+            AddParamDataTable(dtParams, "@PAYMONTH_TO2", SqlDbType.DateTime, Format(dtmToday.AddDays(-1), "yyyy/MM/dd"))
+            AddParamDataTable(dtParams, "@PAYMONTH_FROM1", SqlDbType.DateTime, Format(dtmToday, "yyyy/MM/01"))
+            AddParamDataTable(dtParams, "@PAYMONTH_TO1", SqlDbType.DateTime, Format(dtmToday.AddMonths(1).AddDays(-1), "yyyy/MM/dd"))
 
             ' 検索中カーソル表示 
             Cursor.Current = Cursors.WaitCursor
@@ -445,7 +445,7 @@ Public Class frmMinyuikinList
                 Next
 
                 ' ヘッダ列の集計年を設定
-                SetColumenHeader(dtToday)
+                SetColumenHeader(dtmToday)
 
             Else
                 ' ログクラス生成
@@ -909,21 +909,21 @@ Public Class frmMinyuikinList
     ''' colMonth_01. Offsets must stay equal to the AddMonths offsets used for the KENSAKUBI
     ''' parameters.
     ''' </summary>
-    Private Sub SetColumenHeader(strFixedDate As Date)
+    Private Sub SetColumenHeader(dtmFixedDate As Date)
         ' With base 2023/01, column 7 reads "2022/01月以前" and column 19 reads "2023/01月分".
-        dgvMinyukinList.Columns(7).HeaderText = Format(strFixedDate.AddMonths(-12), "yyyy/MM") & "月以前"
-        dgvMinyukinList.Columns(8).HeaderText = Format(strFixedDate.AddMonths(-11), "yyyy/MM") & "月分"
-        dgvMinyukinList.Columns(9).HeaderText = Format(strFixedDate.AddMonths(-10), "yyyy/MM") & "月分"
-        dgvMinyukinList.Columns(10).HeaderText = Format(strFixedDate.AddMonths(-9), "yyyy/MM") & "月分"
-        dgvMinyukinList.Columns(11).HeaderText = Format(strFixedDate.AddMonths(-8), "yyyy/MM") & "月分"
-        dgvMinyukinList.Columns(12).HeaderText = Format(strFixedDate.AddMonths(-7), "yyyy/MM") & "月分"
-        dgvMinyukinList.Columns(13).HeaderText = Format(strFixedDate.AddMonths(-6), "yyyy/MM") & "月分"
-        dgvMinyukinList.Columns(14).HeaderText = Format(strFixedDate.AddMonths(-5), "yyyy/MM") & "月分"
-        dgvMinyukinList.Columns(15).HeaderText = Format(strFixedDate.AddMonths(-4), "yyyy/MM") & "月分"
-        dgvMinyukinList.Columns(16).HeaderText = Format(strFixedDate.AddMonths(-3), "yyyy/MM") & "月分"
-        dgvMinyukinList.Columns(17).HeaderText = Format(strFixedDate.AddMonths(-2), "yyyy/MM") & "月分"
-        dgvMinyukinList.Columns(18).HeaderText = Format(strFixedDate.AddMonths(-1), "yyyy/MM") & "月分"
-        dgvMinyukinList.Columns(19).HeaderText = Format(strFixedDate, "yyyy/MM") & "月分"
+        dgvMinyukinList.Columns(7).HeaderText = Format(dtmFixedDate.AddMonths(-12), "yyyy/MM") & "月以前"
+        dgvMinyukinList.Columns(8).HeaderText = Format(dtmFixedDate.AddMonths(-11), "yyyy/MM") & "月分"
+        dgvMinyukinList.Columns(9).HeaderText = Format(dtmFixedDate.AddMonths(-10), "yyyy/MM") & "月分"
+        dgvMinyukinList.Columns(10).HeaderText = Format(dtmFixedDate.AddMonths(-9), "yyyy/MM") & "月分"
+        dgvMinyukinList.Columns(11).HeaderText = Format(dtmFixedDate.AddMonths(-8), "yyyy/MM") & "月分"
+        dgvMinyukinList.Columns(12).HeaderText = Format(dtmFixedDate.AddMonths(-7), "yyyy/MM") & "月分"
+        dgvMinyukinList.Columns(13).HeaderText = Format(dtmFixedDate.AddMonths(-6), "yyyy/MM") & "月分"
+        dgvMinyukinList.Columns(14).HeaderText = Format(dtmFixedDate.AddMonths(-5), "yyyy/MM") & "月分"
+        dgvMinyukinList.Columns(15).HeaderText = Format(dtmFixedDate.AddMonths(-4), "yyyy/MM") & "月分"
+        dgvMinyukinList.Columns(16).HeaderText = Format(dtmFixedDate.AddMonths(-3), "yyyy/MM") & "月分"
+        dgvMinyukinList.Columns(17).HeaderText = Format(dtmFixedDate.AddMonths(-2), "yyyy/MM") & "月分"
+        dgvMinyukinList.Columns(18).HeaderText = Format(dtmFixedDate.AddMonths(-1), "yyyy/MM") & "月分"
+        dgvMinyukinList.Columns(19).HeaderText = Format(dtmFixedDate, "yyyy/MM") & "月分"
 
     End Sub
 

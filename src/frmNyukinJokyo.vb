@@ -1015,21 +1015,21 @@ Public Class frmNyukinJokyo
     ''' Column 16 is the selected month and column 5 is eleven months earlier, matching periods 12
     ''' and 1 of the search. Example: 2024/03 gives 2023/04 through 2024/03.
     ''' </summary>
-    Private Sub SetColumenHeader(strFixedDate As DateTime)
+    Private Sub SetColumenHeader(dtmFixedDate As DateTime)
 
         '2022/03/02 項目番号(5)(II) ==========START
-        dgvNyukinJokyoList.Columns(5).HeaderText = Format(strFixedDate.AddMonths(-11), "yyyy/MM")
-        dgvNyukinJokyoList.Columns(6).HeaderText = Format(strFixedDate.AddMonths(-10), "yyyy/MM")
-        dgvNyukinJokyoList.Columns(7).HeaderText = Format(strFixedDate.AddMonths(-9), "yyyy/MM")
-        dgvNyukinJokyoList.Columns(8).HeaderText = Format(strFixedDate.AddMonths(-8), "yyyy/MM")
-        dgvNyukinJokyoList.Columns(9).HeaderText = Format(strFixedDate.AddMonths(-7), "yyyy/MM")
-        dgvNyukinJokyoList.Columns(10).HeaderText = Format(strFixedDate.AddMonths(-6), "yyyy/MM")
-        dgvNyukinJokyoList.Columns(11).HeaderText = Format(strFixedDate.AddMonths(-5), "yyyy/MM")
-        dgvNyukinJokyoList.Columns(12).HeaderText = Format(strFixedDate.AddMonths(-4), "yyyy/MM")
-        dgvNyukinJokyoList.Columns(13).HeaderText = Format(strFixedDate.AddMonths(-3), "yyyy/MM")
-        dgvNyukinJokyoList.Columns(14).HeaderText = Format(strFixedDate.AddMonths(-2), "yyyy/MM")
-        dgvNyukinJokyoList.Columns(15).HeaderText = Format(strFixedDate.AddMonths(-1), "yyyy/MM")
-        dgvNyukinJokyoList.Columns(16).HeaderText = Format(strFixedDate, "yyyy/MM")
+        dgvNyukinJokyoList.Columns(5).HeaderText = Format(dtmFixedDate.AddMonths(-11), "yyyy/MM")
+        dgvNyukinJokyoList.Columns(6).HeaderText = Format(dtmFixedDate.AddMonths(-10), "yyyy/MM")
+        dgvNyukinJokyoList.Columns(7).HeaderText = Format(dtmFixedDate.AddMonths(-9), "yyyy/MM")
+        dgvNyukinJokyoList.Columns(8).HeaderText = Format(dtmFixedDate.AddMonths(-8), "yyyy/MM")
+        dgvNyukinJokyoList.Columns(9).HeaderText = Format(dtmFixedDate.AddMonths(-7), "yyyy/MM")
+        dgvNyukinJokyoList.Columns(10).HeaderText = Format(dtmFixedDate.AddMonths(-6), "yyyy/MM")
+        dgvNyukinJokyoList.Columns(11).HeaderText = Format(dtmFixedDate.AddMonths(-5), "yyyy/MM")
+        dgvNyukinJokyoList.Columns(12).HeaderText = Format(dtmFixedDate.AddMonths(-4), "yyyy/MM")
+        dgvNyukinJokyoList.Columns(13).HeaderText = Format(dtmFixedDate.AddMonths(-3), "yyyy/MM")
+        dgvNyukinJokyoList.Columns(14).HeaderText = Format(dtmFixedDate.AddMonths(-2), "yyyy/MM")
+        dgvNyukinJokyoList.Columns(15).HeaderText = Format(dtmFixedDate.AddMonths(-1), "yyyy/MM")
+        dgvNyukinJokyoList.Columns(16).HeaderText = Format(dtmFixedDate, "yyyy/MM")
         '2022/03/02 項目番号(5)(II) =======END
 
     End Sub
