@@ -750,7 +750,7 @@ Public Class frmNyukinItemEnt
         Try
             Dim cMSG As New CommonMsg
             Dim cCNT As New Common
-            Dim dtCurrent As DateTime = cCNT.GetDateTime()
+            Dim dtmCurrent As DateTime = cCNT.GetDateTime()
 
             '------ 登録用SQL
             Dim insSql As New System.Text.StringBuilder
@@ -800,12 +800,12 @@ Public Class frmNyukinItemEnt
 
                 '入金項目情報を登録するSQL
                 dpc = CreateParamDataTable()
-                AddParamDataTable_NyukinItem(dpc, dtCurrent)
+                AddParamDataTable_NyukinItem(dpc, dtmCurrent)
                 ' The setting is written only on insert; the update statement never changes it.
                 AddParamDataTable(dpc, "@SETTEI_KBN", SqlDbType.SmallInt, _intSetteiKbn)
                 AddParamDataTable(dpc, "@DFG", SqlDbType.SmallInt, 0)
                 AddParamDataTable(dpc, "@CREATEID", SqlDbType.VarChar, sLoginInfo.LoginUserID)
-                AddParamDataTable(dpc, "@CREATEDATE", SqlDbType.DateTime2, dtCurrent)
+                AddParamDataTable(dpc, "@CREATEDATE", SqlDbType.DateTime2, dtmCurrent)
 
                 ' The insert commits alone in its own transaction. A failed execute rolls back and
                 ' reports 9.
@@ -868,7 +868,7 @@ Public Class frmNyukinItemEnt
 
         Try
             Dim cCNT As New Common
-            Dim dtCurrent As DateTime = cCNT.GetDateTime()
+            Dim dtmCurrent As DateTime = cCNT.GetDateTime()
             Dim strTimeout As String
 
             If Not ConnectionSet(Nothing) Then
@@ -887,7 +887,7 @@ Public Class frmNyukinItemEnt
 
                 ' 入金項目マスタを更新
                 If lockSuccess Then
-                    lockSuccess = UpdNyukinItem(command, dtCurrent, strTimeout)
+                    lockSuccess = UpdNyukinItem(command, dtmCurrent, strTimeout)
                 End If
 
                 ' 関連付け項目（入金項目_契約時）の更新処理
@@ -902,7 +902,7 @@ Public Class frmNyukinItemEnt
                         ' transaction is rolled back below.
                         For row As Integer = 0 To dt.Rows.Count - 1
                             If lockSuccess Then
-                                lockSuccess = UpdNyukinItemKeiyaku(command, dtCurrent, strTimeout, FncConvZeno(dt.Rows(row).Item("NYUKIN_ITEM")))
+                                lockSuccess = UpdNyukinItemKeiyaku(command, dtmCurrent, strTimeout, FncConvZeno(dt.Rows(row).Item("NYUKIN_ITEM")))
                             End If
                         Next
                     End If
@@ -1112,7 +1112,7 @@ Public Class frmNyukinItemEnt
 
         Try
             Dim cCNT As New Common
-            Dim dtCurrent As DateTime = cCNT.GetDateTime()
+            Dim dtmCurrent As DateTime = cCNT.GetDateTime()
             Dim strTimeout As String
 
             If Not ConnectionSet(Nothing) Then
@@ -1131,7 +1131,7 @@ Public Class frmNyukinItemEnt
 
                 ' 入金項目マスタを削除
                 If lockSuccess Then
-                    lockSuccess = DelNyukinItem(command, dtCurrent, strTimeout)
+                    lockSuccess = DelNyukinItem(command, dtmCurrent, strTimeout)
                 End If
 
                 ' 処理が成功していればトランザクション完了

@@ -1453,8 +1453,8 @@ Public Class frmNyukinMaching
                                 If bCheck Then
                                     '入金データ生成
                                     '入金日(取込データの入金日をセット)
-                                    Dim strNyukinDt As Date = CDate(dgvMatchingList.Rows(i).Cells("colHIKIOTOSHI_DATE").Tag)
-                                    returnResult = com.fncNyukin(command, dtNyukin, strNyukinDt, dgvMatchingList.Rows(i).Cells("colKBN_MEI").Value, 1, createDate, strTimeout, "", dgvMatchingList.Rows(i))
+                                    Dim dtmNyukinDt As Date = CDate(dgvMatchingList.Rows(i).Cells("colHIKIOTOSHI_DATE").Tag)
+                                    returnResult = com.fncNyukin(command, dtNyukin, dtmNyukinDt, dgvMatchingList.Rows(i).Cells("colKBN_MEI").Value, 1, createDate, strTimeout, "", dgvMatchingList.Rows(i))
                                     bCheck = returnResult.retBool
                                 End If
 
@@ -1484,8 +1484,8 @@ Public Class frmNyukinMaching
                                 If bCheck Then
                                     '入金データ生成
                                     '入金日(取込データの入金日をセット)
-                                    Dim strNyukinDt As Date = CDate(dgvMatchingList.Rows(i).Cells("colHIKIOTOSHI_DATE").Tag)
-                                    returnResult = com.fncNyukin(command, dtSumSeikyu, strNyukinDt, dgvMatchingList.Rows(i).Cells("colKBN_MEI").Value, 0, createDate, strTimeout, "", dgvMatchingList.Rows(i))
+                                    Dim dtmNyukinDt As Date = CDate(dgvMatchingList.Rows(i).Cells("colHIKIOTOSHI_DATE").Tag)
+                                    returnResult = com.fncNyukin(command, dtSumSeikyu, dtmNyukinDt, dgvMatchingList.Rows(i).Cells("colKBN_MEI").Value, 0, createDate, strTimeout, "", dgvMatchingList.Rows(i))
                                     bCheck = returnResult.retBool
 
                                 End If
