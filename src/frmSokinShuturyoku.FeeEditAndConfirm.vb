@@ -25,7 +25,7 @@ Partial Public Class frmSokinShuturyoku
         Dim Param As DataTable
         Dim Logger As ILog = LogManager.GetLogger(System.Reflection.MethodBase.GetCurrentMethod().Name)
         Dim strResult, strTimeOutSet As String
-        Dim strJobDateTime As DateTime = CommDate.GetDateTime
+        Dim dtmJobDateTime As DateTime = CommDate.GetDateTime
         Dim flgResult As Boolean
         Dim strSQL As String
         Dim strLogTitle As String = "送金完了チェック"
@@ -102,7 +102,7 @@ Partial Public Class frmSokinShuturyoku
                         '送金情報更新
                         '-----------------------------------------------
                         flgResult = UpdSokinm(command,
-                                          strJobDateTime,
+                                          dtmJobDateTime,
                                           strTimeOutSet)
                         If flgResult Then
                             Trn.Commit()
@@ -271,7 +271,7 @@ Partial Public Class frmSokinShuturyoku
         Dim Param As DataTable
         Dim Logger As ILog = LogManager.GetLogger(System.Reflection.MethodBase.GetCurrentMethod().Name)
         Dim strResult, strTimeOutSet As String
-        Dim strJobDateTime As DateTime = CommDate.GetDateTime
+        Dim dtmJobDateTime As DateTime = CommDate.GetDateTime
         Dim flgResult As Boolean
         Dim strLogTitle As String = "手数料の修正"
         Dim strSQL As String
@@ -355,7 +355,7 @@ Partial Public Class frmSokinShuturyoku
                     '送金情報更新
                     '-----------------------------------------------
                     flgResult = UpdFurikomiFee(Command,
-                                          strJobDateTime,
+                                          dtmJobDateTime,
                                           strTimeOutSet)
 
                     If flgResult Then
@@ -458,7 +458,7 @@ Partial Public Class frmSokinShuturyoku
         Dim Param As DataTable
         Dim Logger As ILog = LogManager.GetLogger(System.Reflection.MethodBase.GetCurrentMethod().Name)
         Dim strResult, strTimeOutSet As String
-        Dim strJobDateTime As DateTime = CommDate.GetDateTime
+        Dim dtmJobDateTime As DateTime = CommDate.GetDateTime
         Dim flgResult As Boolean
         Dim strSQL As String
         ' One button both confirms and cancels, chosen by its caption. The caption "送金を確定する"
@@ -535,7 +535,7 @@ Partial Public Class frmSokinShuturyoku
                     '送金情報更新
                     '-----------------------------------------------
                     flgResult = UpdSokinm(command,
-                                      strJobDateTime,
+                                      dtmJobDateTime,
                                       strTimeOutSet,
                                           IIf(btnSokinKakutei.Text = "送金を確定する", 9, 2))
 
@@ -545,7 +545,7 @@ Partial Public Class frmSokinShuturyoku
                     If flgResult Then
                         ' The result table is updated only if the T_SOKINM update succeeded.
                         flgResult = UpdSokinResult(command,
-                                          strJobDateTime,
+                                          dtmJobDateTime,
                                           strTimeOutSet,
                                           IIf(btnSokinKakutei.Text = "送金を確定する", 9, 2))
                     End If
@@ -564,7 +564,7 @@ Partial Public Class frmSokinShuturyoku
                             '送金結果条件がある場合の送金結果明細更新
                             '-----------------------------------------------
                             flgResult = UpdateBaseCondition(command,
-                                                        strJobDateTime,
+                                                        dtmJobDateTime,
                                                         strTimeOutSet,
                                                         SokinCreateDateRow,
                                                         IIf(btnSokinKakutei.Text = "送金を確定する", 9, 2))

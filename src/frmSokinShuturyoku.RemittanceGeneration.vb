@@ -32,7 +32,7 @@ Partial Public Class frmSokinShuturyoku
         Dim Message As String
         Dim log As log4net.ILog = log4net.LogManager.GetLogger(System.Reflection.MethodBase.GetCurrentMethod().Name)
         Dim loginmsg, OpeKay As String
-        Dim dtNow As Date = com.GetDateTime()
+        Dim dtmNowTime As Date = com.GetDateTime()
 
         Dim ProcMei As String = "送金データの作成"
         OpeKay = "異常終了：" & ProcMei & "処理"
@@ -373,14 +373,14 @@ Partial Public Class frmSokinShuturyoku
                     For Each dr As DataRow In rtDt.Rows
 
                         '家主控除データ
-                        current = DelOwnerKoujo(cm, dtNow, TimeOutTime, dr)
+                        current = DelOwnerKoujo(cm, dtmNowTime, TimeOutTime, dr)
                         If Not current Then
                             Exit For
                         End If
 
                         If OwnerId = 0 Then
                             ' Billing-sourced detail rows are built only in all-owner mode.
-                            current = InsSokinmFromSeikyu(cm, dtNow, TimeOutTime, dr, OwnerId)
+                            current = InsSokinmFromSeikyu(cm, dtmNowTime, TimeOutTime, dr, OwnerId)
 
                             If Not current Then
                                 Exit For
@@ -404,40 +404,40 @@ Partial Public Class frmSokinShuturyoku
                         '請求督促データあり
                         If preDt.Rows.Count > 0 Then
                             '管理手数料（請求）控除データ作成
-                            current = MakeKanriTesuryoKoujyo(cm, dtNow, TimeOutTime, dr)
+                            current = MakeKanriTesuryoKoujyo(cm, dtmNowTime, TimeOutTime, dr)
                             If Not current Then
                                 Exit For
                             End If
                         End If
 
                         'その他控除データ作成
-                        current = MakeSonotaKoujyo(cm, dtNow, TimeOutTime, dr)
+                        current = MakeSonotaKoujyo(cm, dtmNowTime, TimeOutTime, dr)
                         If Not current Then
                             Exit For
                         End If
                         '固定控除データ作成
-                        current = MakeKoteiKoujyo(cm, dtNow, TimeOutTime, dr)
+                        current = MakeKoteiKoujyo(cm, dtmNowTime, TimeOutTime, dr)
                         If Not current Then
                             Exit For
                         End If
 
                         '送金データ作成
-                        current = InsSokinmFromKoujyo(cm, dtNow, TimeOutTime, dr)
+                        current = InsSokinmFromKoujyo(cm, dtmNowTime, TimeOutTime, dr)
                         If Not current Then
                             Exit For
                         End If
                         '支払いデータ振込日更新
-                        current = UpdShiharai(cm, dtNow, TimeOutTime, dr)
+                        current = UpdShiharai(cm, dtmNowTime, TimeOutTime, dr)
                         If Not current Then
                             Exit For
                         End If
                         '支払いデータ部屋解約日更新
-                        current = UpdShiharaiBukken(cm, dtNow, TimeOutTime, dr)
+                        current = UpdShiharaiBukken(cm, dtmNowTime, TimeOutTime, dr)
                         If Not current Then
                             Exit For
                         End If
                         '送金データ作成
-                        current = InsSokinmFromShiharai(cm, dtNow, TimeOutTime, dr)
+                        current = InsSokinmFromShiharai(cm, dtmNowTime, TimeOutTime, dr)
                         If Not current Then
                             Exit For
                         End If
@@ -506,13 +506,13 @@ Partial Public Class frmSokinShuturyoku
                         AddParamDataTable(dt, "@OWNER_ID", SqlDbType.Int, dr("SOKINSAKI_ID"))
 
 
-                        current = InsSokinmFromKoujyoB(cm, dtNow, TimeOutTime, dr)
+                        current = InsSokinmFromKoujyoB(cm, dtmNowTime, TimeOutTime, dr)
                         If Not current Then
                             Exit For
                         End If
 
                         '支払いデータ作成
-                        current = InsSokinmFromShiharaiB(cm, dtNow, TimeOutTime, dr)
+                        current = InsSokinmFromShiharaiB(cm, dtmNowTime, TimeOutTime, dr)
                         If Not current Then
                             Exit For
                         End If
@@ -535,9 +535,9 @@ Partial Public Class frmSokinShuturyoku
                     AddParamDataTable(dt, "@START", SqlDbType.Int, preNo)
                     AddParamDataTable(dt, "@END", SqlDbType.Int, nextNo)
                     AddParamDataTable(dt, "@CREATEID", SqlDbType.VarChar, sLoginInfo.LoginUserID)
-                    AddParamDataTable(dt, "@CREATEDATE", SqlDbType.DateTime2, dtNow)
+                    AddParamDataTable(dt, "@CREATEDATE", SqlDbType.DateTime2, dtmNowTime)
                     AddParamDataTable(dt, "@UPDATEID", SqlDbType.VarChar, sLoginInfo.LoginUserID)
-                    AddParamDataTable(dt, "@UPDATETIME", SqlDbType.DateTime2, dtNow)
+                    AddParamDataTable(dt, "@UPDATETIME", SqlDbType.DateTime2, dtmNowTime)
 
                     strSql.Clear()
                     ' Marks the sources of this run's rows as remitted. Kind 1 points to T_SEIKYUM
@@ -932,7 +932,7 @@ Partial Public Class frmSokinShuturyoku
                         ' The fee is stored as a negative amount.
                         AddParamDataTable(dt, "@FURIKOMI_FEE", SqlDbType.Decimal, -Tesuryo.tesuryo)
                         AddParamDataTable(dt, "@UPDATEID", SqlDbType.VarChar, sLoginInfo.LoginUserID)
-                        AddParamDataTable(dt, "@UPDATETIME", SqlDbType.DateTime2, dtNow)
+                        AddParamDataTable(dt, "@UPDATETIME", SqlDbType.DateTime2, dtmNowTime)
 
                         strSql.Clear()
                         strSql.Append("UPDATE T_SOKIN_RESULT ")

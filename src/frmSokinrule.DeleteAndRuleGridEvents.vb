@@ -126,7 +126,7 @@ Partial Public Class frmSokinrule
         Dim logger As ILog = LogManager.GetLogger(System.Reflection.MethodBase.GetCurrentMethod().Name)
         Dim _strTimeout As String
         ' Taken once so the lock and the delete record the same update time.
-        Dim dtNow As DateTime = com.GetDateTime()
+        Dim dtmNowTime As DateTime = com.GetDateTime()
 
         Try
             '------------------------
@@ -146,9 +146,9 @@ Partial Public Class frmSokinrule
                 Dim transaction As SqlClient.SqlTransaction = Con.BeginTransaction
                 command.Connection = Con
                 command.Transaction = transaction
-                mBln = lockSkRule(command, dtNow, _strTimeout)
+                mBln = lockSkRule(command, dtmNowTime, _strTimeout)
                 If mBln Then
-                    mBln = delSkRule(command, dtNow, _strTimeout)
+                    mBln = delSkRule(command, dtmNowTime, _strTimeout)
                 End If
                 If mBln Then
                     transaction.Commit()

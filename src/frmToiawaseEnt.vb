@@ -170,8 +170,8 @@ Public Class frmToiawaseEnt
             Init()
 
             ' 受付日時は現在日時（分まで）、受付担当者はログインユーザを初期値とする
-            Dim dtNow As DateTime = Now
-            txtRCPT_DATE.Value = New DateTime(dtNow.Year, dtNow.Month, dtNow.Day, dtNow.Hour, dtNow.Minute, 0)
+            Dim dtmNowTime As DateTime = Now
+            txtRCPT_DATE.Value = New DateTime(dtmNowTime.Year, dtmNowTime.Month, dtmNowTime.Day, dtmNowTime.Hour, dtmNowTime.Minute, 0)
             txtRCPT_TANTO_ID.Text = sLoginInfo.LoginUserID
             lblUketanto.Text = sLoginInfo.LoginUserMei
 
@@ -802,8 +802,8 @@ Public Class frmToiawaseEnt
             AddParamDataTable(dt, "@INQUIRY_STATUS", SqlDbType.SmallInt, cmbINQUIRY_STATUS.SelectedValue)         'ステータス
             AddParamDataTable(dt, "@CLASS", SqlDbType.SmallInt, cmbCLASS.SelectedValue)                            '分類
             ' 受付日時は分まで、期限は日付のみ保存する
-            Dim dtRcpt As DateTime = txtRCPT_DATE.Value.Value
-            AddParamDataTable(dt, "@RCPT_DATE", SqlDbType.DateTime2, New DateTime(dtRcpt.Year, dtRcpt.Month, dtRcpt.Day, dtRcpt.Hour, dtRcpt.Minute, 0))  '受付日時
+            Dim dtmRcpt As DateTime = txtRCPT_DATE.Value.Value
+            AddParamDataTable(dt, "@RCPT_DATE", SqlDbType.DateTime2, New DateTime(dtmRcpt.Year, dtmRcpt.Month, dtmRcpt.Day, dtmRcpt.Hour, dtmRcpt.Minute, 0))  '受付日時
             AddParamDataTable(dt, "@RCPT_TANTO_ID", SqlDbType.VarChar, txtRCPT_TANTO_ID.Text)                      '受付担当者ID
             If txtKIGEN.Value Is Nothing Then
                 AddParamDataTable(dt, "@KIGEN", SqlDbType.DateTime2, "")                                            '期限

@@ -301,7 +301,7 @@ Partial Public Class frmYanushi
             Dim clsCmn As New Common
             ' The time is taken once and passed to both inserts, so the owner row and the account
             ' rows get the same value.
-            Dim dtNow As DateTime = clsCmn.GetDateTime
+            Dim dtmNowTime As DateTime = clsCmn.GetDateTime
             Dim Timeout As String
 
             'データ接続
@@ -327,10 +327,10 @@ Partial Public Class frmYanushi
 
                 ' The account rows are written only if the owner insert returned True. A False
                 ' from either step reaches the Rollback below.
-                bolRet = SetYanushi(cmd, dtNow, Timeout)
+                bolRet = SetYanushi(cmd, dtmNowTime, Timeout)
 
                 If bolRet Then
-                    bolRet = SetYanushi_Kouza(cmd, dtNow, Timeout)
+                    bolRet = SetYanushi_Kouza(cmd, dtmNowTime, Timeout)
                 End If
                 '確定
                 If bolRet Then
