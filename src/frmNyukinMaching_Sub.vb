@@ -12,7 +12,7 @@ Public Class frmNyukinMaching_Sub
     Private ReadOnly com As Common = New Common
     Private ReadOnly comMsg As CommonMsg = New CommonMsg
     Private _ShowKYSKensaku As Boolean = False
-    Private ReadOnly _intSeikyusakiId As String
+    Private ReadOnly _strSeikyusakiIdArg As String
     Dim _strSeikyusakmei As String
     Dim _strTargetMonth As String
 
@@ -20,7 +20,7 @@ Public Class frmNyukinMaching_Sub
         InitializeComponent()
         _frmOya = frmOya
         _intRow = intRow
-        _intSeikyusakiId = intSeikyusakiId
+        _strSeikyusakiIdArg = intSeikyusakiId
         _strSeikyusakmei = strSeikyusakmei
         _strTargetMonth = strTargetMonth
         ' Nothing leaves the array Nothing, and the pre-tick loop then skips ID matching.
@@ -64,9 +64,9 @@ Public Class frmNyukinMaching_Sub
 
         ' A passed party ID takes priority, and the kana is filled only when no ID is given. CInt
         ' throws if the ID is not numeric.
-        If Not String.IsNullOrWhiteSpace(_intSeikyusakiId) Then
-            txtSEIKYUSAKI_ID.Text = _intSeikyusakiId
-            txtKys_Mei.Text = comconfact.GetKYSMei(CInt((_intSeikyusakiId)), 0)
+        If Not String.IsNullOrWhiteSpace(_strSeikyusakiIdArg) Then
+            txtSEIKYUSAKI_ID.Text = _strSeikyusakiIdArg
+            txtKys_Mei.Text = comconfact.GetKYSMei(CInt((_strSeikyusakiIdArg)), 0)
         Else
             txtKana.Text = _strSeikyusakmei
         End If
@@ -543,19 +543,19 @@ Public Class frmNyukinMaching_Sub
         ' Totals are recomputed from all ticked rows each time, so they never drift from the
         ' ticks.
         If e.RowIndex >= 0 AndAlso e.ColumnIndex = 0 Then
-            Dim intGokeiSeikyu As Decimal = 0
-            Dim intGokeiNyukin As Decimal = 0
-            Dim intGokeiMishu As Decimal = 0
+            Dim decGokeiSeikyu As Decimal = 0
+            Dim decGokeiNyukin As Decimal = 0
+            Dim decGokeiMishu As Decimal = 0
             For Dgvidx As Integer = 0 To dgvMinyukin.RowCount - 1
                 If CType(dgvMinyukin.Rows(Dgvidx).Cells(colChk.Name).Value, Boolean) Then
-                    intGokeiSeikyu += Decimal.Parse(dgvMinyukin.Rows(Dgvidx).Cells("colSEIKYU_GAKU").Value)
-                    intGokeiNyukin += Decimal.Parse(dgvMinyukin.Rows(Dgvidx).Cells("colNYUKIN_GAKU").Value)
-                    intGokeiMishu += Decimal.Parse(dgvMinyukin.Rows(Dgvidx).Cells("colMISHU").Value)
+                    decGokeiSeikyu += Decimal.Parse(dgvMinyukin.Rows(Dgvidx).Cells("colSEIKYU_GAKU").Value)
+                    decGokeiNyukin += Decimal.Parse(dgvMinyukin.Rows(Dgvidx).Cells("colNYUKIN_GAKU").Value)
+                    decGokeiMishu += Decimal.Parse(dgvMinyukin.Rows(Dgvidx).Cells("colMISHU").Value)
                 End If
             Next
-            lblSeikyu_Gaku_Gokei.Text = Format(intGokeiSeikyu, "#,0")
-            lblNyukin_Gaku_Gokei.Text = Format(intGokeiNyukin, "#,0")
-            lblMishu_Gaku_Gokei.Text = Format(intGokeiMishu, "#,0")
+            lblSeikyu_Gaku_Gokei.Text = Format(decGokeiSeikyu, "#,0")
+            lblNyukin_Gaku_Gokei.Text = Format(decGokeiNyukin, "#,0")
+            lblMishu_Gaku_Gokei.Text = Format(decGokeiMishu, "#,0")
         End If
     End Sub
 
