@@ -472,7 +472,7 @@ Partial Public Class frmSokinrule
 
         Dim dtbGetSeq As DataTable
 
-        Dim lngRet As Decimal = -1D
+        Dim decRet As Decimal = -1D
 
         Try
             Dim prmList As DataTable = CreateParamDataTable()
@@ -487,7 +487,7 @@ Partial Public Class frmSokinrule
 
             ' Exactly one row is expected. Any other count is treated as a failure and returns -1.
             If dtbGetSeq.Rows.Count <> 1 Then
-                Return lngRet
+                Return decRet
             End If
 
             Return Decimal.Parse(dtbGetSeq.Rows(0)("SEQ"))
@@ -498,7 +498,7 @@ Partial Public Class frmSokinrule
             Dim log As ILog = LogManager.GetLogger(System.Reflection.MethodBase.GetCurrentMethod().Name)
             log.Error(ex.StackTrace)
 
-            Return lngRet
+            Return decRet
 
         Finally
             dtbGetSeq = Nothing

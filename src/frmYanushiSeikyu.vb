@@ -904,13 +904,13 @@ Public Class frmYanushiSeikyu
             CommonMdl.CreateCustomLog(Me._log4netLogName)
             Dim repOwnerSeikyu = New repOwnerSeikyu("口座振込請求書", 2, Me._arrSeikyuIdList)
 
-            Dim strReturn As Integer
+            Dim intReturnValue As Integer
             ' The form stays disabled while the report is produced, so no second print or edit can
             ' start.
             Me.Enabled = False
 
             ' OutPut runs on a pool thread to keep the window responsive.
-            Dim t As Task = Task.Run(Sub() strReturn = repOwnerSeikyu.OutPut())
+            Dim t As Task = Task.Run(Sub() intReturnValue = repOwnerSeikyu.OutPut())
             Await t
         End If
 

@@ -264,7 +264,7 @@ Public Class repSeikyu
         Dim bgw As BackgroundWorker = DirectCast(sender, BackgroundWorker)
         Dim i As Integer
 
-        For Each objSeikyuID As Integer In _arrSeikyuIDList
+        For Each intSeikyuID As Integer In _arrSeikyuIDList
             Dim sql As System.Text.StringBuilder = Nothing
 
             ' SQL取得
@@ -295,11 +295,11 @@ Public Class repSeikyu
             Dim strSQLgetSeikyu As String = sql.ToString
             ' Zero rows and a query exception both return Nothing, so both land in the not-created
             ' list.
-            dtSeikyu = GetRepSeikyu(strSQLgetSeikyu, objSeikyuID)
+            dtSeikyu = GetRepSeikyu(strSQLgetSeikyu, intSeikyuID)
 
             If IsNothing(dtSeikyu) Then
                 'データがとれない場合、出力対象なしとする
-                _arrErrSeikyuIDList.Add(objSeikyuID)
+                _arrErrSeikyuIDList.Add(intSeikyuID)
             Else
                 Dim ret As Tuple(Of Boolean, String)
                 ' EXCELOUT reads the dtSeikyu field assigned just above, so the fetch must come
@@ -309,10 +309,10 @@ Public Class repSeikyu
                 ret = EXCELOUT()
                 If Not ret.Item1 Then
                     If ret.Item2.Equals(String.Empty) Then
-                        _arrErrSeikyuIDList.Add(objSeikyuID)
+                        _arrErrSeikyuIDList.Add(intSeikyuID)
                     Else
                         MessageBox.Show((ret.Item2))
-                        _arrErrSeikyuIDList.Add(objSeikyuID)
+                        _arrErrSeikyuIDList.Add(intSeikyuID)
                     End If
                 End If
             End If
