@@ -88,10 +88,10 @@ Partial Public Class frmRoomEnt
     Private _beforeUpdateTime As String '更新前の時間
 
     ''' <summary>
-    ''' Despite the prefix this is a Date. Until it is assigned it holds Date.MinValue rather than
+    ''' Until it is assigned it holds Date.MinValue rather than
     ''' Nothing, so an unset value must be tested against that.
     ''' </summary>
-    Private _strAfterOwnStartDate As Date
+    Private _dtmAfterOwnStartDate As Date
     ''' <summary>
     ''' This and the next field are Integers, so both read 0 until a value is assigned.
     ''' </summary>

@@ -17,7 +17,7 @@ Partial Public Class frmYanushiKozyoEnt
 
     Private _flgDirty As Boolean = False
     Private _flgFirstDisp As Boolean = False
-    Private _flgSakuseiMoto As Integer = 0
+    Private _intSakuseiMoto As Integer = 0
     Private _ShowBukkenKensaku As Boolean = False
     Private _ShowYanushiKensaku As Boolean = False
     Private _bunkatsuZangaku As Decimal = 0

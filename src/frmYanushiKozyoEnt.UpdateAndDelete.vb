@@ -195,7 +195,7 @@ Partial Public Class frmYanushiKozyoEnt
                 End If
 
                 ' The source flag is read under the lock. The update below still writes 0.
-                Me._flgSakuseiMoto = Integer.Parse(dt.Rows(0)("SAKUSEI_MOTO_FLG"))
+                Me._intSakuseiMoto = Integer.Parse(dt.Rows(0)("SAKUSEI_MOTO_FLG"))
             End If
             Return True
 
