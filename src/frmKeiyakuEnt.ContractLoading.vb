@@ -77,15 +77,15 @@ Partial Public Class frmKeiyakuEnt
             txtKeiyaku_date.Text = Dt.Rows(0)("KEIYAKU_DATE")
             ' This is captured after the assignment, so it holds the value as the control shows
             ' it.
-            _strBeforetxtKeiyaku_date = txtKeiyaku_date.Text
+            _dtmBeforetxtKeiyaku_date = txtKeiyaku_date.Text
 
             ' These two dates are required. A DBNull fails the string conversion and the whole
             ' load ends in the Catch.
             txtKeiyaku_kikan_from.Value = Date.Parse(Dt.Rows(0)("KEIYAKU_KIKAN_FROM"))
             ' The control's Value is nullable, so the second .Value unwraps the date just parsed.
-            _strBeforetxtKeiyaku_kikan_from = txtKeiyaku_kikan_from.Value.Value
+            _dtmBeforetxtKeiyaku_kikan_from = txtKeiyaku_kikan_from.Value.Value
             txtKeiyaku_kikan_to.Value = Date.Parse(Dt.Rows(0)("KEIYAKU_KIKAN_TO"))
-            _strBeforetxtKeiyaku_kikan_to = txtKeiyaku_kikan_to.Value.Value
+            _dtmBeforetxtKeiyaku_kikan_to = txtKeiyaku_kikan_to.Value.Value
 
             cmbKeiyaku_class_cd.SelectedValue = Dt.Rows(0)("KEIYAKU_CLASS_CD")
 

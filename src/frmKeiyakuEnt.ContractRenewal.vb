@@ -230,7 +230,7 @@ Partial Public Class frmKeiyakuEnt
         Dim _msg As New CommonMsg
 
         '契約終了日
-        If _strBeforetxtKeiyaku_kikan_to.Equals(Me.txtKeiyaku_kikan_to.Value) Then
+        If _dtmBeforetxtKeiyaku_kikan_to.Equals(Me.txtKeiyaku_kikan_to.Value) Then
             _msg.DispMsg("E0105", _strDefaultFormText, "", "", "", "", "") '契約期間Toに変更がありません。更新対象データで改定情報を変更後、契約期間Toをこの画面上で変更してください。
             txtKeiyaku_kikan_to.Focus()
             Exit Function
@@ -238,8 +238,8 @@ Partial Public Class frmKeiyakuEnt
             ' To must be later than the previous To plus one day, which means at least the
             ' previous To plus two days. This is why the message shows AddDays(2). It keeps the
             ' new From, set to the previous To plus one, before To.
-            If Me.txtKeiyaku_kikan_to.Value > _strBeforetxtKeiyaku_kikan_to.AddDays(1) = False Then
-                _msg.DispMsg("E0020", _strDefaultFormText, "契約期間To", Format(_strBeforetxtKeiyaku_kikan_to.AddDays(2), "yyyy/MM/dd") & "以上", "", "", "")
+            If Me.txtKeiyaku_kikan_to.Value > _dtmBeforetxtKeiyaku_kikan_to.AddDays(1) = False Then
+                _msg.DispMsg("E0020", _strDefaultFormText, "契約期間To", Format(_dtmBeforetxtKeiyaku_kikan_to.AddDays(2), "yyyy/MM/dd") & "以上", "", "", "")
                 txtKeiyaku_kikan_to.Focus()
                 Exit Function
             Else
@@ -303,7 +303,7 @@ Partial Public Class frmKeiyakuEnt
                     ' insert, so every row written below and the month range used for billing take
                     ' it from here. For example, a previous To on the last day of a month gives a
                     ' From on the 1st of the next month.
-                    txtKeiyaku_kikan_from.Value = _strBeforetxtKeiyaku_kikan_to.AddDays(1) '契約期間の開始を更新
+                    txtKeiyaku_kikan_from.Value = _dtmBeforetxtKeiyaku_kikan_to.AddDays(1) '契約期間の開始を更新
                     ' The new version's KY_SEQ is the current one plus one. It is computed once
                     ' and passed to every insert so all rows of this renewal share it.
                     Dim _KYseq As Integer = Integer.Parse(txtKySeq.Text) + 1  'KYseqを+1
@@ -341,7 +341,7 @@ Partial Public Class frmKeiyakuEnt
                     If _blnResult = True Then
                         ' Old remittance rows are updated only when the start date differs from
                         ' the value held when the screen loaded.
-                        If _strBeforedtpKaishiDate <> dtpKaishiDate.Value Then
+                        If _dtmBeforedtpKaishiDate <> dtpKaishiDate.Value Then
                             _blnResult = upSokin_Old(cmdDB, _dtmCreateDate, _strTimeout)
                         End If
                     End If

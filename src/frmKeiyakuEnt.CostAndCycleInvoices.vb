@@ -173,10 +173,10 @@ Partial Public Class frmKeiyakuEnt
                 '入金額の取得（OwnID毎に取得）
                 wTotalZeigaku = getOwnid(command, txtKeiyaku_kikan_from.Value.Value)
 
-                ' The billing month comes from _strBeforetxtKeiyaku_kikan_from and the
+                ' The billing month comes from _dtmBeforetxtKeiyaku_kikan_from and the
                 ' billing-month setting of the first dgvKeiyakusha row. With no rows in that grid,
                 ' Rows(0) throws and the Catch returns False.
-                Dim wDateValue As Date = getSeikyuMonth(DateTime.Parse(_strBeforetxtKeiyaku_kikan_from), FncConvZeno(dgvKeiyakusha.Rows(0).Cells("cmbKeiyakusha_Seikyutsuki").Value))
+                Dim wDateValue As Date = getSeikyuMonth(DateTime.Parse(_dtmBeforetxtKeiyaku_kikan_from), FncConvZeno(dgvKeiyakusha.Rows(0).Cells("cmbKeiyakusha_Seikyutsuki").Value))
 
                 If (ret) Then
                     Dim wcdSeikyum As Integer = 0

@@ -340,9 +340,9 @@ Partial Public Class frmKeiyakuEnt
                 _Owner_id = getOwnid(command, txtKeiyaku_kikan_from.Value.Value)
                 ' The billing month comes from the first row of dgvYokutsuki, and an empty grid
                 ' throws and fails the save through the Catch. Unlike the prorated path, the
-                ' header date is derived from _strBeforetxtKeiyaku_kikan_from, not from
+                ' header date is derived from _dtmBeforetxtKeiyaku_kikan_from, not from
                 ' txtKeiyaku_date.
-                Dim _today As Date = getSeikyuMonth(Date.Parse(_strBeforetxtKeiyaku_kikan_from), FncConvZeno(dgvYokutsuki.Rows(0).Cells("cmbYokutsuki_Seikyutsuki").Value))
+                Dim _today As Date = getSeikyuMonth(Date.Parse(_dtmBeforetxtKeiyaku_kikan_from), FncConvZeno(dgvYokutsuki.Rows(0).Cells("cmbYokutsuki_Seikyutsuki").Value))
 
                 If result Then
                     Dim _autoKingaku As Integer = 0

@@ -78,7 +78,7 @@ Partial Public Class frmKeiyakuEnt
 
 				End If
 
-				_strBeforedtpKaishiDate = dtpKaishiDate.Value
+				_dtmBeforedtpKaishiDate = dtpKaishiDate.Value
 
 
 				' Reading Handle forces the picker's window handle to exist before Text is

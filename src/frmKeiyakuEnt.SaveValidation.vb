@@ -649,7 +649,7 @@ Partial Public Class frmKeiyakuEnt
             ' In edit mode the question is asked only when a date that was today or later when
             ' loaded is moved before today; a date already past when loaded is not asked about
             ' again.
-            If (Format(_strBeforetxtKeiyaku_date, "yyyy/MM/dd") >= Format(DateTime.Now, "yyyy/MM/dd")) Then
+            If (Format(_dtmBeforetxtKeiyaku_date, "yyyy/MM/dd") >= Format(DateTime.Now, "yyyy/MM/dd")) Then
                 If (Format(txtKeiyaku_date.Value, "yyyy/MM/dd") < Format(DateTime.Now, "yyyy/MM/dd")) Then
                     If objCommonMsg.DispMsg("Q0113", _strDefaultFormText, "契約日", "", "", "", "") = MsgBoxResult.No Then
                         tabMain.SelectedTab = tabBase
@@ -659,7 +659,7 @@ Partial Public Class frmKeiyakuEnt
                 End If
             End If
 
-            If (Format(_strBeforetxtKeiyaku_kikan_from, "yyyy/MM/dd") >= Format(DateTime.Now, "yyyy/MM/dd")) Then
+            If (Format(_dtmBeforetxtKeiyaku_kikan_from, "yyyy/MM/dd") >= Format(DateTime.Now, "yyyy/MM/dd")) Then
                 If (Format(txtKeiyaku_kikan_from.Value, "yyyy/MM/dd") < Format(DateTime.Now, "yyyy/MM/dd")) Then
                     If objCommonMsg.DispMsg("Q0113", _strDefaultFormText, "契約期間From", "", "", "", "") = MsgBoxResult.No Then
                         tabMain.SelectedTab = tabBase

@@ -123,8 +123,8 @@ Partial Public Class frmKeiyakuEnt
                     End If
                     '更新pass時、送金開始月が無かった場合, 以下処理を行う
                     '「■T_SOKIN_RULE（旧ルール内容）解約日 を更新」
-                    '更新前画面レイアウトの開始日_strBeforedtpKaishiDateと現在の開始日の値が異なっていた場合に旧ルールを解約日更新する
-                    If _flgResult AndAlso _strBeforedtpKaishiDate <> dtpKaishiDate.Value Then
+                    '更新前画面レイアウトの開始日_dtmBeforedtpKaishiDateと現在の開始日の値が異なっていた場合に旧ルールを解約日更新する
+                    If _flgResult AndAlso _dtmBeforedtpKaishiDate <> dtpKaishiDate.Value Then
                         _flgResult = upSokin_Old(command, _dtmCurrent, _strTimeout)
                     End If
 
@@ -216,7 +216,7 @@ Partial Public Class frmKeiyakuEnt
                     ' The yyyy/MM/dd strings are zero-padded, so comparing them as text orders
                     ' them like dates. The test uses the contract date held at load, not the
                     ' current control, and passes when that date is today or later.
-                    If _flgResult AndAlso Format(_strBeforetxtKeiyaku_date, "yyyy/MM/dd") >= Format(DateTime.Now, "yyyy/MM/dd") Then
+                    If _flgResult AndAlso Format(_dtmBeforetxtKeiyaku_date, "yyyy/MM/dd") >= Format(DateTime.Now, "yyyy/MM/dd") Then
                         '初回請求作成
                         _flgResult = makeSeikyu_Once(command, txtKeiyaku_id.Text, _intKySeq, _dtmCurrent, _strTimeout)
                     End If
@@ -224,7 +224,7 @@ Partial Public Class frmKeiyakuEnt
                     ' start held at load is today or later. And does not short-circuit, so the
                     ' Format comparison is always evaluated. RenCosts runs only if RenMonth
                     ' succeeded.
-                    If _flgResult AndAlso _isKyRenew And Format(_strBeforetxtKeiyaku_kikan_from, "yyyy/MM/dd") >= Format(DateTime.Now, "yyyy/MM/dd") Then
+                    If _flgResult AndAlso _isKyRenew And Format(_dtmBeforetxtKeiyaku_kikan_from, "yyyy/MM/dd") >= Format(DateTime.Now, "yyyy/MM/dd") Then
                         '契約更新作成
                         _flgResult = makeSeikyu_RenMonth(command, txtKeiyaku_id.Text, _intKySeq, _dtmCurrent, _strTimeout)   '契約更新分
                         If _flgResult = True Then
@@ -233,7 +233,7 @@ Partial Public Class frmKeiyakuEnt
                     End If
                     If _flgResult = True Then
                         '定期請求作成
-                        If Format(_strBeforetxtKeiyaku_kikan_from, "yyyy/MM/01") >= Format(DateTime.Now, "yyyy/MM/01") Then
+                        If Format(_dtmBeforetxtKeiyaku_kikan_from, "yyyy/MM/01") >= Format(DateTime.Now, "yyyy/MM/01") Then
                             Dim _dateFrom As Date
                             _dateFrom = Date.Parse(Format(txtKeiyaku_kikan_from.Value, "yyyy/MM/01")).AddMonths(1)
                             _flgResult = makeSeikyu_Cycle(command, txtKeiyaku_id.Text, _intKySeq, _dtmCurrent, _strTimeout, _dateFrom, CDate(Format(txtKeiyaku_kikan_to.Value, "yyyy/MM/01")))

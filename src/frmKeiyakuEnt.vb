@@ -116,10 +116,10 @@ Partial Public Class frmKeiyakuEnt
 	''' they are assigned, never Nothing. A check for "no earlier value" has to compare with that
 	''' date, not with Nothing.
 	''' </summary>
-	Private _strBeforetxtKeiyaku_date As Date
-	Private _strBeforetxtKeiyaku_kikan_from As Date
-	Private _strBeforetxtKeiyaku_kikan_to As Date
-	Private _strBeforedtpKaishiDate As Date
+	Private _dtmBeforetxtKeiyaku_date As Date
+	Private _dtmBeforetxtKeiyaku_kikan_from As Date
+	Private _dtmBeforetxtKeiyaku_kikan_to As Date
+	Private _dtmBeforedtpKaishiDate As Date
 	Private _strBeforeGyomuKikanTo As String
 	''' <summary>
 	''' These strings also start as Nothing, and the same rule applies: = treats Nothing and "" as
