@@ -236,7 +236,7 @@ Public Class LookupTests
 
     <Fact>
     Public Sub Tenant_FindsByNameAndWritesThePickIntoTheContractEntry()
-        Seed(7131, "借主検索荘A", "借主検索荘B", "検索借主一郎", "検索借主二郎")
+        Seed(7131, "借主検索荘A", "借主検索荘B", "借主検索一郎", "借主検索二郎")
         Dim menu = Session.LoginAsAdmin()
         Ui.Click(menu.btnKeiyakuList)
         Dim list = Ui.WaitForm(Of frmKeiyakuList)()
@@ -247,13 +247,13 @@ Public Class LookupTests
         Dim picker = Ui.WaitForm(Of frmKYSList)()
         Assert.Equal("契約者検索", Ui.Get(Function() picker.Text))
         Assert.False(Ui.Get(Function() ent.Enabled))
-        Ui.SetText(picker.txtKYS_MEI, "検索借主")
+        Ui.SetText(picker.txtKYS_MEI, "借主検索")
         Ui.Click(picker.btnSearch)
         Assert.Equal({"7131", "7132"}, Column(picker.dgvKYSList, "colKYS_ID").ToArray())
         PickRow(picker.dgvKYSList, "colKYS_ID", "7132")
         WaitPicked(Of frmKYSList)(ent)
         Assert.Equal("7132", Ui.Get(Function() ent.txtKys_id.Text))
-        Assert.Equal("検索借主二郎", Ui.Get(Function() ent.lblKys_mei.Text))
+        Assert.Equal("借主検索二郎", Ui.Get(Function() ent.lblKys_mei.Text))
         Ui.CloseAll()
     End Sub
 
