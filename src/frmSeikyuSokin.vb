@@ -926,7 +926,9 @@ Public Class frmSeikyuSokin
                     SURPLUS_GAKU = 0
 
                     '入金明細テーブル　更新処理
-                    rtn = _Common.updNyukinm(command, nyukinPara)
+                    If rtn Then
+                        rtn = _Common.updNyukinm(command, nyukinPara)
+                    End If
 
                     '入金テーブル　更新処理
                     If rtn Then
