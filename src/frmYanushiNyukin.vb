@@ -856,9 +856,13 @@ Public Class frmYanushiNyukin
                 '※元コードでは請求書で更新していた列の更新データをロジックで抽出
                 dtWork = chkSeikyu(dateNow, strTimeout, 2)
 
-                ' Update order is the detail line, then the header total, then the payment row.
-                ' Each step runs only if the one before it succeeded.
-                blnRec = upOwnSeikyum(command, dtWork)
+                ' Update order is the payment row's lock check, then the detail line, then the
+                ' header total, then the payment row. Each step runs only if the one before it
+                ' succeeded.
+                blnRec = lockOwnNyukin(command)
+                If blnRec = True Then
+                    blnRec = upOwnSeikyum(command, dtWork)
+                End If
                 If blnRec = True Then
                     blnRec = upOwnSeikyu(command, dtWork)
                 End If
@@ -922,7 +926,10 @@ Public Class frmYanushiNyukin
                 dtWork = chkSeikyu(dateNow, strTimeout, 3)
 
                 ' Delete follows the same order and removes the payment row last.
-                blnRec = upOwnSeikyum(command, dtWork)
+                blnRec = lockOwnNyukin(command)
+                If blnRec = True Then
+                    blnRec = upOwnSeikyum(command, dtWork)
+                End If
                 If blnRec = True Then
                     blnRec = upOwnSeikyu(command, dtWork)
                 End If
@@ -950,6 +957,38 @@ Public Class frmYanushiNyukin
             ConnectionClose()
 
         End Try
+
+    End Function
+
+    ''' <summary>
+    ''' 家主請求書入金トランのレコードロック
+    ''' </summary>
+    ''' <remarks></remarks>
+    Private Function lockOwnNyukin(command As SqlClient.SqlCommand) As Boolean
+
+        Dim _log4net As ILog = LogManager.GetLogger(System.Reflection.MethodBase.GetCurrentMethod().Name)
+        Dim CF As New CommonFormat
+        Dim dtParam As DataTable = CreateParamDataTable()
+
+        AddParamDataTable(dtParam, "@OWNER_NYUKIN_ID", SqlDbType.Int, txtNyukin_id.Text)
+
+        ' UPDLOCK holds the payment row until the transaction ends; NOWAIT makes a row held by
+        ' another session raise an error at once, which ends in the caller's Catch.
+        Dim dt As DataTable = GetDataTable(command, "SELECT UPDATETIME FROM T_OWNER_NYUKIN WITH(UPDLOCK, ROWLOCK, NOWAIT) WHERE OWNER_NYUKIN_ID = @OWNER_NYUKIN_ID ", dtParam)
+        _log4net.Info(mdlCommandTextWithParameters)
+
+        ' The payment must still exist with the UPDATETIME getNyukin loaded; otherwise another user
+        ' changed it since, and the totals are left alone.
+        If dt.Rows.Count <> 1 Then
+            comMsg.DispMsg("E0028", _strDefaultFormText, "テーブルロック")
+            _log4net.Error(comMsg.GetMsg("E0028", "テーブルロック"))
+            Return False
+        ElseIf txtUpdateTime.Text.Equals(CF.CNGStringDateTime(CDate(dt.Rows(0)("UPDATETIME")))) = False Then
+            comMsg.DispMsg("E0015", _strDefaultFormText)
+            _log4net.Error(comMsg.GetMsg("E0015"))
+            Return False
+        End If
+        Return True
 
     End Function
 

@@ -38,6 +38,22 @@ Public Class YanushiNyukinTests
         Ui.Answer()
         Assert.Equal(11000D, CDec(Db.Scalar("SELECT SUM(NYUKIN_GAKU) FROM T_OWNER_NYUKIN WHERE OWNER_SEIKYU_ID = @S AND DFG = 0", "@S", s1)))
 
+        ' Another user saves the payment while it is open here: 更新 (to 10,000) and 削除 are refused and the totals stay
+        For Each btn In {list.btnUpd, list.btnDel}
+            NyukinData.SelectRow(list.dgvYanishiNyukinList, RowOf(list, s1))
+            Ui.Click(btn)
+            ent = Ui.WaitForm(Of frmYanushiNyukin)()
+            Db.Execute("UPDATE T_OWNER_NYUKIN SET UPDATETIME = DATEADD(second, 1, UPDATETIME) WHERE OWNER_SEIKYU_ID = @S", "@S", s1)
+            If btn Is list.btnUpd Then Ui.SetText(ent.txtNyukin_Gaku, "10000")
+            Ui.Do(Sub() ent.btnExc.Focus())
+            Ui.Click(ent.btnExc)
+            Ui.Answer(DialogResult.Yes)
+            If btn Is list.btnUpd Then Ui.Answer(DialogResult.Yes)
+            Assert.Contains("他のユーザー", Ui.Answer())
+            Ui.Answer()
+            Assert.Equal({11000D, 11000D}, Db.Table("SELECT SUM(N.NYUKIN_GAKU), MAX(S.NYUKIN_GAKU_TOTAL) FROM T_OWNER_NYUKIN N JOIN T_OWNER_SEIKYU S ON S.OWNER_SEIKYU_ID = N.OWNER_SEIKYU_ID WHERE N.OWNER_SEIKYU_ID = @S AND N.DFG = 0", "@S", s1).Rows(0).ItemArray.Select(Function(v) CDec(v)))
+        Next
+
         ' 入金削除
         NyukinData.SelectRow(list.dgvYanishiNyukinList, RowOf(list, s1))
         Ui.Click(list.btnDel)
