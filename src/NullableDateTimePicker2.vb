@@ -121,9 +121,8 @@ Public Class NullableDateTimePicker2
                 ' flag change.
                 MyBase.Value = Value.Value
                 ' _customFormatの値になる
-                Me.CustomFormat = _customFormat
-                ' Also needed when the stored format is blank, because the CustomFormat setter
-                ' then leaves the flag set.
+                MyBase.CustomFormat = _customFormat
+                ' The CustomFormat setter never clears the flag, so the date is shown from here.
                 _null = False
             End If
 
@@ -151,7 +150,7 @@ Public Class NullableDateTimePicker2
                     _null = True
                 Else
                     ' _customFormatの値になる
-                    Me.CustomFormat = _customFormat
+                    MyBase.CustomFormat = _customFormat
                     _null = False
                 End If
             Catch
@@ -173,12 +172,8 @@ Public Class NullableDateTimePicker2
             ' A blank format (set so by some designers) is kept as the short date, as in New: Mono would
             ' show no text for it once a date is entered.
             _customFormat = If(String.IsNullOrEmpty(value), Globalization.CultureInfo.CurrentCulture.DateTimeFormat.ShortDatePattern, value)
-            MyBase.CustomFormat = value
-            ' set not null if value
-            If Not String.IsNullOrEmpty(Trim(value)) Then
-                ' A blank format leaves the empty state unchanged.
-                _null = False
-            End If
+            ' While empty the blank display stays; the format is shown once a date is entered.
+            If Not _null Then MyBase.CustomFormat = value
         End Set
     End Property
 

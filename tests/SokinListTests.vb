@@ -15,11 +15,16 @@ Public Class SokinListTests
         Ui.Click(menu.btnNyukinSokinList)
         Dim f = Ui.WaitForm(Of frmNyukinSokinList)()
         Ui.SetText(f.txtBukkenNo, "9300")
+        ' Choosing the billing kind enables the month pickers without entering a month.
+        Ui.Do(Sub() f.cmbSeikyuShiteiKbn.SelectedIndex = 1)
+        Assert.Equal("", Ui.Get(Function() f.txtSeikyuDateFrom.Text))
+        Assert.Null(Ui.Get(Function() f.txtSeikyuDateTo.Value))
         Ui.Do(Sub()
                   f.cmbSeikyuShiteiKbn.SelectedIndex = 1
                   f.txtSeikyuDateFrom.Value = first
                   f.txtSeikyuDateTo.Value = first
               End Sub)
+        Assert.Equal(first.ToString("yyyy/MM"), Ui.Get(Function() f.txtSeikyuDateFrom.Text))
         Ui.Click(f.btnSearch)
         Dim month = first.ToString("yyyy/MM")
         Assert.Equal({"賃料," & month & ",70000,,,", "礼金," & month & ",120000,,,", "賃料," & month & ",60000,振込,60000,57000"},
