@@ -183,20 +183,22 @@ Partial Public Class frmKaiyakuEnt
                 Dim KaiGaku As Decimal
                 '請求額合計
                 SeiGaku = com.FncConvZeno(dgvIchiran.Rows(i).Cells("colSeikyugaku_Ichiran").Value)
-                ' The charge side follows the same rule. A blank cell counts as 0, and a negative
-                ' charge is skipped together with its tax.
+                ' A blank cell counts as 0, and a negative charge is skipped together with its tax.
                 If SeiGaku >= 0 Then
                     Seikyu_Gaku += SeiGaku
                     Seikyu_Zeigaku += com.FncConvZeno(dgvIchiran.Rows(i).Cells("colSeikyuzeigaku_Ichiran").Value)
                 End If
                 '解約額合計
                 KaiGaku = com.FncConvZeno(dgvIchiran.Rows(i).Cells("colHenkingaku_Ichiran").Value)
-                ' Only refund amounts of zero or more are added here. Rows from sections ③ to ⑤
-                ' with a negative amount go to the refund columns with their sign kept, so they
-                ' appear in the list but never reach the refund total.
+                ' Rows from sections ③ to ⑤ with a negative amount go to the refund columns with
+                ' their sign kept. They are credits to the tenant, so they are added to the refund
+                ' total as their absolute value, with their tax alike.
                 If KaiGaku >= 0 Then
                     Kaiyaku_Gaku += KaiGaku
                     Kaiyaku_Zeigaku += com.FncConvZeno(dgvIchiran.Rows(i).Cells("colHenkinzeigaku_Ichiran").Value)
+                Else
+                    Kaiyaku_Gaku -= KaiGaku
+                    Kaiyaku_Zeigaku -= com.FncConvZeno(dgvIchiran.Rows(i).Cells("colHenkinzeigaku_Ichiran").Value)
                 End If
             Next
 

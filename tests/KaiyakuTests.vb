@@ -189,6 +189,25 @@ Public Class KaiyakuTests
     End Sub
 
     <Fact>
+    Public Sub Kaiyaku_Summary_ACreditLineIsRefunded()
+        Dim menu = Session.LoginAsAdmin()
+        Dim list = Kc.TwoContracts(menu, 80)
+        Dim a = Kc.KeiyakuOf(80, 1)
+        Kc.Rent(a, 80, 100000)
+        Kc.Rent(a, 80, -5000, 1002)
+        Kc.Deposit(a, 80, 160000)
+        Dim ent = Kc.Open(list, a, list.btnCancelIns)
+        Ui.Do(Sub()
+                  ent.tabInfo.SelectedTab = ent.tabSeisan
+                  ent.tabSeisan_detail.SelectedTab = ent.tabSeisangoukei
+              End Sub)
+        ' the 共益費 discount (-5,000) shows on the refund side and is refunded: 160,000 + 5,000 - 100,000
+        Assert.Equal("165,000", Bk.Column(ent.dgvIchiran, "colHenkinzngaku_Ichiran").Last())
+        Assert.Equal("65,000", Ui.Get(Function() ent.lblHenkin_Gaku.Text))
+        Ui.CloseAll()
+    End Sub
+
+    <Fact>
     Public Sub Kaiyaku_Refusals_NoDate_SecondCancellation_SettledDelete()
         Dim menu = Session.LoginAsAdmin()
         Dim list = Kc.TwoContracts(menu, 70)
@@ -245,10 +264,10 @@ Friend NotInheritable Class Kc
         Return CInt(Db.Scalar("SELECT MAX(KEIYAKU_ID) FROM T_KEIYAKU WHERE BUKKEN_ID = @B AND ROOM_ID = @R", "@B", bukken, "@R", room))
     End Function
 
-    ''' <summary>The contract's monthly rent (賃料, billed to the tenant).</summary>
-    Public Shared Sub Rent(keiyaku As Integer, kys As Integer, gaku As Decimal)
+    ''' <summary>The contract's monthly rent (賃料, billed to the tenant), or another monthly item.</summary>
+    Public Shared Sub Rent(keiyaku As Integer, kys As Integer, gaku As Decimal, Optional item As Integer = 1001)
         Db.Execute("INSERT INTO T_KEIYAKU_SEIKYU (KEIYAKU_ID, KY_SEQ, NYUKIN_CLASS, NYUKIN_ITEM, NYUKIN_KBN, SEIKYUSAKI_ID, SEIKYU_GAKU, TAX_GAKU, TAX_KBN, TAX_RATE, SEIKYU_MONTH_KBN, DFG, UPDATETIME) " &
-                   "VALUES (@K, 1, 2, 1001, 2, @KYS, @G, 0, 1, 0, 1, 0, GETDATE())", "@K", keiyaku, "@KYS", kys, "@G", gaku)
+                   "VALUES (@K, 1, 2, @I, 2, @KYS, @G, 0, 1, 0, 1, 0, GETDATE())", "@K", keiyaku, "@KYS", kys, "@G", gaku, "@I", item)
     End Sub
 
     ''' <summary>A deposit (敷金) held for the tenant.</summary>
