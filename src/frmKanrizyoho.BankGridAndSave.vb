@@ -22,7 +22,8 @@ Partial Public Class frmKanrizyoho
         If String.IsNullOrWhiteSpace(txtPOST_CD.Text.Replace("_", "").Replace("-", "")) Then
             txtADDR1.Text = ""
             txtADDR2.Text = ""
-            _isValidationFailed = False
+            _isPostCdFailed = False
+            _isValidationFailed = _isTelFailed OrElse _isFaxFailed
         Else
             Dim commonControl As CommonControl = New CommonControl()
             Dim CommonMsg As CommonMsg = New CommonMsg()
@@ -35,6 +36,7 @@ Partial Public Class frmKanrizyoho
                 txtPOST_CD.Focus()
                 ' This flag stays True until a later lookup succeeds or the postal code is
                 ' blanked.
+                _isPostCdFailed = True
                 _isValidationFailed = True
                 Exit Sub
             End If
@@ -43,7 +45,8 @@ Partial Public Class frmKanrizyoho
             Dim array() As String = result.Split(","c)
             txtADDR1.Text = IIf(String.IsNullOrWhiteSpace(array(0)), "", array(0))
             txtADDR2.Text = IIf(String.IsNullOrWhiteSpace(array(1)), "", array(1))
-            _isValidationFailed = False
+            _isPostCdFailed = False
+            _isValidationFailed = _isTelFailed OrElse _isFaxFailed
         End If
     End Sub
 #End Region

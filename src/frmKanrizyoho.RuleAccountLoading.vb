@@ -410,12 +410,13 @@ Partial Public Class frmKanrizyoho
             objMSG.DispMsg("E0103", _strDefaultFormText, "電話番号")
             txtTEL.SelectAll()
             txtTEL.Focus()
-            ' One flag serves both TEL and FAX, so whichever field validates last decides its
-            ' value. e.Cancel is left unchanged.
-            _isValidationFailed = True
+            ' TEL, FAX and the postal code each keep their own flag, and _isValidationFailed stays
+            ' True while any of them has failed. e.Cancel is left unchanged.
+            _isTelFailed = True
         Else
-            _isValidationFailed = False
+            _isTelFailed = False
         End If
+        _isValidationFailed = _isPostCdFailed OrElse _isTelFailed OrElse _isFaxFailed
     End Sub
 
     Private Sub TxtFAX_Validating(sender As Object, e As System.ComponentModel.CancelEventArgs) Handles txtFAX.Validating
@@ -425,12 +426,12 @@ Partial Public Class frmKanrizyoho
             objMSG.DispMsg("E0103", _strDefaultFormText, "FAX")
             txtFAX.SelectAll()
             txtFAX.Focus()
-            ' This shares _isValidationFailed with txtTEL, so a valid FAX resets a failure
-            ' recorded for TEL.
-            _isValidationFailed = True
+            ' A valid FAX clears only its own flag, so a failure recorded for TEL is kept.
+            _isFaxFailed = True
         Else
-            _isValidationFailed = False
+            _isFaxFailed = False
         End If
+        _isValidationFailed = _isPostCdFailed OrElse _isTelFailed OrElse _isFaxFailed
     End Sub
 #End Region
 

@@ -30,6 +30,9 @@ Partial Public Class frmKanrizyoho
     Private _ShowPostal As Boolean = False
     Private _ShowKanrizyoho As Boolean = False
     Private _isValidationFailed As Boolean = False
+    Private _isPostCdFailed As Boolean = False
+    Private _isTelFailed As Boolean = False
+    Private _isFaxFailed As Boolean = False
 
     ''' <summary>
     ''' The constructor keeps the form passed in as frmOya in _frm. InitializeComponent must run
