@@ -35,7 +35,7 @@ Public Class frmKeiyakusha_kensaku
 
     End Sub
 
-    Private Sub frmKeiyakusha_kensaku_KeyDown(sender As Object, e As KeyEventArgs) Handles Me.KeyDown
+    Private Sub frmKeiyakusha_kensaku_KeyDown(sender As Object, e As KeyEventArgs)
         Dim actControl As Control = Me.ActiveControl
         Dim actControlIs As String = ""
 
