@@ -156,8 +156,6 @@ Partial Public Class frmKeiyakuEnt
             _strSQL.Append("WHERE T_KEIYAKU.KEIYAKU_ID = @KEIYAKU_ID")
             _strSQL.Append("  AND T_KEIYAKU.KEIYAKU_ID = T_KEIYAKU_RIREKI.KEIYAKU_ID")
             _strSQL.Append("  AND T_KEIYAKU.KY_SEQ     = T_KEIYAKU_RIREKI.KY_SEQ")
-            ' LEFT JOIN plus IS NULL keeps only sequences that have no row in T_KEIYAKU_CANCEL.
-            _strSQL.Append("  AND T_KEIYAKU_CANCEL.KEIYAKU_ID IS NULL ")
             ' Newest sequence first, and within a sequence the latest period first. The dates are
             ' zero-padded yyyy/MM/dd text, so text order matches date order.
             _strSQL.Append(" ORDER BY KY_SEQ DESC ,KEIYAKU_KIKAN_FROM DESC")

@@ -245,6 +245,20 @@ Public Class KeiyakuTests
         Ui.CloseAll()
     End Sub
 
+    ''' <summary>A cancelled contract's history (契約履歴) lists its cancellation sequence as 【解約】.</summary>
+    <Fact>
+    Public Sub Keiyaku_Cancelled_HistoryShowsTheCancellation()
+        Dim menu = Session.LoginAsAdmin()
+        Dim list = Kc.TwoContracts(menu, 80)
+        Dim kaiyaku = Kc.Open(list, Kc.KeiyakuOf(80, 1), list.btnCancelIns)
+        Ui.Do(Sub() kaiyaku.txtCancel_date.Value = Date.Today.AddMonths(3))
+        Assert.Contains("完了", Kc.Exec(kaiyaku))
+
+        Dim ent = Ky.Open(list, 80, "101", list.btnKeiyakuUpd)
+        Assert.Equal({"【解約】", "【初回契約】"}, Ui.Get(Function() ent.dgvKeiyakuRireki.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells("colKAISU").Value)).ToArray()))
+        Ui.CloseAll()
+    End Sub
+
 End Class
 
 ''' <summary>Contract steps as a user takes them, and what a contract needs.</summary>
