@@ -1102,8 +1102,8 @@ Public Class frmGyoushaEnt
             AddParamDataTable(dt, "@FAX", SqlDbType.VarChar, txtFAX.Text)                                            'FAX
             AddParamDataTable(dt, "@MAIL", SqlDbType.VarChar, txtMAIL.Text)                                          'メール
             AddParamDataTable(dt, "@MOBILE_MAIL", SqlDbType.VarChar, txtMOBILE_MAIL.Text)                            '携帯メール
-            AddParamDataTable(dt, "@P_TEL_KBN", SqlDbType.SmallInt, IIf(String.IsNullOrWhiteSpace(cmbP_TEL_KBN.SelectedValue.ToString), "", cmbP_TEL_KBN.SelectedValue))                         '優先TEL区分
-            AddParamDataTable(dt, "@P_MAIL_KBN", SqlDbType.SmallInt, IIf(IsNothing(cmbP_MAIL_KBN.SelectedValue), "", IIf(String.IsNullOrWhiteSpace(cmbP_MAIL_KBN.SelectedValue.ToString), "", cmbP_MAIL_KBN.SelectedValue)))    '優先メール区分
+            AddParamDataTable(dt, "@P_TEL_KBN", SqlDbType.SmallInt, IIf(String.IsNullOrWhiteSpace(cmbP_TEL_KBN.SelectedValue?.ToString), "", cmbP_TEL_KBN.SelectedValue))                         '優先TEL区分
+            AddParamDataTable(dt, "@P_MAIL_KBN", SqlDbType.SmallInt, If(IsNothing(cmbP_MAIL_KBN.SelectedValue), "", IIf(String.IsNullOrWhiteSpace(cmbP_MAIL_KBN.SelectedValue.ToString), "", cmbP_MAIL_KBN.SelectedValue)))    '優先メール区分
             AddParamDataTable(dt, "@BIKO", SqlDbType.NVarChar, txtBIKO.Text)                                         '備考
             AddParamDataTable(dt, "@UPDATEID", SqlDbType.VarChar, sLoginInfo.LoginUserID)                                                 '更新者ID
             AddParamDataTable(dt, "@UPDATETIME", SqlDbType.DateTime2, createDate)                                        '更新日時

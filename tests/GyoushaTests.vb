@@ -37,6 +37,8 @@ Public Class GyoushaTests
         Ui.Click(list.btnSearch)
         Assert.Equal({"中村設備", "山本工務店"}, Column(list.dgvGyoushaList, "colKANREN_GYS_MEI").OrderBy(Function(s) s, StringComparer.Ordinal).ToArray())
 
+        ' a vendor without priority TEL/mail kinds (the combos show nothing selected) is saved too
+        Db.Execute("UPDATE M_KANREN_GYS SET P_TEL_KBN = NULL, P_MAIL_KBN = NULL WHERE KANREN_GYS_ID = @ID", "@ID", id)
         ' 更新: the person in charge, and 口座種別 picked in the account row it shows (当座 → 貯蓄)
         Ui.Do(Sub() SelectRow(list.dgvGyoushaList, RowOf(list.dgvGyoushaList, "colKANREN_GYS_MEI", "山本工務店")))
         Ui.Click(list.btnUpd)
@@ -48,6 +50,7 @@ Public Class GyoushaTests
         Execute(u.btnExc)
         Assert.Equal("山本", CStr(Db.Scalar("SELECT TANTO_MEI FROM M_KANREN_GYS WHERE KANREN_GYS_MEI = @M", "@M", "山本工務店")))
         Assert.Equal(4, CInt(Db.Scalar("SELECT KOUZA_KIND FROM M_KANREN_GYS_KOUZA WHERE KANREN_GYS_ID = @ID", "@ID", id)))
+        Assert.True(IsDBNull(Db.Scalar("SELECT P_TEL_KBN FROM M_KANREN_GYS WHERE KANREN_GYS_ID = @ID", "@ID", id)))
 
         Dim lines = Csv(list.btnCsv, "vendors")   ' no header line (OutPutCsv called with False)
         Assert.Equal(2, lines.Length)
