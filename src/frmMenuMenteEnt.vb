@@ -1041,7 +1041,7 @@ Public Class frmMenuMenteEnt
                 Dim transaction As SqlTransaction = Con.BeginTransaction()
                 command.Connection = Con
                 command.Transaction = transaction
-                If Not UpdRole(command, CreateDate, strTimeout) Then
+                If Not LockRole(command) OrElse Not UpdRole(command, CreateDate, strTimeout) Then
                     transaction.Rollback()
                     Return 9 'システムエラー
                 Else
@@ -1078,7 +1078,9 @@ Public Class frmMenuMenteEnt
             ' An update deletes every row for the ROLE_ID, without filtering on DFG, and reinserts
             ' the current grid contents, all in the caller's transaction. CREATEDATE therefore
             ' becomes the time of this save.
-            DeleteRole(command, createDate, strTimeout)
+            If Not DeleteRole(command, createDate, strTimeout) Then
+                Return False
+            End If
             If Not SetRole(command, createDate, strTimeout) Then
                 Return False
             End If
@@ -1204,8 +1206,8 @@ Public Class frmMenuMenteEnt
 
             ' Optimistic check: the UPDATETIME read at load is compared, as a formatted string,
             ' with the value now held under lock. A mismatch means another save happened since
-            ' this screen opened, so the delete is refused with E0015. If the role has no rows,
-            ' Rows(0) throws and the catch reports E0028 instead.
+            ' this screen opened, so the update or delete is refused with E0015. If the role has
+            ' no rows, Rows(0) throws and the catch reports E0028 instead.
             If Not _beforeUpdateTime.Equals(commonFormat.CNGStringDateTime(CDate(retDt.Rows(0).Item("UPDATETIME")))) Then
 
                 commonMsg.DispMsg("E0015", _strDefaultFormText, "", "", "", "", "")

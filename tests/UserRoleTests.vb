@@ -243,6 +243,17 @@ Public Class UserRoleTests
         Assert.DoesNotContain("R65B", RoleIds(list))
         Assert.Contains("R65A", RoleIds(list))
         Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM M_ROLE WHERE ROLE_ID = 'R65B' AND DFG = 0")))
+
+        ' another user deletes R65A while it is open for update: the save is refused and R65A stays deleted
+        SelectRole(list, "R65A")
+        Ui.Click(list.btnUpd)
+        ent = Ui.WaitForm(Of frmMenuMenteEnt)()
+        Db.Execute("UPDATE M_ROLE SET DFG = 1, UPDATETIME = @T WHERE ROLE_ID = 'R65A'", "@T", Date.Now.AddMinutes(1))
+        Ui.SetText(ent.txtROLE_MEI, "一般職2")
+        Ui.Click(ent.btnExc)
+        Ui.Answer(DialogResult.Yes)
+        Assert.Equal("対象のデータは、他のユーザーにより変更されています。", Ui.Answer())
+        Assert.Equal(0, CInt(Db.Scalar("SELECT COUNT(*) FROM M_ROLE WHERE ROLE_ID = 'R65A' AND DFG = 0")))
         Ui.CloseAll()
     End Sub
 
