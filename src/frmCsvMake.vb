@@ -1008,9 +1008,10 @@ Public Class frmCsvMake
       sql.Append("  c.FURIKAE_INFO_ID, ")
       sql.Append("  d.BUKKEN_ID, ")
       sql.Append("  d.ROOM_ID, ")
-      ' This sums SEIKYU_GAKU plus tax over every earlier bill whose total exceeds its paid
-      ' amount, on the same provider, payer, property and room as the grid row.
-      sql.Append("  SUM(b.SEIKYU_GAKU) + SUM(ISNULL(b.TAX_GAKU, 0)) AS TARGET_SEIKYU_GAKU_TOTAL ")
+      ' This sums SEIKYU_GAKU plus tax less what was paid on each line over every earlier bill
+      ' whose total exceeds its paid amount, on the same provider, payer, property and room as
+      ' the grid row, so a partly paid bill adds only its unpaid remainder.
+      sql.Append("  SUM(b.SEIKYU_GAKU) + SUM(ISNULL(b.TAX_GAKU, 0)) - SUM(ISNULL(b.NYUKIN_GAKU, 0)) AS TARGET_SEIKYU_GAKU_TOTAL ")
       sql.Append("FROM ")
       sql.Append("  T_SEIKYU a ")
       sql.Append("   INNER JOIN T_SEIKYUM b ON a.SEIKYU_ID = b.SEIKYU_ID ")

@@ -78,6 +78,23 @@ Public Class ZenginFurikaeTests
         Dim backups = IO.Directory.GetFiles(IO.Path.Combine(dir, "backup"), "*_FURIKAE.txt")
         Assert.Single(backups)
         Assert.Equal(bytes, IO.File.ReadAllBytes(backups(0)))
+
+        ' Tenant A pays 20,000 of the first month's 60,000: the next month's debit adds only the
+        ' 40,000 still owed to that month's 60,000.
+        Ui.Click(frm.btnEnd)
+        Dim detail = NyukinTests.OpenDetail(menu, a.KysId, 0)
+        NyukinTests.Pay(detail, 0, "20000")
+        Assert.Contains("未収", Ui.Answer(DialogResult.Yes))
+        Ui.Answer()
+        Ui.Click(detail.btnEnd)
+        Ui.Click(Ui.WaitForm(Of frmKeiyakuNyukin)().btnEnd)
+        Ui.Click(menu.btnCsvMake)
+        frm = Ui.WaitForm(Of frmCsvMake)()
+        Ui.Do(Sub() frm.txtSeikyutsuki.Value = SeikyuData.FirstMonth.AddMonths(1))
+        Ui.SetText(frm.txtFURIKAE_INFO_ID, CStr(furikaeId))
+        Ui.Do(Sub() frm.btnSearch.Focus())
+        Ui.Click(frm.btnSearch)
+        Assert.Contains(a.KysMei & "|100000", SeikyuData.GridTexts(frm.dgvCsvMakeList, "colSEIKYUSAKI_MEI", "colHIKIOTOSHI_GAKU"))
         Ui.CloseAll()
     End Sub
 
